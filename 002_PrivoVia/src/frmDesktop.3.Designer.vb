@@ -1,0 +1,4 @@
+Partial Class frmDesktop
+    Inherits System.Windows.Forms.Form
+
+End Class
