@@ -7,6 +7,9 @@ if [ -z "${DISPLAY:-}" ] && command -v xvfb-run >/dev/null; then
   exec xvfb-run -a -s "-screen 0 1280x1024x24" bash "$0" "$@"
 fi
 export MONO_IOMAP=all
+# The tests get fresh SQLite files behind the program's DSNs.
+export GSGO_DATA=$(mktemp -d)
+source odbc/env.sh
 runner=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 passed=0 failed=0 status=0
 for proj in tests/*/*.*proj; do
