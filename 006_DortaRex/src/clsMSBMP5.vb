@@ -12,7 +12,7 @@ Public Class clsMSBMP5
 
     'BMP5
     Friend Sub FillCBO5_1(ByVal cbo As ComboBox)
-        Dim ciNum As String = "3.A."
+        Dim ciNum As String = "5.A."
 
         Dim l1, l2, l3, l4, l5, l6 As String
         l1 = "Ordinance for Post Construction SW Management"
@@ -71,7 +71,7 @@ Public Class clsMSBMP5
         FillCBO5_1(cbo)
 
         ' Count includes the "None" entry, so for this group the valid positions run from 1 to
-        ' 5. Position 1 gives "None", and position 3 reads index 2, which is "3.A.2 Enforce
+        ' 5. Position 1 gives "None", and position 3 reads index 2, which is "5.A.2 Enforce
         ' Post Construction SW Ordinance". Larger values fall through to the empty string.
         If argIndex <= cbo.Items.Count Then
             Return cbo.Items(argIndex - 1)

@@ -247,6 +247,7 @@ Public Class frmSummary
                 Next oNode
 
                 RichTextBox1.Rtf = .EndDoc
+                CreateRTF = RichTextBox1.Rtf
 
             End With
 
@@ -340,5 +341,17 @@ Public Class frmSummary
 
     Private Sub tlPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlPrint.Click
         RaiseEvent RefreshSummary(True)
+    End Sub
+
+    Private Sub SaveReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveReportToolStripMenuItem.Click
+        Using dlg As New SaveFileDialog
+            dlg.Filter = "Rich Text Format (*.rtf)|*.rtf"
+            dlg.FileName = "MS4ActivityReport.rtf"
+            If dlg.ShowDialog = DialogResult.OK Then SaveTextFile(dlg.FileName)
+        End Using
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        Me.Close()
     End Sub
 End Class

@@ -1,0 +1,19 @@
+Option Strict On
+Option Explicit On
+
+' The My.Settings property that MySettings.Designer.vb's AutoSaveSettings reads.
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()> _
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")> _
+        Friend ReadOnly Property Settings() As Global.DortaRex.My.MySettings
+            Get
+                Return Global.DortaRex.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
