@@ -138,6 +138,8 @@ CREATE TABLE IF NOT EXISTS tblCharTypes (
 -- GetPrivateProjectList).
 CREATE TABLE IF NOT EXISTS goaccount (
   GsID INTEGER PRIMARY KEY AUTOINCREMENT,
-  goaccount NVARCHAR(250), webid NVARCHAR(250), description NVARCHAR(250),
-  country NVARCHAR(250), state NVARCHAR(250), county NVARCHAR(250), goplan NVARCHAR(250),
-  allowlookup INT DEFAULT 0);
+  goaccount NVARCHAR(250), webid NVARCHAR(250), password NVARCHAR(250), description NVARCHAR(250),
+  keyword NVARCHAR(250), email NVARCHAR(250), contact NVARCHAR(250), phone NVARCHAR(250),
+  organization NVARCHAR(250), country NVARCHAR(250), state NVARCHAR(250), county NVARCHAR(250),
+  goplan NVARCHAR(250), deviceids TEXT, devicecnt INT, expires DATETIME, allowlookup INT DEFAULT 0,
+  lastupdated DATETIME);
