@@ -23,7 +23,7 @@ Partial Public Class frmAutoODBCUpdate
     Private Sub GetFormProcesses(ByVal argIndex As Integer)
 
         Dim _Index As Integer = argIndex
-        For Each _Project As DalneRexGo.GoProjectEntity In m_Projects
+        For Each _Project As GeoSyncGo.GoProjectEntity In m_Projects
 
             Dim _FormLocation As String = CheckforSlash(g_RootData) & "GsGo\" & _Project.GoUID & "\" & _Project.GoProjectID & "\Forms"
             CreateFolder(_FormLocation)
@@ -31,8 +31,8 @@ Partial Public Class frmAutoODBCUpdate
             ' beside the new ones.
             ClearFolder(_FormLocation)
 
-            Dim _Forms As List(Of DalneRexGo.GoPFormEntity) = g_Blob.QueryGoPForms(_Project.GoProjectID)
-            For Each _Form As DalneRexGo.GoPFormEntity In _Forms
+            Dim _Forms As List(Of GeoSyncGo.GoPFormEntity) = g_Blob.QueryGoPForms(_Project.GoProjectID)
+            For Each _Form As GeoSyncGo.GoPFormEntity In _Forms
                 Try
                     'save forms for tabbed browser
                     Dim _ds As New DataSet
@@ -145,7 +145,7 @@ Partial Public Class frmAutoODBCUpdate
             Me.labelDescription.Text = g_Blob.GoUser.Description
             Me.labelGoUID.Text = g_Blob.GoUser.GoUID
         Else
-            m_Projects = New List(Of DalneRexGo.GoProjectEntity)
+            m_Projects = New List(Of GeoSyncGo.GoProjectEntity)
             m_Projects.Add(g_GoProject)
             Me.labelDescription.Text = g_GoProject.Description
             Me.labelGoUID.Text = g_GoProject.GoUID
@@ -213,11 +213,11 @@ Partial Public Class frmAutoODBCUpdate
 
                     ctrl = tblPanel.GetControlFromPosition(1, _Index)
                     If Not ctrl.Tag Is Nothing Then
-                        Dim _tProject As DalneRexGo.GoProjectEntity = CType(ctrl.Tag, DalneRexGo.GoProjectEntity)
+                        Dim _tProject As GeoSyncGo.GoProjectEntity = CType(ctrl.Tag, GeoSyncGo.GoProjectEntity)
 
                         ctrl = tblPanel.GetControlFromPosition(2, _Index)
                         If Not ctrl.Tag Is Nothing Then
-                            Dim _tForm As DalneRexGo.GoPFormEntity = CType(ctrl.Tag, DalneRexGo.GoPFormEntity)
+                            Dim _tForm As GeoSyncGo.GoPFormEntity = CType(ctrl.Tag, GeoSyncGo.GoPFormEntity)
 
                             ctrl = tblPanel.GetControlFromPosition(3, _Index)
                             If Not ctrl.Tag Is Nothing Then
@@ -253,7 +253,7 @@ Partial Public Class frmAutoODBCUpdate
                 ' Parents are reset first and then re-marked if any child is checked.
                 _node.backcolor = Color.White
                 _node.checked = False
-                Dim _project As DalneRexGo.GoProjectEntity = _node.tag
+                Dim _project As GeoSyncGo.GoProjectEntity = _node.tag
                 For Each _childnode As TreeNode In _node.nodes
                     If _childnode.Checked = True Then
                         _childnode.BackColor = Color.LightGreen
@@ -337,7 +337,7 @@ Partial Public Class frmAutoODBCUpdate
             For Each _node In Me.TreeView1.Nodes
                 _node.backcolor = Color.White
                 _node.checked = False
-                Dim _project As DalneRexGo.GoProjectEntity = _node.tag
+                Dim _project As GeoSyncGo.GoProjectEntity = _node.tag
                 For Each _childnode As TreeNode In _node.nodes
                     If _childnode.Checked = True Then
                         _childnode.BackColor = Color.LightGreen

@@ -164,5 +164,5 @@ Partial Class frmDesktop
     Friend WithEvents butAddEducation As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents butAddGeneral As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents butAddTraining As System.Windows.Forms.ToolStripMenuItem
-    Private m_Projects As List(Of GalveRio.GoProjectEntity)
+    Private m_Projects As List(Of GeoSyncGo.GoProjectEntity)
 End Class

@@ -245,14 +245,14 @@ Partial Public Class frmMapSettings
             Me.Cursor = Cursors.WaitCursor
             ' m_Maps and aList are the same list object. The default map added below therefore
             ' also appears in the loop, as the last dropdown entry.
-            Dim aList As List(Of GalveRio.GoMaps) = g_Blob.QueryGoMaps("ixtavik")
+            Dim aList As List(Of GeoSyncGo.GoMaps) = g_Blob.QueryGoMaps("ixtavik")
             m_Maps = aList
-            Dim aMap As New GalveRio.GoMaps
+            Dim aMap As New GeoSyncGo.GoMaps
             aMap.URL = "http://otile{s}.mqcdn.com/tiles/1.0.0/osm/{z}/{x}/{y}.png"   'default map
             aMap.Servers = "1,2,3,4"
             aMap.Attribution = "Tiles Courtesy of MapQuest. Map data © OpenStreetMap."
             m_Maps.Add(aMap)
-            For Each bMap As GalveRio.GoMaps In aList
+            For Each bMap As GeoSyncGo.GoMaps In aList
                 ' "$" is stripped here and again in the selection match. Both places must strip it
                 ' the same way, or no entry will match.
                 cboWebProvider.Items.Add(bMap.URL.Replace("$", ""))
@@ -263,7 +263,7 @@ Partial Public Class frmMapSettings
     End Sub
     Private Sub cboWebProvider_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            For Each aMap As GalveRio.GoMaps In m_Maps
+            For Each aMap As GeoSyncGo.GoMaps In m_Maps
                 ' Every entry with a matching URL is applied, so the last match wins.
                 If aMap.URL.Replace("$", "") = cboWebProvider.Items(cboWebProvider.SelectedIndex) Then
                     txtWebServers.Text = aMap.Servers
@@ -281,7 +281,7 @@ Partial Public Class frmMapSettings
         ' The duplicate check runs only when the name differs, ignoring case, from the map saved
         ' last time. Re-saving under the same name is therefore not treated as a clash.
         If txtWebName.Text.ToLower <> m_CurrentWebMap.ToLower Then
-            Dim aNewGP As GalveRio.GoProjectWeb
+            Dim aNewGP As GeoSyncGo.GoProjectWeb
             aNewGP = g_Blob.QueryGoProjectWeb(txtWebName.Text.ToLower)
             If Not aNewGP Is Nothing Then bDup = True
         End If
@@ -302,7 +302,7 @@ Partial Public Class frmMapSettings
             If bRes Then 'update gprojectweb
                 ' The record is fetched under the name saved last time. It may differ from the new
                 ' name in aStr.
-                Dim aGP As GalveRio.GoProjectWeb = g_Blob.QueryGoProjectWeb(m_CurrentWebMap)
+                Dim aGP As GeoSyncGo.GoProjectWeb = g_Blob.QueryGoProjectWeb(m_CurrentWebMap)
                 If aGP Is Nothing Then
                     g_Blob.AddGoProjectWeb(m_CurrentWebMap)
                     aGP = g_Blob.QueryGoProjectWeb(m_CurrentWebMap)
