@@ -43,7 +43,9 @@ Public Class Form1
 
 		' Print logo
 		If System.IO.File.Exists(m_ReportPath & "\genericlogo.png") Then
-			Dim xImage As Image = Drawing.Image.FromFile(m_ReportPath & "\genericlogo.png")
+			' Images are read through System.IO: under Mono, MONO_IOMAP maps backslash paths there but
+			' not in GDI+'s own file open.
+			Dim xImage As Image = Drawing.Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(m_ReportPath & "\genericlogo.png")))
 			Dim y As Single = 50
 			' The logo's right edge sits 100 units from the page edge. For example, with page
 			' width 850 and image width 200, x is 550.
@@ -461,7 +463,8 @@ Public Class Form1
 				Next
 
 				xrtf = .EndDoc
-				Dim xRTB As New RichTextBox
+				' The print control keeps the page breaks (\page) that Mono's RichTextBox reads as line ends.
+				Dim xRTB As New ValreRenRichTextBoxPrintCntrl.ValreRenRichTextBoxPrintCtrl.RichTextBoxPrintCtrl
 				xRTB.Rtf = xrtf
 				xRTB.SelectionTabs = New Integer() {50, 300}
 				xrtf = xRTB.Rtf
@@ -486,7 +489,7 @@ Public Class Form1
 	''' </summary>
 	Friend Function ShowImage(ByVal argFile As String) As System.Drawing.Bitmap
 		Try
-			Dim imgSrc As Drawing.Image = Drawing.Image.FromFile(argFile)
+			Dim imgSrc As Drawing.Image = Drawing.Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(argFile)))
 			Dim imgDest As New Drawing.Bitmap(imgSrc.Width, imgSrc.Height)
 			Dim g As Drawing.Graphics = Drawing.Graphics.FromImage(imgDest)
 			g.SmoothingMode = Drawing.Drawing2D.SmoothingMode.None
