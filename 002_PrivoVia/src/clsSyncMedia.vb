@@ -1,4 +1,4 @@
-Imports PrivoVia.DalneRexGo
+Imports PrivoVia.GeoSyncGo
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Xml

@@ -152,8 +152,8 @@ Partial Public Class frm911Import
     ''' </summary>
     Private Function ClearODBCTable(ByVal argConnString As String, ByVal argTable As String) As Boolean
         Dim mcommand As New OdbcDataAdapter
-        Dim mconnect As OdbcConnection
-        mconnect = New OdbcConnection(argConnString)
+        Dim mconnect As Odbc.OdbcConnection
+        mconnect = New Odbc.OdbcConnection(argConnString)
         Try
             mconnect.Open()
             mcommand.DeleteCommand = mconnect.CreateCommand()
@@ -220,7 +220,7 @@ Partial Public Class frm911Import
             Dim madt As New OdbcDataAdapter
             ' The command builder generates the UPDATE from this select, so objectid has to stay
             ' in the column list to identify each row.
-            madt.SelectCommand = New OdbcCommand("Select objectid, muid_g from Roadslayer", New OdbcConnection(GetConnectionString(txtXGRoads.Text)))
+            madt.SelectCommand = New OdbcCommand("Select objectid, muid_g from Roadslayer", New Odbc.OdbcConnection(GetConnectionString(txtXGRoads.Text)))
             madt.Fill(mdsUpd, "xgstructures")
             Dim cb As New OdbcCommandBuilder(madt)
             Dim mdt As DataTable = mdsUpd.Tables(0)

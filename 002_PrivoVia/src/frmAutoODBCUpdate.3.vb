@@ -1,5 +1,5 @@
-Imports PrivoVia.modDalneRexGo
-Imports PrivoVia.DalneRexGo
+Imports PrivoVia.modGeoSyncGo
+Imports PrivoVia.GeoSyncGo
 Imports System.Data.SqlClient
 Imports System.Data
 Imports System.Data.OleDb
@@ -154,7 +154,7 @@ Partial Public Class frmAutoODBCUpdate
                     If table_info.Length > 1 Then
                         ' Doubling single quotes keeps the name inside the SQL string literal,
                         ' e.g. wf'1 becomes wf''1.
-                        Dim dsLT As DataSet = modDalneRexGo.modGetOdbcDataSet(table(0), "select * from gsworkflows where wftable = '" & table_info(table_info.Length - 1).Replace("'", "''") & "'", "gsworkflows", "")
+                        Dim dsLT As DataSet = modGeoSyncGo.modGetOdbcDataSet(table(0), "select * from gsworkflows where wftable = '" & table_info(table_info.Length - 1).Replace("'", "''") & "'", "gsworkflows", "")
 
                         If Not dsLT Is Nothing Then
                             If dsLT.Tables(0).Rows.Count > 0 Then
@@ -332,7 +332,7 @@ Partial Public Class frmAutoODBCUpdate
                     Dim table_info() As String = lvitag.Split(".")
                     If table_info.Length > 1 Then
                         ' table_info(1) is the second segment, not the last.
-                        Dim dsLT As DataSet = modDalneRexGo.modGetOdbcDataSet(table(0), "select * from gsworkflows where wftable = '" & table_info(1).Replace("'", "''") & "'", "gsworkflows", "")
+                        Dim dsLT As DataSet = modGeoSyncGo.modGetOdbcDataSet(table(0), "select * from gsworkflows where wftable = '" & table_info(1).Replace("'", "''") & "'", "gsworkflows", "")
 
                         If Not dsLT Is Nothing Then
                             If dsLT.Tables(0).Rows.Count > 0 Then
@@ -400,7 +400,7 @@ Partial Public Class frmAutoODBCUpdate
     ''' exception ends the handler with nothing changed.
     ''' </summary>
     Private Sub SetODBC(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim conn As modDalneRexGo.ODBCConnection
+        Dim conn As modGeoSyncGo.ODBCConnection
         Try
             Dim f2 As New frmODBC
             Dim CS As String = ""

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports PrivoVia.DalneRexGo
+Imports PrivoVia.GeoSyncGo
 
 Partial Public Class frmDesktop
     Inherits System.Windows.Forms.Form
@@ -37,16 +37,16 @@ Partial Public Class frmDesktop
         '----------------------------------
         Try
             If g_Blob.IsConnected() Then
-                If modDalneRexGo.g_ChangeList.Count > 0 Then
+                If modGeoSyncGo.g_ChangeList.Count > 0 Then
                     Dim _changeListString As String = ""
-                    For Each _change As modDalneRexGo.ChangeList In modDalneRexGo.g_ChangeList
+                    For Each _change As modGeoSyncGo.ChangeList In modGeoSyncGo.g_ChangeList
                         ' Each entry is written as "report|feature" followed by a comma, so two
                         ' changes give "A|B,C|D," with a trailing comma.
                         _changeListString &= _change.reportMUID_G & "|" & _change.featureMUID_G & ","
                     Next
                     Dim aFileName As String = ""
                     Dim aFilePath As String = ""
-                    Call modDalneRexGo.GetFileName(modDalneRexGo.g_RootWebIDPath, aFileName, aFilePath)
+                    Call modGeoSyncGo.GetFileName(modGeoSyncGo.g_RootWebIDPath, aFileName, aFilePath)
                     ' aFilePath is joined without a separator, so it must already end in one. The
                     ' file is overwritten on every exit, and only when connected with at least one
                     ' change.
@@ -146,17 +146,17 @@ Partial Public Class frmDesktop
             '**************************************************************
             'Set up initial data folders...
             '**************************************************************
-            modDalneRexGo.CreateFolder(g_RootData)
+            modGeoSyncGo.CreateFolder(g_RootData)
             ' Parent folders are created before their subfolders, and odbclookup exists before
             ' ReadODBCConnections runs.
-            modDalneRexGo.CreateFolder(g_RootData & "\common")
-            modDalneRexGo.CreateFolder(g_RootData & "\Map")
-            modDalneRexGo.CreateFolder(g_RootData & "\Map\DalneRexGo")
-            modDalneRexGo.CreateFolder(g_RootData & "\_GeoSearchLayers")
-            modDalneRexGo.CreateFolder(g_RootData & "\common\gsmobile")
-            modDalneRexGo.CreateFolder(g_RootData & "\common\odbclookup")
-            modDalneRexGo.ReadODBCConnections()
-            modDalneRexGo.CreateFolder(g_RootData & "\_Temp")
+            modGeoSyncGo.CreateFolder(g_RootData & "\common")
+            modGeoSyncGo.CreateFolder(g_RootData & "\Map")
+            modGeoSyncGo.CreateFolder(g_RootData & "\Map\DalneRexGo")
+            modGeoSyncGo.CreateFolder(g_RootData & "\_GeoSearchLayers")
+            modGeoSyncGo.CreateFolder(g_RootData & "\common\gsmobile")
+            modGeoSyncGo.CreateFolder(g_RootData & "\common\odbclookup")
+            modGeoSyncGo.ReadODBCConnections()
+            modGeoSyncGo.CreateFolder(g_RootData & "\_Temp")
 
             ' g_Form2 is set last. If any step above throws, it stays unset, and ShowMessage2 and
             ' ShowWorking use it for centring and ownership.
@@ -178,7 +178,7 @@ Partial Public Class frmDesktop
                 g_Blob = New GsGoBlobService()
                 g_Blob.ConnecttoAzure()
             Else
-                Dim loBlob As New DalneRexGo.GsGoBlobService
+                Dim loBlob As New GeoSyncGo.GsGoBlobService
 
                 aReturn = loBlob.ConnecttoAzure()
                 loBlob.ClearGoUser()

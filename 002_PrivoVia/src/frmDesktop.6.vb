@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Xml
-Imports PrivoVia.GalveRio
+Imports PrivoVia.GeoSyncGo
 Imports PrivoVia.DatabaseHelper
 Imports System.Data.SQLite
 
@@ -107,7 +107,7 @@ Partial Public Class frmDesktop
                 If File.Exists(g_RootWebIDPath & "\GeoSearchLayers\AddressGeoSearch.gse") = True Then
                     panGs.Visible = True
                 End If
-                If File.Exists(g_RootWebIDPath & "\GeoSearchLayers\GalveRio.search.xml") = True Then
+                If File.Exists(g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.search.xml") = True Then
                     panGs.Visible = True
                 End If
             Else
@@ -167,7 +167,7 @@ Partial Public Class frmDesktop
     ''' a layer feature.
     ''' </summary>
     Friend Sub FillDisplayGrid(ByVal argDS As DataSet, ByVal gsName As String, ByVal argMUIDG As String)
-        modGalveRio.ShowWaitCursor(True)
+        modGeoSyncGo.ShowWaitCursor(True)
 
         Try
             If Not argDS Is Nothing Then
@@ -418,24 +418,24 @@ Partial Public Class frmDesktop
             ' tools. A value counts as off only when it is exactly "False". AllowFeatureEditing2
             ' defaults to "False", so non-managers lose the editing tools unless it is set to
             ' something else.
-            If GetSetting("GalveRio", "Preferences", "AllowFeatureEditing", "True") = "False" Then
+            If GetSetting("GeoSyncGo", "Preferences", "AllowFeatureEditing", "True") = "False" Then
                 butAddMapFeature.Visible = False
                 butMoveMapFeature.Visible = False
                 EditFeatureMenuItem.Visible = False
                 butEditMapFeature.Visible = False
             End If
             If g_IsManager = False Then
-                If GetSetting("GalveRio", "Preferences", "AllowFeatureEditing2", CType(False, String)) = "False" Then
+                If GetSetting("GeoSyncGo", "Preferences", "AllowFeatureEditing2", CType(False, String)) = "False" Then
                     butAddMapFeature.Visible = False
                     butMoveMapFeature.Visible = False
                     EditFeatureMenuItem.Visible = False
                     butEditMapFeature.Visible = False
                 End If
             End If
-            If GetSetting("GalveRio", "Preferences", "AllowReportLinking", CType(True, String)) = "False" Then
+            If GetSetting("GeoSyncGo", "Preferences", "AllowReportLinking", CType(True, String)) = "False" Then
                 butCreateReport.Enabled = False
             End If
-            If GetSetting("GalveRio", "Preferences", "AllowMediaLinking", CType(True, String)) = "False" Then
+            If GetSetting("GeoSyncGo", "Preferences", "AllowMediaLinking", CType(True, String)) = "False" Then
                 butCollectMedia.Enabled = False
             End If
             ' Non-managers also lose the editing tools while g_Blob is disconnected.
@@ -449,7 +449,7 @@ Partial Public Class frmDesktop
             End If
         Catch ex As Exception
         End Try
-        modGalveRio.ShowWaitCursor(False)
+        modGeoSyncGo.ShowWaitCursor(False)
     End Sub
 
 
@@ -511,12 +511,12 @@ Partial Public Class frmDesktop
             If g_MapForm.GsLayer.ToLower.StartsWith("my reports") Then
                 ShowWorking(True, "Setting Active Layer...")
                 My.Application.DoEvents()
-                If treeLayers.SelectedNode.Text.ToLower.StartsWith("my reports") Then
+                If g_MapForm.GsLayer.ToLower.StartsWith("my reports") Then
                     Try
                         Dim varSearchXML As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & "My Reports.gse.xml"
 
                         If File.Exists(varSearchXML) = True Then
-                            modGalveRio.DeleteFile2(varSearchXML)
+                            modGeoSyncGo.DeleteFile2(varSearchXML)
                         End If
                         Dim varXML2 As GoXMLHandler = New GoXMLHandler
                         Dim varDS As DataSet = varXML2.BuildGseXMLMyReports(CheckforSlash(g_RootWebIDPath) & "INSP", CheckforSlash(g_RootWebIDPath) & "INSP_Sent")
@@ -525,7 +525,7 @@ Partial Public Class frmDesktop
 
                     End Try
                 End If
-                g_MapForm.SetActiveGSLayer(treeLayers.SelectedNode.Text)
+                g_MapForm.SetActiveGSLayer(g_MapForm.GsLayer)
                 g_MapForm.StatusRefresh.BackColor = g_MapForm.StatusStrip1.BackColor
                 ShowWorking(False, "")
             End If

@@ -103,7 +103,7 @@ Partial Public Class frmGISSpatial
                 Case Else
                     Sql = "select * from gslayers"
             End Select
-            Dim da As New System.Data.Odbc.OdbcDataAdapter(Sql, New OdbcConnection(m_CS))
+            Dim da As New System.Data.Odbc.OdbcDataAdapter(Sql, New Odbc.OdbcConnection(m_CS))
             ' Appending "" turns a Nothing WebID into an empty string, so the parameter is never
             ' null.
             If bByWebID Then da.SelectCommand.Parameters.AddWithValue("webid", g_GoProject.WebID & "")
@@ -149,7 +149,7 @@ Partial Public Class frmGISSpatial
     End Sub
     Private Sub LoadLayer(ByVal argLayerID As String)
         Try
-            Dim da As New System.Data.Odbc.OdbcDataAdapter("select * from gslayers where layerid = ?", New OdbcConnection(m_CS))
+            Dim da As New System.Data.Odbc.OdbcDataAdapter("select * from gslayers where layerid = ?", New Odbc.OdbcConnection(m_CS))
             da.SelectCommand.Parameters.AddWithValue("layerid", argLayerID & "")
             Dim ds As New System.Data.DataSet
             da.Fill(ds, "wf")
@@ -236,7 +236,7 @@ Partial Public Class frmGISSpatial
     ''' </summary>
     Private Function UpdateGsLayer(ByVal argLayerID As String, Optional ByVal NewLayerName As String = "NewWebLayer") As Boolean
         Try
-            Dim da As New System.Data.Odbc.OdbcDataAdapter("select * from gslayers where layerid = ?", New OdbcConnection(m_CS))
+            Dim da As New System.Data.Odbc.OdbcDataAdapter("select * from gslayers where layerid = ?", New Odbc.OdbcConnection(m_CS))
             da.SelectCommand.Parameters.AddWithValue("layerid", argLayerID & "")
             Dim ds As New System.Data.DataSet
             da.Fill(ds, "wf")
@@ -411,7 +411,7 @@ Partial Public Class frmGISSpatial
     End Function
     Private Function CreateGsLayerTable(ByVal argCN As String) As Boolean
         Dim da As New OdbcDataAdapter
-        Dim conn As New OdbcConnection(argCN)
+        Dim conn As New Odbc.OdbcConnection(argCN)
         Dim myCommand As OdbcCommand
         Dim lv As ListViewItem
         Dim sTable As String = "GsLayers"
@@ -467,7 +467,7 @@ Partial Public Class frmGISSpatial
     End Function
     Private Function CreateLayerTable(ByVal argCN As String, ByVal argTable As String) As Boolean
         Dim da As New OdbcDataAdapter
-        Dim conn As New OdbcConnection(argCN)
+        Dim conn As New Odbc.OdbcConnection(argCN)
         Dim myCommand As OdbcCommand
         Dim lv As ListViewItem
         Dim sTable As String = argTable

@@ -33,7 +33,7 @@ Partial Public Class frmGISSpatial
 
         Dim da As New System.Data.Odbc.OdbcDataAdapter
         Dim cmd As OdbcCommand
-        Dim cn As New OdbcConnection(argCN)
+        Dim cn As New Odbc.OdbcConnection(argCN)
 
         Dim aList As ListViewItem
 
@@ -103,7 +103,7 @@ Partial Public Class frmGISSpatial
 
         Dim da As New System.Data.Odbc.OdbcDataAdapter
         Dim cmd As OdbcCommand
-        Dim cn As New OdbcConnection(argCN)
+        Dim cn As New Odbc.OdbcConnection(argCN)
 
         Dim lyrID As String = argTable
 
@@ -519,7 +519,7 @@ Partial Public Class frmGISSpatial
     Private Function DeleteLayer(ByVal argConnString As String, ByVal argTable As String) As Boolean
         Dim cmd As OdbcCommand
         Dim da As New System.Data.Odbc.OdbcDataAdapter
-        Dim cn As New OdbcConnection(argConnString)
+        Dim cn As New Odbc.OdbcConnection(argConnString)
 
         Try
             cn.Open()
@@ -556,7 +556,7 @@ Partial Public Class frmGISSpatial
     Private Function DropTable(ByVal argConnString As String, ByVal argTable As String) As Boolean
         Dim cmd As OdbcCommand
         Dim da As New System.Data.Odbc.OdbcDataAdapter
-        Dim cn As New OdbcConnection(argConnString)
+        Dim cn As New Odbc.OdbcConnection(argConnString)
 
         Try
             cn.Open()

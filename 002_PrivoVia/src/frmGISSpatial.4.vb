@@ -17,7 +17,7 @@ Partial Public Class frmGISSpatial
         Try
             Dim cs As String = m_CS
             Dim sql As String = ""
-            Dim odap As New OdbcDataAdapter("select * from " & m_ActiveLayer, New OdbcConnection(cs))
+            Dim odap As New OdbcDataAdapter("select * from " & m_ActiveLayer, New Odbc.OdbcConnection(cs))
             Dim ds As New DataSet
             Dim dt As DataTable
             odap.Fill(ds, m_ActiveLayer)
@@ -42,7 +42,7 @@ Partial Public Class frmGISSpatial
             If argUpdate = False Then
                 sql = "select top(1) * from " & m_ActiveLayer
             End If
-            Dim odap2 As New OdbcDataAdapter(sql, New OdbcConnection(cs))
+            Dim odap2 As New OdbcDataAdapter(sql, New Odbc.OdbcConnection(cs))
             Dim ds2 As New DataSet
             odap2.Fill(ds2, "import")
 
@@ -182,7 +182,7 @@ Partial Public Class frmGISSpatial
             If geometrytype <> "" Then
 
                 Try
-                    Dim odap3 As OdbcDataAdapter = New OdbcDataAdapter("select count(gsid) from " & m_ActiveLayer, New OdbcConnection(cs))
+                    Dim odap3 As OdbcDataAdapter = New OdbcDataAdapter("select count(gsid) from " & m_ActiveLayer, New Odbc.OdbcConnection(cs))
                     Dim ds3b As New DataSet()
                     odap3.Fill(ds3b, m_ActiveLayer)
                     TextBox1.Text = TextBox1.Text & vbCrLf & "Import complete: " & ds3b.Tables(0).Rows(0).Item(0).ToString & " Features Imported"
@@ -234,7 +234,7 @@ Partial Public Class frmGISSpatial
                         sql2 = "delete from " & m_ActiveLayer & " where geo is null"
                         wf.RunDeleteQuery(m_CS, sql2)
                         Try
-                            Dim odap3 As OdbcDataAdapter = New OdbcDataAdapter("select count(gsid) from " & m_ActiveLayer, New OdbcConnection(cs))
+                            Dim odap3 As OdbcDataAdapter = New OdbcDataAdapter("select count(gsid) from " & m_ActiveLayer, New Odbc.OdbcConnection(cs))
                             Dim ds3b As New DataSet()
                             odap3.Fill(ds3b, m_ActiveLayer)
                             TextBox1.Text = TextBox1.Text & vbCrLf & "Import complete: " & ds3b.Tables(0).Rows(0).Item(0).ToString & " Features Imported"
@@ -273,7 +273,7 @@ Partial Public Class frmGISSpatial
             ' Every XML row is appended, and the XML must have these five columns.
             sql = "Select * from QuickSearch"
 
-            Dim odap2 As New OdbcDataAdapter(sql, New OdbcConnection(cs))
+            Dim odap2 As New OdbcDataAdapter(sql, New Odbc.OdbcConnection(cs))
             Dim ds2 As New DataSet
             odap2.Fill(ds2, "import")
 
@@ -457,7 +457,7 @@ Partial Public Class frmGISSpatial
     Private Sub FixGeometry(ByVal argCS As String, ByVal argActiveLayer As String)
         Try
 
-            Dim odap As OdbcDataAdapter = New OdbcDataAdapter("select * from " & argActiveLayer, New OdbcConnection(argCS))
+            Dim odap As OdbcDataAdapter = New OdbcDataAdapter("select * from " & argActiveLayer, New Odbc.OdbcConnection(argCS))
             Dim ds As DataSet = New DataSet()
             Dim geoList As String
             odap.Fill(ds, argActiveLayer)

@@ -11,7 +11,7 @@ Partial Public Class frmGISSpatial
     ''' </summary>
     Private Sub BuildGeoJSON(ByVal argCS As String, ByVal argActiveLayer As String)
         Try
-            Dim xAdapt As New OdbcDataAdapter("select * from " & argActiveLayer, New OdbcConnection(argCS))
+            Dim xAdapt As New OdbcDataAdapter("select * from " & argActiveLayer, New Odbc.OdbcConnection(argCS))
             Dim ds As New DataSet
 
             xAdapt.Fill(ds, argActiveLayer)
@@ -68,7 +68,7 @@ Partial Public Class frmGISSpatial
             Dim xy2LL As IxtaVik.GeoLib.clsEPSG9802 = Nothing
             Dim strx As String = m_CS
             Dim strSQL As String = ""
-            Dim xdbAdapter As New OdbcDataAdapter("select * from " & m_ActiveLayer, New OdbcConnection(strx))
+            Dim xdbAdapter As New OdbcDataAdapter("select * from " & m_ActiveLayer, New Odbc.OdbcConnection(strx))
             Dim xds As New DataSet
 
             xdbAdapter.Fill(xds, m_ActiveLayer)
@@ -87,7 +87,7 @@ Partial Public Class frmGISSpatial
                 strSQL = "select * from " & m_ActiveLayer
             End If
 
-            Dim xdbAdapterInsert As New OdbcDataAdapter(strSQL, New OdbcConnection(strx))
+            Dim xdbAdapterInsert As New OdbcDataAdapter(strSQL, New Odbc.OdbcConnection(strx))
             Dim dsImport As New DataSet
 
             xdbAdapterInsert.Fill(dsImport, "import")
@@ -150,7 +150,7 @@ Partial Public Class frmGISSpatial
                             xdbAdapterInsert.Dispose()
                             xdbAdapterInsert = Nothing
 
-                            xdbAdapterInsert = New OdbcDataAdapter(strSQL, New OdbcConnection(strx))
+                            xdbAdapterInsert = New OdbcDataAdapter(strSQL, New Odbc.OdbcConnection(strx))
                             dsImport.Dispose()
                             dsImport = Nothing
 
@@ -421,7 +421,7 @@ Partial Public Class frmGISSpatial
                     xloader.UpdateODBCTable2(m_CS, m_ActiveLayer, strSQL)
                 End If
 
-                Dim xdbAdapter3 As New OdbcDataAdapter("select count(gsid) from " & m_ActiveLayer, New OdbcConnection(strx))
+                Dim xdbAdapter3 As New OdbcDataAdapter("select count(gsid) from " & m_ActiveLayer, New Odbc.OdbcConnection(strx))
                 Dim xds2 As New DataSet
                 xdbAdapter3.Fill(xds2, m_ActiveLayer)
                 TextBox1.Text &= vbCrLf & "Import complete: " & xds2.Tables(0).Rows(0).Item(0).ToString & " Features Imported"
@@ -445,7 +445,7 @@ Partial Public Class frmGISSpatial
     Private Sub butView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butView.Click
         Try
             ' top(1000) caps the preview. On any error the grid keeps its previous contents.
-            Dim xAdapt As New OdbcDataAdapter("select top(1000) * from " & m_ActiveLayer, New OdbcConnection(m_CS))
+            Dim xAdapt As New OdbcDataAdapter("select top(1000) * from " & m_ActiveLayer, New Odbc.OdbcConnection(m_CS))
             Dim xdSet As New DataSet
 
             xAdapt.Fill(xdSet, "wf")

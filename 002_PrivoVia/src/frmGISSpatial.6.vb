@@ -327,11 +327,11 @@ Partial Public Class frmGISSpatial
 
     Private Sub butViewQS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butViewQS.Click
         Dim da As OdbcDataAdapter
-        Dim dc As OdbcConnection
+        Dim dc As Odbc.OdbcConnection
         Dim ds As DataSet
 
         Try
-            dc = New OdbcConnection(m_CS)
+            dc = New Odbc.OdbcConnection(m_CS)
             da = New OdbcDataAdapter("select * from QuickSearch", dc)
             ds = New DataSet
             ' Fill opens and closes the connection itself. Any failure leaves the grid unchanged.

@@ -434,7 +434,7 @@ Partial Public Class frmMapSettings
 
             ' ODBC binds the ? placeholder by position, so the parameter name is not used to match
             ' it.
-            Dim cmd As OdbcCommand = New OdbcCommand("select * from gslayers where webid = ?", New OdbcConnection(m_CS))
+            Dim cmd As OdbcCommand = New OdbcCommand("select * from gslayers where webid = ?", New Odbc.OdbcConnection(m_CS))
             ' Appending "" turns a Nothing WebID into an empty string.
             cmd.Parameters.AddWithValue("@webid", g_GoProject.WebID & "")
             Dim da As OdbcDataAdapter = New OdbcDataAdapter(cmd)

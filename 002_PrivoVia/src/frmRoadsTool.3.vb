@@ -140,7 +140,7 @@ Partial Public Class frmRoadsTool
             ' X and Y are read as element pairs, and a point is added only when a Y element is
             ' read, using the last X seen. Any parse or conversion error returns Nothing instead
             ' of an array. Geometry with no points gives an empty array.
-            reader = New XmlTextReader(New IO.MemoryStream(modDalneRexGo.StrToByteArray(argGeometry)))
+            reader = New XmlTextReader(New IO.MemoryStream(modGeoSyncGo.StrToByteArray(argGeometry)))
             geoList = New List(Of PointF)
             While reader.Read
                 If reader.Name = "X" Then
@@ -252,7 +252,7 @@ Partial Public Class frmRoadsTool
                         ' A road counts as on screen if any of its vertices lies in the current
                         ' map view, not only an end point.
                         For Each pt As PointF In geoPnts
-                            If modDalneRexGo.g_MapForm.MainMap.CurrentViewArea.Contains(New PointLatLng(pt.Y, pt.X)) Then
+                            If modGeoSyncGo.g_MapForm.MainMap.CurrentViewArea.Contains(New PointLatLng(pt.Y, pt.X)) Then
                                 foundOneEndPoint = True
                                 Exit For
                             End If
@@ -299,7 +299,7 @@ Partial Public Class frmRoadsTool
         GetSegmentsbyRoadName(ComboBox1.SelectedItem)
         AddSegmentstoSelection()
         If tlAutoZoom.Checked Then
-            modDalneRexGo.g_MapForm.MainMap.ZoomAndCenterRoutes(m_SelOverlay.Id)
+            modGeoSyncGo.g_MapForm.MainMap.ZoomAndCenterRoutes(m_SelOverlay.Id)
         End If
         Me.Cursor = Cursors.Default
     End Sub

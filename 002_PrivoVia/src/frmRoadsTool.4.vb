@@ -34,7 +34,7 @@ Partial Public Class frmRoadsTool
             ' This drops the geometry column from the select, so the filled table and the UPDATE
             ' built from it never carry geometry.
             strSQL = strSQL.Replace("geometry,", "")
-            objAdapter.SelectCommand = New OdbcCommand(strSQL, New OdbcConnection(GetConnectionString("dsn=gsgofpcloud")))
+            objAdapter.SelectCommand = New OdbcCommand(strSQL, New Odbc.OdbcConnection(GetConnectionString("dsn=gsgofpcloud")))
             objAdapter.Fill(objDataSet, "roadslayer")
             ' The builder supplies the UPDATE command that objAdapter.Update needs. Without it,
             ' the modified rows cannot be written back.
@@ -192,7 +192,7 @@ Partial Public Class frmRoadsTool
             Dim objRow As DataRow
             objDataSet = New DataSet
             objAdapter = New OdbcDataAdapter
-            objAdapter.SelectCommand = New OdbcCommand(strSQL, New OdbcConnection(GetConnectionString(m_XGRoads)))
+            objAdapter.SelectCommand = New OdbcCommand(strSQL, New Odbc.OdbcConnection(GetConnectionString(m_XGRoads)))
             objAdapter.Fill(objDataSet, "roadslayer")
             objBuilder = New OdbcCommandBuilder(objAdapter)
             objTable = objDataSet.Tables(0)
@@ -249,7 +249,7 @@ Partial Public Class frmRoadsTool
             objDataSet = New DataSet
             objAdapter = New OdbcDataAdapter
             strSQL = strSQL.Replace("geometry,", "")
-            objAdapter.SelectCommand = New OdbcCommand(strSQL, New OdbcConnection(GetConnectionString("dsn=gsgofpcloud")))
+            objAdapter.SelectCommand = New OdbcCommand(strSQL, New Odbc.OdbcConnection(GetConnectionString("dsn=gsgofpcloud")))
             objAdapter.Fill(objDataSet, "roadslayer")
             objBuilder = New OdbcCommandBuilder(objAdapter)
             objTable = objDataSet.Tables(0)

@@ -23,7 +23,7 @@ Partial Public Class frmRoadsTool
             Dim _dataset As New DataSet
             Dim da As New OdbcDataAdapter
 
-            da.SelectCommand = New OdbcCommand(wsql, New OdbcConnection(modGeoSyncGo.GetConnectionString("dsn=gsgofpcloud")))
+            da.SelectCommand = New OdbcCommand(wsql, New Odbc.OdbcConnection(modGeoSyncGo.GetConnectionString("dsn=gsgofpcloud")))
             da.SelectCommand.Parameters.AddWithValue("muid_g", dr("muid_g"))
             da.Fill(_dataset, "roadslayer")
             ' OdbcCommandBuilder can generate the UPDATE only if the select returns a primary key
@@ -433,7 +433,7 @@ Partial Public Class frmRoadsTool
             Dim _dataset As New DataSet
             Dim da As New OdbcDataAdapter
 
-            da.SelectCommand = New OdbcCommand(wsql, New OdbcConnection(modGeoSyncGo.GetConnectionString("dsn=gsgofpcloud")))
+            da.SelectCommand = New OdbcCommand(wsql, New Odbc.OdbcConnection(modGeoSyncGo.GetConnectionString("dsn=gsgofpcloud")))
             da.SelectCommand.Parameters.AddWithValue("gsid", dri("gsid"))
             da.Fill(_dataset, "roadslayer")
             Dim cb As New OdbcCommandBuilder(da)
@@ -470,7 +470,7 @@ Partial Public Class frmRoadsTool
             Dim da As New OdbcDataAdapter
             Dim wSQL As String = argSQL
             da.SelectCommand = New OdbcCommand(wSQL, _
-                                               New OdbcConnection(modGeoSyncGo.GetConnectionString(m_XGRoads)))
+                                               New Odbc.OdbcConnection(modGeoSyncGo.GetConnectionString(m_XGRoads)))
             da.Fill(_dataSet, "roadslayer")
             Dim cb As New OdbcCommandBuilder(da)
             Dim table As DataTable = _dataSet.Tables(0)
@@ -511,7 +511,7 @@ Partial Public Class frmRoadsTool
             ' Removing "geometry," keeps the geometry column out of both the fetch and the
             ' generated UPDATE. This works only while m_SQL spells it exactly that way.
             wsql = wsql.Replace("geometry,", "")
-            da.SelectCommand = New OdbcCommand(wsql, New OdbcConnection(modGeoSyncGo.GetConnectionString("dsn=gsgofpcloud")))
+            da.SelectCommand = New OdbcCommand(wsql, New Odbc.OdbcConnection(modGeoSyncGo.GetConnectionString("dsn=gsgofpcloud")))
             da.SelectCommand.Parameters.AddWithValue("muid_g", argItem.Name)
             da.Fill(_dataset, "roadslayer")
             Dim cb As New OdbcCommandBuilder(da)

@@ -126,11 +126,11 @@ Partial Module modGeoSyncGo
             End If
             If gsType = "ma" Or gsType = "ma2" Then
 
-                da = New OdbcDataAdapter("select * from gsgofieldoptions where gsfieldname = ? and webid = ?", New OdbcConnection(CS))
+                da = New OdbcDataAdapter("select * from gsgofieldoptions where gsfieldname = ? and webid = ?", New Odbc.OdbcConnection(CS))
                 da.SelectCommand.Parameters.AddWithValue("gsfieldname", If(argField, ""))
                 da.SelectCommand.Parameters.AddWithValue("webid", If(webid, ""))
             Else
-                da = New OdbcDataAdapter("select * from gsgofieldoptions where gsfieldname = ?", New OdbcConnection(CS))
+                da = New OdbcDataAdapter("select * from gsgofieldoptions where gsfieldname = ?", New Odbc.OdbcConnection(CS))
                 da.SelectCommand.Parameters.AddWithValue("gsfieldname", If(argField, ""))
             End If
             If Not da Is Nothing Then
@@ -142,7 +142,7 @@ Partial Module modGeoSyncGo
                 ' only to debug output.
                 If ds.Tables(0).Rows.Count > 0 Then
                     Dim du As New OdbcDataAdapter
-                    Dim Conn As New OdbcConnection(CS)
+                    Dim Conn As New Odbc.OdbcConnection(CS)
                     Try
                         Conn.Open()
                         du.UpdateCommand = Conn.CreateCommand
@@ -213,11 +213,11 @@ Partial Module modGeoSyncGo
             End If
             If gsType = "ma" Or gsType = "ma2" Then
 
-                da = New OdbcDataAdapter("select * from gsgofieldoptions where gsfieldname = ? and webid = ?", New OdbcConnection(CS))
+                da = New OdbcDataAdapter("select * from gsgofieldoptions where gsfieldname = ? and webid = ?", New Odbc.OdbcConnection(CS))
                 da.SelectCommand.Parameters.AddWithValue("gsfieldname", If(argField, ""))
                 da.SelectCommand.Parameters.AddWithValue("webid", If(webid, ""))
             Else
-                da = New OdbcDataAdapter("select * from gsgofieldoptions where gsfieldname = ?", New OdbcConnection(CS))
+                da = New OdbcDataAdapter("select * from gsgofieldoptions where gsfieldname = ?", New Odbc.OdbcConnection(CS))
                 da.SelectCommand.Parameters.AddWithValue("gsfieldname", If(argField, ""))
             End If
             If Not da Is Nothing Then

@@ -6,7 +6,7 @@ Imports System.ComponentModel
 Imports System.Runtime.InteropServices
 Imports System.Data.Common
 Imports System.Xml
-Imports GoXMLHandler
+Imports PrivoVia.GoXMLHandler
 Imports PrivoVia.GeoSyncGo
 Imports OutlookStorage
 Imports System.Security.Cryptography
@@ -197,10 +197,10 @@ Partial Module modGeoSyncGo
             ' swallowed, so the list is left unset.
             g_ODBCList.Clear()
             foundGSGoCMCloud = False
-            'common\preferences\odbcconnections.txt
+            'common\preferences\ODBCConnections.txt
             Dim str As String = g_RootData
             str = CheckforSlash(str)
-            str += "common\preferences\odbcconnections.txt"
+            str += "common\preferences\ODBCConnections.txt"
             Dim Lines() As String
             Dim tv() As String
             Dim ODBC As ODBCConnection

@@ -11,7 +11,7 @@ Imports System.IO
 Imports System.Net
 Imports System.Web.Services
 Imports System.Xml.XPath
-Imports GoXMLHandler
+Imports PrivoVia.GoXMLHandler
 Imports Xipton.Razor
 Imports System.Windows.Forms.Design
 Imports System.Data.SqlClient

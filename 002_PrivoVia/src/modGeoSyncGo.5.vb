@@ -9,9 +9,6 @@ Imports ICSharpCode.SharpZipLib.Zip
 
 Partial Module modGeoSyncGo
 
-    Friend Property g_Blob As GsGoBlobService
-
-    Friend Property g_BlobSupport As GsGoBlobService
     ''' <summary>
     ''' Returns the single saved connection without asking when it is the only entry and its name is
     ''' "gsgo cloud connection", in any letter case. Otherwise it shows the ODBC dialog. If

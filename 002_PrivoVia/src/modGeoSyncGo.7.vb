@@ -18,8 +18,6 @@ Imports System.Web.Services
 
 Partial Module modGeoSyncGo
 
-    Friend Property g_Blob As GeoSyncGo.GsGoBlobService
-
     Friend Function GetListofMDBTables(ByVal argMDB As String) As DataTable
         Try
             Dim OLEConnection As OleDbConnection
@@ -46,16 +44,16 @@ Partial Module modGeoSyncGo
     End Function
 
     Friend Function GetMapSettingDS() As DataSet
-        Dim mXMLE As New XMLEncryptor(g_GoProject.GoProjectID.ToLower, "XML_KEY_PLACEHOLDER")
+        Dim mXMLE As New XMLEncryptor(g_GoProject.GoProjectID.ToLower, "xml-password-placeholder")
         Dim ds As New DataSet
 
         Dim doc As String = CheckforSlash(g_RootWebIDPath) _
-            & "GoSettings.xml"
+            & "gosettings.xml"
 
         Try
             If g_IsManager = False Then
                 doc = g_RootWebIDPath _
-                    & "\GoSettings.xml.enc"
+                    & "\gosettings.xml.enc"
                 ds = mXMLE.ReadEncryptedXML(doc)
                 mXMLE = Nothing
             Else
@@ -83,7 +81,7 @@ Partial Module modGeoSyncGo
 
     Friend Function GetDSfromFile(ByVal argXML As String) As DataSet
         Try
-            Dim mXMLE As New XMLEncryptor(g_GoProject.GoProjectID.ToLower, "XML_KEY_PLACEHOLDER")
+            Dim mXMLE As New XMLEncryptor(g_GoProject.GoProjectID.ToLower, "YOUR_ENCRYPTION_KEY")
             Dim ds As DataSet
 
             If argXML.ToLower.EndsWith(".enc") Then
@@ -202,7 +200,7 @@ Partial Module modGeoSyncGo
         Dim intI As Integer
         Try
             For intI = Len(fName) To 1 Step -1
-                If Mid(fName, intI, 1) = "\" Then
+                If Mid(fName, intI, 1) = "\" Or Mid(fName, intI, 1) = "/" Then
                     ReturnName = Mid(fName, intI + 1)
                     ReturnPath = fName.Substring(0, intI)
                     Exit For
