@@ -394,7 +394,7 @@ Partial Public Class Form1
         End If
     End Sub
     ''' <summary>
-    ''' ClearODBCList must have run first, or g_ODBCList is Nothing and Add fails.
+    ''' Adds a named connection that frmODBC offers and fills in when picked.
     ''' </summary>
     Public Sub ODBCListAdd(ByVal Nm As String, ByVal DSN As String, ByVal UID As String, ByVal PWD As String, ByVal Desc As String, ByVal CS As String)
         Dim oDSN As ODBCConnection

@@ -31,7 +31,7 @@ Partial Public Class Form1
                 FolderDialog.SelectedPath = txtTargetSHP.Text
                 If FolderDialog.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
                     txtGISFolder.Text = FolderDialog.SelectedPath
-                    m_GPSFolder = FolderDialog.SelectedPath
+                    m_GISFolder = FolderDialog.SelectedPath
                     lsvGIS.Items.Clear()
                     Me.Cursor = Cursors.WaitCursor
                     m_FTools.FillLSVwithFiles(FolderDialog.SelectedPath, lsvGIS)

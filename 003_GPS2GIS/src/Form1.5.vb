@@ -295,8 +295,9 @@ Partial Public Class Form1
     End Sub
     ''' <summary>
     ''' Changing the source type clears the file list, the mapping rows and the loaded data, since
-    ''' the mapping rows belong to the old source. Only index 0 reloads a folder, read from the
-    ''' "sourceshp" registry setting.
+    ''' the mapping rows belong to the old source. Only index 0 reloads a folder, the last one
+    ''' picked, read from the "GPSFolder" registry setting. No empty entry joins the folder list:
+    ''' clearing the text would select it and store an empty folder under that setting.
     ''' </summary>
     Private Sub ComboBox1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         lsvGPS.Items.Clear()
@@ -307,16 +308,16 @@ Partial Public Class Form1
         m_DsGPS = Nothing
         txtGPSExport.Enabled = False
         If ComboBox1.SelectedIndex = 0 Then
-            txtGPSExport.Text = GetSetting("GPS2GIS", "Folder", "sourceshp", "")
+            txtGPSExport.Text = GetSetting("GPS2GIS", "Folder", "GPSFolder", "")
             m_FTools.FillLSVwithFiles(txtGPSExport.Text, lsvGPS)
-            AddtoComboBox(txtGPSExport.Text, txtGPSExport)
+            If txtGPSExport.Text <> "" Then AddtoComboBox(txtGPSExport.Text, txtGPSExport)
             txtGPSExport.Enabled = True
         End If
 
     End Sub
 
     ''' <summary>
-    ''' This clears the target the same way. Only index 0 reloads a folder, read from "targetshp".
+    ''' This clears the target the same way. Only index 0 reloads a folder, read from "GISFolder".
     ''' </summary>
     Private Sub ComboBox2_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         lsvGIS.Items.Clear()
@@ -328,9 +329,9 @@ Partial Public Class Form1
 
         txtGISFolder.Enabled = False
         If ComboBox2.SelectedIndex = 0 Then
-            txtGISFolder.Text = GetSetting("GPS2GIS", "Folder", "targetshp", "")
+            txtGISFolder.Text = GetSetting("GPS2GIS", "Folder", "GISFolder", "")
             m_FTools.FillLSVwithFiles(txtGISFolder.Text, lsvGIS)
-            AddtoComboBox(txtGISFolder.Text, txtGISFolder)
+            If txtGISFolder.Text <> "" Then AddtoComboBox(txtGISFolder.Text, txtGISFolder)
             txtGISFolder.Enabled = True
         End If
 
@@ -355,8 +356,7 @@ Partial Public Class Form1
 
 
             AddtoComboBox(txtGPSExport.Text, txtGPSExport)
-            ' The folder is stored under "GPSFolder", a key separate from the "sourceshp" key read
-            ' on type change.
+            ' The folder is stored under "GPSFolder", which a change of source type reads back.
             SaveSetting("GPS2GIS", "Folder", "GPSFolder", txtGPSExport.Text)
         End If
 
@@ -374,7 +374,7 @@ Partial Public Class Form1
 
 
             AddtoComboBox(txtGISFolder.Text, txtGISFolder)
-            ' The folder is stored under "GISFolder", a key separate from "targetshp".
+            ' The folder is stored under "GISFolder", which a change of target type reads back.
             SaveSetting("GPS2GIS", "Folder", "GISFolder", txtGISFolder.Text)
         End If
 

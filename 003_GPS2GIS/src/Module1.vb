@@ -6,7 +6,7 @@ Module Module1
     Friend g_GPSFileInfo As clsFileInfoShp
     Friend g_GISFileinfo As clsFileInfoShp
     Friend g_Form As Form1
-    Friend g_ODBCList As List(Of ODBCConnection)
+    Friend g_ODBCList As New List(Of ODBCConnection)
     Public g_WebID As String = ""
     Private mvarPassword As String = ""
 
@@ -189,11 +189,11 @@ Module Module1
 
             Dim i As Integer
 
-            ' Scans from the end for the last backslash. "C:\a\b.shp" gives name "b.shp" and path
-            ' "C:\a\", keeping the trailing slash. With no backslash, both ByRef arguments are
-            ' left unchanged.
+            ' Scans from the end for the last backslash, or slash as in the paths Mono returns.
+            ' "C:\a\b.shp" gives name "b.shp" and path "C:\a\", keeping the trailing slash. With
+            ' neither, both ByRef arguments are left unchanged.
             For i = Len(fName) To 1 Step -1
-                If Mid(fName, i, 1) = "\" Then
+                If Mid(fName, i, 1) = "\" OrElse Mid(fName, i, 1) = "/" Then
 
                     ReturnName = Mid(fName, i + 1)
 

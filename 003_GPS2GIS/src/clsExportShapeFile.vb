@@ -21,7 +21,7 @@ Public Class clsExportShapeFile
    Dim m_ShapeType As Integer = 0
    Dim m_BytePosition As Integer
    Dim m_BytePositionSHX As Integer
-   Dim m_Version As String
+   Dim m_Version As Integer
    Dim m_TotalFileSize As Integer
    Dim m_BigInteger As FixedLengthString = New FixedLengthString(4)
    Dim m_FileCode As Integer
@@ -174,7 +174,7 @@ Public Class clsExportShapeFile
          Dim cs As New clsCN
          Dim cmdBuilder As OdbcCommandBuilder
          Dim dta As OdbcDataAdapter = New OdbcDataAdapter
-         dta.SelectCommand = New OdbcCommand("Select * from " & argShpFileInfo.TableName, New OdbcConnection(cs.GetConnectionString(argShpFileInfo.FullName)))
+         dta.SelectCommand = New OdbcCommand("Select * from " & argShpFileInfo.TableName, New Odbc.OdbcConnection(cs.GetConnectionString(argShpFileInfo.FullName)))
          dta.Fill(ds, "tmp")
          ' The builder creates the UPDATE when Update runs, and it needs a key or unique column in
          ' the selected table; without one, Update throws and the message is shown. The brackets
@@ -234,7 +234,7 @@ Public Class clsExportShapeFile
          Dim cmdBuilder As OdbcCommandBuilder
          Dim dta As OdbcDataAdapter = New OdbcDataAdapter
 
-         dta.SelectCommand = New OdbcCommand("Select * from " & argShpFileInfo.TableName, New OdbcConnection(cs.GetConnectionString(argShpFileInfo.FullName)))
+         dta.SelectCommand = New OdbcCommand("Select * from " & argShpFileInfo.TableName, New Odbc.OdbcConnection(cs.GetConnectionString(argShpFileInfo.FullName)))
          dta.Fill(ds, "tmp")
          cmdBuilder = New OdbcCommandBuilder(dta)
          cmdBuilder.QuotePrefix = "["
@@ -283,7 +283,7 @@ Public Class clsExportShapeFile
          If argConnString.ToUpper.StartsWith("DSN") Then
             argConnString = cs.GetConnectionString(argConnString)
          End If
-         dta.SelectCommand = New OdbcCommand("Select * from " & argTable, New OdbcConnection(argConnString))
+         dta.SelectCommand = New OdbcCommand("Select * from " & argTable, New Odbc.OdbcConnection(argConnString))
          ' Fill loads every existing row of the target table, and these stay in memory alongside
          ' the new rows.
          dta.Fill(ds, "tmp")
@@ -512,7 +512,7 @@ Public Class clsExportShapeFile
    Private Sub ClearODBCTable(argConnString As String, argTable As String)
       Dim dta As OdbcDataAdapter = New OdbcDataAdapter
       Dim cs As New clsCN
-      Dim conn As OdbcConnection = New OdbcConnection(cs.GetConnectionString(argConnString))
+      Dim conn As Odbc.OdbcConnection = New Odbc.OdbcConnection(cs.GetConnectionString(argConnString))
       Try
          conn.Open()
          dta.DeleteCommand = conn.CreateCommand
@@ -626,6 +626,7 @@ Public Class clsExportShapeFile
       m_NumParts = 1
       m_part = 0
       m_RecNum = 0
+      m_TotalFileSize = 0
       m_BytePosition = 101
       m_BytePositionSHX = 101
       Dim tempPoint As Integer
@@ -739,6 +740,7 @@ Public Class clsExportShapeFile
       m_NumParts = 1
       m_part = 0
       m_RecNum = 0
+      m_TotalFileSize = 0
       m_BytePosition = 101
       m_BytePositionSHX = 101
       Dim tempPoint As Integer
