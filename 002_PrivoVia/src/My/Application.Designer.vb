@@ -11,6 +11,8 @@ Namespace My
         ''' ixtavik, support, pc; Form1.2.vb) starts the older Manager shell instead.
         ''' </summary>
         Protected Overrides Sub OnCreateMainForm()
+            ' Lets OdbcConnection.GetSchema list an ODBC source's tables under Mono (003's OdbcMetaData).
+            GPS2GIS.OdbcMetaData.Register()
             If CommandLineArgs.Count > 0 AndAlso Array.IndexOf({"manager", "ixtavik", "support", "pc"}, CommandLineArgs(0).ToLower) >= 0 Then
                 Me.MainForm = Global.PrivoVia.Form1
             Else
