@@ -200,6 +200,73 @@ Partial Public Class Form1
         End If
     End Sub
 
+    ''' <summary>
+    ''' Cleans up what this shell started, as frmDesktop_FormClosing does for its own: the timers
+    ''' and the media worker stop, the child forms and the screens of the tree close, the change list
+    ''' is written while connected, and g_Form is cleared.
+    ''' </summary>
+    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Try
+            If Not m_MessageTimer Is Nothing Then
+                m_MessageTimer.Enabled = False
+                m_MessageTimer = Nothing
+            End If
+            m_TimerGetMedia.Enabled = False
+            If m_WorkerGetMedia.IsBusy Then m_WorkerGetMedia.CancelAsync()
+        Catch ex As Exception
+        End Try
+
+        Try
+            If Not m_Admin Is Nothing Then m_Admin.Close()
+            If Not m_MediaMonitor Is Nothing Then m_MediaMonitor.Close()
+            If Not m_frmMessage Is Nothing Then m_frmMessage.Close()
+            If Not fMonitor Is Nothing Then
+                fMonitor.Panel1.Parent = fMonitor
+                fMonitor.CloseProcesses()
+                fMonitor.Close()
+                fMonitor = Nothing
+                g_FMonitor = Nothing
+            End If
+            m_Dashboard = Nothing
+        Catch ex As Exception
+        End Try
+
+        Try
+            Dim tNodes As New List(Of TreeNode)
+            For Each tNode As TreeNode In TreeView1.Nodes
+                tNodes.Add(tNode)
+            Next
+            For i As Integer = 0 To tNodes.Count - 1
+                For Each tChild As TreeNode In tNodes(i).Nodes
+                    tNodes.Add(tChild)
+                Next
+                If TypeOf tNodes(i).Tag Is clsScreen1 Then CType(tNodes(i).Tag, clsScreen1).CloseForms()
+            Next
+            If Not m_ActiveScreen Is Nothing Then m_ActiveScreen.CloseForms()
+            m_ActiveScreen = Nothing
+        Catch ex As Exception
+        End Try
+
+        'Write the changelist file
+        Try
+            If g_Blob.IsConnected() Then
+                If modGeoSyncGo.g_ChangeList.Count > 0 Then
+                    Dim _changeListString As String = ""
+                    For Each _change As modGeoSyncGo.ChangeList In modGeoSyncGo.g_ChangeList
+                        _changeListString &= _change.reportMUID_G & "|" & _change.featureMUID_G & ","
+                    Next
+                    Dim aFileName As String = ""
+                    Dim aFilePath As String = ""
+                    Call modGeoSyncGo.GetFileName(modGeoSyncGo.g_RootWebIDPath, aFileName, aFilePath)
+                    IO.File.WriteAllText(aFilePath & "changelist.txt", _changeListString)
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+
+        g_Form = Nothing
+    End Sub
+
     Friend Sub SetMS4Buttons()
         ' but1 to but3 are hidden first, and only OFINFO and SWINFO show but2 and but3 again. but4
         ' and but5 visibility is never changed here, and any other feature value leaves their old
@@ -510,7 +577,7 @@ Partial Public Class Form1
         ShowWaitCursor(False)
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim DS As New DataSet
         Dim dt As DataTable = DS.Tables.Add("test")
         dt.Columns.Add("id", GetType(Integer))

@@ -332,7 +332,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub butAddressSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butAddressSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butAddressSearch.Click
         Dim fulltext As String
 
         DataGridView2.RowHeadersVisible = False
@@ -373,7 +373,7 @@ Partial Public Class Form1
         txtAddressSearch.Visible = True
     End Sub
 
-    Private Sub DataGridView2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DataGridView2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView2.GotFocus
         DataGridView2.ScrollBars = ScrollBars.None
         If DataGridView2.SelectedRows.Count > 0 Then
             ' Scrolls so the selected row is the first one shown.
@@ -381,7 +381,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub DataGridView2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DataGridView2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView2.LostFocus
         DataGridView2.ScrollBars = ScrollBars.None
         SplitContainer3.Panel2Collapsed = False
         butGrowGrid.Enabled = True
@@ -391,13 +391,13 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DataGridView2_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub DataGridView2_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView2.MouseClick
     End Sub
-    Private Sub DataGridView2_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DataGridView2_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView2.MouseHover
         DataGridView2.Focus()
     End Sub
 
-    Private Sub DataGridView2_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DataGridView2_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView2.SelectionChanged
         If m_GeoSearchActive Then
             If DataGridView2.SelectedRows.Count > 0 Then
                 Dim irows As Integer
@@ -490,7 +490,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub DataGridView1_CellMouseEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellMouseEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellMouseEnter
         Try
             ' Red text marks cells that can be clicked. Header cells give index -1; the resulting
             ' exception is swallowed and the cursor stays as it was.
@@ -505,15 +505,15 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DataGridView1_CellPainting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs)
+    Private Sub DataGridView1_CellPainting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles DataGridView1.CellPainting
 
     End Sub
 
-    Private Sub DataGridView1_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DataGridView1_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView1.MouseHover
 
     End Sub
 
-    Private Sub DataGridView1_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DataGridView1_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView1.Resize
         Try
             If DataGridView1.Columns.Count > 0 Then
                 Dim curwidth As Single
@@ -533,11 +533,11 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub butRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRecord.Click
         g_MS4.ShowMS4Record(g_MS4.ActiveID, g_MS4.ActiveMS4Feature)
     End Sub
 
-    Private Sub but1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub but1_Click(sender As System.Object, e As System.EventArgs) Handles but1.Click, but2.Click, but3.Click, but4.Click, but5.Click
         Dim butx As Button
         butx = sender
         ' The button's Tag is the argument to the add routine; other feature types do nothing.
@@ -552,7 +552,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub MoveFeatureToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MoveFeatureToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles MoveFeatureToolStripMenuItem.Click
         ShowWaitCursor(True)
         ' Nothing is moved unless a move point is set; the point is cleared once the move is sent.
         If g_MapForm.MovePnt IsNot Nothing Then
@@ -562,7 +562,7 @@ Partial Public Class Form1
         ShowWaitCursor(False)
     End Sub
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         Dim encryptor As New CryptoXML.XMLEncryptor("YOUR_ENCRYPTOR_ID", "YOUR_ENCRYPTOR_KEY")
         Dim ebeds As DataSet = encryptor.ReadEncryptedXML(g_RootData & "\test.gse.xml.enc")
         Dim row As Object
@@ -572,7 +572,7 @@ Partial Public Class Form1
         Next
     End Sub
 
-    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
         Dim ds As New DataSet
         Dim st As System.IO.Stream
         Dim frmx As frmGrid
@@ -597,8 +597,8 @@ Partial Public Class Form1
         frmx = Nothing
     End Sub
 
-    Private WithEvents m_WorkerGetMedia As System.ComponentModel.BackgroundWorker
-    Private WithEvents m_TimerGetMedia As System.Windows.Forms.Timer
+    Private WithEvents m_WorkerGetMedia As New System.ComponentModel.BackgroundWorker
+    Private WithEvents m_TimerGetMedia As New System.Windows.Forms.Timer
 
     Friend Sub StopMediaDownload()
         ' The timer goes off first so it cannot start the worker again while cancellation is
@@ -614,7 +614,7 @@ Partial Public Class Form1
         m_WorkerGetMedia.RunWorkerAsync()
     End Sub
 
-    Private Sub FeatureZoomTo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FeatureZoomTo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FeatureZoomTo.Click
         g_MapForm.ZoomtoPickPnt()
         g_MapForm.TabControl1.SelectedIndex = 0
     End Sub

@@ -35,7 +35,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub tlLogon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlLogon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlLogon.Click
         Try
             Dim frmLogon = New LoginForm1
             Import911ToolStripMenuItem.Visible = False
@@ -405,7 +405,7 @@ Partial Public Class Form1
     ''' Media fetching stops first so no new pass starts while the session is torn down. CancelAsync
     ''' only requests a stop, and it throws unless the worker supports cancellation.
     ''' </summary>
-    Private Sub tlSignOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlSignOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlSignOut.Click
         Try
             m_TimerGetMedia.Enabled = False
             m_WorkerGetMedia.CancelAsync()
@@ -468,7 +468,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub tlVisitIxtaVik_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlVisitIxtaVik_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlVisitGeoSyncGo.Click
 
         Dim WebSiteLink As New Process
         With WebSiteLink
@@ -480,7 +480,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' The report form is modal and is disposed once it closes.
         Dim form As New frmReport
         form.GetForms()
@@ -494,7 +494,7 @@ Partial Public Class Form1
     ''' Returning to the first tab re-syncs the layer list from disk. Report and feature buttons
     ''' stay enabled only on the second tab while signed in.
     ''' </summary>
-    Private Sub TabControl2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabControl2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl2.SelectedIndexChanged
         Try
             If TabControl2.SelectedIndex = 0 Then
                 CheckLayers()

@@ -18,7 +18,7 @@ Partial Public Class Form1
     ''' other tab selects the first node keyed "viewmap", searched through all levels. Errors are
     ''' swallowed, so a missing node leaves the selection unchanged.
     ''' </summary>
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         Try
             If g_MapForm Is Nothing Then
                 SplitContainer2.Visible = False
@@ -47,7 +47,7 @@ Partial Public Class Form1
     ''' Builds a report header from g_LinkObject and shows the report dialog. When the active layer
     ''' is My Reports, it then rebuilds that layer's file so the new report appears on the map.
     ''' </summary>
-    Private Sub butCreateReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butCreateReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCreateReport.Click
         Try
             Dim tfrm As New frmReport
             tfrm.GetForms()
@@ -159,8 +159,6 @@ Partial Public Class Form1
 #Region "Class Level Declarations"
     Private m_GeoSearchActive As Boolean = False
     ' receiving
-    Private m_WorkerGetMedia As New System.ComponentModel.BackgroundWorker
-    Private m_TimerGetMedia As New System.Windows.Forms.Timer
 
 #End Region
 
@@ -168,7 +166,7 @@ Partial Public Class Form1
     ''' Runs on a worker thread and connects only once. On any failure g_Blob is left Nothing, so
     ''' the completed handler only hides lblWelcome2.
     ''' </summary>
-    Private Sub m_WorkerCloud_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub m_WorkerCloud_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles m_WorkerCloud.DoWork
         Try
             If g_Blob Is Nothing Then
                 g_Blob = New GeoSyncGo.GsGoBlobService
@@ -183,7 +181,7 @@ Partial Public Class Form1
     ''' Raised after the connect attempt finishes. It sets the connection indicator, message
     ''' polling, update check, sign-in and the support start screen.
     ''' </summary>
-    Private Sub m_WorkerCloud_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub m_WorkerCloud_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_WorkerCloud.RunWorkerCompleted
         lblWelcome2.Visible = False
 
         If Not g_Blob Is Nothing Then
@@ -377,7 +375,7 @@ Partial Public Class Form1
     ''' Polls the inbox: managers by their GoUID, everyone else by device ID. Posting is enabled
     ''' only for a private project. The Catch keeps a failed poll from raising out of the timer.
     ''' </summary>
-    Private Sub m_MessageTimer_Tick(sender As Object, e As EventArgs)
+    Private Sub m_MessageTimer_Tick(sender As Object, e As EventArgs) Handles m_MessageTimer.Tick
 
         Try
             If Not g_Blob Is Nothing Then
@@ -433,7 +431,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub menuViewMessages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub menuViewMessages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuViewMessages.Click
         Try
             ' A single viewer instance is reused; FormClosed disposes and clears it so the next
             ' click creates a fresh one.
@@ -459,7 +457,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub menuPostMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub menuPostMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuPostMessage.Click
         Try
 
         Catch ex As Exception
@@ -468,7 +466,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub m_frmMessage_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub m_frmMessage_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles m_frmMessage.FormClosed
         Try
             m_frmMessage.Dispose()
             m_frmMessage = Nothing
@@ -713,7 +711,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub txtRadius_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub txtRadius_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtRadius.TextChanged
         ' Val gives 0 for text that is not a number, so empty, zero, negative or non-numeric input
         ' falls back to 0.001 and the radius never goes below that.
         If Val(txtRadius.Text) > 0 Then

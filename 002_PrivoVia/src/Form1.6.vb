@@ -12,7 +12,7 @@ Partial Public Class Form1
     Private WithEvents m_Admin As frmManageContainers
     Private WithEvents fMonitor As frmAutoODBCUpdate
 
-    Private Sub treeLinks_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
+    Private Sub treeLinks_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles treeLinks.NodeMouseClick
         Try
 
             Dim clsWeb As New clsWebLinks
@@ -30,14 +30,14 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub CheckforUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckforUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckforUpdates.Click
         Dim frmCheck As New frmCheckforUpdate
         frmCheck.ShowDialog()
         frmCheck.Dispose()
         frmCheck = Nothing
     End Sub
 
-    Private Sub tlAdmin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlAdmin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlAdmin.Click
         Try
             ' The open admin window is reused. FormClosed disposes it and clears the field, so the
             ' next click creates a new one.
@@ -52,12 +52,12 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub m_Admin_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub m_Admin_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles m_Admin.FormClosed
         m_Admin.Dispose()
         m_Admin = Nothing
     End Sub
 
-    Private Sub butPostMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butPostMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPostMessage.Click
         Try
 
         Catch ex As Exception
@@ -65,18 +65,18 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub MenuPreferences_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuPreferences_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuPreferences.Click
 
     End Sub
 
-    Private Sub mnuModifyPreferences_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuModifyPreferences_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuModifyPreferences.Click
         Dim frmPref As New frmPreferences
         frmPref.ShowDialog(Me)
         frmPref.Dispose()
         frmPref = Nothing
     End Sub
 
-    Private Sub butCollectMedia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butCollectMedia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCollectMedia.Click
         Try
             ' Media can be collected only for the currently linked feature, identified by its
             ' MUIDG.
@@ -98,7 +98,7 @@ Partial Public Class Form1
     ''' MainMap. Index 0 shows no basemap, index 1 shows cached projects, and index 2 shows streets
     ''' from the server with caching.
     ''' </summary>
-    Private Sub cboBasemap_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboBasemap_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboBasemap.SelectedIndexChanged
         Try
 
             Dim strCache As String = GetSetting("GeoSyncGo", "Preferences", "DefaultProjectCache", "")
@@ -150,7 +150,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub butAddMapFeature_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butAddMapFeature_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butAddMapFeature.Click
         Dim blnValidODBC As Boolean = False
         If g_IsManager Then
             If GetSetting("GeoSyncGo", "Preferences", "RefreshODBCLayers", CStr(False)).ToLower = "true" Then
@@ -185,7 +185,7 @@ Partial Public Class Form1
     ''' The controls are reset before SearchLayer2, so the call receives an empty filter and all
     ''' flags unchecked.
     ''' </summary>
-    Private Sub butClearFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butClearFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butClearFilter.Click
         Me.txtFilter.Text = ""
         Me.chkUseFilterPolygon.Checked = False
         Me.chkUseFilterRadius.Checked = False
@@ -204,7 +204,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub butEditMapFeature_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butEditMapFeature_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butEditMapFeature.Click
         Try
             Dim strLayer As String = Me.treeLayers.SelectedNode.Text
             Dim ds As DataSet = g_MapForm.GetActiveDS
@@ -310,11 +310,35 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub TreeView1_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs)
+    Private Sub TreeView1_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles TreeView1.BeforeExpand
 
     End Sub
 
-    Private Sub ReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    ''' <summary>
+    ''' Shows the screen of the selected node (its clsScreen1 tag) in the right-hand panel of
+    ''' SplitContainer1, as the support start does, and hides the screen shown before. A node
+    ''' without a screen changes nothing.
+    ''' </summary>
+    Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
+        Try
+            Dim tScreen As clsScreen1 = TryCast(e.Node.Tag, clsScreen1)
+            If tScreen Is Nothing Then Exit Sub
+            If Not m_ActiveScreen Is Nothing AndAlso Not m_ActiveScreen Is tScreen Then
+                m_ActiveScreen.ScreenVisible(False)
+            End If
+            Me.m_ActiveScreen = tScreen
+            Dim tpanel As Panel = m_ActiveScreen.GetScreen
+            If Not tpanel Is Nothing Then
+                tpanel.Parent = Me.SplitContainer1.Panel2
+                tpanel.BringToFront()
+            End If
+            m_ActiveScreen.ScreenVisible(True)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub ReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReportToolStripMenuItem.Click
 
         Try
             Dim strReportFolder As String = CheckforSlash(g_RootData) & "common\Printing"
@@ -412,7 +436,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub fMonitor_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub fMonitor_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles fMonitor.FormClosing
         Try
             ' Panel1 is put back under fMonitor, so it is disposed along with the form's own
             ' controls.
@@ -427,7 +451,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub ReportMonitoringToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ReportMonitoringToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReportMonitoringToolStripMenuItem.Click
         ' Only one monitor window exists at a time. Clicking again while it is open does nothing.
         If fMonitor Is Nothing Then
             fMonitor = New frmAutoODBCUpdate
@@ -442,7 +466,7 @@ Partial Public Class Form1
     ''' downloads blobs that are missing locally, into one subfolder per muid under the media map
     ''' folder.
     ''' </summary>
-    Private Sub m_WorkerGetMedia_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub m_WorkerGetMedia_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles m_WorkerGetMedia.DoWork
         Dim blnAutoSync As String = GetSetting("GeoSyncGo", "Preferences", "AutoSyncCloudMedia", "True")
         If blnAutoSync.ToLower <> "true" Then Exit Sub
         If Not g_Blob.IsConnected Then Exit Sub
@@ -527,7 +551,7 @@ Partial Public Class Form1
     ''' cycle until something else enables the timer. Green means idle and red means running (set in
     ''' the Tick handler).
     ''' </summary>
-    Private Sub m_WorkerGetMedia_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub m_WorkerGetMedia_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_WorkerGetMedia.RunWorkerCompleted
         LabelSyncMedia.BackColor = Color.Green
         If e.Cancelled Then
         Else
@@ -540,7 +564,7 @@ Partial Public Class Form1
     ''' sync finishes rather than from when it starts, and two syncs never overlap. If the worker is
     ''' already busy, nothing starts here and RunWorkerCompleted turns the timer back on.
     ''' </summary>
-    Private Sub m_TimerGetMedia_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_TimerGetMedia_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_TimerGetMedia.Tick
         m_TimerGetMedia.Enabled = False
         LabelSyncMedia.BackColor = Color.Green
         If m_WorkerGetMedia Is Nothing Then
@@ -552,14 +576,14 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub MediaMonitoringToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MediaMonitoringToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MediaMonitoringToolStripMenuItem.Click
         If m_MediaMonitor Is Nothing Then
             m_MediaMonitor = New frmMediaMonitor
             m_MediaMonitor.Show()
         End If
     End Sub
 
-    Private Sub m_MediaMonitor_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub m_MediaMonitor_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles m_MediaMonitor.FormClosed
         Try
             m_MediaMonitor.Dispose()
             m_MediaMonitor = Nothing
@@ -568,7 +592,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub InitialDamageReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InitialDamageReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InitialDamageReportToolStripMenuItem.Click
         Dim strExe As String = CheckforSlash(g_RootData) & "Common\EM\Damage_initialreport2.exe"
         ' The connection dialog is shown only when the report program is present.
         If IO.File.Exists(strExe) Then

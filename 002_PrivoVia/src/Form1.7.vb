@@ -41,7 +41,7 @@ Partial Public Class Form1
 
 #Region "Active Events Report"
 
-    Private Sub ActiveEventsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ActiveEventsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActiveEventsToolStripMenuItem.Click
         ' Any exception ends the action without a message.
         Try
 
@@ -140,27 +140,27 @@ Partial Public Class Form1
 
         End Try
     End Sub
-    Private Sub MS4DashboardToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MS4DashboardToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles MS4DashboardToolStripMenuItem.Click
         DashboardLaunch()
     End Sub
 
-    Private Sub m_Dashboard_FormClosed()
+    Private Sub m_Dashboard_FormClosed() Handles m_Dashboard.FormClosed
         m_Dashboard = Nothing
     End Sub
 #End Region
 
 #Region "EM Dashboard"
-    Private Sub EMDashboard_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub EMDashboard_Click(sender As System.Object, e As System.EventArgs) Handles EMDashboard.Click
         DashboardLaunch()
     End Sub
 #End Region
 
 
 #Region "IPS Tools"
-    Private Sub DataGridView1_RowPostPaint(sender As Object, e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs)
+    Private Sub DataGridView1_RowPostPaint(sender As Object, e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles DataGridView1.RowPostPaint
     End Sub
 
-    Private Sub IPSToolsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub IPSToolsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles IPSToolsToolStripMenuItem.Click
         Dim fIPS As New frmIPSTools
         fIPS.ShowDialog()
         fIPS.Dispose()
@@ -171,7 +171,7 @@ Partial Public Class Form1
 
 
 #Region "SQL Import"
-    Private Sub SQLImportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SQLImportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SQLImportToolStripMenuItem.Click
         Dim sSerial As String = ""
         Dim objConnectionSpot As ODBCConnection
         Dim fODBC As New frmODBC
@@ -218,26 +218,26 @@ Partial Public Class Form1
     ''' Clearing hides the row headers, unbinds the grid, resets m_GeoSearchActive and removes the
     ''' map's location marker.
     ''' </summary>
-    Private Sub butClearSearch_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub butClearSearch_Click(sender As System.Object, e As System.EventArgs) Handles butClearSearch.Click
         DataGridView2.RowHeadersVisible = False
         DataGridView2.DataSource = Nothing
         m_GeoSearchActive = False
         g_MapForm.ClearLocationMarker()
     End Sub
 
-    Private Sub butGrowGrid_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub butGrowGrid_Click(sender As System.Object, e As System.EventArgs) Handles butGrowGrid.Click
         ' Collapsing Panel2 gives the grid the full container, and the button is disabled once
         ' that is done.
         SplitContainer3.Panel2Collapsed = True
         butGrowGrid.Enabled = False
     End Sub
 
-    Private Sub chkShowGridLines_CheckedChanged(sender As Object, e As System.EventArgs)
+    Private Sub chkShowGridLines_CheckedChanged(sender As Object, e As System.EventArgs) Handles chkShowGridLines.CheckedChanged
         ' The map's tile grid lines follow the check box state.
         g_MapForm.MainMap.ShowTileGridLines = chkShowGridLines.Checked
     End Sub
 
-    Private Sub ManageWorkflowsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ManageWorkflowsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ManageWorkflowsToolStripMenuItem.Click
         Dim sSerial As String = ""
         Dim objConnectionSpot As ODBCConnection
         Dim fODBC As New frmODBC
@@ -273,7 +273,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub butPrintReport_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub butPrintReport_Click(sender As System.Object, e As System.EventArgs) Handles butPrintReport.Click
         Try
             Dim PrintBin As String = CheckforSlash(g_RootData) & "common\Printing"
             Dim TempPath As String = CheckforSlash(g_RootData) & "_Temp\Printing"
@@ -397,7 +397,7 @@ Partial Public Class Form1
 
 #Region "SearchPlanner"
 
-    Private Sub GeoSearchBuilderToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub GeoSearchBuilderToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles GeoSearchBuilderToolStripMenuItem.Click
         Try
 
             Dim BuilderExe As String = "C:\Program Files (x86)\IxtaVik\GeoSync Go Pro911\GeoSearchBuilder.exe"
@@ -429,7 +429,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub Import911ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Import911ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles Import911ToolStripMenuItem.Click
         Dim f911 As New frm911Import
         f911.ShowDialog()
         f911.Dispose()
@@ -440,7 +440,7 @@ Partial Public Class Form1
 
 #Region "Workflow Wizard"
 
-    Private Sub WorkflowWizardToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub WorkflowWizardToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles WorkflowWizardToolStripMenuItem.Click
         Dim sSerial As String = ""
         Dim objConnectionSpot As ODBCConnection
         Dim fODBC As New frmODBC

@@ -116,7 +116,7 @@ Partial Public Class Form1
     Friend WithEvents labAccount As System.Windows.Forms.Label
     Friend WithEvents tlHelp As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CheckforUpdates As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tlVisitGalveRio As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlVisitGeoSyncGo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents butPostMessage As System.Windows.Forms.ToolStripButton
     Friend WithEvents MenuPreferences As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuModifyPreferences As System.Windows.Forms.ToolStripMenuItem

@@ -50,6 +50,59 @@ Public Class GMapMarker_AVA
     End Function
 
     ''' <summary>
+    ''' Draws the symbol centred on the point: the layer's image when an image index is set,
+    ''' otherwise the renderer's symbol (RenderValue "Name;Size;Color") or the layer's own marker,
+    ''' width and colours (Circle, Square or Triangle). Then the label, when the layer labels and
+    ''' the zoom is at or above its LabelLevel.
+    ''' </summary>
+    Public Overrides Sub OnRender(ByVal g As Graphics)
+        MyBase.OnRender(g)
+        Try
+            Dim sName As String = _layer.LayerMarker
+            Dim iSize As Integer = _layer.LayerWidth
+            Dim cFill As Color = Color.FromName(_layer.LayerFillColor)
+            Dim cLine As Color = Color.FromName(_layer.LayerColor)
+            If _rendervalue <> "" Then
+                Dim sVal() As String = _rendervalue.Split(";"c)
+                If sVal.Length = 3 Then
+                    sName = sVal(0)
+                    iSize = CInt(Val(sVal(1)))
+                    cFill = Color.FromName(sVal(2))
+                    cLine = Color.Black
+                End If
+            End If
+            If iSize < 2 Then iSize = 2
+            Dim images() As System.Drawing.Image = _layer.GetImageArray()
+            If _imageindex > 0 AndAlso images IsNot Nothing AndAlso _imageindex < images.Length Then _image = images(_imageindex)
+            Dim ptC As Point = Me.LocalPosition
+            g.SmoothingMode = SmoothingMode.HighQuality
+            If _image IsNot Nothing Then
+                g.DrawImage(_image, ptC.X - _image.Width \ 2, ptC.Y - _image.Height \ 2, _image.Width, _image.Height)
+            Else
+                Dim r As New Rectangle(ptC.X - iSize \ 2, ptC.Y - iSize \ 2, iSize, iSize)
+                Using br As New SolidBrush(cFill), pn As New Pen(cLine, 1)
+                    Select Case sName.ToLower
+                        Case "square"
+                            g.FillRectangle(br, r)
+                            g.DrawRectangle(pn, r)
+                        Case "triangle"
+                            Dim tri() As Point = {New Point(ptC.X, r.Top), New Point(r.Right, r.Bottom), New Point(r.Left, r.Bottom)}
+                            g.FillPolygon(br, tri)
+                            g.DrawPolygon(pn, tri)
+                        Case Else
+                            g.FillEllipse(br, r)
+                            g.DrawEllipse(pn, r)
+                    End Select
+                End Using
+            End If
+            If _layer.LabelOn AndAlso _label <> "" Then
+                If modGeoSyncGo.g_MapForm.MainMap.Zoom >= _layer.LabelLevel Then DrawLabel(g)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Any exception is swallowed, so a label that fails is simply not drawn and the map render
     ''' carries on.
     ''' </summary>

@@ -46,7 +46,7 @@ Public Class GoXMLHandler
         Try
             Dim tmpXml As System.Data.DataSet
             Dim FormID As String
-            Dim filepaths As String() = IO.Directory.GetFiles(CheckforSlash(g_RootWebIDPath) & "forms", "*.goforms.xml")
+            Dim filepaths As String() = IO.Directory.GetFiles(CheckforSlash(g_RootWebIDPath) & "forms", "*.goform.xml")
             For Each xmlfile As String In filepaths
                 tmpXml = New System.Data.DataSet
                 ' ReadSchema restores the column types stored by WriteXml with WriteSchema.
@@ -246,5 +246,143 @@ Public Class GoXMLHandler
         Catch ex As Exception
             Return New List(Of objForm)
         End Try
+    End Function
+    ''' <summary>
+    ''' The saved (INSP) or sent (INSP_Sent) report files of a folder as a point layer, one row per
+    ''' report (see BuildReportLayer). argSaved names the layer "Saved Reports", else "Sent Reports".
+    ''' </summary>
+    Friend Function BuildGseXMLfromReports(ByVal argFolder As String, ByVal argSaved As Boolean) As DataSet
+        Dim reports As New List(Of DataSet)
+        ReadReportFiles(argFolder, reports)
+        If argSaved Then
+            Return BuildReportLayer(reports, "Saved Reports")
+        Else
+            Return BuildReportLayer(reports, "Sent Reports")
+        End If
+    End Function
+    ''' <summary>
+    ''' The "My Reports" layer: the reports of both folders, saved and sent, in one point layer.
+    ''' </summary>
+    Friend Function BuildGseXMLMyReports(ByVal argFolder As String, ByVal argSentFolder As String) As DataSet
+        Dim reports As New List(Of DataSet)
+        ReadReportFiles(argFolder, reports)
+        ReadReportFiles(argSentFolder, reports)
+        Return BuildReportLayer(reports, "My Reports")
+    End Function
+    ''' <summary>
+    ''' A point layer of cloud reports whose ReportXML has already been decoded (as the report
+    ''' managers' lists hold them), described by argTitle. Reports without XML are left out.
+    ''' </summary>
+    Friend Function BuildGseXMLfromReports2(ByVal argReports As List(Of GeoSyncGo.GoReportEntity), ByVal argTitle As String) As DataSet
+        Dim reports As New List(Of DataSet)
+        For Each gr As GeoSyncGo.GoReportEntity In argReports
+            If gr.ReportXML <> "" Then
+                Try
+                    Dim ds As New DataSet
+                    ds.ReadXml(New System.IO.StringReader(gr.ReportXML))
+                    If ds.Tables.Count <> 0 Then reports.Add(ds)
+                Catch ex As Exception
+                    Debug.WriteLine(gr.ReportID & ": " & ex.Message)
+                End Try
+            End If
+        Next
+        Return BuildReportLayer(reports, argTitle)
+    End Function
+    ''' <summary>
+    ''' Reads every .xml report of a folder; a missing folder or an unreadable file adds nothing.
+    ''' </summary>
+    Private Sub ReadReportFiles(ByVal argFolder As String, ByVal argReports As List(Of DataSet))
+        If Not IO.Directory.Exists(argFolder) Then Exit Sub
+        For Each xmlfile As String In IO.Directory.GetFiles(argFolder, "*.xml")
+            If xmlfile.ToLower.EndsWith(".xml") Then
+                Try
+                    Dim ds As New DataSet
+                    ds.ReadXml(xmlfile)
+                    If ds.Tables.Count <> 0 Then argReports.Add(ds)
+                Catch ex As Exception
+                    Debug.WriteLine(xmlfile & ": " & ex.Message)
+                End Try
+            End If
+        Next
+    End Sub
+    ''' <summary>
+    ''' Builds the .gse.xml layer (BuildGseXMLDataset) of a list of reports: the columns are the
+    ''' reports' field names (groups left out, each name once, names of the layer's own columns
+    ''' skipped), a row per report with its values, muid_g its reportid and the point at its
+    ''' longitude/latitude. The settings row describes a point layer in geographic coordinates
+    ''' with the reports' extent.
+    ''' </summary>
+    Private Function BuildReportLayer(ByVal argReports As List(Of DataSet), ByVal argTitle As String) As DataSet
+        Dim fixedCols() As String = {"muid_g", "x1", "y1", "minx", "miny", "maxx", "maxy", "m_arc", "m_arctype", "geometry", "geometrytype", "gslength", "gsarea", "flagreview", "fid"}
+        Dim fields As New List(Of String)
+        For Each ds As DataSet In argReports
+            For Each row As DataRow In ds.Tables(0).Rows
+                Dim sName As String = row(0).ToString
+                If sName <> "" And row(2).ToString.ToLower <> "group" And Array.IndexOf(fixedCols, sName.ToLower) < 0 Then
+                    If Not fields.Exists(Function(f) f.ToLower = sName.ToLower) Then fields.Add(sName)
+                End If
+            Next
+        Next
+
+        Dim dsLayer As DataSet = BuildGseXMLDataset(fields.ToArray)
+        If dsLayer Is Nothing Then Return Nothing
+        Dim minx, miny, maxx, maxy As Double
+        Dim bFirst As Boolean = True
+        With dsLayer.Tables(0)
+            For Each ds As DataSet In argReports
+                Dim dr As DataRow = .NewRow
+                For Each row As DataRow In ds.Tables(0).Rows
+                    If fields.Exists(Function(f) f.ToLower = row(0).ToString.ToLower) And row(2).ToString.ToLower <> "group" Then
+                        If DataTableColumnExists(ds.Tables(0), "value") Then
+                            If Not IsDBNull(row("value")) Then dr(row(0).ToString) = row("value").ToString
+                        End If
+                    End If
+                Next
+                Dim x As Double = Val(GetXMLValue2(ds.Tables(0), "longitude"))
+                Dim y As Double = Val(GetXMLValue2(ds.Tables(0), "latitude"))
+                dr("muid_g") = GetXMLValue2(ds.Tables(0), "reportid")
+                dr("x1") = x
+                dr("y1") = y
+                dr("minx") = x
+                dr("miny") = y
+                dr("maxx") = x
+                dr("maxy") = y
+                dr("geometry") = ""
+                dr("geometrytype") = "point"
+                dr("gslength") = 0
+                dr("gsarea") = 0
+                .Rows.Add(dr)
+                ' Reports without a position stay in the table but not in the extent.
+                If x <> 0 And y <> 0 Then
+                    If bFirst Then
+                        minx = x : maxx = x : miny = y : maxy = y
+                        bFirst = False
+                    Else
+                        minx = Math.Min(minx, x) : maxx = Math.Max(maxx, x)
+                        miny = Math.Min(miny, y) : maxy = Math.Max(maxy, y)
+                    End If
+                End If
+            Next
+        End With
+
+        Dim drSet As DataRow = dsLayer.Tables("settings").Rows.Add()
+        drSet("SearchPrompt") = "Search " & argTitle
+        drSet("Description") = argTitle
+        drSet("Projection") = "Geographic"
+        drSet("MinimumZoom") = 0
+        drSet("MaximumZoom") = 18
+        drSet("AllowClientExport") = 0
+        drSet("MaxDrawFeatures") = 500
+        drSet("sDate") = Date.Now
+        drSet("geometrytype") = "point"
+        drSet("geometry") = ""
+        drSet("minx") = minx
+        drSet("miny") = miny
+        drSet("maxx") = maxx
+        drSet("maxy") = maxy
+        drSet("allowodbcedit") = 0
+        drSet("allowxmledit") = 0
+        dsLayer.AcceptChanges()
+        Return dsLayer
     End Function
 End Class

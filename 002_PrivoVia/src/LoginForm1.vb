@@ -211,7 +211,7 @@ Public Class LoginForm1
 
     End Sub
 
-    Private Sub LogoPictureBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LogoPictureBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogoPictureBox.Click
 
     End Sub
 

@@ -304,7 +304,7 @@ Partial Public Class WorkflowWizard
                 wf.CreateWorkFlowRelatesTable(GetConnectionString(m_ODBC.CS))
                 Try
                     Dim vals() As String = txtRelates.Text.Split(",")
-                    For Each val In vals
+                    For Each val As String In vals
 
                         Dim tname() As String = val.Split(":")
                         ' An entry with just a table name is linked through MUID_G to LINKID.

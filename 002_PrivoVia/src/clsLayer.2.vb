@@ -93,6 +93,7 @@ Public Class CustomGMapPolygon
                 Me.Fill = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(100, System.Drawing.Color.FromName(renderColor)))
             End If
         End If
+        MyBase.OnRender(g)
 
 
     End Sub
@@ -223,6 +224,7 @@ Public Class CustomGMapRoute
             End Select
 
         End If
+        MyBase.OnRender(g)
 
 
         ' Labels draw only when LabelOn is set and the zoom is at or above LabelLevel.

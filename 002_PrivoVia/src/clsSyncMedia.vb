@@ -147,7 +147,7 @@ Public Class clsSyncMedia
                     'First deal with files only
 
                     For Each itm In localFileArray
-                        GetFileName(FullPathandName:=itm, argFoldername:=strTopFoldername, argFilename:=strTopFilename)
+                        GetFileName(fName:=itm, ReturnPath:=strTopFoldername, ReturnName:=strTopFilename)
                         ' The manifest stays local and is never uploaded.
                         If (strTopFilename.ToLower <> "gssync.go.txt") Then
 
@@ -184,14 +184,14 @@ Public Class clsSyncMedia
                     For Each fldr In localFoldersArray
                         ' The folder's own name lands in strlocalFolderName and becomes the
                         ' subfolder tag for the manifest lookup and the upload.
-                        GetFileName(FullPathandName:=fldr, argFoldername:=strlocalFileName, argFilename:=strlocalFolderName)
+                        GetFileName(fName:=fldr, ReturnPath:=strlocalFileName, ReturnName:=strlocalFolderName)
                         'now loop through each
                         'get a list of files in each folder
                         'upload files in each folder
                         localFileArray = Directory.GetFiles(fldr)
 
                         For Each itm In localFileArray
-                            GetFileName(FullPathandName:=itm, argFoldername:=strlocalTopFileName, argFilename:=strlocalFileName)
+                            GetFileName(fName:=itm, ReturnPath:=strlocalTopFileName, ReturnName:=strlocalFileName)
                             strBlobCloudName = ""
                             strBlobETAG = ""
 
@@ -252,24 +252,24 @@ Public Class clsSyncMedia
                                     If (SyncFileFound(argFile:=strMapLocal & "\" & StripBlobName(itm.Name), argRoot:=strMapLocal, argSubFolder:="root", retETAG:=strBlobETAG, retCloudName:=strBlobCloudName) = True) Then
                                         If (strBlobETAG <> itm.Blob.Properties.ETag) Then
                                             g_Blob.DownloadTo(argBlobLocation:=strMapLocationCloud.ToLower, argStream:=itm.Name.ToLower, argLocalFolder:=strMapLocal.ToLower)
-                                            MoveFile(argSourcefileandPath:=strMapLocal & "\" & itm.Name, argDestinationfileandPath:=strMapLocal & "\" & StripBlobName(itm.Name))
+                                            MoveFile(source:=strMapLocal & "\" & itm.Name, dest:=strMapLocal & "\" & StripBlobName(itm.Name))
                                         End If
                                     Else
                                         g_Blob.DownloadTo(argBlobLocation:=strMapLocationCloud.ToLower, argStream:=itm.Name.ToLower, argLocalFolder:=strMapLocal.ToLower)
-                                        MoveFile(argSourcefileandPath:=strMapLocal & "\" & itm.Name, argDestinationfileandPath:=strMapLocal & "\" & StripBlobName(itm.Name))
+                                        MoveFile(source:=strMapLocal & "\" & itm.Name, dest:=strMapLocal & "\" & StripBlobName(itm.Name))
                                     End If
                                 End If
                             Else
-                                CreateFolder(folderName:=strMapLocal & "\" & strFoldernameCloud)
+                                CreateFolder(argPath:=strMapLocal & "\" & strFoldernameCloud)
                                 If (File.Exists(strMapLocal & "\" & strFoldernameCloud & "\" & StripBlobName(itm.Name)) = False) Then
                                     If (SyncFileFound(argFile:=strMapLocal & "\" & strFoldernameCloud & "\" & StripBlobName(itm.Name), argRoot:=strMapLocal, argSubFolder:=strFoldernameCloud, retETAG:=strBlobETAG, retCloudName:=strBlobCloudName) = True) Then
                                         If (strBlobETAG <> itm.Blob.Properties.ETag) Then
                                             g_Blob.DownloadTo(argBlobLocation:=strMapLocationCloud.ToLower, argStream:=itm.Name.ToLower, argLocalFolder:=strMapLocal & "\" & strFoldernameCloud)
-                                            MoveFile(argSourcefileandPath:=strMapLocal & "\" & strFoldernameCloud & "\" & itm.Name, argDestinationfileandPath:=strMapLocal & "\" & strFoldernameCloud & "\" & StripBlobName(itm.Name))
+                                            MoveFile(source:=strMapLocal & "\" & strFoldernameCloud & "\" & itm.Name, dest:=strMapLocal & "\" & strFoldernameCloud & "\" & StripBlobName(itm.Name))
                                         End If
                                     Else
                                         g_Blob.DownloadTo(argBlobLocation:=strMapLocationCloud.ToLower, argStream:=itm.Name.ToLower, argLocalFolder:=strMapLocal & "\" & strFoldernameCloud)
-                                        MoveFile(argSourcefileandPath:=strMapLocal & "\" & strFoldernameCloud & "\" & itm.Name, argDestinationfileandPath:=strMapLocal & "\" & strFoldernameCloud & "\" & StripBlobName(itm.Name))
+                                        MoveFile(source:=strMapLocal & "\" & strFoldernameCloud & "\" & itm.Name, dest:=strMapLocal & "\" & strFoldernameCloud & "\" & StripBlobName(itm.Name))
                                     End If
                                 End If
                             End If
@@ -281,11 +281,11 @@ Public Class clsSyncMedia
                                 If (SyncFileFound(argFile:=strMapLocal & "\" & StripBlobName(itm.Name), argRoot:=strMapLocal, argSubFolder:="root", retETAG:=strBlobETAG, retCloudName:=strBlobCloudName) = True) Then
                                     If (strBlobETAG <> itm.Blob.Properties.ETag) Then
                                         g_Blob.DownloadTo(argBlobLocation:=strMapLocationCloud.ToLower, argStream:=itm.Name.ToLower, argLocalFolder:=strMapLocal.ToLower)
-                                        MoveFile(argSourcefileandPath:=strMapLocal & "\" & itm.Name, argDestinationfileandPath:=strMapLocal & "\" & StripBlobName(itm.Name))
+                                        MoveFile(source:=strMapLocal & "\" & itm.Name, dest:=strMapLocal & "\" & StripBlobName(itm.Name))
                                     End If
                                 Else
                                     g_Blob.DownloadTo(argBlobLocation:=strMapLocationCloud.ToLower, argStream:=itm.Name.ToLower, argLocalFolder:=strMapLocal.ToLower)
-                                    MoveFile(argSourcefileandPath:=strMapLocal & "\" & itm.Name, argDestinationfileandPath:=strMapLocal & "\" & StripBlobName(itm.Name))
+                                    MoveFile(source:=strMapLocal & "\" & itm.Name, dest:=strMapLocal & "\" & StripBlobName(itm.Name))
                                 End If
                             End If
                         End If
@@ -331,7 +331,7 @@ Public Class clsSyncMedia
             Dim strFilename As String = ""
             Dim strRoot As String = ""
 
-            GetFileName(FullPathandName:=argFile, argFoldername:=strFoldername, argFilename:=strFilename)
+            GetFileName(fName:=argFile, ReturnPath:=strFoldername, ReturnName:=strFilename)
             strRoot = CheckforSlash(argRoot)
             If (File.Exists(strRoot & "\" & "gssync.go.txt") = True) Then
                 Dim strSync As String

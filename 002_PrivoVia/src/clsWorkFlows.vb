@@ -905,7 +905,7 @@ Friend Class clsWorkFlows
     ''' Maps the app's type names to SQL Server types. An unknown type appends no type, so the ALTER
     ''' fails. All errors are discarded.
     ''' </summary>
-    Friend Sub AddField(argCN As String, argTable As String, argFld As String, argFldType As String, argWidth As String)
+    Friend Sub AddField(argCN As String, argTable As String, argFld As String, argFldType As String, Optional argWidth As String = "")
         Dim cmdText As String
         Dim da As New Odbc.OdbcDataAdapter
         Dim cn As Odbc.OdbcConnection

@@ -212,7 +212,7 @@ Partial Public Class frmDesktop
 
     End Sub
 
-    Private Sub tlVisitGeoSyncGo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlVisitGeoSyncGo.Click
+    Private Sub tlVisitGeoSyncGo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlVisitDalneRexGo.Click
         Dim iProcess As New System.Diagnostics.Process()
         iProcess.StartInfo.UseShellExecute = True
         iProcess.StartInfo.FileName = "http://www.geodesk.example/help"

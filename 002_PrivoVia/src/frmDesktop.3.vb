@@ -286,6 +286,31 @@ Partial Public Class frmDesktop
 
     End Sub
 
+    ''' <summary>
+    ''' Row filters for SendUnsentReports. A report file holds name/value rows whose first column is
+    ''' the field name, compared without case, as frmLogon reads the same files. The New... filters
+    ''' serve a report not yet in the cloud and read the same fields.
+    ''' </summary>
+    Private Function IsReportIdRow(ByVal argRow As Object) As Boolean
+        Return argRow(0).ToString.ToLower = "reportid"
+    End Function
+
+    Private Function IsNewLinkIdRow(ByVal argRow As Object) As Boolean
+        Return IsLinkIdRow(argRow)
+    End Function
+
+    Private Function IsNewFormIdRow(ByVal argRow As Object) As Boolean
+        Return IsFormIdRow(argRow)
+    End Function
+
+    Private Function IsLinkIdRow(ByVal argRow As Object) As Boolean
+        Return argRow(0).ToString.ToLower = "linkid"
+    End Function
+
+    Private Function IsFormIdRow(ByVal argRow As Object) As Boolean
+        Return argRow(0).ToString.ToLower = "formid"
+    End Function
+
     'Create Media Folders
     Private Sub CreateMediaFolders()
         ' Folders are created parent first, in this order.

@@ -243,14 +243,14 @@ Partial Public Class frmDesktop
                 ' the preference is set and the layer is a valid ODBC layer, and then map refresh
                 ' is paused while editing.
                 If g_IsManager = True Then
-                    If GetSetting("DalneRexGo", "Preferences", "RefreshODBCLayers", "False").ToLower = "true" Then
+                    If GetSetting("GeoSyncGo", "Preferences", "RefreshODBCLayers", "False").ToLower = "true" Then
                         refresh = g_IsValidODBCLayer
                         g_MapForm.StopRefresh()
                     Else
                         refresh = False
                     End If
                 Else
-                    If GetSetting("DalneRexGo", "Preferences", "RefreshODBCLayers2", "False").ToLower = "true" Then
+                    If GetSetting("GeoSyncGo", "Preferences", "RefreshODBCLayers2", "False").ToLower = "true" Then
                         refresh = g_IsValidODBCLayer
                         g_MapForm.StopRefresh()
                     Else
@@ -310,6 +310,30 @@ Partial Public Class frmDesktop
                 fe = Nothing
                 ' Refresh is restarted after every edit, whether or not it was paused.
                 g_MapForm.RestartRefresh()
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Moves the feature shown in the grid to the map's move marker. The grid's "muid_g" row (any case)
+    ''' names the feature, read the way butEditMapFeature_Click reads "fid".
+    ''' </summary>
+    Private Sub butMoveMapFeature_Click(sender As Object, e As EventArgs) Handles butMoveMapFeature.Click
+        Try
+            Dim muidG As String = ""
+            Dim dt As DataTable = DataGridView1.DataSource
+            For Each r As DataRow In dt.Rows
+                If r(0).ToString.ToLower = "muid_g" Then
+                    muidG = r(1).ToString
+                    Exit For
+                End If
+            Next
+
+            If muidG <> "" Then
+                g_MapForm.MoveODBCFeature(muidG)
+                g_MapForm.ForceRefresh()
             End If
         Catch ex As Exception
 

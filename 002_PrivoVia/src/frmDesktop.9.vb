@@ -402,7 +402,7 @@ Partial Public Class frmDesktop
     ''' <summary>
     ''' Clearing m_Dashboard makes the next tlDashboard click build a new dashboard.
     ''' </summary>
-    Private Sub m_Dashboard_FormClosed()
+    Private Sub m_Dashboard_FormClosed() Handles m_Dashboard.FormClosed
         Try
             m_Dashboard.Dispose()
             m_Dashboard = Nothing
@@ -514,7 +514,7 @@ Partial Public Class frmDesktop
         End If
 
         If Not lConnected Then
-            g_Form.ShowMessage2(False, "ODBC not connected. Cannot add feature.")
+            ShowMessageGo(False, "ODBC not connected. Cannot add feature.")
             Return
         End If
 
@@ -584,7 +584,7 @@ Partial Public Class frmDesktop
                 If File.Exists(g_RootWebIDPath & "\GeoSearchLayers\AddressGeoSearch.gse") Then
                     panGs.Visible = True
                 End If
-                If File.Exists(g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGo.search.xml") Then
+                If File.Exists(g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.search.xml") Then
                     panGs.Visible = True
                 End If
 

@@ -95,7 +95,7 @@ Partial Class frmDesktop
     Friend WithEvents tlDashboard As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tlHelp As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CheckforUpdates As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tlVisitGalveRio As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlVisitDalneRexGo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator

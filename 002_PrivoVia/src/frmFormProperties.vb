@@ -19,4 +19,14 @@ Public Class frmFormProperties
         m_WFDs = argDS
     End Sub
 
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        m_Cancel = True
+        Me.Close()
+    End Sub
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        m_Cancel = False
+        Me.Close()
+    End Sub
+
 End Class

@@ -534,5 +534,5 @@ Partial Public Class frmLogon
 
     End Sub
 
-    Friend Delegate Sub LogonAttemptEventHandler(ByVal argWebID As String, ByVal argSuccess As Boolean)
+    Public Delegate Sub LogonAttemptEventHandler(ByVal argWebID As String, ByVal argSuccess As Boolean)
 End Class

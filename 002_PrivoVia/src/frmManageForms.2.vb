@@ -55,6 +55,18 @@ Partial Public Class frmManageForms
 
     End Sub
 
+    Private Sub butRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRefresh.Click
+        ' Reloads the forms and the projects using them from the cloud; unsaved edits are dropped.
+        m_ActiveItem = Nothing
+        GetForms()
+        GetProjects()
+        butAdd.Enabled = True
+        butDelete.Enabled = True
+        butCopy.Enabled = True
+        lsvForms.Enabled = True
+        butCancel.Enabled = False
+    End Sub
+
     Private Sub butAdd_Click(sender As System.Object, e As System.EventArgs) Handles butAdd.Click
         Try
             ' The new GUID becomes the form ID and is the key for the add and both queries.

@@ -143,6 +143,11 @@ Partial Public Class frmManageForms
 
     End Sub
 
+    Private Sub tlReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlReset.Click
+        ' Drops the assignment changes not yet stored with Update and reloads them from the cloud.
+        GetProjects()
+    End Sub
+
 
 #Region "UserDef"
 

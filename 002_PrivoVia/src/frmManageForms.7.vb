@@ -14,7 +14,7 @@ Partial Public Class frmManageForms
         Dim icmField As String
         Dim icmNotNull As Boolean, icmPrimaryKey As Boolean
 
-        DSN = m_ODBC.CS()
+        DSN = m_ODBC.CS
 
         ' Empty entries are skipped, so "A,,B," lists only A and B.
         icmspecfields = m_FieldList.Split(",")

@@ -551,7 +551,7 @@ Partial Public Class frmMap
             ' zoom levels. It starts at close.
             If tlZoomClose.Tag Is Nothing Then tlZoomClose.Tag = "close"
             If tlZoomClose.Tag = "close" Then
-                Dim strZoom As String = GetSetting("DalneRexGo", "Preferences", "ZoomClose", "15")
+                Dim strZoom As String = GetSetting("GeoSyncGo", "Preferences", "ZoomClose", "15")
                 ' The Val check comes before CInt, so a missing or non-numeric setting falls back
                 ' to 15. Close zoom must be 10–18 and far zoom 3–18, otherwise far uses 10.
                 If Val(strZoom) > 9 And Val(strZoom) < 19 Then
@@ -562,7 +562,7 @@ Partial Public Class frmMap
                 tlZoomClose.Tag = "far"
             Else
                 tlZoomClose.Tag = "close"
-                Dim strFar As String = GetSetting("DalneRexGo", "Preferences", "ZoomFar", "10")
+                Dim strFar As String = GetSetting("GeoSyncGo", "Preferences", "ZoomFar", "10")
                 If Val(strFar) > 2 And Val(strFar) < 19 Then
                     MainMap.Zoom = CInt(strFar)
                 Else

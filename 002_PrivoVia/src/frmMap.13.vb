@@ -363,7 +363,7 @@ Partial Public Class frmMap
         End Try
     End Sub
 
-    Private Sub frmMap_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmMap_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
             ' Each teardown group has its own Try, so a failure in one does not skip the rest.
             m_RefreshWatch.Stop()

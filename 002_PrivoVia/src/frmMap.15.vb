@@ -605,6 +605,7 @@ Partial Public Class frmMap
     Private Sub m_Measure_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles m_MeasureFrm.FormClosed
 
         tlMeasure.Checked = False
+        m_DrawFilterActive = False
 
         m_MeasureFrm.Dispose()
         m_MeasureFrm = Nothing

@@ -71,7 +71,7 @@ Partial Public Class frmMap
         End Try
     End Sub
 
-    Private Sub DrawFeatures3(ByVal argOverlay As GMapOverlay, ByVal argDS As DataSet, ByVal isGsLayer As Boolean)
+    Private Sub DrawFeatures(ByVal argOverlay As GMapOverlay, ByVal argDS As DataSet, Optional ByVal isGsLayer As Boolean = False)
         Try
             ' Skipped during a map drag. MainMap_MouseMove clears the flag once the button is
             ' released.
@@ -99,6 +99,8 @@ Partial Public Class frmMap
             Dim dr As DataTableReader = argDS.Tables("gslayer").CreateDataReader
             Do While dr.Read
                 intTotalCnt = intTotalCnt + 1
+                Dim featureID As Integer = intTotalCnt - 1
+                If isGsLayer = True Then featureID = dr.Item("fid")
                 Dim dx As Double = dr.Item("maxx") - dr.Item("minx")
                 Dim dy As Double = dr.Item("maxy") - dr.Item("miny")
                 Dim rctf As New RectangleF(dr.Item("minx"), dr.Item("miny"), dx, dy)
@@ -114,10 +116,10 @@ Partial Public Class frmMap
                             Dim pt As New GMap.NET.PointLatLng(dr.Item("y1"), dr.Item("x1"))
                             Dim m As New GMapMarkerGoogleRed(pt)
                             m.IsVisible = True
-                            ' The tag is the zero-based row index in "gslayer", which HasMedia
-                            ' uses as a row index when the layer is not filtered. Routes and
-                            ' polygons below are named with the one-based count instead.
-                            m.Tag = intTotalCnt - 1
+                            ' The tag is the feature's fid on the Gs layer (its zero-based row
+                            ' index until the layer is filtered), the zero-based row index on the
+                            ' reference layer. Routes and polygons below get the same value as name.
+                            m.Tag = featureID
                             If isGsLayer = True Then
                                 m.ToolTipMode = MarkerTooltipMode.OnMouseOver
                                 If IsDBNull(dr.Item(0)) = False Then
@@ -134,7 +136,7 @@ Partial Public Class frmMap
                                 Dim pt As New GMap.NET.PointLatLng(dr.Item("y1"), dr.Item("x1"))
                                 Dim m As New GMapMarkerGoogleRed(pt)
                                 m.IsVisible = True
-                                m.Tag = intTotalCnt - 1
+                                m.Tag = featureID
                                 m.ToolTipMode = MarkerTooltipMode.OnMouseOver
                                 If IsDBNull(dr.Item(0)) = False Then
                                     m.ToolTipText = dr.Item(0)
@@ -165,7 +167,7 @@ Partial Public Class frmMap
                                 End While
                                 xr = Nothing
                                 If dr.Item("geometrytype") = "polygon" Then
-                                    Dim poly As New GMapPolygon(lst, intTotalCnt)
+                                    Dim poly As New GMapPolygon(lst, featureID)
                                     If isGsLayer = True Then
                                         poly.Stroke.Color = Color.Orange
                                         poly.Stroke.Width = 3
@@ -177,7 +179,7 @@ Partial Public Class frmMap
                                     poly.Stroke.Width = 3
                                     argOverlay.Polygons.Add(poly)
                                 Else
-                                    Dim route As New GMapRoute(lst, intTotalCnt)
+                                    Dim route As New GMapRoute(lst, featureID)
                                     If isGsLayer = True Then
                                         route.Stroke.Color = Color.Red
                                         route.Stroke.Width = 2
@@ -467,7 +469,7 @@ Partial Public Class frmMap
                 DrawMeasure(e.X, e.Y)
             End If
         Else
-            ' A left-button move outside the measure modes marks a drag, and DrawFeatures3 returns
+            ' A left-button move outside the measure modes marks a drag, and DrawFeatures returns
             ' without redrawing for as long as the flag is set.
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 m_IsDragging = True

@@ -332,10 +332,12 @@ Partial Public Class frmMap
 
     ''' <summary>
     ''' Overlays are hidden while the wheel zooms. OnMapZoomChanged makes five of them visible
-    ''' again, and only when large-data mode is off.
+    ''' again, and only when large-data mode is off. A wheel turn past MaxZoom or MinZoom changes
+    ''' no zoom, so nothing is hidden then.
     ''' </summary>
     Private Sub MainMap_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MainMap.MouseWheel
 
+        If (e.Delta > 0 AndAlso MainMap.Zoom >= MainMap.MaxZoom) OrElse (e.Delta < 0 AndAlso MainMap.Zoom <= MainMap.MinZoom) Then Exit Sub
         m_GsOverlay.IsVisibile = False
         m_Top.IsVisibile = False
         m_GsExtent.IsVisibile = False

@@ -213,9 +213,17 @@ Partial Public Class frmMap
                         ' as Int32 when the file is read back.
                         m_ActiveDS.WriteXml(g_RootWebIDPath & "\GeoSearchLayers\" & argLayerName, XmlWriteMode.WriteSchema)
 
+                        ' The column lists are rebuilt for this layer, "All Columns" first.
+                        cboColumn.Items.Clear()
+                        cboColumn.Items.Add("All Columns")
+                        cboColOptions.Items.Clear()
+                        cboColOptions.Items.Add("All Columns")
                         For Each dc As DataColumn In m_ActiveDS.Tables(0).Columns
                             cboColumn.Items.Add(dc.Caption)
+                            cboColOptions.Items.Add(dc.Caption)
                         Next
+                        cboColumn.SelectedIndex = 0
+                        cboColOptions.SelectedIndex = 0
 
                         DataGridView1.DataSource = Nothing
                         ' ds and m_ActiveDS are the same object here, so the grid shows the

@@ -876,6 +876,42 @@ Public Class frmReportManager
                             m_ButtonLabel.Controls.Add(mLinklabel)
                             c = c + 5 + .Width
                         End With
+
+                        ' A form the user monitors (_Monitoring.txt) gets the SQL update; its line
+                        ' is the Tag whose connection UpdateSQLDb decrypts.
+                        Dim sProcess As String = CheckforProcess(argForm.FormID)
+                        If sProcess <> "" Then
+                            mLinklabel = New LinkLabel
+                            With mLinklabel
+                                .AutoSize = True
+                                .Visible = True
+                                .Top = 5
+                                .Left = c + 5
+                                .Text = "Run SQL Update..."
+                                .LinkColor = Color.Blue
+                                .Tag = sProcess
+                                AddHandler .LinkClicked, AddressOf UpdateSQLDb
+                                m_ButtonLabel.Controls.Add(mLinklabel)
+                                c = c + 5 + .Width
+                            End With
+                        End If
+
+                        ' As in frmMS4Manager, only these two forms, by name ignoring case.
+                        Select Case argForm.FormName.ToLower
+                            Case "outfall inspection", "construction site inspection"
+                                mLinklabel = New LinkLabel
+                                With mLinklabel
+                                    .AutoSize = True
+                                    .Visible = True
+                                    .Top = 5
+                                    .Left = c + 5
+                                    .Text = "Send to ASIST..."
+                                    .LinkColor = Color.Blue
+                                    AddHandler .LinkClicked, AddressOf SendtoAsist
+                                    m_ButtonLabel.Controls.Add(mLinklabel)
+                                    c = c + 5 + .Width
+                                End With
+                        End Select
                     End If
 
                     If g_IsAdminUser Then

@@ -7,7 +7,7 @@ Partial Public Class frmSupport
 
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
 
-    Friend Delegate Sub MapSelectedEventHandler(ByVal argFile As String)
+    Public Delegate Sub MapSelectedEventHandler(ByVal argFile As String)
 
     ''' <summary>
     ''' Rebuilds the grid from scratch. The columns are added before any query, so the grid always

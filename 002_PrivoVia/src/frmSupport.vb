@@ -486,6 +486,96 @@ Partial Public Class frmSupport
 
     End Sub
 
+    ''' <summary>
+    ''' Fills the screen once the form is shown: the local folder (the first of the combo), its
+    ''' subfolders, the local and cloud file lists, and the messages. Without a support connection
+    ''' the cloud list stays empty.
+    ''' </summary>
+    Private Sub frmSupport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Try
+            cboFolder.SelectedIndex = 0
+            m_LocalFolder = cboFolder.SelectedItem
+            GetLocalFolders()
+            GetFiles()
+        Catch ex As Exception
+            ShowWaitCursor(False)
+        End Try
+        GetMessages()
+    End Sub
+
+    ''' <summary>
+    ''' The message worker and the support service are let go, so neither reaches the closed form;
+    ''' a working notice still up is taken down.
+    ''' </summary>
+    Private Sub frmSupport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Try
+            m_msgWorker.Dispose()
+            m_msgWorker = Nothing
+            m_Blob = Nothing
+            ShowWorkingGo(False, "")
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Pro911 field: the local Pro911 and GeoSearch folders saved at the support sign-in, the
+    ''' office cloud files, the local files (those the office cloud also holds below them), and the
+    ''' office files the field can download.
+    ''' </summary>
+    Friend Sub LoadPro911Field()
+        LoadPro911Folders()
+        GetCloudPro911Office()
+        GetFilesPro911Field()
+        GetCloudPro911Field("office")
+    End Sub
+
+    ''' <summary>
+    ''' Pro911 office: the same local lists, and the files the field units put in the cloud, which
+    ''' the office downloads (and then removes from the cloud).
+    ''' </summary>
+    Friend Sub LoadPro911Office()
+        LoadPro911Folders()
+        GetCloudPro911Office()
+        GetFilesPro911Field()
+        GetCloudPro911Field("field")
+    End Sub
+
+    Private Sub LoadPro911Folders()
+        m_LocalRoot = GetSetting("GeoSyncGo", "Startup", "LocalRootFolder", "")
+        m_LocalSearchEngine = GetSetting("GeoSyncGo", "Startup", "LocalGeoSearchFolder", "")
+        txtPro911Folder.Text = GetSetting("GeoSyncGo", "Startup", "LocalUploadFolder", "")
+        txtGeoSearchFolder.Text = m_LocalSearchEngine
+    End Sub
+
+    ''' <summary>
+    ''' Downloads the checked cloud files (office files for the field, field files for the office)
+    ''' into the Pro911 folder; m_Blob_DownloadComplete ends the step.
+    ''' </summary>
+    Private Sub butPro911DownloadField_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPro911DownloadField.Click
+        Try
+            Dim lstDownloadFiles As New List(Of String)
+            For Each listItem5 As ListViewItem In ListView5.CheckedItems
+                lstDownloadFiles.Add(listItem5.Text)
+            Next
+            If lstDownloadFiles.Count = 0 Then Exit Sub
+            Dim sFolder As String = "office"
+            If g_SupportObj.Type.ToLower = "office" Then sFolder = "field"
+            ShowWaitCursor(True)
+            ShowWorkingGo(True, "Downloading...")
+            Label4.Visible = False
+            pbarUpload.Visible = True
+            ListView5.Enabled = False
+            butPro911DownloadField.Enabled = False
+            g_BlobSupport.DownloadList(sFolder, lstDownloadFiles, CheckforSlash(txtPro911Folder.Text))
+        Catch ex As Exception
+            pbarUpload.Visible = False
+            ListView5.Enabled = True
+            butPro911DownloadField.Enabled = True
+            ShowWaitCursor(False)
+            ShowWorkingGo(False, "")
+        End Try
+    End Sub
+
 
     'On download complete, Refresh Cloud display list and display completion message
     Private Sub m_Blob_DownloadComplete() Handles m_Blob.DownloadComplete
