@@ -55,6 +55,7 @@ Partial Public Class WorkflowWizard
             For Each dc As DataColumn In dsView.Tables(0).Columns
                 If wf.IsUserColumn(dc.Caption) Then
                     itm = lsv.Items.Add(dc.Caption)
+                    itm.Name = dc.Caption.ToLower
                     itm.Checked = isChecked
                     Select Case dc.DataType.Name.ToLower
                         Case "string"
@@ -76,6 +77,7 @@ Partial Public Class WorkflowWizard
                 If wf.IsUserColumn(dc.Caption) Then
                     If lstCol.IndexOf(dc.Caption.ToLower) < 0 Then
                         itm = lsv.Items.Add(dc.Caption)
+                        itm.Name = dc.Caption.ToLower
                         itm.Checked = False
                         If isChecked = False Then
                             itm.ForeColor = Color.Red

@@ -357,6 +357,10 @@ Partial Public Class WorkflowWizard
                 UserDef.Rows(iNewIndex - 1).Cells(1).Value = SelectedRow.Cells(1).Value
                 UserDef.Rows(iNewIndex - 1).Cells(2).Value = SelectedRow.Cells(2).Value
                 UserDef.Rows(iNewIndex - 1).Cells(3).Value = SelectedRow.Cells(3).Value
+                ' The key, default and required columns move with the field as well.
+                UserDef.Rows(iNewIndex - 1).Cells(4).Value = SelectedRow.Cells(4).Value
+                UserDef.Rows(iNewIndex - 1).Cells(5).Value = SelectedRow.Cells(5).Value
+                UserDef.Rows(iNewIndex - 1).Cells(6).Value = SelectedRow.Cells(6).Value
 
                 ' The inserted row has default styling, so the white or green group colouring is
                 ' reapplied from the moved row's type.

@@ -279,6 +279,10 @@ Partial Public Class WorkflowWizard
                     UserDef.Rows(_Idx + 2).Cells(1).Value = _rowIdx.Cells(1).Value
                     UserDef.Rows(_Idx + 2).Cells(2).Value = _rowIdx.Cells(2).Value
                     UserDef.Rows(_Idx + 2).Cells(3).Value = _rowIdx.Cells(3).Value
+                    ' The key, default and required columns move with the field as well.
+                    UserDef.Rows(_Idx + 2).Cells(4).Value = _rowIdx.Cells(4).Value
+                    UserDef.Rows(_Idx + 2).Cells(5).Value = _rowIdx.Cells(5).Value
+                    UserDef.Rows(_Idx + 2).Cells(6).Value = _rowIdx.Cells(6).Value
                     UserDef.Rows(_Idx + 2).Cells(0).Style.BackColor = Color.White
                     UserDef.Rows(_Idx + 2).Cells(1).Style.BackColor = Color.White
                     UserDef.Rows(_Idx + 2).Cells(2).Style.BackColor = Color.White

@@ -174,9 +174,9 @@ Public Class frmWorkflows
             For Each col As DataColumn In ds.Tables(0).Columns
                 'Add user columns only
                 If CWF.IsUserColumn(col.Caption) = True Then
-                    ' Items added here get no Name, so the key lookups in the add, copy and import
-                    ' handlers do not match them.
+                    ' The Name is the lower-case key the add, copy and import handlers look up.
                     lsvItem = lsv.Items.Add(col.Caption)
+                    lsvItem.Name = col.Caption.ToLower
 
                     lsvItem.Checked = True
                     Select Case col.DataType.Name.ToLower
@@ -201,6 +201,7 @@ Public Class frmWorkflows
                 If CWF.IsUserColumn(col.Caption) = True Then
                     If names.IndexOf(col.Caption.ToLower) < 0 Then
                         lsvItem = lsv.Items.Add(col.Caption)
+                        lsvItem.Name = col.Caption.ToLower
                         lsvItem.Checked = False
                         Select Case col.DataType.Name.ToLower
                             Case "string"

@@ -252,7 +252,7 @@ Partial Module modGeoSyncGo
         End Try
 
     End Sub
-    Public Function modGetOdbcCNSchema(Database As String, argPWD As String, Optional getViews As Boolean = False) As DataTable
+    Public Function modGetOdbcCNSchema(Database As String, Optional argPWD As String = "", Optional getViews As Boolean = False) As DataTable
         Try
             Dim ConnStr As String = ""
             Dim tDT As DataTable

@@ -306,7 +306,7 @@ Partial Module modGeoSyncGo
         Return -1
     End Function
 
-    Public Function modGetOdbcDataSetSchema(ByVal Database As String, ByVal argSQL As String, ByVal argTablename As String, ByVal argPWD As String) As DataSet
+    Public Function modGetOdbcDataSetSchema(ByVal Database As String, ByVal argSQL As String, ByVal argTablename As String, Optional ByVal argPWD As String = "") As DataSet
         Try
             Dim psConString As String = ""
             Dim DataAdapt As System.Data.Odbc.OdbcDataAdapter

@@ -783,7 +783,7 @@ Partial Module modGeoSyncGo
     ''' and the function returns Nothing.
     ''' </summary>
     Friend Function modGetOdbcDataSet(Database As String, argSQL As String,
-  argTablename As String, argPWD As String) As DataSet
+  argTablename As String, Optional argPWD As String = "") As DataSet
         Try
 
             Dim odapt As System.Data.Odbc.OdbcDataAdapter

@@ -243,7 +243,7 @@ Partial Module modGeoSyncGo
         End If
     End Function
 
-    Friend Sub ShowWorkingGo(ByVal argTrue As Boolean, ByVal argMessage As String)
+    Friend Sub ShowWorkingGo(ByVal argTrue As Boolean, Optional ByVal argMessage As String = "")
         If g_Form Is Nothing Then
             g_Form2.ShowWorking(argTrue, argMessage)
         Else
