@@ -14,7 +14,7 @@ Public Class clsExportShapeFile
     Dim m_ShapeType As Integer = 0
     Dim m_BytePosition As Integer
     Dim m_BytePositionSHX As Integer
-    Dim m_Version As String
+    Dim m_Version As Integer
     Dim m_TotalFileSize As Integer
     Dim m_BigInteger As New VB6.FixedLengthString(4)
     Dim m_FileCode As Integer
@@ -168,7 +168,7 @@ Public Class clsExportShapeFile
 
                 RaiseEvent ProgressPCT(0, True)
                 ShowWaitCursor(True)
-                Dim theString As Text.StringBuilder = New Text.StringBuilder
+                Dim theString As System.Text.StringBuilder = New System.Text.StringBuilder
                 With argDT
                     For Each aCol As DataColumn In .Columns
                         If aCol.Caption.ToLower.StartsWith("m_arc") = False Then
@@ -246,6 +246,7 @@ Public Class clsExportShapeFile
         m_NumParts = 1
         m_part = 0
         m_RecNum = 0
+        m_TotalFileSize = 0
         m_BytePosition = 101
         m_BytePositionSHX = 101
         Dim nextRec As Integer
@@ -528,6 +529,7 @@ Public Class clsExportShapeFile
         m_NumParts = 1
         m_part = 0
         m_RecNum = 0
+        m_TotalFileSize = 0
         m_BytePosition = 101
         m_BytePositionSHX = 101
         Dim nextRec As Integer
@@ -634,8 +636,8 @@ Public Class clsExportShapeFile
 
         m_BytePosition = 29
         m_Version = 1000
-        FilePut(1, m_Version, m_BytePosition, False)
-        FilePut(2, m_Version, m_BytePosition, False)
+        FilePut(1, m_Version, m_BytePosition)
+        FilePut(2, m_Version, m_BytePosition)
         ' With no position given, the shape type is written right after the version field.
         FilePut(1, m_ShapeType)
         FilePut(2, m_ShapeType)

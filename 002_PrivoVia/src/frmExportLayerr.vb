@@ -192,7 +192,7 @@ Public Class frmExportLayerr
                 Case "radiobutton2"
                     m_Option = 1
                     chkGsImage.Enabled = False
-                    txtOutPthShp.Text = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\GeoSync Go\Export\csv"
+                    txtOutPthShp.Text = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\GeoSync Go\Export\CSV"
                 Case "radiobutton3"
                     m_Option = 2
                     chkGsImage.Enabled = False

@@ -309,6 +309,7 @@ Friend Class frmManageContainers
                         dr("isactive") = .CheckBox1.Checked
                         dr("ixtaviktype") = .txtIxtaVikType.Text
                         dr("description") = .txtDescription.Text
+                        dr("password") = .PWD
                     End With
                     dr.AcceptChanges()
 

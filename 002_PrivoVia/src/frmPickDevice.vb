@@ -19,4 +19,16 @@ Public Class frmPickDevice
         m_Cancel = True
         Me.Close()
     End Sub
+
+    Private Sub CheckAllLocal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckAllLocal.Click
+        For Each itm As ListViewItem In lsv.Items
+            itm.Checked = True
+        Next
+    End Sub
+
+    Private Sub UncheckAllLocal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UncheckAllLocal.Click
+        For Each itm As ListViewItem In lsv.Items
+            itm.Checked = False
+        Next
+    End Sub
 End Class

@@ -233,6 +233,17 @@ Public Class frmPickFolder
 
     End Sub
 
+    ''' <summary>Lists the layer files of any folder the user browses to.</summary>
+    Private Sub butBrowse_Click(sender As System.Object, e As System.EventArgs) Handles butBrowse.Click
+        Dim FBD As New FolderBrowserDialog
+        FBD.SelectedPath = txtFolder.Text
+        If FBD.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
+            FillListview(FBD.SelectedPath)
+        End If
+        FBD.Dispose()
+        FBD = Nothing
+    End Sub
+
     Private Sub RadioButton2_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton2.CheckedChanged
         Me.Cursor = Cursors.WaitCursor
 

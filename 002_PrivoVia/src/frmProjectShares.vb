@@ -134,9 +134,11 @@ Public Class frmProjectShares
 
             'mark the project GO as deleted
             Dim P As GoProjectEntity = g_Blob.QueryGoProject(S.LinkedProject)
-            ' The linked project is marked inactive rather than deleted.
-            P.IsActive = 0
-            g_Blob.UpdateGoProject(P)
+            ' The linked project is marked inactive rather than deleted. A pending share has none.
+            If P IsNot Nothing Then
+                P.IsActive = 0
+                g_Blob.UpdateGoProject(P)
+            End If
 
             'delete project share
             g_Blob.DeleteGoShare(S.GoProjectID, S.ShareID)

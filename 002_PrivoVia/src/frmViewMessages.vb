@@ -541,6 +541,7 @@ Public Class frmViewMessages
 
     Private Sub butLoadMessages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butLoadMessages.Click
         LoadPosts()
+        FillTreePost()
     End Sub
 
     Private Sub frmViewMessages_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
