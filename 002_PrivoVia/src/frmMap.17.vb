@@ -235,7 +235,7 @@ Partial Public Class frmMap
                 ' when the reference layer is loaded.
                 tDS.WriteXml(g_RootWebIDPath & "\GeoSearchLayers\Reference\Reference.gse.xml", XmlWriteMode.WriteSchema)
 
-                SetActiveReferenceLayer("reference.gse.xml")
+                SetActiveReferenceLayer("Reference.gse.xml")
                 SetLayertoNone()
             End If
         Catch ex As Exception

@@ -89,7 +89,7 @@ Partial Public Class frmMapSettings
     ''' Writes the layer styles, start view, providers and geosearch options to gosettings.xml,
     ''' uploads the file, then closes the form.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             Dim newWeb As Boolean = False
 
@@ -379,7 +379,7 @@ Partial Public Class frmMapSettings
     ''' <summary>
     ''' Copies the current map center as "lat,lng", for example "45.5,-122.6".
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim sLocation As String = g_MapForm.MainMap.Position.Lat.ToString
         sLocation = sLocation & "," & g_MapForm.MainMap.Position.Lng.ToString
         txtStartLatLng.Text = sLocation

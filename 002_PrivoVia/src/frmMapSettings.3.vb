@@ -50,9 +50,95 @@ Partial Public Class frmMapSettings
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Shows the settings frmMap handed over with SetDS (gosettings.xml): the map table (start
+    ''' view, zoom, description, web and base layers "layer|style|color|size"), the providers, the
+    ''' GeoSearch options, the preferences of this computer and the project's web map from the cloud.
+    ''' </summary>
     Private Sub frmMapSettings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        LoadManagerPreferences()
+        If m_DS Is Nothing Then Exit Sub
+        For Each dr As DataRow In m_DS.Tables(0).Rows
+            Dim lvi As ListViewItem = ListView1.Items.Add(dr(0).ToString)
+            lvi.SubItems.Add(dr(1).ToString)
+            Dim aV() As String = dr(1).ToString.Split("|"c)
+            Select Case dr(0).ToString.ToLower
+                Case "startuplatlng" : txtStartLatLng.Text = dr(1).ToString
+                Case "maxzoomlevel" : txtMaxZoom.Text = dr(1).ToString
+                Case "description" : txtDescription.Text = dr(1).ToString
+                Case "startuplevel" : txtStartupLevel.Text = dr(1).ToString
+                Case "weblayer1" : ShowLayerSetting(aV, cbo1, cboStyle, cboColor, txtSize)
+                Case "weblayer2" : ShowLayerSetting(aV, cboLayer2, cboStyle2, cboColor2, txtSize2)
+                Case "weblayer3" : ShowLayerSetting(aV, cboLayer3, cboStyle3, cboColor3, txtSize3)
+                Case "baselayer1" : ShowLayerSetting(aV, cboBase1, cboBStyle1, cboBColor1, txtBSize1)
+                Case "baselayer2" : ShowLayerSetting(aV, cboBase2, cboBStyle2, cboBColor2, txtBSize2)
+                Case "baselayer3" : ShowLayerSetting(aV, cboBase3, cboBStyle3, cboBColor3, txtBSize3)
+            End Select
+        Next
+        If m_DS.Tables.Contains("providers") Then
+            For Each dr As DataRow In m_DS.Tables("providers").Rows
+                Dim lvwItem As ListViewItem = ListView2.Items.Add(dr("name").ToString)
+                lvwItem.ImageIndex = 2
+                lvwItem.Tag = dr
+            Next
+        End If
+        If m_DS.Tables.Contains("geosearch") Then
+            If m_DS.Tables("geosearch").Rows.Count > 0 Then
+                Dim dr As DataRow = m_DS.Tables("geosearch").Rows(0)
+                chkGeosearchActive.Checked = (dr("active").ToString.ToLower = "true")
+                If dr("source").ToString <> "" Then cboGeoSearchFile.Text = dr("source").ToString
+                cboGseProjection.Text = dr("projection").ToString
+            End If
+        End If
+
+        ' The web map: Button2 and butUpdateMap compare the name against m_CurrentWebMap, and
+        ' NumericUpDown1_ValueChanged charges changes against txtAvailable from m_CT.
+        Try
+            m_CurrentWebMap = If(g_GoProject.WebMap, "").ToLower
+            txtWebName.Text = If(g_GoProject.WebMap, "")
+            chkWebMapEnabled.Checked = g_GoProject.WebEnabled
+            Dim iAccount As Integer = g_Blob.GoUser.ViewLimit
+            Dim iUsed As Integer = 0
+            For Each p As GoProjectEntity In g_Blob.QueryGoProjects(g_Blob.GoUser.GoUID)
+                Dim w As GeoSyncGo.GoProjectWeb = g_Blob.QueryGoProjectWeb(p.WebMap)
+                If w IsNot Nothing Then iUsed += w.ViewLimit
+            Next
+            txtAccount.Text = iAccount.ToString
+            Dim aGP As GeoSyncGo.GoProjectWeb = g_Blob.QueryGoProjectWeb(m_CurrentWebMap)
+            If aGP IsNot Nothing Then
+                txtWebServers.Text = aGP.Servers
+                txtPassPhrase.Text = aGP.Passphrase
+                cboWebProvider.Text = aGP.MapProvider
+                chksnaps.Checked = aGP.GeoSnaps
+                chkreports.Checked = aGP.Reports
+                chkmedia.Checked = aGP.Media
+                txtWebCredits.Text = aGP.Attribution
+                cboDefault1.Text = aGP.Default1
+                cboDefault2.Text = aGP.Default2
+                txtViewsThisMonth.Text = aGP.ViewCount.ToString
+                m_CT = Math.Min(Math.Max(aGP.ViewLimit, CInt(NumericUpDown1.Minimum)), CInt(NumericUpDown1.Maximum))
+            End If
+            txtAvailable.Text = (iAccount - iUsed).ToString
+            NumericUpDown1.Value = m_CT
+        Catch ex As Exception
+        End Try
     End Sub
-    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+
+    ''' <summary>
+    ''' Shows a "layer|style|color|size" setting (e.g. "Roads|Solid|Red|3") in its four boxes.
+    ''' </summary>
+    Private Sub ShowLayerSetting(ByVal argV() As String, ByVal argLayer As ComboBox, ByVal argStyle As ComboBox, ByVal argColor As ComboBox, ByVal argSize As TextBox)
+        If argV(0) = "" Then Exit Sub
+        argLayer.Text = argV(0)
+        If argV.Length > 1 Then argStyle.Text = argV(1)
+        If argV.Length > 2 Then argColor.Text = argV(2)
+        If argV.Length > 3 Then argSize.Text = argV(3)
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Me.Close()
+    End Sub
+    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim fd As New FolderBrowserDialog
         If Not fd.ShowDialog = Windows.Forms.DialogResult.Cancel Then
             Dim aPath As String = fd.SelectedPath
@@ -63,7 +149,7 @@ Partial Public Class frmMapSettings
         fd.Dispose()
         fd = Nothing
     End Sub
-    Private Sub Button8_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim fd As New FolderBrowserDialog
         If Not fd.ShowDialog = Windows.Forms.DialogResult.Cancel Then
             Dim aPath As String = fd.SelectedPath
@@ -74,7 +160,7 @@ Partial Public Class frmMapSettings
         fd.Dispose()
         fd = Nothing
     End Sub
-    Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
         Try
             Dim pPath As String = CheckforSlash(g_RootData) & "common\preferences"
             ' The project description is written to <GoUID>-ProjectDefault.txt, replacing any
@@ -84,7 +170,7 @@ Partial Public Class frmMapSettings
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub butMPUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub butMPUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butMPUpdate.Click
         If ListView2.SelectedItems.Count > 0 Then
             Me.Cursor = Cursors.WaitCursor
             Dim lvwI As ListViewItem = ListView2.SelectedItems(0)
@@ -126,7 +212,7 @@ Partial Public Class frmMapSettings
         End If
         Me.Cursor = Cursors.Default
     End Sub
-    Private Sub radGsGo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub radGsGo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radGsGo.CheckedChanged
         If radGsGo.Checked Then
             cboMP.Items.Clear()
             Dim aStr As List(Of String)
@@ -141,7 +227,7 @@ Partial Public Class frmMapSettings
         End If
         cboMP.Items.Clear()
     End Sub
-    Private Sub ListView2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ListView2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView2.SelectedIndexChanged
         If ListView2.SelectedItems.Count = 0 Then Exit Sub
         Dim aDr As DataRow = ListView2.SelectedItems(0).Tag
         ' ListView2.Tag holds the item selected last time. Its icon goes back to 2, the unselected
@@ -179,7 +265,7 @@ Partial Public Class frmMapSettings
         ListView2.SelectedItems(0).ImageIndex = 1
         ListView2.Tag = ListView2.SelectedItems(0)
     End Sub
-    Private Sub butAddWF_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub butAddWF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butAddWF.Click
         Try
             Dim aDT As DataTable = m_DS.Tables("providers")
             Dim aDR As DataRow = aDT.Rows.Add
@@ -196,12 +282,12 @@ Partial Public Class frmMapSettings
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub butDeleteWF_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub butDeleteWF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butDeleteWF.Click
         If ListView2.SelectedItems.Count = 0 Then Exit Sub
         ' Only the list item is removed. Its row stays in the providers table.
         ListView2.Items.Remove(ListView2.SelectedItems(0))
     End Sub
-    Private Sub Button6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim aStr As String = g_MapForm.MainMap.Position.Lat.ToString
         aStr = aStr & "," & g_MapForm.MainMap.Position.Lng.ToString
         txtMPLatLng.Text = aStr
@@ -231,7 +317,7 @@ Partial Public Class frmMapSettings
         Next
         Return bReturn
     End Function
-    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim bOK As Boolean = CheckMapName(txtWebName.Text)
         If Not bOK Then
             ShowMessageGo(False, "WebMap name contains unsupported characters")
@@ -239,7 +325,7 @@ Partial Public Class frmMapSettings
         End If
 
     End Sub
-    Private Sub cboWebProvider_DropDown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboWebProvider_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboWebProvider.DropDown
         Try
             cboWebProvider.Items.Clear()
             Me.Cursor = Cursors.WaitCursor
@@ -261,7 +347,7 @@ Partial Public Class frmMapSettings
         End Try
         Me.Cursor = Cursors.Default
     End Sub
-    Private Sub cboWebProvider_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboWebProvider_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboWebProvider.SelectedIndexChanged
         Try
             For Each aMap As GeoSyncGo.GoMaps In m_Maps
                 ' Every entry with a matching URL is applied, so the last match wins.
@@ -273,10 +359,10 @@ Partial Public Class frmMapSettings
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub cboWebProvider_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboWebProvider_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboWebProvider.TextChanged
     End Sub
 
-    Private Sub butUpdateMap_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub butUpdateMap_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butUpdateMap.Click
         Dim bDup As Boolean = False
         ' The duplicate check runs only when the name differs, ignoring case, from the map saved
         ' last time. Re-saving under the same name is therefore not treated as a clash.
@@ -334,12 +420,12 @@ Partial Public Class frmMapSettings
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub txtWebName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtWebName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtWebName.TextChanged
         ' Names are saved in lowercase, so the preview URL is lowercased to match.
         txtWebURL.Text = "http://www.webmaps.example/map/" & txtWebName.Text.ToLower
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NumericUpDown1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
         ' m_CT holds the value the spinner had before this change, so only the difference is
         ' charged against txtAvailable. For example, going from 5 to 8 gives I = 3, and an
         ' available count of 20 becomes 17. Going back down to 6 gives I = -2, and it rises to 19.
@@ -349,7 +435,7 @@ Partial Public Class frmMapSettings
         txtAvailable.Text = CInt(txtAvailable.Text) - I
         m_CT = Convert.ToInt32(NumericUpDown1.Value)
     End Sub
-    Private Sub butGetWebLayers_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub butGetWebLayers_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butGetWebLayers.Click
         ShowWaitCursor(True)
         butGetWebLayers.Enabled = False
         ShowWaitCursor(False)
@@ -375,13 +461,13 @@ Partial Public Class frmMapSettings
     ''' <summary>
     ''' The list is rebuilt on every drop-down so it shows current entries without duplicates.
     ''' </summary>
-    Private Sub cbo1_DropDown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbo1_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo1.DropDown, cboLayer2.DropDown, cboLayer3.DropDown
         Dim cbo As ComboBox = sender
         cbo.Items.Clear()
         FillList(cbo)
     End Sub
 
-    Private Sub cboBase1_DropDown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboBase1_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboBase1.DropDown, cboBase2.DropDown, cboBase3.DropDown
         Dim cbo As ComboBox = sender
         cbo.Items.Clear()
         FillBaseList(cbo)

@@ -197,6 +197,11 @@ Partial Public Class frmMapSettings
     ''' m_DS is declared without New, so it is Nothing until some code assigns a DataSet to it.
     ''' </summary>
     Private m_DS As DataSet
+
+    ''' <summary>The map settings (gosettings) the dialog edits, as frmMap hands them over.</summary>
+    Friend Sub SetDS(ByVal argDS As DataSet)
+        m_DS = argDS
+    End Sub
     ''' <summary>
     ''' m_Maps is declared without New, so there is no list to add to until one is assigned. Calling
     ''' Add or Count on it before that throws.
