@@ -241,6 +241,7 @@ Partial Public Class frmAutoODBCUpdate
             ListView1.Items.Clear()
             If System.IO.File.Exists(CheckforSlash(modGeoSyncGo.g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt") = True Then arrFiles = System.IO.File.ReadAllLines(CheckforSlash(modGeoSyncGo.g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt")
             GetFormProcesses(i)
+            BuildTree()
         Catch ex As Exception
 
         End Try

@@ -352,6 +352,7 @@ Partial Public Class frmAutoODBCUpdate
 
             If m_PubList.Count > 0 Then
                 Me.txtAutoPublish.Text = "Running... Publishing"
+                SaveSetting("GeoSyncGo", "Preferences", "PublishTimer", Me.ComboBox1.Text)
                 m_PubRunning = True
                 m_PublishRunOnce = False
 

@@ -46,6 +46,8 @@ Partial Public Class frmAutoODBCUpdate
 
 #Region "  Custom UI events  "
 
+    Public Delegate Sub ProcessStatusEventHandler(ByVal argRunning As Boolean)
+    Public Delegate Sub PublishStatusEventHandler(ByVal argRunning As Boolean)
     ''' <summary>
     ''' RaiseEvent on these events does nothing when no listener is attached, so the form can report
     ''' status whether or not anything subscribes.

@@ -26,7 +26,7 @@ Partial Public Class frmAutoPublish
     ''' Publishes two lists of "container|path" entries. The first list holds layers that are
     ''' re-exported from their database where needed. The second list holds plain files.
     ''' </summary>
-    Private Sub PublishLayer(ByVal argPubList As List(Of String), ByVal argPubList2 As List(Of String))
+    Friend Shared Sub PublishLayer(ByVal argPubList As List(Of String), ByVal argPubList2 As List(Of String))
         Try
 
 

@@ -78,6 +78,7 @@ Partial Public Class frmAutoPublish
             If m_PubList.Count > 0 Or m_PubList2.Count > 0 Then
 
                 txtAutoPublish.Text = "Running... Publishing"
+                SaveSetting("GeoSyncGo", "Preferences", "PublishTimer", ComboBox1.Text)
                 m_PubRunning = True
                 m_PublishRunOnce = False 'means wont publish on form open next time
 

@@ -82,8 +82,9 @@ Partial Public Class frmAutoPublish
                 If strLine.ToLower.EndsWith("search.xml") = True Then
 
                 Else
-                    ' After Cancel is set, this loop skips the remaining entries one by one
-                    ' instead of leaving.
+                    ' After Stop (CancelAsync) Cancel is set, and this loop skips the remaining
+                    ' entries one by one instead of leaving.
+                    e.Cancel = m_PubWorker.CancellationPending
                     If e.Cancel = False Then
                         'check extension to determine if gse or other
                         If strFile.ToLower.EndsWith(".gse") Then
@@ -253,6 +254,7 @@ Partial Public Class frmAutoPublish
 
             For Each strLine In m_PubList2
 
+                e.Cancel = m_PubWorker.CancellationPending
                 If e.Cancel = False Then
 
                     pData = strLine.Split("|")
@@ -398,11 +400,9 @@ Partial Public Class frmAutoPublish
                                 End If
                             Next
 
-                            ' BuildGsGoSearch writes to m_File, but the upload below always sends
-                            ' zFile & "\DalneRexGO.search.xml". m_File must name that same file for
-                            ' the rebuilt index to be published.
+                            ' BuildGsGoSearch writes the rebuilt index to m_File, the file uploaded.
                             BuildGsGoSearch(strRDS)
-                            g_Blob.UploadTo(strContainer, zFile & "\DalneRexGO.search.xml", "")
+                            g_Blob.UploadTo(strContainer, m_File, "")
 
                         Catch ex As Exception
 

@@ -29,8 +29,8 @@ Partial Public Class frmAutoPublish
             ' publishing is scheduled.
             If e.Cancelled = False Then
                 m_PubTimer.Enabled = True
+                txtAutoPublish.Text = "Running... Waiting"
             End If
-            txtAutoPublish.Text = "Running... Waiting"
             labDateTime.Text = Date.Now.ToLongTimeString()
         End If
     End Sub

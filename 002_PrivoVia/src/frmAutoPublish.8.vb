@@ -91,6 +91,10 @@ Partial Public Class frmAutoPublish
         End If
 
     End Sub
+    Private Sub butCancelDelete_Click(sender As System.Object, e As System.EventArgs) Handles butCancelDelete.Click
+        m_DeleteTiles.CancelPublishing()
+    End Sub
+
     Private Sub m_DeleteTiles_PubDeleteProgressPCT(ByVal argPCT As Integer) Handles m_DeleteTiles.PubDeleteProgressPCT
         DeleteTileStatus(m_DeleteTiles.CurFile, m_DeleteTiles.CurSize)
     End Sub

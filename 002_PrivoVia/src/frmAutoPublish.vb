@@ -58,7 +58,7 @@ Partial Public Class frmAutoPublish
 
     Private m_DTLast As DataTable
     ''' <summary>
-    ''' Declared Private, so only code inside this class can raise this event or add handlers to it.
+    ''' Friend, like its delegate, so the desktop (frmDesktop.12.vb) can handle it.
     ''' </summary>
-    Private Event PublishStatus As PublishStatusEventHandler
+    Friend Event PublishStatus As PublishStatusEventHandler
 End Class

@@ -8,6 +8,7 @@ Public Class frmBuildGrids
 
     Friend Sub LoadForm() 'refresh controls
         'populate drop down
+        CreateFolder(m_Pth)
         Dim strFiles() As String = Directory.GetDirectories(m_Pth)
         Dim strFolder As String
         Dim strFolderPath As String
@@ -76,6 +77,7 @@ Public Class frmBuildGrids
         Button2.Visible = False 'no clear function 
         Button1.Text = "Cache Tiles" 'run cache tiles command
         'populate drop down
+        CreateFolder(m_Pth)
         Dim strFiles() As String = Directory.GetDirectories(m_Pth)
         Dim strFolder As String
         Dim strFolderPath As String

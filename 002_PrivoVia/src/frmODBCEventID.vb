@@ -164,7 +164,7 @@ Public Class frmODBCEventID
 
     End Sub
 
-    Private Sub cboYear_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboYear.TextChanged
+    Private Sub cboYear_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboYear.TextChanged, cboYear.SelectedIndexChanged
         Dim strYr As String = Me.cboYear.Text
         ' Ends an open edit before the rows are cleared so the edit is not lost.
         Me.DataGridView1.EndEdit()
@@ -241,7 +241,7 @@ Public Class frmODBCEventID
 
     End Sub
 
-    Private Sub cboActiveEvent_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboActiveEvent.TextChanged
+    Private Sub cboActiveEvent_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboActiveEvent.TextChanged, cboActiveEvent.SelectedIndexChanged
         If Me.cboActiveEvent.Text <> "" Then
             ' The part before the first "_" is taken as the event_id, so an event_id must not
             ' contain "_".
@@ -257,7 +257,7 @@ Public Class frmODBCEventID
         End If
     End Sub
 
-    Private Sub cboActiveYear_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboActiveYear.TextChanged
+    Private Sub cboActiveYear_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboActiveYear.TextChanged, cboActiveYear.SelectedIndexChanged
         If Me.cboActiveYear.Text <> "" Then
             Dim strText As String = Me.cboActiveYear.Text
             For Each dataRow As DataRow In Me.m_DS.Tables(0).Rows

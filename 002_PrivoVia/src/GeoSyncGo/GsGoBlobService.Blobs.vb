@@ -162,11 +162,19 @@ Partial Public Class GsGoBlobService
     ''' Refused (False) while the account is expired or out of storage space.
     ''' </summary>
     Public Function UploadTo(ByVal argBlobLocation As String, ByVal argStreamFrom As String, ByVal argSubFolder As String) As Boolean
+        Return UploadInto(AccountContainer(), argBlobLocation, argStreamFrom, argSubFolder)
+    End Function
+
+    ''' <summary>Uploads a file into a folder of the account's public container (published map tiles).</summary>
+    Public Function UploadToPub(ByVal argBlobLocation As String, ByVal argStreamFrom As String) As Boolean
+        Return UploadInto(PubContainer(), argBlobLocation, argStreamFrom, "")
+    End Function
+
+    Private Function UploadInto(ByVal container As CloudBlobContainer, ByVal argBlobLocation As String, ByVal argStreamFrom As String, ByVal argSubFolder As String) As Boolean
         Try
             If m_GoUser Is Nothing OrElse m_GoUser.IsExpired OrElse m_GoUser.IsOutofSpace Then Return False
             Dim source As String = UploadSource(argStreamFrom)
             If Not File.Exists(source) Then Return False
-            Dim container As CloudBlobContainer = AccountContainer()
             container.CreateIfNotExist()
             Dim blob As CloudBlob = container.GetBlobReference(BlobPath(argBlobLocation, LeafName(argStreamFrom)))
             If Not String.IsNullOrEmpty(argSubFolder) Then blob.Metadata("foldername") = argSubFolder
