@@ -127,8 +127,8 @@ Partial Public Class Form1
                     tmp = b1
                     ' This is a non-recursive delete, so it only succeeds on an empty folder. Any
                     ' failure here lands in the Catch and ends startup.
-                    If tmp.TrimEnd("\").ToLower.EndsWith("geosyncgodesktop") = False Then
-                        Directory.Delete(tmp.TrimEnd("\"))
+                    If tmp.TrimEnd("\"c, "/"c).ToLower.EndsWith("geosyncgodesktop") = False Then
+                        Directory.Delete(tmp.TrimEnd("\"c, "/"c))
                     End If
 
                     Me.Icon = My.Resources.Blue_Cog

@@ -196,7 +196,7 @@ Public Class GoXMLHandler
             Dim filepaths As String()
             Dim mList As New List(Of objForm)
             If argPath = "" Then
-                filepaths = System.IO.Directory.GetFiles(CheckforSlash(g_RootWebIDPath) & "forms", "*.goform.xml")
+                filepaths = System.IO.Directory.GetFiles(CheckforSlash(g_RootWebIDPath) & "Forms", "*.goform.xml")
             Else
                 filepaths = System.IO.Directory.GetFiles(argPath, "*.goform.xml")
             End If
@@ -231,15 +231,15 @@ Public Class GoXMLHandler
                 End If
                 tmpGoform.GoForm.FormName = tmpGoform.Name
                 ' Writing only Tables(0) and reading it back yields the definition XML without the
-                ' info table. The shared temp file means one call at a time, and the _temp folder
+                ' info table. The shared temp file means one call at a time, and the _Temp folder
                 ' must exist.
-                tmpForm.Tables(0).WriteXml(CheckforSlash(g_RootData) & "_temp\tmpform.xml")
+                tmpForm.Tables(0).WriteXml(CheckforSlash(g_RootData) & "_Temp\tmpform.xml")
                 tmpForm = Nothing
                 tmpForm = New DataSet
-                tmpForm.ReadXml(CheckforSlash(g_RootData) & "_temp\tmpform.xml")
+                tmpForm.ReadXml(CheckforSlash(g_RootData) & "_Temp\tmpform.xml")
                 tmpGoform.GoForm.FormDefinition = tmpForm.GetXml
                 mList.Add(tmpGoform)
-                DeleteFile2(CheckforSlash(g_RootData) & "_temp\tmpform.xml")
+                DeleteFile2(CheckforSlash(g_RootData) & "_Temp\tmpform.xml")
             Next
             tmpForm = Nothing
             Return mList

@@ -1116,6 +1116,51 @@ Partial Friend Class clsRouting
         End Try
     End Function
     ''' <summary>
+    ''' Snaps the To point to a node by FindfromNode2's rule: among the edges whose GetPerp point
+    ''' falls inside the box of the edge's ends, the one whose point is nearest, and of it the end
+    ''' closer to that point. Returns 0 when no edge qualifies or on error.
+    ''' </summary>
+    Private Function FindtoNode2() As Integer
+        Try
+            Dim retNode As Integer = 0
+            Dim perpY As Double
+            Dim perpX As Double
+            Dim lowDist As Double = 9999999999
+            Dim ptTo As New PointF(m_ToX, m_ToY)
+            Dim SPoint As PointF
+            Dim SPoint2 As PointF
+            Dim isBetween As Boolean
+            For nodeNew As Integer = 1 To m_Nodes.Length - 1
+                For j As Integer = 1 To 5
+                    Dim cx2 As Integer = m_LineArray(nodeNew, j)
+                    If cx2 <> 0 Then
+                        isBetween = True
+                        SPoint = New PointF(m_Nodes(nodeNew).X, m_Nodes(nodeNew).Y)
+                        SPoint2 = New PointF(m_Nodes(cx2).X, m_Nodes(cx2).Y)
+                        If GetPerp(perpX, perpY, SPoint, SPoint2, ptTo) Then
+                            isBetween = perpX >= Math.Min(SPoint.X, SPoint2.X) And perpX <= Math.Max(SPoint.X, SPoint2.X) And
+                                        perpY >= Math.Min(SPoint.Y, SPoint2.Y) And perpY <= Math.Max(SPoint.Y, SPoint2.Y)
+                        End If
+                        If isBetween Then
+                            Dim dist12 As Double = ((ptTo.X - perpX) ^ 2 + (ptTo.Y - perpY) ^ 2) ^ 0.5
+                            If dist12 < lowDist Then
+                                If ((perpX - SPoint.X) ^ 2 + (perpY - SPoint.Y) ^ 2) < ((perpX - SPoint2.X) ^ 2 + (perpY - SPoint2.Y) ^ 2) Then
+                                    retNode = nodeNew
+                                Else
+                                    retNode = cx2
+                                End If
+                                lowDist = dist12
+                            End If
+                        End If
+                    End If
+                Next
+            Next
+            Return retNode
+        Catch
+            Return 0
+        End Try
+    End Function
+    ''' <summary>
     ''' Nearest node by straight-line distance. On a tie, the lower index wins.
     ''' </summary>
     Private Function FindToNode() As Integer

@@ -62,7 +62,7 @@ Partial Public Class frm911Import
             With ListBox1
                 .Items.Clear()
                 .Items.Add("Start Connect Test...")
-                mfnd = True
+                mfnd = False
                 ' If several entries match, the last one wins. The DSN match ignores case.
                 For Each mOdbc As ODBCConnection In g_ODBCList
                     If (mOdbc.DSN.ToLower = "gsgocmcloud") Then
@@ -143,9 +143,110 @@ Partial Public Class frm911Import
         Catch ex As Exception
             ListBox1.Items.Add("Error:" & ex.Message)
             ListBox1.Items.Add("FAILED")
+        Finally
+            ShowWorkingGo(False, "")
         End Try
-        ShowWorkingGo(False, "")
     End Sub
+
+    ''' <summary>
+    ''' Update: copies the roads of XG_Roads.mdb into the roadslayer table of the GsGoCMCloud
+    ''' connection Connect found. Roads are matched by muid_g, which Connect made unique: a known
+    ''' road is updated, a new one added. Columns of the same name are copied; the MDB shape (state
+    ''' plane) becomes the latitude/longitude polyline of the geometry column through Connect's
+    ''' transformer, and its length in the projection's feet becomes gslength.
+    ''' </summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ShowWorkingGo(True, "Updating Roads")
+        Application.DoEvents()
+        Try
+            With ListBox1
+                .Items.Add("Start Update...")
+                Dim msrc As DataSet = modGetOdbcDataSet(txtXGRoads.Text, "select * from roadslayer", "roadslayer", "")
+                If msrc Is Nothing Or m_Transformer Is Nothing Or Not FNDMuidg Then
+                    .Items.Add("Unable to read XG_Roads.mdb - run Connect first")
+                    .Items.Add("FAILED")
+                    Exit Sub
+                End If
+                Dim madt As New OdbcDataAdapter
+                madt.SelectCommand = New OdbcCommand("select * from roadslayer", New Odbc.OdbcConnection(GetConnectionString(m_ODBC.CS)))
+                Dim mdsDst As New DataSet
+                madt.Fill(mdsDst, "roadslayer")
+                Dim cb As New OdbcCommandBuilder(madt)
+                Dim mdt As DataTable = mdsDst.Tables(0)
+                Dim mRows As New Dictionary(Of String, DataRow)
+                For Each mdr As DataRow In mdt.Rows
+                    If Not IsDBNull(mdr("muid_g")) Then mRows(mdr("muid_g").ToString.ToLower) = mdr
+                Next
+                Dim mUpd As Integer = 0, mAdd As Integer = 0
+                Dim mBytes As New clsToByteArray
+                For Each msr As DataRow In msrc.Tables(0).Rows
+                    If IsDBNull(msr("muid_g")) Then Continue For
+                    Dim mdr As DataRow = Nothing
+                    If mRows.TryGetValue(msr("muid_g").ToString.ToLower, mdr) Then
+                        mUpd += 1
+                    Else
+                        mdr = mdt.NewRow
+                        mdt.Rows.Add(mdr)
+                        mAdd += 1
+                    End If
+                    For Each mCol As DataColumn In mdt.Columns
+                        Select Case mCol.ColumnName.ToLower
+                            Case "gsid", "geometry", "gslength"
+                            Case Else
+                                If msrc.Tables(0).Columns.Contains(mCol.ColumnName) Then mdr(mCol) = msr(mCol.ColumnName)
+                        End Select
+                    Next
+                    If msrc.Tables(0).Columns.Contains("shape") AndAlso Not IsDBNull(msr("shape")) Then
+                        Dim mPts() As PointF = ReadShapePoints(msr("shape"), mdr)
+                        If Not mPts Is Nothing Then mdr("geometry") = mBytes.PointstoXML(mPts, "polyline")
+                    End If
+                    mdr("lastupdated") = Date.Now
+                    mdr("lasteditor") = My.Computer.Name
+                Next
+                madt.Update(mdsDst, "roadslayer")
+                .Items.Add(mUpd.ToString & " Roads Updated, " & mAdd.ToString & " Roads Added")
+                .Items.Add("Update complete")
+            End With
+        Catch ex As Exception
+            ListBox1.Items.Add("Error:" & ex.Message)
+            ListBox1.Items.Add("FAILED")
+        Finally
+            ShowWorkingGo(False, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The points of a shape record (type, box, part count, point count, parts, X/Y doubles) turned
+    ''' to longitude/latitude by m_Transformer; the record's length in projection units goes to
+    ''' argRow's gslength. Nothing for a record that cannot be read.
+    ''' </summary>
+    Private Function ReadShapePoints(ByVal argShape() As Byte, ByVal argRow As DataRow) As PointF()
+        Try
+            Dim mBR As New BinaryReader(New MemoryStream(argShape))
+            mBR.ReadInt32()
+            mBR.ReadBytes(32)
+            Dim mParts As Integer = mBR.ReadInt32
+            Dim mCnt As Integer = mBR.ReadInt32
+            mBR.ReadBytes(4 * mParts)
+            Dim mPts(mCnt - 1) As PointF
+            Dim mLen As Double = 0, mX0 As Double = 0, mY0 As Double = 0
+            For i As Integer = 0 To mCnt - 1
+                Dim mX As Double = mBR.ReadDouble
+                Dim mY As Double = mBR.ReadDouble
+                If i > 0 Then mLen += Math.Sqrt((mX - mX0) ^ 2 + (mY - mY0) ^ 2)
+                mX0 = mX
+                mY0 = mY
+                m_Transformer.X = mX
+                m_Transformer.Y = mY
+                m_Transformer.Reverse()
+                mPts(i) = New PointF(m_Transformer.Lng, m_Transformer.Lat)
+            Next
+            argRow("gslength") = mLen
+            Return mPts
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
     ''' <summary>
     ''' Deletes every row in argTable. It returns False and logs the message when the connection or
     ''' the delete fails.

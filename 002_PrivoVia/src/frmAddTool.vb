@@ -594,6 +594,18 @@ Public Class frmAddTool
 
     End Sub
 
+    Private Sub tlCheckAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlCheckAll.Click
+        For Each lstItem As ListViewItem In ListView1.Items
+            lstItem.Checked = True
+        Next
+    End Sub
+
+    Private Sub tlUncheckAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlUncheckAll.Click
+        For Each lstItem As ListViewItem In ListView1.Items
+            lstItem.Checked = False
+        Next
+    End Sub
+
     ''' <summary>
     ''' Populate the road name fields with the values of the given row.
     ''' </summary>

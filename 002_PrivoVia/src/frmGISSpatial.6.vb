@@ -237,7 +237,7 @@ Partial Public Class frmGISSpatial
         Try
             ' The full file path is passed as the database name on the LocalDB v11.0 instance.
             ' Export errors are logged, not raised.
-            svc.ExportBacpac(bp, argDB, Nothing, Nothing)
+            svc.ExportBacpac(bp, argDB, CType(Nothing, IEnumerable(Of Tuple(Of String, String))), Nothing)
         Catch ex As Exception
             AddtoToolLog("Error: " & ex.Message)
         End Try

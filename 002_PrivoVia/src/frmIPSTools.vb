@@ -396,6 +396,131 @@ Partial Public Class frmIPSTools
         modGeoSyncGo.ShowWorkingGo(False, "")
     End Sub
 
+    ''' <summary>
+    ''' The shapefile form of UpdateParcelXML: GoParcelXY is refilled from the copy ConnectSHP made
+    ''' (temp.shp and its attribute table temp.dbf, one shape record a row, in order): the parcel
+    ''' ID, MUID_G (a new "GS-" id when the layer has none), the centre from XCen/YCen, the outline
+    ''' as X/Y XML and its bounds, all turned into longitude/latitude by the layer's projection when
+    ''' ConnectSHP found one.
+    ''' </summary>
+    Private Sub UpdateParcelSHP()
+        Dim tfmr As clsEPSG9802 = Nothing
+
+        tfmr = m_Transformer
+
+        ListBox1.Items.Add("Start Build")
+        ProgressBar1.Style = ProgressBarStyle.Continuous
+        ProgressBar1.Value = 50
+        ShowWorkingGo(True, "Building Parcel XY")
+        Application.DoEvents()
+
+        Dim br As IO.BinaryReader = Nothing
+        Try
+            Dim lSuccess As Boolean
+
+            lSuccess = ClearODBCTable(GetConnectionString(m_ODBC.CS), "GoParcelXY")
+            If lSuccess = True Then
+                ListBox1.Items.Add("Clear Table Successful")
+            Else
+                ListBox1.Items.Add("Clear Table FAILED")
+                Exit Sub
+            End If
+
+            Dim da As Odbc.OdbcDataAdapter = New Odbc.OdbcDataAdapter("select * from GoParcelXY", New Odbc.OdbcConnection(GetConnectionString(m_ODBC.CS)))
+            Dim ds As New DataSet()
+            da.Fill(ds, "GoParcelXY")
+            Dim cb As New Odbc.OdbcCommandBuilder(da)
+            cb.QuotePrefix = "["
+            cb.QuoteSuffix = "]"
+            Dim dt As DataTable = ds.Tables(0)
+
+            If dt Is Nothing = False Then
+                ListBox1.Items.Add("GoParcelXY Opened for Append")
+            End If
+
+            Dim CLS As New clsToByteArray
+            Dim tds As DataSet = modGeoSyncGo.modGetOdbcDataSet(modGeoSyncGo.g_RootData & "\_temp\temp.dbf", "select * from temp", "temp", "")
+            br = New IO.BinaryReader(IO.File.OpenRead(modGeoSyncGo.g_RootData & "\_temp\temp.shp"))
+            ' The 100-byte file header comes first.
+            br.ReadBytes(100)
+            ListBox1.Items.Add("Data Reader Created")
+            For Each dr As DataRow In tds.Tables(0).Rows
+                ' Each record: its number and its content length in 16-bit words (big-endian),
+                ' then the shape.
+                Dim hdr() As Byte = br.ReadBytes(8)
+                If hdr.Length < 8 Then Exit For
+                Dim iWords As Integer = (CInt(hdr(4)) << 24) Or (CInt(hdr(5)) << 16) Or (CInt(hdr(6)) << 8) Or CInt(hdr(7))
+                Dim rec() As Byte = br.ReadBytes(iWords * 2)
+
+                Dim ZR As DataRow = dt.Rows.Add
+                If IsDBNull(dr(txtParcelPIDField.Text)) = False Then
+                    ZR.Item("map_number") = dr(txtParcelPIDField.Text)
+                End If
+                If FNDMuidg = True Then
+                    If IsDBNull(dr("muid_g")) = False Then
+                        ZR.Item("parcelmuidg") = dr("muid_g")
+                    End If
+                Else
+                    ZR.Item("parcelmuidg") = "GS-" & Guid.NewGuid.ToString
+                End If
+
+                Dim pt As modGeoSyncGo.PNT2D
+                If IsDBNull(dr("xcen")) = False Then pt.X = dr("xcen")
+                If IsDBNull(dr("ycen")) = False Then pt.Y = dr("ycen")
+                Dim pts() As modGeoSyncGo.PNT2D = Nothing
+                Dim ptf() As PointF = ReadShape(rec)
+                If ptf IsNot Nothing AndAlso ptf.Length > 0 Then
+                    ReDim pts(ptf.Length - 1)
+                    For i As Integer = 0 To ptf.Length - 1
+                        pts(i).X = ptf(i).X
+                        pts(i).Y = ptf(i).Y
+                    Next
+                End If
+                If tfmr Is Nothing = False Then
+                    tfmr.X = pt.X
+                    tfmr.Y = pt.Y
+                    tfmr.Reverse()
+                    pt.X = tfmr.Lng
+                    pt.Y = tfmr.Lat
+                    If pts IsNot Nothing Then
+                        For i As Integer = 0 To pts.Length - 1
+                            tfmr.X = pts(i).X
+                            tfmr.Y = pts(i).Y
+                            tfmr.Reverse()
+                            pts(i).X = tfmr.Lng
+                            pts(i).Y = tfmr.Lat
+                        Next
+                    End If
+                End If
+
+                ZR.Item("xlong") = pt.X
+                ZR.Item("ylat") = pt.Y
+                If pts IsNot Nothing Then
+                    ZR.Item("geometry") = CLS.PointstoXML2(pts, "polygon")
+                    ZR.Item("minx") = pts.Min(Function(p) p.X)
+                    ZR.Item("miny") = pts.Min(Function(p) p.Y)
+                    ZR.Item("maxx") = pts.Max(Function(p) p.X)
+                    ZR.Item("maxy") = pts.Max(Function(p) p.Y)
+                End If
+            Next
+            br.Close()
+            br = Nothing
+            da.Update(ds, "GoParcelXY")
+        Catch ex As Exception
+            If br IsNot Nothing Then br.Close()
+            ListBox1.Items.Add("Error:" & ex.Message)
+            ListBox1.Items.Add("FAILED")
+            modGeoSyncGo.ShowWorkingGo(False, "")
+            Exit Sub
+        End Try
+
+        ListBox1.Items.Add("Build Complete...")
+        ProgressBar1.Style = ProgressBarStyle.Continuous
+        ProgressBar1.Value = 0
+        Button2.Enabled = False
+        modGeoSyncGo.ShowWorkingGo(False, "")
+    End Sub
+
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
             Dim lbSuccess As Boolean = True
@@ -482,10 +607,10 @@ Partial Public Class frmIPSTools
             End If
             ShowWorkingGo(False, "")
             If lbSuccess = True Then
-                g_Form.ShowMessage2(False, "Process failed...")
+                ShowMessageGo(False, "Process failed...")
             End If
         Catch ex As Exception
-            g_Form.ShowMessage2(False, "Process failed... Error: " & vbNewLine & ex.Message)
+            ShowMessageGo(False, "Process failed... Error: " & vbNewLine & ex.Message)
         End Try
         ShowWorkingGo(False, "")
     End Sub

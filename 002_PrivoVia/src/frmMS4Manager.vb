@@ -331,7 +331,7 @@ Public Class frmMS4Manager
 
             ' A single fixed temp file is overwritten on each open. The schema is written so
             ' column types survive the reload.
-            path = CheckforSlash(g_RootData) & "_temp\tmp.xml"
+            path = CheckforSlash(g_RootData) & "_Temp\tmp.xml"
             ds.WriteXml(path, XmlWriteMode.WriteSchema)
 
             Dim frm As New frmReport

@@ -86,6 +86,8 @@ Partial Public Class frmManageForms
                         Dim Item = Me.lsvForms.Items.Add(gform.FormName)
                         Item.ImageKey = "bluearrow"
                         Item.Tag = gform
+                        ' Keyed by FormID as GetForms keys its items; Copy and GetProjects look it up.
+                        Item.Name = gform.FormID
                         Item.Selected = True
                     Else
                         MsgBox("Unable to complete process ")
@@ -118,6 +120,8 @@ Partial Public Class frmManageForms
                         Dim Item = Me.lsvForms.Items.Add(gform.FormName)
                         Item.ImageKey = "bluearrow"
                         Item.Tag = gform
+                        ' Keyed by FormID as GetForms keys its items; Copy and GetProjects look it up.
+                        Item.Name = gform.FormID
                         Item.Selected = True
                     Else
                     End If

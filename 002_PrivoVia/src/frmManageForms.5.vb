@@ -188,6 +188,7 @@ Partial Public Class frmManageForms
 
                         lsvItem.ImageKey = "bluearrow"
                         lsvItem.Tag = objGoForm
+                        lsvItem.Name = objGoForm.FormID
                         lsvItem.Selected = True
                     Else
                         MsgBox("Unable to complete process ")

@@ -325,6 +325,17 @@ Public Class frmPickAddress
 
         End Try
     End Sub
+    ''' <summary>
+    ''' The country's name for the code MapQuest gives as its Country area (adminArea1, e.g. "US"
+    ''' gives "United States"), the names OpenMQReverse returns. An unknown code is returned as is.
+    ''' </summary>
+    Private Function GetCountry(ByVal argCode As String) As String
+        Try
+            Return New System.Globalization.RegionInfo(argCode.Trim).EnglishName
+        Catch ex As Exception
+            Return argCode
+        End Try
+    End Function
     Friend Sub OpenMQReverse(ByVal argLat As Double, ByVal argLng As Double, ByRef retStreet As String, ByRef retState As String, ByRef retCity As String, ByRef retCountry As String, ByRef retCounty As String, ByRef RetZip As String)
         Try
             Dim URL As String = "http://open.mapquestapi.com/nominatim/v1/reverse.php?format=json&json_callback=GsGo&"

@@ -237,7 +237,7 @@ Public Class frmReportManager
 
             ' Every open path writes to this one temp file, so only one report is staged at a
             ' time.
-            sRepName = CheckforSlash(g_RootData) & "_temp\tmp.xml"
+            sRepName = CheckforSlash(g_RootData) & "_Temp\tmp.xml"
             DeleteFile2(sRepName)
             gDataset.WriteXml(sRepName, XmlWriteMode.WriteSchema)
 
@@ -323,7 +323,7 @@ Public Class frmReportManager
             gDataset = New DataSet()
             gDataset.ReadXml(sr)
 
-            sRepName = CheckforSlash(g_RootData) & "_temp\tmp.xml"
+            sRepName = CheckforSlash(g_RootData) & "_Temp\tmp.xml"
             gDataset.WriteXml(sRepName, XmlWriteMode.WriteSchema)
 
 
@@ -1642,7 +1642,7 @@ Public Class frmReportManager
                 gDataset = New DataSet()
                 gDataset.ReadXml(sr)
 
-                sRepName = CheckforSlash(g_RootData) & "_temp\tmp.xml"
+                sRepName = CheckforSlash(g_RootData) & "_Temp\tmp.xml"
                 gDataset.WriteXml(sRepName, XmlWriteMode.WriteSchema)
 
                 Dim mGoXMLHandler As New GoXMLHandler

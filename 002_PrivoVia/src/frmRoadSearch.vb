@@ -41,7 +41,7 @@ Public Class frmRoadSearch
                         gc.GoProjection = "kynz.txt"
                     Case "nad_1983_stateplane_kentucky_fips_1600_feet_prj"
                         gc.GoProjection = "ky1z.txt"
-                    Case "nad_1983_statelane_tennessee_fips_4100_feet_prj"
+                    Case "nad_1983_stateplane_tennessee_fips_4100_feet_prj"
                         gc.GoProjection = "tn1z.txt"
                 End Select
             End If

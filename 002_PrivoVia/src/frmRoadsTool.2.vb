@@ -140,7 +140,7 @@ Partial Public Class frmRoadsTool
             ' ListView2 is unsorted, so its item order is the segment order that CheckSegmentOrder
             ' and GetLength walk.
             ListView2.CheckBoxes = False
-            ListView2.Sorting = SortOrder.None
+            ListView2.Sorting = System.Windows.Forms.SortOrder.None
             Dim aCnt As Integer = 0
             Dim aListItem As ListViewItem
             Dim aName As String = ""

@@ -28,8 +28,9 @@ Partial Public Class frmRoadsTool
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Returns the first checked ListView1 item not yet in ListView2 whose shape starts less than
-    ''' 1.0 (in GetDistance's units) from argEndPnt. Returns Nothing when there is no such item or
+    ''' Returns the first checked ListView1 item not yet in ListView2 whose geometry starts less
+    ''' than 0.000001 (in GetDistance's units, degrees) from argEndPnt, the tolerance
+    ''' CheckSegmentOrder takes as connected. Returns Nothing when there is no such item or
     ''' when any row or shape fails to read.
     ''' </summary>
     Private Function GetNextSegment(ByVal argEndPnt As PointF) As ListViewItem
@@ -49,10 +50,9 @@ Partial Public Class frmRoadsTool
                     ordid = CInt(lvItem.Tag)
                     ' Item Tags hold the row index into m_DS.Tables(0).
                     dr = m_DS.Tables(0).Rows(ordid)
-                    shape = dr("shape")
-                    shapepnts = ReadShape(shape)
+                    shapepnts = ReadGeometry(dr("geometry"))
                     dist = GetDistance(argEndPnt, shapepnts(0))
-                    If dist < 1.0 Then ' Found it!
+                    If dist < 0.000001 Then ' Found it!
                         Return lvItem
                     End If
                 End If

@@ -474,6 +474,17 @@ Partial Public Class frmRoadsTool
     Private Sub CheckBox1_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBox1.CheckedChanged
     End Sub
 
+    Private Sub ReverseSelectedToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ReverseSelectedToolStripMenuItem.Click
+        Try
+            If ListView1.SelectedItems.Count > 0 Then
+                ReverseSegment(CInt(ListView1.SelectedItems(0).Tag))
+                MsgBox("Process Complete - Reload Segments")
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
     Private Sub ReverseCheckedToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ReverseCheckedToolStripMenuItem.Click
         Try
             ' Tag is the row index passed to ReverseSegment. An exception stops the remaining

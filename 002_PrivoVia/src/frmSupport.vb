@@ -216,10 +216,14 @@ Partial Public Class frmSupport
             Next
             If lstUploadFiles.Count > 0 Then
                 ShowWorkingGo(True, "Uploading...")
-                ' The upload runs on its own, so the wait cursor and working notice stay on until
-                ' the upload-complete handler ends the step.
+                ' UploadList returns once the files are up, so the step ends here as it does when
+                ' nothing is checked.
                 g_BlobSupport.UploadList(m_CloudFolder, lstUploadFiles)
-                'exit the function through upload complete event
+                RefreshCloudList()
+                UncheckAllLocal_Click(UncheckAllLocal, New System.EventArgs)
+                ShowWaitCursor(False)
+                ShowWorkingGo(False, "")
+                DisplayMessage()
             Else
                 ' When nothing is checked, no upload starts, so the list refresh, uncheck and
                 ' notice happen here directly.

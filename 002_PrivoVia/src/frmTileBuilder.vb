@@ -97,6 +97,9 @@ Public Class frmTileBuilder
             ' checked.
             g_Form.chkShowGridLines.Checked = False
             g_Form.chkShowGridLines.Checked = True
+        Else
+            ' Under frmDesktop there is no Form1 box; its handler's work is done here.
+            g_MapForm.MainMap.ShowTileGridLines = True
         End If
 
 
@@ -158,8 +161,13 @@ Public Class frmTileBuilder
         Me.Hide()
         Dim frmOption As frmPickOption = New frmPickOption
         frmOption.Opacity = 0.85
-        g_Form.chkShowGridLines.Checked = False
-        g_Form.chkShowGridLines.Checked = True
+        If g_Form IsNot Nothing Then
+            g_Form.chkShowGridLines.Checked = False
+            g_Form.chkShowGridLines.Checked = True
+        Else
+            ' Under frmDesktop there is no Form1 box; its handler's work is done here.
+            g_MapForm.MainMap.ShowTileGridLines = True
+        End If
 
         ' Only the tile option can be picked here, and there is no branch that restores the
         ' selection.

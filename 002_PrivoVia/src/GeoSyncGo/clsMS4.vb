@@ -160,7 +160,7 @@ Public Class clsMS4
         Try
             Dim l_MS4DB As String = ""
             Dim l_UserDB As String = ""
-            l_UserDB = CheckforSlash(g_RootData) + "_temp\asist_user.adp.gse"
+            l_UserDB = CheckforSlash(g_RootData) + "_Temp\asist_user.adp.gse"
             isFieldDB = False
 
             Dim asist_user_file As String = FindMS4ProgramPath() + "\asist_user.adb"
