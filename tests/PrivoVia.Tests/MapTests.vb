@@ -1,0 +1,324 @@
+' Issues 17 and 18: frmMap (its Load, layers, search, identify, measure, the relates and media tabs,
+' the live reference-layer refresh), clsConvexHull, GMapMarker_AVA and clsSyncMedia. For
+' tests/PrivoVia.Tests once 002 compiles; needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />
+' and the ODBC environment of tests/run.sh (odbc/env.sh: the GsGo DSN on SQLite). Each test makes its
+' own tables (unique names), its project folder and its cloud (GSGO_CLOUD) in a new lower-case temp
+' folder, and its account as the admin tool does (AddGoContainer, then the account's fields).
+Imports System.Data.Odbc
+Imports GMap.NET
+Imports GMap.NET.WindowsForms
+Imports PrivoVia
+Imports PrivoVia.GeoSyncGo
+
+<Collection("PrivoVia globals")>
+Public Class MapTests
+    Implements IDisposable
+
+    Private ReadOnly m_Folder As String
+    Private ReadOnly m_Tag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
+    Private m_Map As frmMap
+    Private ReadOnly m_Desktop As frmDesktop
+
+    Public Sub New()
+        m_Folder = Path.Combine(Path.GetTempPath(), "gsgomap_" & m_Tag)
+        Directory.CreateDirectory(m_Folder)
+        Environment.SetEnvironmentVariable("GSGO_CLOUD", Path.Combine(m_Folder, "cloud"))
+        modGeoSyncGo.g_Form = Nothing
+        ' The shell the map lives in (its start sets g_Form2 and the user's data folder).
+        modGeoSyncGo.g_Blob = New GsGoBlobService
+        m_Desktop = New frmDesktop
+        m_Desktop.Show()
+        modGeoSyncGo.g_RootData = m_Folder
+        modGeoSyncGo.g_GoProject = New GoProjectEntity("proj1", "uid1")
+        modGeoSyncGo.g_GoProject.IxtaVikType = "ma"
+        modGeoSyncGo.g_GoProject.StartupLatLng = "38.05,-84.50"
+        modGeoSyncGo.g_GoProject.StartupLevel = "14"
+        modGeoSyncGo.g_RootWebIDPath = m_Folder & "\gsgo\uid1\proj1"
+        modGeoSyncGo.g_RootMediaMapFolder = m_Folder & "\lm"
+        Directory.CreateDirectory(Path.Combine(m_Folder, "gsgo", "uid1", "proj1", "GeoSearchLayers"))
+        Directory.CreateDirectory(Path.Combine(m_Folder, "lm"))
+        modGeoSyncGo.g_IsManager = True
+        modGeoSyncGo.g_AllowODBCEdit = True
+        modGeoSyncGo.g_AllowXMLEdit = True
+        modGeoSyncGo.g_Blob.ConnecttoAzure()
+        modGeoSyncGo.g_Blob.AddGoContainer("maptester", "uid1")
+        Dim acct As GoContainerEntity = modGeoSyncGo.g_Blob.QueryGoUser("maptester", "uid1")
+        acct.IxtaVikType = "ma"
+        acct.Expires = Date.Now.AddYears(1)
+        acct.Storage = 100000000
+        acct.IsActive = True
+        modGeoSyncGo.g_Blob.UpdateGoContainer(acct)
+        modGeoSyncGo.g_Blob.QueryGoUser("maptester", "uid1")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If m_Map IsNot Nothing Then
+            m_Map.Close()
+            m_Map.Dispose()
+        End If
+        modGeoSyncGo.g_MapForm = Nothing
+        m_Desktop.Close()
+        m_Desktop.Dispose()
+        modGeoSyncGo.g_Form2 = Nothing
+        modGeoSyncGo.g_Blob = Nothing
+        modGeoSyncGo.g_IsValidODBCLayer = False
+    End Sub
+
+#Region "Helpers"
+    Private Shared Sub Exec(ByVal argSQL As String)
+        Using cn As New System.Data.Odbc.OdbcConnection("DSN=GsGo;")
+            cn.Open()
+            Using cmd As New OdbcCommand(argSQL, cn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private ReadOnly Property HydTable As String
+        Get
+            Return "hyd_" & m_Tag
+        End Get
+    End Property
+
+    Private ReadOnly Property InspTable As String
+        Get
+            Return "insp_" & m_Tag
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Five hydrants in an ODBC table (H-101..H-105, three "Good") and their layer, written by the
+    ''' program's WriteODBCtoXML with a relate to the inspections table; returns the layer file name.
+    ''' </summary>
+    Private Function MakeLayer() As String
+        Exec("CREATE TABLE " & HydTable & " (gsid INTEGER PRIMARY KEY, name TEXT, status TEXT, xlong REAL, ylat REAL, muid_g TEXT)")
+        Exec("INSERT INTO " & HydTable & " (name, status, xlong, ylat, muid_g) VALUES ('H-101','Good',-84.505,38.052,'muid-101'), ('H-102','Broken',-84.498,38.049,'muid-102'), " &
+             "('H-103','Good',-84.51,38.045,'muid-103'), ('H-104','Needs Paint',-84.492,38.056,'muid-104'), ('H-105','Good',-84.5,38.05,'muid-105')")
+        Exec("CREATE TABLE " & InspTable & " (gsid INTEGER PRIMARY KEY, linkid TEXT, result TEXT, muid_g TEXT, created TEXT, lastupdated TEXT, projectid TEXT, xlong REAL, ylat REAL)")
+        Exec("INSERT INTO " & InspTable & " (linkid, result, muid_g) VALUES ('muid-101','Flow OK','insp-1'), ('muid-101','Leak','insp-2'), ('muid-102','Broken cap','insp-3')")
+        modGeoSyncGo.WriteODBCtoXML(New String() {"name^(string)", "status^(string)"}, "DSN=GsGo;", HydTable, 1, "muid_g",
+            modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Hydrants.gse.xml", New String() {"xlong", "ylat"}, New List(Of String),
+            "0,18,500,", InspTable & ":muid_g:linkid", "", "", 0)
+        Return "Hydrants.gse.xml"
+    End Function
+
+    ''' <summary>The map as frmDesktop opens it: shown once so its Load runs.</summary>
+    Private Function OpenMap() As frmMap
+        m_Map = New frmMap
+        m_Map.Size = New Size(1000, 760)
+        m_Map.Show()
+        modGeoSyncGo.g_MapForm = m_Map
+        Application.DoEvents()
+        Return m_Map
+    End Function
+
+    Private Shared Sub WaitFor(ByVal argCondition As Func(Of Boolean))
+        Dim sw As Stopwatch = Stopwatch.StartNew
+        While Not argCondition() AndAlso sw.ElapsedMilliseconds < 20000
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>The Field/Value set of a feature, as the identify hands it to FillRelatesView.</summary>
+    Private Shared Function FeatureFields(ByVal argMUIDG As String) As DataSet
+        Dim ds As New DataSet
+        ds.Tables.Add("results")
+        ds.Tables(0).Columns.Add("Field", GetType(String))
+        ds.Tables(0).Columns.Add("Value", GetType(String))
+        ds.Tables(0).Rows.Add("name", "H-101")
+        ds.Tables(0).Rows.Add("muid_g", argMUIDG)
+        Return ds
+    End Function
+#End Region
+
+    <Fact>
+    Public Sub Load_MakesTheMap_AndSetActiveGSLayerDrawsTheLayer()
+        Dim layer As String = MakeLayer()
+        Dim map As frmMap = OpenMap()
+        Assert.Equal(8, map.MainMap.Overlays.Count)
+        Assert.Equal(14, CInt(map.MainMap.Zoom))
+        ' The layer list of the Layers button: None, then the layer.
+        Assert.Equal({"None", layer}, map.butLayers.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray)
+
+        map.SetActiveGSLayer(layer)
+
+        Assert.Equal(layer, map.GsLayer)
+        Assert.Equal(5, map.GetActiveDS.Tables(0).Rows.Count)
+        Assert.Equal(5, map.GsOverlay.Markers.Count)
+        Assert.True(map.GsOverlay.IsVisibile)
+    End Sub
+
+    <Fact>
+    Public Sub SearchLayer2_FiltersTheActiveLayer_MarkersKeepTheirFid_AndClearGivesAllBack()
+        Dim layer As String = MakeLayer()
+        Dim map As frmMap = OpenMap()
+        map.SetActiveGSLayer(layer)
+
+        map.SearchLayer2("status", "Equal to", "good", False, False, False, False, False)
+
+        Dim ds As DataSet = map.GetActiveDS
+        Assert.Equal({"H-101", "H-103", "H-105"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("name"))).ToArray)
+        Assert.Equal(3, map.GsOverlay.Markers.Count)
+        ' Identify finds a marker's row by its fid: each marker's Tag is the fid of the row it shows.
+        For Each m As GMapMarker In map.GsOverlay.Markers
+            Dim row As DataRow = ds.Tables(0).Rows.Cast(Of DataRow).Single(Function(r) CInt(r("fid")) = CInt(m.Tag))
+            Assert.Equal(CDbl(row("x1")), m.Position.Lng, 6)
+        Next
+
+        map.SearchLayer2("status", "Contains", "paint", False, False, False, False, False)
+        Assert.Equal(1, map.GetActiveDS.Tables(0).Rows.Count)
+
+        map.SearchLayer2("", "clear", "", False, False, False, False, False)
+        Assert.Equal(5, map.GetActiveDS.Tables(0).Rows.Count)
+        Assert.Equal(5, map.GsOverlay.Markers.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectScreenXY_MeasuresTheDistanceBetweenTwoKnownPoints()
+        Dim map As frmMap = OpenMap()
+        map.MainMap.Zoom = 16
+        map.MainMap.Position = New PointLatLng(38.05, -84.5)
+        Dim a As GPoint = map.MainMap.FromLatLngToLocal(New PointLatLng(38.05, -84.5))
+        Dim b As GPoint = map.MainMap.FromLatLngToLocal(New PointLatLng(38.05, -84.497))
+
+        Dim metres As Double = modGeometry.MeasureDistance({map.ProjectScreenXY(New PointF(a.X, a.Y)), map.ProjectScreenXY(New PointF(b.X, b.Y))})
+
+        ' 0.003 degrees of longitude at 38.05 N is about 263 m (great circle).
+        Dim expected As Double = modGeometry.GreatCircleDistance(38.05, -84.5, 38.05, -84.497, True, True) * 1609.344
+        Assert.InRange(metres, expected * 0.98, expected * 1.02)
+    End Sub
+
+    <Fact>
+    Public Sub MakeConvexHull_KeepsOnlyTheOuterCorners()
+        Dim hull As New clsConvexHull
+        Dim pts As New List(Of PointF) From {New PointF(0, 0), New PointF(2, 0), New PointF(1, 0), New PointF(2, 2),
+                                             New PointF(0, 2), New PointF(1, 1), New PointF(0.5, 1.5), New PointF(2, 2)}
+
+        Assert.Equal({New PointF(0, 0), New PointF(2, 0), New PointF(2, 2), New PointF(0, 2)}, hull.MakeConvexHull(pts).ToArray)
+        ' Too few points for an area come back as they are.
+        Assert.Equal({New PointF(1, 1), New PointF(3, 1)}, hull.MakeConvexHull(New List(Of PointF) From {New PointF(3, 1), New PointF(1, 1)}).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub AvaMarker_DrawsItsSymbolAndItsLabel()
+        Dim map As frmMap = OpenMap()
+        Dim lyr As New clsLayer
+        lyr.LayerMarker = "square"
+        lyr.LayerWidth = 12
+        lyr.LayerFillColor = "Blue"
+        lyr.LayerColor = "Blue"
+        lyr.LabelOn = True
+        lyr.LabelLevel = 1
+        lyr.LabelColor = "Red"
+        Dim overlay As New GMapOverlay("avatest")
+        map.MainMap.Overlays.Add(overlay)
+        overlay.Markers.Add(New GMapMarker_AVA(map.MainMap.Position, lyr, "HYDRANT 9"))
+
+        Using bmp As New Bitmap(map.MainMap.Width, map.MainMap.Height)
+            map.MainMap.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+            Dim c As GPoint = map.MainMap.FromLatLngToLocal(map.MainMap.Position)
+            Assert.Equal(Color.Blue.ToArgb, bmp.GetPixel(CInt(c.X), CInt(c.Y)).ToArgb)
+            ' The label is drawn in red to the right of the symbol.
+            Dim red As Integer = 0
+            For x As Integer = CInt(c.X) + 8 To Math.Min(bmp.Width - 1, CInt(c.X) + 90)
+                For y As Integer = CInt(c.Y) - 10 To CInt(c.Y) + 14
+                    Dim p As Color = bmp.GetPixel(x, y)
+                    If p.R > 180 AndAlso p.G < 90 AndAlso p.B < 90 Then red += 1
+                Next
+            Next
+            Assert.True(red > 10, "label pixels: " & red)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RelateSelected_ShowsItsLinkedRows_AndAddODBCRelateFeatureAddsARow()
+        Dim layer As String = MakeLayer()
+        Dim map As frmMap = OpenMap()
+        map.SetActiveGSLayer(layer)
+        map.TabControl1.SelectedTab = map.TabPage5
+        map.FillRelatesView("muid-101", FeatureFields("muid-101"))
+        Assert.Equal(1, map.treeRelates.Nodes.Count)
+
+        map.treeRelates.SelectedNode = map.treeRelates.Nodes(0)
+
+        Dim relNode As TreeNode = map.treeRelates.Nodes(0)
+        Assert.Equal({"insp-2", "insp-1"}, relNode.Nodes.Cast(Of TreeNode).Select(Function(n) CStr(CType(n.Tag, DataRow)("muid_g"))).ToArray)
+        Assert.True(map.butAddODBCRecord.Enabled)
+        ' A linked record shows its fields and its media folder.
+        map.treeRelates.SelectedNode = relNode.Nodes(1)
+        Assert.Equal("insp-1", CStr(map.lsvRelateMedia.Tag))
+        Assert.True(map.TableLayoutPanel1.Controls.Count >= 2 * 9)
+
+        map.AddODBCRelateFeature(CType(relNode.Tag, modGeoSyncGo.GsRelate), Nothing)
+
+        Dim ds As DataSet = modGeoSyncGo.modGetOdbcDataSet("DSN=GsGo;", "select * from " & InspTable & " where linkid = 'muid-101'", InspTable, "")
+        Assert.Equal(3, ds.Tables(0).Rows.Count)
+        Dim added As DataRow = ds.Tables(0).Select("result IS NULL")(0)
+        Assert.Equal("proj1", CStr(added("projectid")))
+        Assert.Equal(3, relNode.Nodes.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CopiedFile_IsPastedIntoAnotherFeaturesFolder_AndIntoTheCloud()
+        Dim layer As String = MakeLayer()
+        Dim map As frmMap = OpenMap()
+        map.SetActiveGSLayer(layer)
+        Dim src As String = Path.Combine(m_Folder, "lm", "muid-101")
+        Directory.CreateDirectory(src)
+        File.WriteAllText(Path.Combine(src, "notes.txt"), "hydrant notes")
+        map.TabControl1.SelectedTab = map.TabPage3
+        map.AddMapMediaFolder("muid-101")
+        Dim item As ListViewItem = map.ListView2.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "notes.txt")
+        item.Selected = True
+        map.butCopyFile.PerformClick()
+
+        map.AddMapMediaFolder("muid-102")
+        map.butPaste.PerformClick()
+
+        Assert.Equal("hydrant notes", File.ReadAllText(Path.Combine(m_Folder, "lm", "muid-102", "notes.txt")))
+        Assert.Contains(map.ListView2.Items.Cast(Of ListViewItem), Function(i) i.Text = "notes.txt")
+        Assert.Contains(modGeoSyncGo.g_Blob.QueryBlobs("lm/muid-102"), Function(b) b.Name = "notes.txt")
+    End Sub
+
+    <Fact>
+    Public Sub ReferenceLayerRefresh_RedrawsAfterItsTableChanges()
+        Dim layer As String = MakeLayer()
+        Dim map As frmMap = OpenMap()
+        map.SetActiveGSLayer(layer)
+        map.MakeReferenceLayerToolStripMenuItem.PerformClick()
+        Assert.Equal(5, map.RefOverlay.Markers.Count)
+        map.SetActiveGSLayer(layer)
+        Exec("INSERT INTO " & HydTable & " (name, status, xlong, ylat, muid_g) VALUES ('H-106','New',-84.496,38.047,'muid-106')")
+
+        ' The timer refreshes an ODBC layer (the connection check's "select top 1" is SQL Server's).
+        modGeoSyncGo.g_IsValidODBCLayer = True
+        map.ForceRefresh()
+        WaitFor(Function() map.RefOverlay.Markers.Count = 6)
+
+        Assert.Equal(6, map.RefOverlay.Markers.Count)
+        Dim refDS As DataSet = modGeoSyncGo.GetDSfromFile(modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Reference\Reference.gse.xml")
+        Assert.Contains(refDS.Tables(0).Rows.Cast(Of DataRow), Function(r) CStr(r("name")) = "H-106")
+    End Sub
+
+    <Fact>
+    Public Sub SyncDataset_UploadsANewLocalFile()
+        Dim folder As String = Path.Combine(m_Folder, "lm", "muid-201")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "report.txt"), "inspection report")
+        Dim ds As New DataSet
+        ds.Tables.Add("gslayer").Columns.Add("muid_g", GetType(String))
+        ds.Tables(0).Rows.Add("muid-201")
+        Dim sync As New clsSyncMedia
+        sync.SyncOption = 2
+
+        sync.SyncDataset(ds, modGeoSyncGo.g_RootMediaMapFolder, "media")
+
+        Dim blobs As List(Of GoCloudBlob) = modGeoSyncGo.g_Blob.QueryBlobs("lm/map/muid-201")
+        Assert.Single(blobs)
+        Assert.Matches("^\[[0-9a-f-]{36}\]report\.txt$", blobs(0).Name)
+        blobs(0).Blob.FetchAttributes()
+        Assert.Equal("root", blobs(0).Blob.Metadata("foldername"))
+    End Sub
+
+End Class

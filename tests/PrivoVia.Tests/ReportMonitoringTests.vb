@@ -1,0 +1,378 @@
+' Issue 23: report monitoring and publishing (frmAutoODBCUpdate, clsAutoProcess, clsGoHydrantCalc,
+' frmAutoPublish, clsCacheTiles, frmODBCEventID), for tests/PrivoVia.Tests once 002 compiles.
+' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />, the stubs 002 references
+' (StorageClient, GMap.NET, SimpleCrypto) and the ODBC environment of tests/run.sh (odbc/env.sh).
+' Each test keeps its cloud (GSGO_CLOUD) and data in a new folder and works there: the account's
+' database "<WebID>L" that GetConnectionString makes of DSN=GsGoCMCloud is a SQLite file in the
+' working folder, made from odbc/schema.sql. Under Xvfb (the forms are created and shown).
+Imports System.Data.Odbc
+Imports PrivoVia
+Imports PrivoVia.GeoSyncGo
+
+<Collection("PrivoVia globals")>
+Public Class ReportMonitoringTests
+    Implements IDisposable
+
+    Private ReadOnly m_Folder As String
+    Private ReadOnly m_OldDir As String
+
+    Public Sub New()
+        m_Folder = Path.Combine(Path.GetTempPath(), "gsgo23_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(m_Folder)
+        m_OldDir = Directory.GetCurrentDirectory()
+        Directory.SetCurrentDirectory(m_Folder)
+        Environment.SetEnvironmentVariable("GSGO_CLOUD", Path.Combine(m_Folder, "Cloud"))
+        modGeoSyncGo.g_Blob = Nothing
+        modGeoSyncGo.g_IsManager = True
+        modGeoSyncGo.g_ServerName = ""
+        modGeoSyncGo.g_GoProject = Nothing
+        modGeoSyncGo.g_DeviceID = "dev-23"
+        modGeoSyncGo.g_RootData = Path.Combine(m_Folder, "data")
+        Directory.CreateDirectory(Path.Combine(m_Folder, "data", "common", "preferences"))
+        modGeoSyncGo.g_ChangeList.Clear()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.SetCurrentDirectory(m_OldDir)
+    End Sub
+
+#Region "Helpers"
+
+    ''' <summary>
+    ''' An account made as the admin tool makes it (frmManageContainers.butAdd_Click), signed in as
+    ''' the logon does; its database (DSN=GsGoCMCloud) is made from odbc/schema.sql.
+    ''' </summary>
+    Private Shared Function SignIn(ByVal argWebID As String) As GsGoBlobService
+        Dim admin As New GsGoBlobService
+        Assert.True(admin.ConnecttoAzure())
+        Dim id1 As String = Guid.NewGuid.ToString
+        Assert.True(admin.AddGoContainer(argWebID, id1))
+        Dim ent1 As GoContainerEntity = admin.QueryGoUser(argWebID, id1)
+        With ent1
+            .GoEmail = argWebID
+            .GoPlan = "free"
+            .IxtaVikType = "cw"
+            .Password = "CHANGE_ME"
+            .IsActive = True
+            .Storage = 100000000
+            .Expires = "1/1/2050"
+            .Description = "New Account"
+            .UsedStorage = 0
+            Dim sp As New SimpleCrypto.PBKDF2
+            .Salt = sp.GenerateSalt
+            .SecurePassword = sp.Compute("CHANGE_ME", .Salt)
+        End With
+        Assert.True(admin.UpdateGoContainer(ent1))
+        Assert.True(modGeoSyncGo.AuthenticateAzureUser(argWebID, "CHANGE_ME"))
+        Dim schema As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(schema, "odbc", "schema.sql"))
+            schema = Path.GetDirectoryName(schema.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Dim sql As String = String.Join(vbLf, File.ReadAllLines(Path.Combine(schema, "odbc", "schema.sql")).Where(Function(l) Not l.TrimStart.StartsWith("--")))
+        For Each stmt As String In sql.Split(";"c).Where(Function(s) s.Trim <> "")
+            Run(stmt)
+        Next
+        Return modGeoSyncGo.g_Blob
+    End Function
+
+    ''' <summary>Runs SQL on the account's database, the values as parameters.</summary>
+    Private Shared Sub Run(ByVal argSQL As String, ByVal ParamArray argValues() As Object)
+        Using cn As New Odbc.OdbcConnection(modGeoSyncGo.GetConnectionString("DSN=GsGoCMCloud"))
+            cn.Open()
+            Using cmd As New OdbcCommand(argSQL, cn)
+                For Each lValue As Object In argValues
+                    cmd.Parameters.AddWithValue("p" & cmd.Parameters.Count, lValue)
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Rows(ByVal argSQL As String) As DataTable
+        Return modGeoSyncGo.modGetOdbcDataSet("DSN=GsGoCMCloud", argSQL, "t", "").Tables(0)
+    End Function
+
+    ''' <summary>A project with one form, as the project and form managers make them; returns the form ID.</summary>
+    Private Shared Function AddProject(ByVal blob As GsGoBlobService, ByVal argProjectID As String, ByVal argFormName As String, ByVal argOfficeProcess As String) As String
+        Assert.True(blob.AddGoProject(argProjectID))
+        Dim ent As GoProjectEntity = blob.QueryGoProject(argProjectID)
+        ent.Description = "Hydrants"
+        ent.IsActive = 1
+        ent.WebID = blob.GoUser.WebID
+        Assert.True(blob.UpdateGoProject(ent))
+        Dim formID As String = Guid.NewGuid.ToString
+        Dim PItem As New GoPFormEntity(argProjectID, formID)
+        PItem.FormName = argFormName
+        PItem.FormDefinition = "<form/>"
+        PItem.OfficeProcess = argOfficeProcess
+        Assert.True(blob.AddGoPForm(argProjectID, formID))
+        Assert.True(blob.UpdateGoPForm(PItem))
+        modGeoSyncGo.g_RootWebIDPath = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\" & argProjectID
+        Return formID
+    End Function
+
+    ''' <summary>A field report in the cloud, as a device sends it: one "name, value" row per field.</summary>
+    Private Shared Sub PutReport(ByVal blob As GsGoBlobService, ByVal argProjectID As String, ByVal argReportID As String, ByVal argFormID As String, ByVal ParamArray argFields() As String)
+        blob.AddGoReport(argProjectID, argReportID)
+        Dim xReport As GoReportEntity = blob.QueryGoReport(argProjectID, argReportID)
+        xReport.FormID = argFormID
+        xReport.LinkID = "feature-" & argReportID
+        Dim xml As String = "<report>"
+        For i As Integer = 0 To argFields.Length - 1 Step 2
+            xml &= "<field><name>" & argFields(i) & "</name><value>" & argFields(i + 1) & "</value></field>"
+        Next
+        xReport.ReportXML = xml & "</report>"
+        Assert.True(blob.UpdateGoReport(xReport))
+    End Sub
+
+    ''' <summary>Clicks a button as the user does: its tab is brought to the front first.</summary>
+    Private Shared Sub ClickOn(ByVal argButton As Button)
+        Dim c As Control = argButton
+        Do Until c Is Nothing
+            If TypeOf c Is TabPage Then DirectCast(c.Parent, TabControl).SelectedTab = DirectCast(c, TabPage)
+            c = c.Parent
+        Loop
+        argButton.PerformClick()
+    End Sub
+
+    Private Shared Sub WaitFor(ByVal argCondition As Func(Of Boolean), Optional ByVal argSeconds As Integer = 30)
+        Dim watch As Stopwatch = Stopwatch.StartNew()
+        Do Until argCondition()
+            Assert.True(watch.Elapsed.TotalSeconds < argSeconds, "timed out")
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+    End Sub
+
+#End Region
+
+#Region "Report monitoring"
+
+    <Fact>
+    Public Sub StartAll_ImportsTheReport_BacksItUp_AndDeletesItFromTheCloud()
+        Dim blob As GsGoBlobService = SignIn("mon@example.org")
+        Dim formID As String = AddProject(blob, "p-1", "ServiceCall", "cfg:GsCitizenCall|false|false")
+        PutReport(blob, "p-1", "r-1", formID, "callresolved", "Yes", "latitude", "38.25", "longitude", "-85.75")
+
+        Using f As New frmAutoODBCUpdate
+            ' The form's office process gives a row with project, form and the cloud table.
+            f.LoadTable()
+            f.Show()
+            Assert.Equal("Process 1*", f.TableLayoutPanel1.GetControlFromPosition(0, 0).Text)
+            Assert.Equal("Hydrants:ServiceCall", f.ListView1.Items(0).SubItems(1).Text)
+            ClickOn(f.Button5)
+            Assert.Equal("Running", f.ListView1.Items(0).SubItems(2).Text)
+            WaitFor(Function() blob.QueryGoReportHeaders("p-1").Count = 0)
+            f.CloseProcesses()
+        End Using
+
+        Dim dt As DataTable = Rows("select * from GsCitizenCall")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("r-1", dt.Rows(0)("muid_g"))
+        Assert.Equal("Yes", dt.Rows(0)("callresolved"))
+        Assert.Equal(-85.75, CDbl(dt.Rows(0)("xlong")), 6)
+        Assert.Equal(blob.GoUser.WebID, dt.Rows(0)("webid"))
+        Assert.True(File.Exists(modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-1\ReportBackup\ServiceCall-r-1.goreport.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub AddODBCReport_InsertsTheRow_ThenUpdatesTheSameRowByMuidG()
+        Dim blob As GsGoBlobService = SignIn("upd@example.org")
+        Dim formID As String = AddProject(blob, "p-2", "ServiceCall", "")
+        PutReport(blob, "p-2", "r-2", formID, "callresolved", "No", "deviceid", "d1")
+
+        Dim p As New clsAutoProcess
+        p.StartManualProcess("p-2", formID, "ServiceCall", "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", New List(Of String) From {"r-2"})
+        Assert.Equal("No", Rows("select * from GsCitizenCall where muid_g = 'r-2'").Rows(0)("callresolved"))
+        Assert.Empty(modGeoSyncGo.g_ChangeList)
+
+        ' The same report sent again: the row keyed by muid_g is overwritten, not added.
+        PutReport(blob, "p-2", "r-2", formID, "callresolved", "Yes", "deviceid", "")
+        Assert.True(p.AddODBCReport(blob.QueryGoReport("p-2", "r-2")))
+        Dim dt As DataTable = Rows("select * from GsCitizenCall")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("Yes", dt.Rows(0)("callresolved"))
+        ' A blank value keeps what the row held.
+        Assert.Equal("d1", dt.Rows(0)("deviceid"))
+        Assert.Equal("feature-r-2", modGeoSyncGo.g_ChangeList.Single().featureMUID_G)
+        Assert.Empty(blob.QueryGoReportHeaders("p-2"))
+    End Sub
+
+    <Fact>
+    Public Sub HydrantFlowTest_WritesFlowFlowAt20PsiRatingAndWaterLoss()
+        Dim blob As GsGoBlobService = SignIn("fh@example.org")
+        Run("CREATE TABLE tst23hydrants (GsID INTEGER PRIMARY KEY AUTOINCREMENT, muid_g NVARCHAR(50), created DATETIME, lastupdated DATETIME, flagdelete INT, flagprocess INT, flagactive INT, projectid NVARCHAR(50), webid NVARCHAR(50), xlong FLOAT, ylat FLOAT, fhcoeficient FLOAT, fhdiameter FLOAT, fhflowpressure FLOAT, fhstaticpressure FLOAT, fhresidualpressure FLOAT, fhflowgpm FLOAT, flow20psi FLOAT, fhrating NVARCHAR(50), fhflushtime FLOAT, fhwaterloss FLOAT)")
+        Dim formID As String = AddProject(blob, "p-3", "Flow Test", "")
+        PutReport(blob, "p-3", "r-3", formID, "fhcoeficient", "0.9", "fhdiameter", "2.5", "fhflowpressure", "16",
+                  "fhstaticpressure", "80", "fhresidualpressure", "60", "fhflushtime", "15")
+
+        Dim p As New clsAutoProcess
+        p.StartManualProcess("p-3", formID, "Flow Test", "DSN=GsGoCMCloud;UID=;PWD=;", "tst23hydrants", New List(Of String) From {"r-3"})
+
+        Dim row As DataRow = Rows("select * from tst23hydrants").Rows(0)
+        ' 29.83 × 2.5² × 0.9 × √16, and that × (60 / 20)^0.54, each to one decimal.
+        Assert.Equal(671.2, CDbl(row("fhflowgpm")), 6)
+        Assert.Equal(1214.8, CDbl(row("flow20psi")), 6)
+        Assert.Equal("Green", row("fhrating"))
+        Assert.Equal(671.2 * 15, CDbl(row("fhwaterloss")), 6)
+    End Sub
+
+    <Fact>
+    Public Sub ProcessesRestrictedToAnotherComputer_AreRefused_AndThisComputerCanBeAllowed()
+        Dim blob As GsGoBlobService = SignIn("sec@example.org")
+        Dim formID As String = AddProject(blob, "p-4", "ServiceCall", "cfg:GsCitizenCall|false|false")
+        blob.GoUser.Settings = "processsecurity=othercomputer.dev-9|"
+        Assert.True(blob.UpdateGoContainer(blob.GoUser))
+
+        Using f As New frmAutoODBCUpdate
+            f.LoadTable()
+            f.Show()
+            ' Auto start is saved, but this computer may not run the processes.
+            f.chkASProcess.Checked = True
+            ClickOn(f.butSaveAS)
+            Assert.Equal("True|False", File.ReadAllText(modGeoSyncGo.g_RootData & "\common\preferences\" & blob.GoUser.GoUID & "_Autostart.txt"))
+            f.LoadTable()
+            Assert.True(f.chkASProcess.Checked)
+            Assert.False(f.chkAllowProcessing.Checked)
+            Assert.False(f.Button5.Enabled)
+            Assert.Equal("othercomputer.dev-9", f.txtRestrictProcesses.Text)
+            Assert.False(DirectCast(f.TableLayoutPanel1.GetControlFromPosition(0, 0).Tag, clsAutoProcess).IsRunning)
+
+            ' Restricted to this computer, the saved auto start starts the process.
+            f.txtRestrictProcesses.Text = f.txtThisComputer.Text
+            f.chkRestrictProcesses.Checked = True
+            ClickOn(f.butSaveSecurity)
+            f.LoadTable()
+            Assert.True(f.chkAllowProcessing.Checked)
+            Assert.True(DirectCast(f.TableLayoutPanel1.GetControlFromPosition(0, 0).Tag, clsAutoProcess).IsRunning)
+            f.CloseProcesses()
+        End Using
+        Dim blob2 As New GsGoBlobService
+        blob2.ConnecttoAzure()
+        Assert.Equal("processsecurity=" & (My.Computer.Name & ".dev-23").ToLower & "|", blob2.QueryGoUser("sec@example.org", blob.GoUser.GoUID).Settings)
+    End Sub
+
+#End Region
+
+#Region "Publishing"
+
+    <Fact>
+    Public Sub PublishLayer_UploadsTheLayer_AndTheCloudListShowsIt()
+        Dim blob As GsGoBlobService = SignIn("pub@example.org")
+        AddProject(blob, "p-5", "ServiceCall", "")
+        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
+        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-5\GeoSearchLayers"
+        Directory.CreateDirectory(layers.Replace("\", "/"))
+        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
+                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+
+        Using f As New frmAutoPublish
+            f.LoadTable()
+            f.Show()
+            Dim node As TreeNode = (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
+                                    Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
+            f.TreeView1.SelectedNode = node
+            ' What the Publish Layer button does for a layer of the first tree, then the cloud
+            ' list's Refresh.
+            frmAutoPublish.PublishLayer(New List(Of String), New List(Of String) From {"p-5|" & node.Name})
+            f.butRefresh.PerformClick()
+            ' The cloud list of the project (ListView2) is filled again after the upload.
+            Dim cloudList As ListView = f.Controls.Find("ListView2", True).Single()
+            Assert.Equal("Calls.gse.xml", cloudList.Items.Cast(Of ListViewItem).Single().Text)
+        End Using
+        Assert.Equal("Calls.gse.xml", blob.QueryBlobs("p-5").Single().Name)
+    End Sub
+
+    <Fact>
+    Public Sub MapTiles_BuiltPublishedListedAndDeleted()
+        Dim blob As GsGoBlobService = SignIn("tile@example.org")
+        Dim map As String = "Tst23Map" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim root As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\GeoSync Go\Cache\" & map
+        Try
+            Dim tiles As New clsCacheTiles
+            Dim built As Integer = -1
+            AddHandler tiles.ProcessComplete, Sub(z) built = z
+            ' The area covers 2 × 2 tiles at level 12.
+            Dim area As New GMap.NET.RectLatLng(38.3, -85.9, 0.1, 0.1)
+            tiles.StartWork(map, GMap.NET.MapProviders.EmptyProvider.Instance, 12, area, False, "")
+            WaitFor(Function() built = 12)
+            Assert.Null(tiles.GetLastError(False))
+            Assert.Equal(tiles.GetTileCount, tiles.GetWriteCnt)
+            Assert.True(File.Exists((root & "\12.grid.csv").Replace("\", "/")))
+
+            Dim done As Boolean = False
+            AddHandler tiles.PubProcessComplete, Sub(c) done = True
+            Assert.True(blob.CreatePubContainer())
+            tiles.PublishTiles(root, New List(Of String) From {"12"})
+            WaitFor(Function() done)
+            Assert.Equal({map.ToLower}, blob.QueryBlobsFoldersPub("tile").ToArray())
+            Dim x As String = blob.QueryBlobsFoldersPub("tile/" & map.ToLower & "/12").First()
+            Assert.True(blob.QueryBlobsPub("tile/" & map.ToLower & "/12/" & x).Count > 0)
+            Assert.True(tiles.CurSize > 0)
+
+            done = False
+            AddHandler tiles.PubDeleteProcessComplete, Sub(c) done = Not c
+            tiles.DeleteTiles(map.ToLower, New List(Of String) From {"12"})
+            WaitFor(Function() done)
+            Assert.Empty(blob.QueryBlobsFoldersPub("tile/" & map.ToLower & "/12"))
+        Finally
+            Directory.Delete(root.Replace("\", "/"), True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GridWithFilterPolygon_ListsOnlyTheTilesThePolygonTouches()
+        Dim map As String = "Tst23Grid" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim root As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\GeoSync Go\Cache\" & map
+        Try
+            ' A small polygon in the north-west corner of an area of several tiles.
+            modGeoSyncGo.g_FilterPolygon = New GMap.NET.WindowsForms.GMapPolygon(New List(Of GMap.NET.PointLatLng) From {
+                New GMap.NET.PointLatLng(38.299, -85.899), New GMap.NET.PointLatLng(38.299, -85.897), New GMap.NET.PointLatLng(38.297, -85.898)}, "filter")
+            Dim tiles As New clsCacheTiles With {.UseFilterPolygon = True}
+            Dim built As Boolean = False
+            AddHandler tiles.ProcessComplete, Sub(z) built = True
+            tiles.StartWork(map, GMap.NET.MapProviders.EmptyProvider.Instance, 14, New GMap.NET.RectLatLng(38.3, -85.9, 0.1, 0.1), True, "")
+            WaitFor(Function() built)
+            Dim lines() As String = File.ReadAllLines((root & "\14.grid.csv").Replace("\", "/"))
+            Assert.True(tiles.GetTileCount > 4)
+            Assert.Equal(1, tiles.GetWriteCnt)
+            Assert.Single(lines)
+            Assert.StartsWith("14,", lines(0))
+        Finally
+            modGeoSyncGo.g_FilterPolygon = Nothing
+            Directory.Delete(root.Replace("\", "/"), True)
+        End Try
+    End Sub
+
+#End Region
+
+#Region "Emergency events"
+
+    <Fact>
+    Public Sub EventIDs_NewEventMadeActive_IsSavedToTblEventID()
+        SignIn("em@example.org")
+        Run("INSERT INTO tblEvent_ID (Event_ID, Active, ActiveYR, Description) VALUES (?, ?, ?, ?)", "2018", 0, 1, "Year 2018")
+        Run("INSERT INTO tblEvent_ID (Event_ID, Active, ActiveYR, Description) VALUES (?, ?, ?, ?)", "2018-1", 1, 0, "Flood")
+
+        Using f As New frmODBCEventID
+            f.LoadValues("DSN=GsGoCMCloud")
+            f.Show()
+            Assert.Equal("2018-1_Flood", f.cboActiveEvent.Text)
+            Assert.Equal("2018", f.cboActiveYear.Text)
+            ' The years to pick are the designer's list (2012 to 2018).
+            f.cboYear.Text = "2018"
+            ClickOn(f.Button1)
+            ClickOn(f.Button4)
+            f.cboActiveEvent.Text = f.cboActiveEvent.Items.Cast(Of Object).Select(Function(o) o.ToString).Single(Function(s) s.StartsWith("2018-2_"))
+            ClickOn(f.Button3)
+            Assert.False(f.Cancel)
+        End Using
+
+        Dim dt As DataTable = Rows("select Event_ID, Active from tblEvent_ID order by Event_ID")
+        Assert.Equal({"2018", "2018-1", "2018-2"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+        Assert.Equal({False, False, True}, dt.Rows.Cast(Of DataRow).Select(Function(r) CBool(r(1))).ToArray())
+    End Sub
+
+#End Region
+
+End Class
