@@ -308,9 +308,9 @@ Public Class LoginForm1
                     Dim LVItem As ListViewItem
 
                     With goProject
-                        .PartitionKey = drRow("goprojectid")
+                        .RowKey = drRow("goprojectid")
                         .WebID = drRow("webid")
-                        .RowKey = drRow("gouid")
+                        .PartitionKey = drRow("gouid")
                         .Description = drRow("description")
                         .IxtaVikType = drRow("ixtaviktype")
                         .ProjectType = drRow("projecttype")

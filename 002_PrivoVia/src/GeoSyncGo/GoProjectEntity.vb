@@ -1,12 +1,12 @@
 Namespace GeoSyncGo
 ''' <summary>
-''' Cloud table row for a project, keyed by project ID and the owning account's GoUID.
+''' Cloud table row for a project, keyed by the owning account's GoUID and the project ID, as its callers set them.
 ''' </summary>
 Public Class GoProjectEntity
     Inherits Microsoft.WindowsAzure.StorageClient.TableServiceEntity
     Public Sub New(ByVal GoProjectID As String, ByVal GoUID As String)
-        PartitionKey = GoProjectID
-        RowKey = GoUID
+        PartitionKey = GoUID
+        RowKey = GoProjectID
     End Sub
     ''' <summary>
     ''' The storage client needs a parameterless constructor to build rows read from the table.
@@ -15,10 +15,10 @@ Public Class GoProjectEntity
 
     End Sub
     Friend Function GoProjectID() As String
-        Return Me.PartitionKey
+        Return Me.RowKey
     End Function
     Friend Function GoUID() As String
-        Return RowKey
+        Return PartitionKey
     End Function
     Private m_WebID As String = ""
     ''' <summary>

@@ -13,12 +13,12 @@ Partial Public Class GsGoBlobService
     ''' <summary>The projects of the account GoUID names; with argActiveOnly only the active ones.</summary>
     Public Function QueryGoProjects(ByVal argActiveOnly As Boolean) As List(Of GoProjectEntity)
         Dim uid As String = m_GoUID
-        Return QueryRows(Of GoProjectEntity)(TableProjects, Function(p) SameKey(p.RowKey, uid) AndAlso (Not argActiveOnly OrElse p.IsActive <> 0))
+        Return QueryRows(Of GoProjectEntity)(TableProjects, Function(p) SameKey(p.PartitionKey, uid) AndAlso (Not argActiveOnly OrElse p.IsActive <> 0))
     End Function
 
     ''' <summary>Every project of the given account.</summary>
     Public Function QueryGoProjects(ByVal argGoUID As String) As List(Of GoProjectEntity)
-        Return QueryRows(Of GoProjectEntity)(TableProjects, Function(p) SameKey(p.RowKey, argGoUID))
+        Return QueryRows(Of GoProjectEntity)(TableProjects, Function(p) SameKey(p.PartitionKey, argGoUID))
     End Function
 
     ''' <summary>Every project, inactive ones included, of the given account or else of GoUID.</summary>
@@ -30,7 +30,7 @@ Partial Public Class GsGoBlobService
     ''' <summary>A project by its ID (and its account's GoUID when given).</summary>
     Public Function QueryGoProject(ByVal argGoProjectID As String, Optional ByVal argGoUID As String = "") As GoProjectEntity
         Dim list As List(Of GoProjectEntity) = QueryRows(Of GoProjectEntity)(TableProjects,
-            Function(p) SameKey(p.PartitionKey, argGoProjectID) AndAlso (String.IsNullOrEmpty(argGoUID) OrElse SameKey(p.RowKey, argGoUID)))
+            Function(p) SameKey(p.RowKey, argGoProjectID) AndAlso (String.IsNullOrEmpty(argGoUID) OrElse SameKey(p.PartitionKey, argGoUID)))
         If list Is Nothing Then Return Nothing
         Return list.FirstOrDefault()
     End Function
@@ -48,7 +48,7 @@ Partial Public Class GsGoBlobService
     ''' <summary>Deletes the project row of the account GoUID names.</summary>
     Public Function DeleteGoProject(ByVal argGoProjectID As String) As Boolean
         Dim uid As String = m_GoUID
-        Return DeleteRows(Of GoProjectEntity)(TableProjects, Function(p) SameKey(p.PartitionKey, argGoProjectID) AndAlso SameKey(p.RowKey, uid))
+        Return DeleteRows(Of GoProjectEntity)(TableProjects, Function(p) SameKey(p.RowKey, argGoProjectID) AndAlso SameKey(p.PartitionKey, uid))
     End Function
 
     ''' <summary>
