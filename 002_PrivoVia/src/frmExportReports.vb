@@ -106,9 +106,8 @@ Public Class frmExportReports
                 txtOutPthShp.Text = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\GeoSync Go\Export\ShapeFiles"
             ElseIf myChar = "radiobutton2" Then
                 m_Option = 1
-                ' The folder is created as "CSV". Windows paths ignore case, so this is the same
-                ' folder.
-                txtOutPthShp.Text = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\GeoSync Go\Export\csv"
+                ' The folder as Load creates it ("CSV"); where paths keep case "csv" is another one.
+                txtOutPthShp.Text = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\GeoSync Go\Export\CSV"
             ElseIf myChar = "radiobutton3" Then
                 m_Option = 2
                 txtOutPthShp.Text = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\GeoSync Go\Export\GeoSearchLayer"

@@ -133,13 +133,16 @@ Public Class frmReportManager
         End With
 
         If Not m_ReportView Is Nothing Then
-            m_ReportView.Close()
             ' Panel1 was moved into SplitContainer2.Panel2 to show the report inside this window.
             ' It must go back to its own form before Dispose, or it stays here and is not freed
-            ' with the form.
+            ' with the form. Close runs m_ReportView_FormClosing, which disposes the view and
+            ' clears it.
             m_ReportView.Panel1.Parent = m_ReportView
-            m_ReportView.Dispose()
-            m_ReportView = Nothing
+            m_ReportView.Close()
+            If Not m_ReportView Is Nothing Then
+                m_ReportView.Dispose()
+                m_ReportView = Nothing
+            End If
 
         End If
 
