@@ -20,9 +20,9 @@ Partial Public Class frmDesktop
     ''' grid already shows.
     ''' </summary>
     Private Sub FindCustomSearch()
-        If File.Exists(g_RootWebIDPath & "\GeosearchLayers\" & "GeoSyncGO.search.xml") = True Then
+        If File.Exists(g_RootWebIDPath & "\GeoSearchLayers\" & "GeoSyncGO.search.xml") = True Then
             Dim ds As DataSet = New DataSet()
-            ds.ReadXml(g_RootWebIDPath & "\GeosearchLayers\" & "GeoSyncGO.search.xml", XmlReadMode.ReadSchema)
+            ds.ReadXml(g_RootWebIDPath & "\GeoSearchLayers\" & "GeoSyncGO.search.xml", XmlReadMode.ReadSchema)
             Dim SearchRows = From row In ds.Tables("search").Rows
 
             Dim dt As System.Data.DataTable

@@ -505,8 +505,8 @@ Partial Public Class frmDesktop
             frm.Dispose()
             frm = Nothing
 
-            ' When My Reports is the active layer, its search XML is deleted and rebuilt from INSP
-            ' and INSP_Sent after the dialog, so a new report appears. The layer is reset even if
+            ' When My Reports is the active layer, its search XML is deleted and rebuilt from insp
+            ' and insp_sent after the dialog, so a new report appears. The layer is reset even if
             ' the rebuild fails.
             If g_MapForm.GsLayer.ToLower.StartsWith("my reports") Then
                 ShowWorking(True, "Setting Active Layer...")
@@ -519,7 +519,7 @@ Partial Public Class frmDesktop
                             modGeoSyncGo.DeleteFile2(varSearchXML)
                         End If
                         Dim varXML2 As GoXMLHandler = New GoXMLHandler
-                        Dim varDS As DataSet = varXML2.BuildGseXMLMyReports(CheckforSlash(g_RootWebIDPath) & "INSP", CheckforSlash(g_RootWebIDPath) & "INSP_Sent")
+                        Dim varDS As DataSet = varXML2.BuildGseXMLMyReports(CheckforSlash(g_RootWebIDPath) & "insp", CheckforSlash(g_RootWebIDPath) & "insp_sent")
                         varDS.WriteXml(varSearchXML, XmlWriteMode.WriteSchema)
                     Catch ex As Exception
 

@@ -103,7 +103,7 @@ Partial Public Class frmDesktop
                         Next
                     End If
                     'check if we have a new format print template
-                    Dim calcPath As String = CheckforSlash(g_RootWebIDPath) & "Geosearchlayers\printtemplates"
+                    Dim calcPath As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\PrintTemplates"
                     Dim layer As String = g_MapForm.GsLayer
                     If File.Exists(calcPath & "\" & layer & ".wfprint.xml") Then
                         drd.ListBox1.Items.Add("Go Print Template")
@@ -175,7 +175,7 @@ Partial Public Class frmDesktop
 
                                 Dim prev As New frmRazorPreview
                                 Dim wfds As New DataSet()
-                                wfds.ReadXml(path1 & "\inspection\" & wfprintid & "_inspection_0.wfprint.xml", XmlReadMode.ReadSchema)
+                                wfds.ReadXml(path1 & "\Inspection\" & wfprintid & "_Inspection_0.wfprint.xml", XmlReadMode.ReadSchema)
                                 wfds = prev.GetPrintValues(wfds.Copy)
                                 prev.RazorPreview(wfds)
                                 prev.ShowDialog()
@@ -188,7 +188,7 @@ Partial Public Class frmDesktop
 
                                 Dim prev As New frmRazorPreview
                                 Dim wfds As New DataSet()
-                                wfds.ReadXml(path1 & "\Feature\" & wfprintid & "_feature_0.wfprint.xml", XmlReadMode.ReadSchema)
+                                wfds.ReadXml(path1 & "\Feature\" & wfprintid & "_Feature_0.wfprint.xml", XmlReadMode.ReadSchema)
                                 wfds = prev.GetPrintValues(wfds.Copy)
                                 prev.RazorPreview(wfds)
                                 prev.ShowDialog()

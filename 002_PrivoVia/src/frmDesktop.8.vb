@@ -360,7 +360,7 @@ Partial Public Class frmDesktop
 
       preference = Encrypt(preference, g_EncKey)
       File.WriteAllText(preferencefile, preference)
-      File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & preferenceuid & "sqlserver.txt", f.TextBox3.Text)
+      File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & preferenceuid & "SQLServer.txt", f.TextBox3.Text)
 
       ' Once the new settings are saved, the database connection is tested in the background.
       ' RunWorkerAsync throws if an earlier test is still running.

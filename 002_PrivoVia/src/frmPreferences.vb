@@ -364,8 +364,8 @@ Public Class frmPreferences
         m_AppPath = strRoot
         Dim dszTemp As String = ""
 
-        If System.IO.File.Exists(modGeoSyncGo.CheckforSlash(strRoot) & "common\preferences\projectcachelocations.txt") = True Then
-            dszTemp = System.IO.File.ReadAllText(modGeoSyncGo.CheckforSlash(strRoot) & "common\preferences\projectcachelocations.txt")
+        If System.IO.File.Exists(modGeoSyncGo.CheckforSlash(strRoot) & "common\preferences\ProjectCacheLocations.txt") = True Then
+            dszTemp = System.IO.File.ReadAllText(modGeoSyncGo.CheckforSlash(strRoot) & "common\preferences\ProjectCacheLocations.txt")
             ' The trailing '|' leaves an empty last piece, which fails the length check and is
             ' skipped.
             For Each s As String In dszTemp.Split(New Char() {"|"c})
