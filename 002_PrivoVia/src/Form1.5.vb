@@ -96,7 +96,7 @@ Partial Public Class Form1
                     Try
                         Dim gspathfilename As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\My Reports.gse.xml"
 
-                        ' The file is deleted and rebuilt from both the INSP and INSP_Sent
+                        ' The file is deleted and rebuilt from both the insp and insp_sent
                         ' folders. WriteSchema embeds the schema so column types survive reading
                         ' back. If the rebuild fails, SetActiveGSLayer still runs on whatever file
                         ' is left.
@@ -105,7 +105,7 @@ Partial Public Class Form1
                         End If
 
                         Dim tgoxml As New GoXMLHandler
-                        Dim tds As DataSet = tgoxml.BuildGseXMLMyReports(CheckforSlash(g_RootWebIDPath) & "INSP", CheckforSlash(g_RootWebIDPath) & "INSP_Sent")
+                        Dim tds As DataSet = tgoxml.BuildGseXMLMyReports(CheckforSlash(g_RootWebIDPath) & "insp", CheckforSlash(g_RootWebIDPath) & "insp_sent")
                         tds.WriteXml(gspathfilename, XmlWriteMode.WriteSchema)
                     Catch ex As Exception
 
@@ -645,7 +645,7 @@ Partial Public Class Form1
                     End If
 
                     Dim tgoxml As New GoXMLHandler
-                    Dim tds As DataSet = tgoxml.BuildGseXMLMyReports(CheckforSlash(g_RootWebIDPath) & "INSP", CheckforSlash(g_RootWebIDPath) & "INSP_Sent")
+                    Dim tds As DataSet = tgoxml.BuildGseXMLMyReports(CheckforSlash(g_RootWebIDPath) & "insp", CheckforSlash(g_RootWebIDPath) & "insp_sent")
                     tds.WriteXml(gspathfilename, XmlWriteMode.WriteSchema)
 
 

@@ -408,13 +408,13 @@ Partial Public Class Form1
                                 Dim f1 As New GarraNo.Form1
                                 ' Both kinds of report are given the same temp folder that was
                                 ' filled above.
-                                f1.ReportPath = CheckforSlash(g_RootData) & "_Temp\printing"
+                                f1.ReportPath = CheckforSlash(g_RootData) & "_Temp\Printing"
                                 f1.ShowDialog()
                                 f1.Dispose()
                                 f1 = Nothing
                             Else
                                 Dim p As New Process
-                                Process.Start(strReportFolder & "\" & f_pick.ListBox1.SelectedItem, CheckforSlash(g_RootData) & "_Temp\printing")
+                                Process.Start(strReportFolder & "\" & f_pick.ListBox1.SelectedItem, CheckforSlash(g_RootData) & "_Temp\Printing")
                                 p.WaitForExit()
                             End If
 

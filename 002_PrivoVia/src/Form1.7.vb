@@ -360,7 +360,7 @@ Partial Public Class Form1
                             ' other choice is run as a program from PrintBin.
                             If fPrint.ListBox1.SelectedItem = "Generic Report" Then
                                 Dim sPicker As New GarraNo.Form1
-                                sPicker.ReportPath = CheckforSlash(g_RootData) & "_Temp\printing"
+                                sPicker.ReportPath = CheckforSlash(g_RootData) & "_Temp\Printing"
                                 sPicker.ShowDialog()
                                 sPicker.Dispose()
                                 sPicker = Nothing
@@ -371,7 +371,7 @@ Partial Public Class Form1
                                 ' The argument is the same folder as TempPath, since Windows paths
                                 ' ignore case. WaitForExit keeps this handler from returning while
                                 ' the print program reads the files.
-                                myProcess = Process.Start(CStr(PrintBin & "\" & fPrint.ListBox1.SelectedItem), CheckforSlash(g_RootData) & "_Temp\printing")
+                                myProcess = Process.Start(CStr(PrintBin & "\" & fPrint.ListBox1.SelectedItem), CheckforSlash(g_RootData) & "_Temp\Printing")
 
                                 ' Process.Start can return Nothing, so the wait is only done when
                                 ' a process object comes back.

@@ -46,7 +46,7 @@ Public Class GoXMLHandler
         Try
             Dim tmpXml As System.Data.DataSet
             Dim FormID As String
-            Dim filepaths As String() = IO.Directory.GetFiles(CheckforSlash(g_RootWebIDPath) & "forms", "*.goform.xml")
+            Dim filepaths As String() = IO.Directory.GetFiles(CheckforSlash(g_RootWebIDPath) & "Forms", "*.goform.xml")
             For Each xmlfile As String In filepaths
                 tmpXml = New System.Data.DataSet
                 ' ReadSchema restores the column types stored by WriteXml with WriteSchema.
@@ -248,7 +248,7 @@ Public Class GoXMLHandler
         End Try
     End Function
     ''' <summary>
-    ''' The saved (INSP) or sent (INSP_Sent) report files of a folder as a point layer, one row per
+    ''' The saved (insp) or sent (insp_sent) report files of a folder as a point layer, one row per
     ''' report (see BuildReportLayer). argSaved names the layer "Saved Reports", else "Sent Reports".
     ''' </summary>
     Friend Function BuildGseXMLfromReports(ByVal argFolder As String, ByVal argSaved As Boolean) As DataSet

@@ -57,7 +57,7 @@ Public Class clsGoRenderer
     End Property
 
     ''' <summary>
-    ''' Reads Common\renderer\&lt;LayerName&gt;.ini under g_RootData. Active becomes True only when
+    ''' Reads Common\Renderer\&lt;LayerName&gt;.ini under g_RootData. Active becomes True only when
     ''' the file exists and every read succeeds. An exception keeps whatever rules were already
     ''' read, with Active False. m_Default is not cleared here, so a missing file keeps the previous
     ''' default.
@@ -68,7 +68,7 @@ Public Class clsGoRenderer
         m_Active = False
         Dim ini As String = ""
         Try
-            Dim sLayerName As String = CheckforSlash(g_RootData) & "Common\renderer\" & m_LayerName & ".ini"
+            Dim sLayerName As String = CheckforSlash(g_RootData) & "Common\Renderer\" & m_LayerName & ".ini"
             If IO.File.Exists(sLayerName) Then
                 m_GoRenderField = ReadINI(sLayerName, "[RENDERFIELD]")
                 m_Default = ReadINI(sLayerName, "[DEFAULT]")

@@ -139,19 +139,19 @@ Partial Public Class frmLogon
                         ' these files do not survive the next logon. Placeholders are filled in
                         ' again each time.
                         Try
-                            File.Copy(tMonTemplate, CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", True)
-                            File.Copy(tPubTemplate, CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", True)
+                            File.Copy(tMonTemplate, CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt", True)
+                            File.Copy(tPubTemplate, CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt", True)
 
                             Dim tSTring As String
-                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
+                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
                             ' "[ma2]" becomes the project ID and "<gopath>" becomes the
                             ' GeoSearchLayers folder under g_RootWebIDPath.
                             tSTring = tSTring.Replace("[ma2]", g_GoProject.GoProjectID)
-                            File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", tSTring)
-                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+                            File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt", tSTring)
+                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt")
                             tSTring = tSTring.Replace("[ma2]", g_GoProject.GoProjectID)
                             tSTring = tSTring.Replace("<gopath>", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers")
-                            File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", tSTring)
+                            File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt", tSTring)
 
                         Catch ex As Exception
 
@@ -166,8 +166,8 @@ Partial Public Class frmLogon
                         File.Copy(tMAPath & "DA_Public.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\DA_Public.gse.xml", True)
                         File.Copy(tMAPath & "DA_Business.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\DA_Business.gse.xml", True)
 
-                        File.Copy(tMAPath & "DashboardActivity.go.txt", CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt", True)
-                        File.Copy(tMAPath & "DashboardReportList.go.txt", CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt", True)
+                        File.Copy(tMAPath & "DashboardActivity.go.txt", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt", True)
+                        File.Copy(tMAPath & "DashboardReportList.go.txt", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt", True)
                         'Sync user fieldOptions for from template so they can modify it.
                         Try
                             Dim tDataSet As DataSet
@@ -254,18 +254,18 @@ Partial Public Class frmLogon
                         ' Unlike ma2, the ma templates are copied only when missing, so local
                         ' changes are kept. The monitoring file alone decides whether both files
                         ' are copied.
-                        If Not File.Exists(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt") Then
-                            File.Copy(tMonTemplate, CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
-                            File.Copy(tPubTemplate, CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+                        If Not File.Exists(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt") Then
+                            File.Copy(tMonTemplate, CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
+                            File.Copy(tPubTemplate, CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt")
 
                             Dim tSTring As String
-                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
+                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
                             tSTring = tSTring.Replace("[ma]", g_GoProject.GoProjectID)
-                            File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", tSTring)
-                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+                            File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt", tSTring)
+                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt")
                             tSTring = tSTring.Replace("[ma]", g_GoProject.GoProjectID)
                             tSTring = tSTring.Replace("<gopath>", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers")
-                            File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", tSTring)
+                            File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt", tSTring)
                         End If
                         If Not File.Exists(CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GoFeature.gse.xml") Then
                             File.Copy(tMAPath & "GoFeature.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GoFeature.gse.xml", True)
@@ -273,14 +273,14 @@ Partial Public Class frmLogon
                         If Not File.Exists(CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GoPlace.gse.xml") Then
                             File.Copy(tMAPath & "GoPlace.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GoPlace.gse.xml", True)
                         End If
-                        If Not File.Exists(CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt") Then
+                        If Not File.Exists(CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt") Then
                             ' File.Copy is called here without overwrite, so it throws if the
                             ' target appears between the check and the copy. That exception skips
                             ' the remaining ma setup.
-                            File.Copy(tMAPath & "DashboardActivity.go.txt", CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt")
+                            File.Copy(tMAPath & "DashboardActivity.go.txt", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt")
                         End If
-                        If Not File.Exists(CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt") Then
-                            File.Copy(tMAPath & "DashboardReportList.go.txt", CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt")
+                        If Not File.Exists(CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt") Then
+                            File.Copy(tMAPath & "DashboardReportList.go.txt", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt")
                         End If
 
                         Dim pList As List(Of GoPFormEntity) = g_Blob.QueryGoPForms(g_GoProject.GoProjectID)

@@ -346,7 +346,7 @@ Partial Public Class frmLogon
                         SyncProject()
                         ' SyncProject runs first, so this checks for the settings file it should
                         ' have brought down.
-                        If System.IO.File.Exists(g_RootData + "\" + ComboBox1.Text + "\GoSettings.xml.enc") Then
+                        If System.IO.File.Exists(g_RootData + "\" + ComboBox1.Text + "\gosettings.xml.enc") Then
 
                             g_GoAccount = ComboBox1.Text
                             g_GoPlan = GetMapSetting("goplan", "")
@@ -365,7 +365,7 @@ Partial Public Class frmLogon
                             ClearTree()
                             ' The settings file is removed whenever the open is refused, so no
                             ' copy stays behind for this project.
-                            DeleteFile2(g_RootData + "\" + ComboBox1.Text + "\GoSettings.xml.enc")
+                            DeleteFile2(g_RootData + "\" + ComboBox1.Text + "\gosettings.xml.enc")
 
                         End If
                     Else ' new device only for devices with registered device not an open license
@@ -377,7 +377,7 @@ Partial Public Class frmLogon
                         ClearTree()
                         ' Same clean-up as the failed open above, for a device not in the
                         ' account's list.
-                        DeleteFile2(g_RootData + "\" + ComboBox1.Text + "\GoSettings.xml.enc")
+                        DeleteFile2(g_RootData + "\" + ComboBox1.Text + "\gosettings.xml.enc")
                     End If
                 Else
                     MsgBox("Could get account information for " & ComboBox1.Text)

@@ -55,7 +55,7 @@ Partial Public Class frmLogon
         ' open account.
         RaiseEvent LogonAttempt(g_GoAccount, False)
 
-        ' let's try reading the GoSettings.xml.enc file.
+        ' let's try reading the gosettings.xml.enc file.
         ' If exists open the web.
         Dim objEncryptor_XML As XMLEncryptor
 
@@ -68,8 +68,8 @@ Partial Public Class frmLogon
         g_GoPlan = ""  ' reset the goplan
 
         If Directory.Exists(g_RootData & "\" & g_GoUser.UID & "\" & strProjectID(0)) Then
-            If File.Exists(g_RootData & "\" & g_GoUser.UID & "\" & strProjectID(0) & "\GoSettings.xml.enc") Then
-                dsXML = objEncryptor_XML.ReadEncryptedXML(g_RootData & "\" & g_GoUser.UID & "\" & strProjectID(0) & "\GoSettings.xml.enc")
+            If File.Exists(g_RootData & "\" & g_GoUser.UID & "\" & strProjectID(0) & "\gosettings.xml.enc") Then
+                dsXML = objEncryptor_XML.ReadEncryptedXML(g_RootData & "\" & g_GoUser.UID & "\" & strProjectID(0) & "\gosettings.xml.enc")
                 ' Nothing here means the file exists but could not be read with this key, so the
                 ' web lookup is tried instead.
                 If dsXML IsNot Nothing Then
@@ -95,7 +95,7 @@ Partial Public Class frmLogon
                             SyncProject()
 
                             ' The project opens only if the settings file exists after the sync.
-                            If File.Exists(g_RootData & "\" & g_GoUser.UID & "\" & strProjectID(0) & "\GoSettings.xml.enc") Then
+                            If File.Exists(g_RootData & "\" & g_GoUser.UID & "\" & strProjectID(0) & "\gosettings.xml.enc") Then
                                 g_GoAccount = strProjectID(0)
                                 g_GoPlan = GetMapSetting("goplan", "")
                                 g_Form.StatusLabelWebID.Text = "WebID: " & g_GoAccount
@@ -128,7 +128,7 @@ Partial Public Class frmLogon
                     End If
                     If bGoOK Then
                         SyncProject()
-                        If File.Exists(g_RootData & "\" & g_GoUser.UID & "\" & strProjectID(0) & "\GoSettings.xml.enc") Then
+                        If File.Exists(g_RootData & "\" & g_GoUser.UID & "\" & strProjectID(0) & "\gosettings.xml.enc") Then
                             g_GoAccount = strProjectID(0)
                             g_GoPlan = GetMapSetting("goplan", "")
                             g_Form.StatusLabelWebID.Text = "WebID: " & g_GoAccount
@@ -427,7 +427,7 @@ Partial Public Class frmLogon
     Private Sub DownloadGeosearchFiles(ByVal argWebID As String, ByVal argGoUID As String, ByVal argProjectID As String)
         Try
             ' Download all geosearch files form cloud
-            Dim TargetPath As String = CheckforSlash(g_RootData) & "GsGo\" & argGoUID & "\" & argProjectID & "\geosearchlayers"
+            Dim TargetPath As String = CheckforSlash(g_RootData) & "GsGo\" & argGoUID & "\" & argProjectID & "\GeoSearchLayers"
             g_Blob.QueryGoUser(argWebID, argGoUID)
             Dim blobList As List(Of GoCloudBlob)
             blobList = g_Blob.QueryBlobs(argProjectID)

@@ -110,9 +110,9 @@ Partial Public Class frmMap
 
                             ds = GetDSfromFile(tmpDataFile)
                         ElseIf argLayerName.ToUpper.StartsWith("SAVED REPORTS") Then
-                            ds = tmpXML.BuildGseXMLfromReports(CheckforSlash(g_RootWebIDPath) & "INSP", True)
+                            ds = tmpXML.BuildGseXMLfromReports(CheckforSlash(g_RootWebIDPath) & "insp", True)
                         ElseIf argLayerName.ToUpper.StartsWith("SENT REPORTS") Then
-                            ds = tmpXML.BuildGseXMLfromReports(CheckforSlash(g_RootWebIDPath) & "INSP_sent", False)
+                            ds = tmpXML.BuildGseXMLfromReports(CheckforSlash(g_RootWebIDPath) & "insp_sent", False)
 
                         Else
                             tmpDataFile = g_RootWebIDPath & "\GeoSearchLayers\" & argLayerName
@@ -340,9 +340,9 @@ Partial Public Class frmMap
                         MyPointsToolStripMenuItem1.Enabled = True
                         ds = GetDSfromFile(tmpDataFile)
                     ElseIf ToolStripComboBox11.SelectedItem.ToString.ToUpper.StartsWith("SAVED REPORTS") Then
-                        ds = tmpXML.BuildGseXMLfromReports(CheckforSlash(g_RootWebIDPath) & "INSP", True)
+                        ds = tmpXML.BuildGseXMLfromReports(CheckforSlash(g_RootWebIDPath) & "insp", True)
                     ElseIf ToolStripComboBox11.SelectedItem.ToString.ToUpper.StartsWith("SENT REPORTS") Then
-                        ds = tmpXML.BuildGseXMLfromReports(CheckforSlash(g_RootWebIDPath) & "INSP_sent", False)
+                        ds = tmpXML.BuildGseXMLfromReports(CheckforSlash(g_RootWebIDPath) & "insp_sent", False)
                     Else
                         Dim tmpDataFile As String
                         tmpDataFile = g_RootWebIDPath & "\GeoSearchLayers\" & ToolStripComboBox11.SelectedItem

@@ -540,7 +540,7 @@ Partial Module modGeoSyncGo
                                 ' name is saved as plain text.
                                 iValue = Encrypt(iValue, g_EncKey)
                                 System.IO.File.WriteAllText(iPath, iValue)
-                                System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & goUID & "sqlserver.txt", g_ServerName)
+                                System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & goUID & "SQLServer.txt", g_ServerName)
                             Else
                                 g_ServerName = "GeoSyncGoCloud"
                             End If

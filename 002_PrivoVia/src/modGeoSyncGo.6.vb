@@ -39,7 +39,7 @@ Partial Module modGeoSyncGo
 
     Friend Function CreateDBFfromDT(ByVal argDT As DataTable, ByVal argGsImage As Boolean) As Boolean
         Try
-            Dim DBFPath As String = CheckforSlash(g_RootData) & "_temp\temp9x.dbf"
+            Dim DBFPath As String = CheckforSlash(g_RootData) & "_Temp\temp9x.dbf"
 
             DeleteFile2(DBFPath)
 

@@ -260,6 +260,30 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub ReportLayers_ShowTheReportsOfTheSavedAndSentFolders()
+        ' As frmReport keeps them: unsent reports in insp, sent ones in insp_sent.
+        For Each f As String() In {New String() {"insp", "r1"}, New String() {"insp_sent", "r2"}, New String() {"insp_sent", "r3"}}
+            Dim ds As New DataSet
+            Dim t As DataTable = ds.Tables.Add("report")
+            For Each c As String In {"name", "prompt", "type", "value"}
+                t.Columns.Add(c)
+            Next
+            t.Rows.Add("reportid", "", "text", f(1))
+            t.Rows.Add("latitude", "", "text", "38.05")
+            t.Rows.Add("longitude", "", "text", "-84.5")
+            Dim folder As String = Path.Combine(m_Folder, "gsgo", "uid1", "proj1", f(0))
+            Directory.CreateDirectory(folder)
+            ds.WriteXml(Path.Combine(folder, f(1) & ".goreport.xml"), XmlWriteMode.WriteSchema)
+        Next
+        Dim map As frmMap = OpenMap()
+
+        map.SetActiveGSLayer("Saved Reports")
+        Assert.Equal({"r1"}, map.GetActiveDS.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("muid_g"))).ToArray)
+        map.SetActiveGSLayer("Sent Reports")
+        Assert.Equal({"r2", "r3"}, map.GetActiveDS.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("muid_g"))).OrderBy(Function(x) x).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub CopiedFile_IsPastedIntoAnotherFeaturesFolder_AndIntoTheCloud()
         Dim layer As String = MakeLayer()
         Dim map As frmMap = OpenMap()
@@ -283,22 +307,34 @@ Public Class MapTests
 
     <Fact>
     Public Sub ReferenceLayerRefresh_RedrawsAfterItsTableChanges()
-        Dim layer As String = MakeLayer()
-        Dim map As frmMap = OpenMap()
-        map.SetActiveGSLayer(layer)
-        map.MakeReferenceLayerToolStripMenuItem.PerformClick()
-        Assert.Equal(5, map.RefOverlay.Markers.Count)
-        map.SetActiveGSLayer(layer)
-        Exec("INSERT INTO " & HydTable & " (name, status, xlong, ylat, muid_g) VALUES ('H-106','New',-84.496,38.047,'muid-106')")
+        ' The manager's refresh preferences on (the user's registry may hold them off).
+        Dim keys() As String = {"MasterTimerOn", "RefreshODBCLayers"}
+        Dim saved() As String = keys.Select(Function(k) GetSetting("GeoSyncGo", "Preferences", k, vbNullChar)).ToArray
+        For Each k As String In keys
+            SaveSetting("GeoSyncGo", "Preferences", k, "True")
+        Next
+        Try
+            Dim layer As String = MakeLayer()
+            Dim map As frmMap = OpenMap()
+            map.SetActiveGSLayer(layer)
+            map.MakeReferenceLayerToolStripMenuItem.PerformClick()
+            Assert.Equal(5, map.RefOverlay.Markers.Count)
+            map.SetActiveGSLayer(layer)
+            Exec("INSERT INTO " & HydTable & " (name, status, xlong, ylat, muid_g) VALUES ('H-106','New',-84.496,38.047,'muid-106')")
 
-        ' The timer refreshes an ODBC layer (the connection check's "select top 1" is SQL Server's).
-        modGeoSyncGo.g_IsValidODBCLayer = True
-        map.ForceRefresh()
-        WaitFor(Function() map.RefOverlay.Markers.Count = 6)
+            ' The timer refreshes an ODBC layer (the connection check's "select top 1" is SQL Server's).
+            modGeoSyncGo.g_IsValidODBCLayer = True
+            map.ForceRefresh()
+            WaitFor(Function() map.RefOverlay.Markers.Count = 6)
 
-        Assert.Equal(6, map.RefOverlay.Markers.Count)
-        Dim refDS As DataSet = modGeoSyncGo.GetDSfromFile(modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Reference\Reference.gse.xml")
-        Assert.Contains(refDS.Tables(0).Rows.Cast(Of DataRow), Function(r) CStr(r("name")) = "H-106")
+            Assert.Equal(6, map.RefOverlay.Markers.Count)
+            Dim refDS As DataSet = modGeoSyncGo.GetDSfromFile(modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Reference\Reference.gse.xml")
+            Assert.Contains(refDS.Tables(0).Rows.Cast(Of DataRow), Function(r) CStr(r("name")) = "H-106")
+        Finally
+            For i As Integer = 0 To keys.Length - 1
+                If saved(i) = vbNullChar Then DeleteSetting("GeoSyncGo", "Preferences", keys(i)) Else SaveSetting("GeoSyncGo", "Preferences", keys(i), saved(i))
+            Next
+        End Try
     End Sub
 
     <Fact>
