@@ -19,7 +19,8 @@ for proj in tests/*/*.*proj; do
     echo "$name: the build failed"; status=1; continue
   fi
   xml=$(mktemp)
-  mono "$runner" "$dir/bin/Debug/net48/$name.dll" -noshadow -xml "$xml" || status=1
+  # Each test assembly gets its own home, so Mono's registry (~/.mono/registry) starts empty.
+  HOME=$(mktemp -d) mono "$runner" "$dir/bin/Debug/net48/$name.dll" -noshadow -xml "$xml" || status=1
   counts=$(grep -o '<assembly [^>]*' "$xml" | sed -n 's/.* passed="\([0-9]*\)" failed="\([0-9]*\)".* errors="\([0-9]*\)".*/\1 \2 \3/p')
   [ -n "$counts" ] || { echo "$name: no results"; status=1; counts="0 0 0"; }
   read -r p f e <<< "$counts"
