@@ -1127,7 +1127,7 @@ Public Class frmBuildGseXML
                 Dim sExt As String
                 GetFileName(sTempGseXMLFile, sPath, sExt)
                 ' The published copy overwrites any earlier one in the web folder.
-                System.IO.File.Copy(sTempGseXMLFile, CheckforSlash(g_RootWebIDPath) & "geosearchlayers\" & sPath, True)
+                System.IO.File.Copy(sTempGseXMLFile, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & sPath, True)
             End If
             ' Build stays disabled after a run, so Connect must be pressed again.
             butBuild.Enabled = False

@@ -1139,7 +1139,7 @@ Public Class frmBuildGseXML2
                 If aCmd.ToLower.Contains("|" & DataGridView1.Rows(rw).Cells(1).Value.ToString.ToLower & "|") = False Then
                     aCmd &= DataGridView1.Rows(rw).Cells(1).Value & "|"
                 Else
-                    g_Form.ShowMessage2(False, "Duplicate found: " & DataGridView1.Rows(rw).Cells(1).Value & vbCrLf & "Cannot Continue")
+                    ShowMessageGo(False, "Duplicate found: " & DataGridView1.Rows(rw).Cells(1).Value & vbCrLf & "Cannot Continue")
                     butBuild.Enabled = True
                     ShowWaitCursor(False)
                     Exit Sub
@@ -1209,7 +1209,7 @@ Public Class frmBuildGseXML2
             Dim aName As String : Dim aExt As String
             GetFileName(aOutput, aName, aExt)
             ' The web copy keeps the layer's file name and overwrites any earlier copy.
-            File.Copy(aOutput, CheckforSlash(g_RootWebIDPath) & "geosearchlayers\" & aName, True)
+            File.Copy(aOutput, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & aName, True)
         End If
         butBuild.Enabled = False
         ShowWaitCursor(False)

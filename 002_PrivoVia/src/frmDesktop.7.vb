@@ -150,7 +150,7 @@ Partial Public Class frmDesktop
                         Try
                             If drd.ListBox1.SelectedItem = "Generic Report" Then
                                 Dim dlg As New GarraNo.Form1
-                                dlg.ReportPath = CheckforSlash(g_RootData) & "_Temp\printing"
+                                dlg.ReportPath = CheckforSlash(g_RootData) & "_Temp\Printing"
                                 dlg.ShowDialog()
                                 dlg.Dispose()
                                 dlg = Nothing
@@ -202,7 +202,7 @@ Partial Public Class frmDesktop
                                 ' The program receives the temp printing folder as its argument.
                                 ' The dialog waits until the program closes. Start can return
                                 ' Nothing, so the null check guards the wait.
-                                p = Process.Start(rptFolder & "\" & drd.ListBox1.SelectedItem, CheckforSlash(g_RootData) & "_Temp\printing")
+                                p = Process.Start(rptFolder & "\" & drd.ListBox1.SelectedItem, CheckforSlash(g_RootData) & "_Temp\Printing")
                                 If p IsNot Nothing Then p.WaitForExit()
                             End If
 

@@ -1805,7 +1805,7 @@ Public Class frmEditFeature
                             Dim genericreportViewer As New GarraNo.Form1
                             ' This is the same folder as rootprint, since Windows paths ignore
                             ' case.
-                            genericreportViewer.ReportPath = CheckforSlash(g_RootData) & "_Temp\printing"
+                            genericreportViewer.ReportPath = CheckforSlash(g_RootData) & "_Temp\Printing"
                             genericreportViewer.ShowDialog()
                             genericreportViewer.Dispose()
                             genericreportViewer = Nothing
@@ -1813,7 +1813,7 @@ Public Class frmEditFeature
                         Else
                             Dim oProcesss As New System.Diagnostics.Process()
                             'pass the folder of xml data to the .exe
-                            System.Diagnostics.Process.Start(rootprintimg & "\" & ot.ListBox1.SelectedItem, CheckforSlash(g_RootData) & "_Temp\printing")
+                            System.Diagnostics.Process.Start(rootprintimg & "\" & ot.ListBox1.SelectedItem, CheckforSlash(g_RootData) & "_Temp\Printing")
                             oProcesss.WaitForExit()
                         End If
                     Catch ex As Exception

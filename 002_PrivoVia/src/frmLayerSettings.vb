@@ -418,7 +418,7 @@ Public Class frmLayerSettings
         If ListView2.SelectedItems.Count = 0 Then Exit Sub
         Dim strLayername As String = ListView2.SelectedItems(0).Text
         Dim strLayerXML As String = ListView2.SelectedItems(0).Name
-        Dim strFolder As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchlayers"
+        Dim strFolder As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers"
         Dim strPrintFolder As String = strFolder & "\PrintTemplates"
         ' The templates folder is created if it is missing. The text box is filled only if the
         ' template file exists after the dialog closes.

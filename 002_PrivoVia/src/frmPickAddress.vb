@@ -474,7 +474,7 @@ Public Class frmPickAddress
             Dim tmpIntersection As String = ""
             Dim GSClass As New clsXGGs
             If Not GSClass Is Nothing Then
-                If GSClass.InitializeSearch(modGeoSyncGo.CheckforSlash(modGeoSyncGo.g_RootWebIDPath) & "geosearchlayers\addressgeosearch.gse") Then
+                If GSClass.InitializeSearch(modGeoSyncGo.CheckforSlash(modGeoSyncGo.g_RootWebIDPath) & "GeoSearchLayers\AddressGeoSearch.gse") Then
                     If GSClass.CalculateAddress(argX, argY, argWidth, True) Then
                         If GSClass.m_CalcFeatures Is Nothing = False Then
                             For Each cf As clsXGFeature In GSClass.m_CalcFeatures
@@ -523,7 +523,7 @@ Public Class frmPickAddress
 #Region "Fill Lists"
     Friend Sub FillStreets()
         Try
-            Dim tmpPath As String = modGeoSyncGo.CheckforSlash(modGeoSyncGo.g_RootWebIDPath) & "geosearchlayers\addressgeosearch.gse"
+            Dim tmpPath As String = modGeoSyncGo.CheckforSlash(modGeoSyncGo.g_RootWebIDPath) & "GeoSearchLayers\AddressGeoSearch.gse"
             ' Grouping by name gives one entry per street name.
             Dim myReader As DataTableReader = modGeoSyncGo.modGetOdbcDataReader(tmpPath, "select fullname from roadslayer group by fullname", "roadslayer", "YOUR_DB_PASSWORD")
             cboStreets.Items.Clear()
@@ -539,7 +539,7 @@ Public Class frmPickAddress
 
     Friend Sub FillIntersection()
         Try
-            Dim tmpPath As String = modGeoSyncGo.CheckforSlash(modGeoSyncGo.g_RootWebIDPath) & "geosearchlayers\addressgeosearch.gse"
+            Dim tmpPath As String = modGeoSyncGo.CheckforSlash(modGeoSyncGo.g_RootWebIDPath) & "GeoSearchLayers\AddressGeoSearch.gse"
             Dim myReader As DataTableReader = modGeoSyncGo.modGetOdbcDataReader(tmpPath, "select location from inter group by location", "roadslayer", "YOUR_DB_PASSWORD")
             cboInter.Items.Clear()
             If myReader Is Nothing = False Then
@@ -554,7 +554,7 @@ Public Class frmPickAddress
 
     Friend Sub FillAddress()
         Try
-            Dim tmpPath As String = modGeoSyncGo.CheckforSlash(modGeoSyncGo.g_RootWebIDPath) & "geosearchlayers\addressgeosearch.gse"
+            Dim tmpPath As String = modGeoSyncGo.CheckforSlash(modGeoSyncGo.g_RootWebIDPath) & "GeoSearchLayers\AddressGeoSearch.gse"
             Dim myReader As DataTableReader = modGeoSyncGo.modGetOdbcDataReader(tmpPath, "select add_num, fullname from addresslayer", "roadslayer", "YOUR_DB_PASSWORD")
             cboAdd.Items.Clear()
             If myReader Is Nothing = False Then

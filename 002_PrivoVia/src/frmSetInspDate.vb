@@ -63,3 +63,24 @@ Public Class frmSetInspDate
     End Sub
 
 End Class
+
+''' <summary>
+''' frmSetInspDate's date box. The editor reads its Text after the dialog has closed; Mono's
+''' DateTimePicker then gives "" (its window is gone), so the box gives its date in its short
+''' format instead.
+''' </summary>
+Public Class SetInspDatePicker
+    Inherits DateTimePicker
+
+    Public Overrides Property Text() As String
+        Get
+            Dim s As String = MyBase.Text
+            If s = "" Then s = Value.ToShortDateString
+            Return s
+        End Get
+        Set(ByVal value As String)
+            MyBase.Text = value
+        End Set
+    End Property
+
+End Class
