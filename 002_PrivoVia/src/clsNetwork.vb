@@ -459,8 +459,8 @@ Public Class clsNetwork
 
     Friend Sub SaveDsNetwork(ByVal argfile As String)
         ' FillLineArray appends only ".nwk", so it must be given the name including
-        ' "_network.gse.xml" to read this file back.
-        m_DSNetwork.WriteXml(argfile + "_network.gse.xml.nwk", XmlWriteMode.WriteSchema)
+        ' "_Network.gse.xml", the layer file frmCreateNetwork writes beside it, to read this back.
+        m_DSNetwork.WriteXml(argfile + "_Network.gse.xml.nwk", XmlWriteMode.WriteSchema)
     End Sub
 
     Friend Function GetGeometryFromNodes(ByVal argNode1 As Integer, ByVal argNode2 As Integer) As String

@@ -23,10 +23,14 @@ Public Class frmAccountLookup
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         RaiseEvent AccountSelected()
+        ' Shown with ShowDialog: the result ends it and frees the owner (Mono leaves the owner
+        ' disabled when a modal form only hides).
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Me.DialogResult = DialogResult.Cancel
         Me.Hide()
     End Sub
 

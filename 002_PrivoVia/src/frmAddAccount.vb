@@ -101,6 +101,11 @@ Public Class frmAddAccount
             Else
                 txtEmail.Text = ""
             End If
+            If IsDBNull(.Item("phone")) = False Then
+                txtPhone.Text = .Item("phone")
+            Else
+                txtPhone.Text = ""
+            End If
             If IsDBNull(.Item("contact")) = False Then
                 txtContact.Text = .Item("contact")
             Else
@@ -240,8 +245,13 @@ Public Class frmAddAccount
         End Try
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
-
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        ' The new password is kept in m_PWD, which Update (Button1) saves.
+        If txtPWD1.Text = txtPWD2.Text Then
+            m_PWD = txtPWD1.Text
+        Else
+            MsgBox("The passwords do not match")
+        End If
     End Sub
 
     Public Sub New()
