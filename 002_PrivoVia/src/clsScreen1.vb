@@ -241,7 +241,7 @@ Public Class clsScreen1
                     m_Activity.ShowInTaskbar = False
                     m_Activity.WindowState = FormWindowState.Minimized
                     m_Activity.Show()
-
+                    m_Activity.Hide()
                 End If
 
                 m_Activity.GetMS4Panel.Visible = True
@@ -256,7 +256,7 @@ Public Class clsScreen1
                     m_GPS.ShowInTaskbar = False
                     m_GPS.WindowState = FormWindowState.Minimized
                     m_GPS.Show()
-
+                    m_GPS.Hide()
                 End If
                 m_GPS.Panel1.Visible = True
                 m_Panel = m_GPS.Panel1
@@ -290,7 +290,7 @@ Public Class clsScreen1
                     m_Devices.ShowInTaskbar = False
                     m_Devices.WindowState = FormWindowState.Minimized
                     m_Devices.Show()
-
+                    m_Devices.Hide()
                 End If
                 m_Devices.Panel1.Visible = True
                 m_Panel = m_Devices.Panel1
@@ -303,7 +303,7 @@ Public Class clsScreen1
 
                     m_Account.FillInfo()
                     m_Account.Show()
-
+                    m_Account.Hide()
                 End If
                 m_Account.Panel1.Visible = True
                 m_Panel = m_Account.Panel1
@@ -336,7 +336,7 @@ Public Class clsScreen1
                     m_MS4.ShowInTaskbar = False
                     m_MS4.WindowState = FormWindowState.Minimized
                     m_MS4.Show()
-
+                    m_MS4.Hide()
                 End If
 
                 m_MS4.Panel1.Visible = True

@@ -86,7 +86,7 @@ Partial Module modGeoSyncGo
 
     ''' <summary>
     ''' Adds the role- and type-dependent child nodes to a tree that already holds the top-level
-    ''' keyed nodes "gpstools", "tools", "reports", "layers" and "map". Nodes.Item(key) returns
+    ''' keyed nodes "logon", "gpstools", "tools", "reports", "layers" and "map". Nodes.Item(key) returns
     ''' Nothing for a missing key. Adding under a missing parent throws, and the empty Catch then
     ''' stops the build silently, leaving the tree partly filled.
     ''' </summary>
@@ -176,6 +176,22 @@ Partial Module modGeoSyncGo
                         cNode.Tag = objBL
                     End If
                 End If
+                pNode = g_Tree.Nodes.Item("reports")
+                cNode = pNode.Nodes.Add("Import Media")
+                cNode.ImageIndex = 1
+                cNode.SelectedImageIndex = 2
+                cNode.Name = "imp"
+                Dim objIMP As New clsScreen1
+                objIMP.Type = "imp"
+                cNode.Tag = objIMP
+                pNode = g_Tree.Nodes.Item("logon")
+                cNode = pNode.Nodes.Add("Manage Devices")
+                cNode.ImageIndex = 1
+                cNode.SelectedImageIndex = 2
+                cNode.Name = "devices"
+                Dim objDEV As New clsScreen1
+                objDEV.Type = "devices"
+                cNode.Tag = objDEV
                 ' These comparisons are case-sensitive, unlike the prefix test above.
                 If g_GoProject.IxtaVikType = "gsms4" Or
                     g_GoProject.IxtaVikType = "em" Or
@@ -436,6 +452,15 @@ Partial Module modGeoSyncGo
 
                 objGPS.Type = "gps"
                 cNode.Tag = objGPS
+
+                pNode = g_Tree.Nodes.Item("logon")
+                cNode = pNode.Nodes.Add("Account Info")
+                cNode.ImageIndex = 1
+                cNode.SelectedImageIndex = 2
+                cNode.Name = "info"
+                Dim objINFO As New clsScreen1
+                objINFO.Type = "info"
+                cNode.Tag = objINFO
 
                 pNode = g_Tree.Nodes.Item("map")
                 cNode = pNode.Nodes.Add("Map")

@@ -1,6 +1,7 @@
 ' Issue 15: Form1, the older Manager shell: the tree of screens for a manager account, a node's
 ' screen shown in the right-hand panel, frmSupport's lists (cloud folder and local folder) and
-' the screens written for it (GPS console, storage, linked media, media monitor, SQL import).
+' the screens written for it (GPS console, storage, linked media, media monitor, SQL import);
+' issue 26: the account's devices, a screen the tree now reaches.
 ' For tests/PrivoVia.Tests once 002 compiles; needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />,
 ' the ODBC environment of tests/run.sh (GsGo DSN) and Collection.vb ("PrivoVia globals").
 ' Form1 is never shown here: its Load reads the mode from the command line and ends the process
@@ -130,9 +131,11 @@ Public Class Form1Tests
     Public Sub ManagerTree_ShowsTheNodesOfTheAccountAndProject()
         StartManager("tree15@example.org", False)
         Dim tv As TreeView = m_Form.TreeView1
-        ' Signed in, no project yet: the account screen and the layer builder.
+        ' Signed in, no project yet: the account screen with its devices, the layer builder and
+        ' the media import.
         Assert.IsType(Of clsScreen1)(tv.Nodes("logon").Tag)
-        Assert.Equal({"Create GsGo Layers"}, Texts(tv.Nodes("reports")))
+        Assert.Equal({"Manage Devices"}, Texts(tv.Nodes("logon")))
+        Assert.Equal({"Create GsGo Layers", "Import Media"}, Texts(tv.Nodes("reports")))
         Assert.Equal("buildlayers", CType(tv.Nodes("reports").Nodes(0).Tag, clsScreen1).Type)
         Assert.Empty(tv.Nodes("map").Nodes)
 
@@ -141,7 +144,7 @@ Public Class Form1Tests
         p.IxtaVikType = "cw"
         modGeoSyncGo.g_GoProject = p
         modGeoSyncGo.SetTree()
-        Assert.Equal({"Create GsGo Layers", "Review Inspection Reports"}, Texts(tv.Nodes("reports")))
+        Assert.Equal({"Create GsGo Layers", "Import Media", "Review Inspection Reports"}, Texts(tv.Nodes("reports")))
         Assert.Equal({"Publish", "View Inbox (Reports)"}, Texts(tv.Nodes("layers")))
         Assert.Equal({"Map", "Dashboard"}, Texts(tv.Nodes("map")))
         Assert.Null(tv.Nodes("storage"))
@@ -182,6 +185,40 @@ Public Class Form1Tests
         tv.SelectedNode = tv.Nodes("logon")
         Dim logon As Panel = ShownPanels.Single
         Assert.Contains(logon.Controls.Find("ListView2", True).Cast(Of ListView).Single.Items.Cast(Of ListViewItem), Function(i) i.Name = "sel15")
+    End Sub
+
+    <Fact>
+    Public Sub ManageDevices_ListsTheAccountsDevices_AndDeactivatingFreesOne()
+        StartManager("dev26@example.org", False)
+        ' A tablet activated for a project of the account, stored as LoginForm1's activation does.
+        Dim blob As GsGoBlobService = modGeoSyncGo.g_Blob
+        Assert.True(blob.AddGoDevice2(blob.GoUser.WebID, "dev-26"))
+        Dim dev As GoDeviceEntity = blob.QueryGoDevice2(blob.GoUser.WebID, "dev-26")
+        dev.IsActive = True
+        dev.GoUID = blob.GoUser.GoUID
+        dev.DeviceDesc = "Field tablet"
+        dev.DeviceType = "Windows"
+        Assert.True(blob.UpdateGoDevice2(dev))
+        Assert.True(blob.AddGoDevice("dev-26", "proj26", "Field tablet"))
+        Dim link As GoPDeviceEntity = blob.QueryGoDevice("dev-26", "proj26")
+        link.PDesc = "Hydrants"
+        link.GoUID = blob.GoUser.GoUID
+        Assert.True(blob.UpdateGoDevice(link))
+
+        ' Manage Account > Manage Devices: frmDevices' list in Form1's right-hand panel.
+        m_Form.TreeView1.SelectedNode = Child(m_Form.TreeView1.Nodes("logon"), "Manage Devices")
+        Dim panel As Panel = ShownPanels.Single
+        Dim list As ListView = CType(panel.Controls.Find("ListView1", True).Single, ListView)
+        Dim item As ListViewItem = list.Items.Cast(Of ListViewItem).Single
+        Assert.Equal({"Field tablet", "dev-26", "Windows", "Active", "Hydrants"}, item.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(i) i.Text).ToArray)
+
+        ' Deactivate, answered Yes: the device is inactive and its project activation is gone.
+        item.Selected = True
+        Answer(Of GPS2GIS.frmMessage)(Sub(m) m.Button2.PerformClick())
+        CType(panel.Controls.Find("butDeactivate", True).Single, Button).PerformClick()
+        Assert.False(blob.QueryGoDevice2(blob.GoUser.WebID, "dev-26").IsActive)
+        Assert.Null(blob.QueryGoDevice("dev-26", "proj26"))
+        Assert.Equal("Inactive", list.Items(0).SubItems(3).Text)
     End Sub
 
     <Fact>
