@@ -442,6 +442,7 @@ Partial Module modGeoSyncGo
             CreateFolder(g_RootWebIDPath & "\INSP")
             CreateFolder(g_RootWebIDPath & "\INSP_sent")
             CreateFolder(g_RootWebIDPath & "\MediaSend")
+            CreateFolder(g_RootWebIDPath & "\Reports")
             CreateFolder(g_RootWebIDPath & "\SQLLayers")
             If g_IsManager = False Then
                 CreateFolder(g_RootWebIDPath & "\FORMS")

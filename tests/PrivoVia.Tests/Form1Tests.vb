@@ -1,7 +1,8 @@
 ' Issue 15: Form1, the older Manager shell: the tree of screens for a manager account, a node's
 ' screen shown in the right-hand panel, frmSupport's lists (cloud folder and local folder) and
 ' the screens written for it (GPS console, storage, linked media, media monitor, SQL import);
-' issue 26: the account's devices, a screen the tree now reaches.
+' issue 26: the account's devices, a screen the tree now reaches; issue 31: the MCM/BMP summary's
+' reports in the project's Reports folder.
 ' For tests/PrivoVia.Tests once 002 compiles; needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />,
 ' the ODBC environment of tests/run.sh (GsGo DSN) and Collection.vb ("PrivoVia globals").
 ' Form1 is never shown here: its Load reads the mode from the command line and ends the process
@@ -9,6 +10,7 @@
 ' Each test keeps its cloud (GSGO_CLOUD) and its data folder (g_RootData) in a new folder and
 ' makes its account with the admin tool (frmManageContainers' Add, answered in frmIDMaker).
 Imports System.Data.Odbc
+Imports System.Reflection
 Imports PrivoVia
 Imports PrivoVia.GeoSyncGo
 
@@ -119,6 +121,22 @@ Public Class Form1Tests
         modGeoSyncGo.SetTree()
     End Sub
 
+    ''' <summary>Clicks the item and returns the text of the message box it shows (closed), else Nothing.</summary>
+    Private Shared Function Message(ByVal argItem As ToolStripItem) As String
+        Dim text As String = Nothing
+        Using tm As New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler tm.Tick, Sub(s, e)
+                                    Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm")
+                                    If f Is Nothing Then Exit Sub
+                                    text = CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                    f.Close()
+                                End Sub
+            tm.Start()
+            argItem.PerformClick()
+        End Using
+        Return text
+    End Function
+
     Private Shared Function Child(ByVal argParent As TreeNode, ByVal argText As String) As TreeNode
         Return argParent.Nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = argText)
     End Function
@@ -219,6 +237,57 @@ Public Class Form1Tests
         Assert.False(blob.QueryGoDevice2(blob.GoUser.WebID, "dev-26").IsActive)
         Assert.Null(blob.QueryGoDevice("dev-26", "proj26"))
         Assert.Equal("Inactive", list.Items(0).SubItems(3).Text)
+    End Sub
+
+    <Fact>
+    Public Sub MS4Summary_WritesTheReportsToTheProjectsReportsFolder_CountsThem_AndMakesTheRTF()
+        StartManager("ms4sum31@example.org", False)
+        Dim blob As GsGoBlobService = modGeoSyncGo.g_Blob
+        blob.GoUser.IxtaVikType = "ms4"
+        Assert.True(blob.UpdateGoContainer(blob.GoUser))
+        ' A project with an activity form and one report of it in the cloud.
+        Assert.True(blob.AddGoProject("ms4p31"))
+        Dim gp As GoProjectEntity = blob.QueryGoProject("ms4p31")
+        Dim pform As New GoPFormEntity("ms4p31", "form-31") With {.FormName = "Outreach Log",
+            .FormDefinition = "<goform><attribute><name>date</name><type>date</type></attribute></goform>"}
+        Assert.True(blob.AddGoPForm("ms4p31", "form-31"))
+        Assert.True(blob.UpdateGoPForm(pform))
+        Dim rep As New DataSet("goreport")
+        rep.Tables.Add("attribute").Columns.Add("name")
+        rep.Tables(0).Columns.Add("label")
+        rep.Tables(0).Columns.Add("type")
+        rep.Tables(0).Columns.Add("value")
+        rep.Tables(0).Rows.Add("date", "Date", "date", "2024-05-01")
+        Dim mcm As DataTable = rep.Tables.Add("MCMBMPS")
+        For j As Integer = 1 To 12
+            mcm.Columns.Add("BMP" & j)
+        Next
+        For i As Integer = 1 To 8
+            mcm.Rows.Add(Enumerable.Repeat(Of Object)("0", 12).ToArray)
+        Next
+        mcm.Rows(0)(0) = "1"   ' one activity of BMP 1.A.1
+        Assert.True(blob.AddGoReport("ms4p31", "rep-0001"))
+        Dim report As GoReportEntity = blob.QueryGoReport("ms4p31", "rep-0001")
+        report.FormID = "form-31"
+        report.ReportXML = rep.GetXml
+        Assert.True(blob.UpdateGoReport(report))
+
+        ' The project opened as the logon opens it: its folders, then the tree.
+        Directory.CreateDirectory(Path.Combine(modGeoSyncGo.g_RootData, "_Temp"))
+        modGeoSyncGo.g_GoProject = gp
+        Assert.True(modGeoSyncGo.CreateWebIDFolders(gp.GoProjectID))
+        modGeoSyncGo.SetTree()
+        m_Form.TreeView1.SelectedNode = Child(m_Form.TreeView1.Nodes("ms4"), "MCM/BMP Summary Report")
+        Dim strip As ToolStrip = CType(ShownPanels.Single.Controls.Find("ToolStrip1", True).Single, ToolStrip)
+
+        ' Summarize, then Generate Report: the report is kept in the project's Reports folder.
+        Assert.Null(Message(strip.Items("tlRefreshSummary")))
+        Dim reports As String = Path.Combine(modGeoSyncGo.g_RootData, "GsGo", blob.GoUser.GoUID, "ms4p31", "Reports")
+        Assert.True(File.Exists(Path.Combine(reports, "rep-0001.goreport.xml")))
+        Dim tree As TreeView = CType(ShownPanels.Single.Controls.Find("TreeView1", True).Single, TreeView)
+        Assert.Equal("MCM 1 Public Education and Outreach [1]", tree.Nodes("1").Text)
+        Assert.Null(Message(strip.Items("tlPrint")))
+        Assert.Contains("Outreach Log", File.ReadAllText(Path.Combine(reports, "MS4ActivityReport.rtf")))
     End Sub
 
     <Fact>
