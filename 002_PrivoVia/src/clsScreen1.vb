@@ -297,6 +297,7 @@ Public Class clsScreen1
                 Return m_Devices.Panel1
             Case "info"
                 If m_Account Is Nothing Then
+                    g_DSAccount = g_Web.GetGoAccount(g_GoProject.GoProjectID, "", My.Computer.Name)
                     m_Account = New frmAccountInfo
                     m_Account.ShowInTaskbar = False
                     m_Account.WindowState = FormWindowState.Minimized

@@ -1,5 +1,5 @@
 ' Issue 16: the account screens on the account web service: frmAddAccount (add, update, change
-' password), frmAccountInfo as Form1's "info" screen (clsScreen1) shows and saves it, and
+' password), frmAccountInfo as Form1's "info" screen (clsScreen1; pc mode's tree) shows and saves it, and
 ' frmAccountLookup as frmLogon opens it (search by WebID or the open-plan SQL). Every call goes
 ' through the program's own client g_Web (XgGsService.Service1) to the stand-in server
 ' stubs/XgGsService, which the fixture starts on the port of the program's setting.
@@ -70,6 +70,8 @@ Public Class AccountTests
         If modGeoSyncGo.g_Form2 IsNot Nothing Then modGeoSyncGo.g_Form2.Dispose()
         modGeoSyncGo.g_Form2 = Nothing
         modGeoSyncGo.g_DSAccount = Nothing
+        modGeoSyncGo.g_Tree = Nothing
+        modGeoSyncGo.g_GoProject = Nothing
         modGeoSyncGo.g_GoPlan = ""
         modGeoSyncGo.g_IsManager = False
     End Sub
@@ -197,40 +199,45 @@ Public Class AccountTests
     End Sub
 
     <Fact>
-    Public Sub AccountInfo_ShowsTheSignedOnAccount_OpensAddForAMasterPlan_AndSaves()
+    Public Sub AccountInfo_FromThePCTree_ShowsTheOpenedAccount_OpensAddForAMasterPlan_AndSaves()
         Dim code As String = NewAccount("cy@example.org", "Water mains", False)
-        ' Signed on as frmLogon does (GetGoAccount), then Form1's "info" screen.
-        modGeoSyncGo.g_DSAccount = modGeoSyncGo.g_Web.GetGoAccount(code, "", Environment.MachineName)
-        Dim screen As New clsScreen1 With {.Type = "info"}
-        Dim panel As Panel = screen.GetScreen
-        Dim info As frmAccountInfo = DirectCast(panel.FindForm, frmAccountInfo)
-        Dim host As Form = Shown(New Form With {.Width = 800, .Height = 600})
-        panel.Parent = host
-        screen.ScreenVisible(True)
+        ' Form1 in pc mode (no manager) with that account's project opened (frmLogon's Logon), then
+        ' its tree's Account Info.
+        modGeoSyncGo.g_IsManager = False
+        modGeoSyncGo.g_GoProject = New GeoSyncGo.GoProjectEntity(code, "uid-16")
+        Dim f1 As New Form1
+        m_Forms.Add(f1)
+        Dim host As Form = Shown(New Form With {.Width = 1000, .Height = 700})
+        host.Controls.Add(f1.Panel1)
+        modGeoSyncGo.g_Tree = f1.TreeView1
+        modGeoSyncGo.SetTree()
+        f1.TreeView1.SelectedNode = f1.TreeView1.Nodes("logon").Nodes("info")
+        Dim panel As Panel = f1.SplitContainer1.Panel2.Controls.OfType(Of Panel).Single(Function(p) p.Visible)
+        Dim find As Func(Of String, Control) = Function(n) panel.Controls.Find(n, True).Single
         Try
-            Assert.Equal(code, info.txtWebid.Text)
-            Assert.Equal("cy@example.org", info.txtIxtaVikID.Text)
-            Assert.Equal("Water mains", info.txtDescription.Text)
-            Assert.Equal("", info.txtKeyWord.Text)
-            Assert.True(info.Button3.Visible)
+            Assert.Equal(code, find("txtWebid").Text)
+            Assert.Equal("cy@example.org", find("txtIxtaVikID").Text)
+            Assert.Equal("Water mains", find("txtDescription").Text)
+            Assert.Equal("", find("txtKeyWord").Text)
+            Assert.True(find("Button3").Visible)
             Dim opened As Boolean = False
             Using Answer(Function(d) TypeOf d Is frmAddAccount, Sub(d)
                                                                     opened = True
                                                                     d.Close()
                                                                 End Sub)
-                info.Button3.PerformClick()
+                CType(find("Button3"), Button).PerformClick()
             End Using
             Assert.True(opened)
 
-            info.txtOrganization.Text = "Clark County"
-            info.txtKeyWord.Text = "water"
-            Assert.Equal("Updated", Message(info.Button1))
+            find("txtOrganization").Text = "Clark County"
+            find("txtKeyWord").Text = "water"
+            Assert.Equal("Updated", Message(CType(find("Button1"), Button)))
             Dim row As DataRow = Stored(code)
             Assert.Equal("Clark County", row("organization"))
             Assert.Equal("water", row("keyword"))
             Assert.Equal("cy@example.org", row("webid"))
         Finally
-            screen.CloseForms()
+            CType(f1.TreeView1.SelectedNode.Tag, clsScreen1).CloseForms()
         End Try
     End Sub
 
