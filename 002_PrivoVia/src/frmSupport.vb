@@ -153,6 +153,7 @@ Partial Public Class frmSupport
         ListView2.Items.Clear()
         ListView2.CheckBoxes = True
         listView1.CheckBoxes = True
+        tlCopytoLocal.Enabled = True
 
 
         Dim arrFiles() As String = System.IO.Directory.GetFiles(m_LocalFolder)

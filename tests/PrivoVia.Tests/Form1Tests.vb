@@ -2,7 +2,7 @@
 ' screen shown in the right-hand panel, frmSupport's lists (cloud folder and local folder) and
 ' the screens written for it (GPS console, storage, linked media, media monitor, SQL import);
 ' issue 26: the account's devices, a screen the tree now reaches; issue 31: the MCM/BMP summary's
-' reports in the project's Reports folder.
+' reports in the project's Reports folder, and frmSupport's download of checked cloud files.
 ' For tests/PrivoVia.Tests once 002 compiles; needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />,
 ' the ODBC environment of tests/run.sh (GsGo DSN) and Collection.vb ("PrivoVia globals").
 ' Form1 is never shown here: its Load reads the mode from the command line and ends the process
@@ -326,7 +326,7 @@ Public Class Form1Tests
     End Function
 
     <Fact>
-    Public Sub Support_FillsTheLocalAndCloudLists_AndUploadsTheCheckedFiles()
+    Public Sub Support_FillsTheLocalAndCloudLists_UploadsAndDownloadsTheCheckedFiles()
         Dim local As String = Path.Combine(modGeoSyncGo.g_RootData, "toIxtaVik")
         Directory.CreateDirectory(Path.Combine(local, "maps"))
         File.WriteAllText(Path.Combine(local, "here.txt"), "local")
@@ -349,6 +349,18 @@ Public Class Form1Tests
         Assert.Equal({"here.txt", "there.txt"}, Items(panel, "ListView2").OrderBy(Function(s) s).ToArray)
         Assert.Empty(localList.CheckedItems)
         Assert.Equal(Cursors.Default, m_Form.Cursor)
+
+        ' Download the checked cloud file (once the upload's notice is gone): it moves to the local folder.
+        WaitFor(Function() Not panel.Controls.Find("labProcessComplete", True).Single.Visible)
+        Dim cloudList As ListView = CType(panel.Controls.Find("ListView2", True).Single, ListView)
+        cloudList.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "there.txt").Checked = True
+        Dim download As ToolStripItem = CType(panel.Controls.Find("ToolStrip1", True).Single, ToolStrip).Items("tlCopytoLocal")
+        Assert.True(download.Enabled)   ' Mono's PerformClick clicks a disabled item too
+        download.PerformClick()
+        WaitFor(Function() Not Items(panel, "ListView2").Contains("there.txt"))
+        Assert.Equal("cloud", File.ReadAllText(Path.Combine(local, "there.txt")))
+        Assert.Equal({"here.txt"}, Items(panel, "ListView2"))
+        Assert.Contains("there.txt", Items(panel, "listView1"))
     End Sub
 
     <Fact>
