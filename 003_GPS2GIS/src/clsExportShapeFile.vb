@@ -248,7 +248,7 @@ Public Class clsExportShapeFile
                i = i + 1
                RaiseEvent ProgressPCT(i / maxNum * 100, True)
                If Not IsDBNull(dr("muid_g")) Then
-                  If Not dr("muid_g").ToString.Trim = "" Then
+                  If dr("muid_g").ToString.Trim = "" Then
                      dr("muid_g") = System.Guid.NewGuid.ToString
                   End If
                Else

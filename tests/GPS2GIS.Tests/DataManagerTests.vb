@@ -17,9 +17,9 @@ Public Class DataManagerTests
     Private m_Form As Form1
 
     Public Sub New()
-        Run("CREATE TABLE " & m_Src & " (muid_g varchar(50), name varchar(40), lat double, lon double, notes varchar(100))")
-        Run("INSERT INTO " & m_Src & " VALUES (?, ?, ?, ?, ?)", "a-1", "Hydrant 1", 40.1, -75.2, "ok")
-        Run("INSERT INTO " & m_Src & " VALUES (?, ?, ?, ?, ?)", "b-2", "Hydrant 2", 40.11, -75.21, "leaking")
+        Run("CREATE TABLE " & m_Src & " (gsid integer primary key, muid_g varchar(50), name varchar(40), lat double, lon double, notes varchar(100))")
+        Run("INSERT INTO " & m_Src & " (muid_g, name, lat, lon, notes) VALUES (?, ?, ?, ?, ?)", "a-1", "Hydrant 1", 40.1, -75.2, "ok")
+        Run("INSERT INTO " & m_Src & " (muid_g, name, lat, lon, notes) VALUES (?, ?, ?, ?, ?)", "b-2", "Hydrant 2", 40.11, -75.21, "leaking")
         Run("CREATE TABLE " & m_Tgt & " (muid_g varchar(50) primary key, name varchar(40), x double, y double, notes varchar(100), flagreview varchar(10))")
         Run("INSERT INTO " & m_Tgt & " VALUES (?, ?, ?, ?, ?, ?)", "b-2", "Hydrant 2 (old)", -75.21, 40.11, "", "OK")
 
@@ -106,6 +106,24 @@ Public Class DataManagerTests
         Assert.Equal(40.1, CDbl(rows(0)("y")), 6)
         Assert.Equal("OK", rows(0)("flagreview"))
         Assert.Equal("Hydrant 2 (old)", rows(1)("name"))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateSourceMuidGFillsOnlyEmptyAndNullRows()
+        Run("INSERT INTO " & m_Src & " (muid_g, name) VALUES (?, ?)", "keep-me", "kept")
+        Run("INSERT INTO " & m_Src & " (muid_g, name) VALUES (NULL, ?)", "null")
+        Run("INSERT INTO " & m_Src & " (muid_g, name) VALUES (?, ?)", "", "empty")
+
+        m_Form.UpdateSourceMUIDGToolStripMenuItem.PerformClick()
+
+        Dim ds As New DataSet
+        Using da As New OdbcDataAdapter("SELECT name, muid_g FROM " & m_Src, CS)
+            da.Fill(ds)
+        End Using
+        Dim muid = ds.Tables(0).Rows.Cast(Of DataRow).ToDictionary(Function(r) CStr(r("name")), Function(r) r("muid_g").ToString)
+        Assert.Equal("keep-me", muid("kept"))
+        Assert.True(Guid.TryParse(muid("null"), Nothing))
+        Assert.True(Guid.TryParse(muid("empty"), Nothing))
     End Sub
 
     <Fact>
