@@ -213,6 +213,31 @@ Public Class ModGeoSyncGoTests
         Assert.Equal("check", ds.Tables(0).Rows(1)("kind"))
         Assert.Equal(37.8, CDbl(ds.Tables(0).Rows(1)("y1")), 6)
     End Sub
+
+    <Fact>
+    Public Sub GetODBCFieldOption2_FindsTheStoredOption_WhateverTheCaseOfTheFieldName()
+        ' A database of its own, made from odbc/schema.sql, behind the GsGo DSN's driver.
+        Dim lCS As String = "DSN=GsGo;Database=" & Path.Combine(NewFolder(), "options.db") & ";"
+        Dim lSchema As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(lSchema, "odbc", "schema.sql"))
+            lSchema = Path.GetDirectoryName(lSchema.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Using cn As New Odbc.OdbcConnection(lCS)
+            cn.Open()
+            Dim lSQL As String = String.Join(vbLf, File.ReadAllLines(Path.Combine(lSchema, "odbc", "schema.sql")).Where(Function(l) Not l.TrimStart.StartsWith("--")))
+            For Each lStmt As String In lSQL.Split(";"c).Where(Function(s) s.Trim <> "")
+                Call New OdbcCommand(lStmt, cn).ExecuteNonQuery()
+            Next
+            Call New OdbcCommand("INSERT INTO GsGoFieldOptions (GsFieldName, GsFieldOption, GsFieldAlias) VALUES ('callresolved', 'Yes,No', 'Resolved')", cn).ExecuteNonQuery()
+        End Using
+        modGeoSyncGo.g_GoProject = New GoProjectEntity("prj30", "uid30")
+        Dim lFound, lFldFound As Boolean
+        Dim lAlias As String = ""
+
+        Assert.Equal("Yes,No", modGeoSyncGo.GetODBCFieldOption2(lCS, "CallResolved", lFound, lFldFound, lAlias))
+        Assert.True(lFldFound)
+        Assert.Equal("Resolved", lAlias)
+    End Sub
 #End Region
 
 #Region "PNT2D geometry"
