@@ -122,8 +122,10 @@ Partial Public Class frmDesktop
             ' When started with the admintools argument, the form stays hidden and only sets
             ' g_Form2. No device ID, cloud connection or data folders are set up.
             If Command().ToLower.StartsWith("admintools") Then
-                Me.WindowState = FormWindowState.Minimized
+                ' ShowInTaskbar recreates the window, so it comes before Minimized: under Mono a window
+                ' recreated minimized during its first show waits for a show message that never comes.
                 Me.ShowInTaskbar = False
+                Me.WindowState = FormWindowState.Minimized
                 g_Form2 = Me
                 Exit Sub
 
