@@ -171,7 +171,7 @@ Public Class Form1
 
 		Try
 			Dim xfile As String
-			xfile = m_ReportPath & "\printfeature.xml"
+			xfile = m_ReportPath & "\PrintFeature.xml"
 			If System.IO.File.Exists(xfile) Then
 				m_DS = New DataSet
 				m_DS.ReadXml(xfile, System.Data.XmlReadMode.ReadSchema)

@@ -593,7 +593,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub InitialDamageReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InitialDamageReportToolStripMenuItem.Click
-        Dim strExe As String = CheckforSlash(g_RootData) & "Common\EM\Damage_initialreport2.exe"
+        Dim strExe As String = CheckforSlash(g_RootData) & "common\EM\Damage_initialreport2.exe"
         ' The connection dialog is shown only when the report program is present.
         If IO.File.Exists(strExe) Then
             Dim strCS As String = ""

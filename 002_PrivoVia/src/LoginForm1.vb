@@ -28,7 +28,7 @@ Public Class LoginForm1
 
         Try
 
-            Dim sFile = CheckforSlash(g_RootData) & "Common\Preferences"
+            Dim sFile = CheckforSlash(g_RootData) & "common\Preferences"
             CreateFolder(sFile)
             sFile &= "\loginlist.txt"
             Dim sDesc = g_Blob.GoUser.Description.PadRight(30)
@@ -70,7 +70,7 @@ Public Class LoginForm1
 
         Try
 
-            Dim sFile = CheckforSlash(g_RootData) & "Common\Preferences"
+            Dim sFile = CheckforSlash(g_RootData) & "common\Preferences"
             CreateFolder(sFile)
             sFile &= "\loginlist.txt"
             UsernameTextBox.Items.Clear()
@@ -130,7 +130,7 @@ Public Class LoginForm1
                         SaveSetting("GeoSyncGo", "Startup", "LastWebID", sSplit(0).Trim)
                         UpdateLoginList()
                         ReadLoginList()
-                        Dim sPCFile = CheckforSlash(g_RootData) & "Common\Preferences" & "\" & My.Computer.Name & "-" & sSplit(0).Trim & ".lst"
+                        Dim sPCFile = CheckforSlash(g_RootData) & "common\Preferences" & "\" & My.Computer.Name & "-" & sSplit(0).Trim & ".lst"
                         Try
                             File.Delete(sPCFile)
                         Catch ex As Exception
@@ -286,14 +286,14 @@ Public Class LoginForm1
                 g_Blob.ClearGoUser()
                 ' save xml file
                 Debug.WriteLine(g_RootData)
-                CreateFolder(g_RootData & "\Common\ActiveProjects")
-                ClearFolder(g_RootData & "\Common\ActiveProjects")
+                CreateFolder(g_RootData & "\common\ActiveProjects")
+                ClearFolder(g_RootData & "\common\ActiveProjects")
 
-                ds.WriteXml(g_RootData & "\Common\ActiveProjects\ActiveProjects.xml", XmlWriteMode.WriteSchema)
+                ds.WriteXml(g_RootData & "\common\ActiveProjects\ActiveProjects.xml", XmlWriteMode.WriteSchema)
             Else
                 '  offline
                 ds = New DataSet
-                ds.ReadXml(g_RootData & "\Common\ActiveProjects\ActiveProjects.xml", XmlReadMode.ReadSchema)
+                ds.ReadXml(g_RootData & "\common\ActiveProjects\ActiveProjects.xml", XmlReadMode.ReadSchema)
                 dt = ds.Tables.Item(0)
                 For Each drRow As DataRow In dt.Rows
                     Dim GoPDevice As New GoPDeviceEntity
@@ -520,7 +520,7 @@ Public Class LoginForm1
 
             Dim sSplit = UsernameTextBox.Text.Split("(")
 
-            Dim sPCFile = CheckforSlash(g_RootData) & "Common\Preferences" & "\" & My.Computer.Name & "-" & sSplit(0).Trim & ".lst"
+            Dim sPCFile = CheckforSlash(g_RootData) & "common\Preferences" & "\" & My.Computer.Name & "-" & sSplit(0).Trim & ".lst"
             If File.Exists(sPCFile) Then
                 PasswordTextBox.Text = Decrypt(File.ReadAllText(sPCFile), g_EncKey)
                 chkRememberPwd.Checked = True

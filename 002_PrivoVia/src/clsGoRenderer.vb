@@ -68,7 +68,7 @@ Public Class clsGoRenderer
         m_Active = False
         Dim ini As String = ""
         Try
-            Dim sLayerName As String = CheckforSlash(g_RootData) & "Common\Renderer\" & m_LayerName & ".ini"
+            Dim sLayerName As String = CheckforSlash(g_RootData) & "common\Renderer\" & m_LayerName & ".ini"
             If IO.File.Exists(sLayerName) Then
                 m_GoRenderField = ReadINI(sLayerName, "[RENDERFIELD]")
                 m_Default = ReadINI(sLayerName, "[DEFAULT]")

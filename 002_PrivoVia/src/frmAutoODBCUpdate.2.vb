@@ -99,13 +99,13 @@ Partial Public Class frmAutoODBCUpdate
             ' Managers read the publishing preferences and layer folders by their user GoUID,
             ' others by the project GoUID. strUser carries the same key into the folder path.
             If modGeoSyncGo.g_IsManager = True Then
-                If System.IO.File.Exists(CheckforSlash(modGeoSyncGo.g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Publishing.txt") = True Then
-                    strPubs = System.IO.File.ReadAllText(CheckforSlash(modGeoSyncGo.g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Publishing.txt")
+                If System.IO.File.Exists(CheckforSlash(modGeoSyncGo.g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Publishing.txt") = True Then
+                    strPubs = System.IO.File.ReadAllText(CheckforSlash(modGeoSyncGo.g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Publishing.txt")
                 End If
                 strUser = g_Blob.GoUser.GoUID
             Else
-                If System.IO.File.Exists(CheckforSlash(modGeoSyncGo.g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt") = True Then
-                    strPubs = System.IO.File.ReadAllText(CheckforSlash(modGeoSyncGo.g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+                If System.IO.File.Exists(CheckforSlash(modGeoSyncGo.g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt") = True Then
+                    strPubs = System.IO.File.ReadAllText(CheckforSlash(modGeoSyncGo.g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
                 End If
                 strUser = g_GoProject.GoUID
             End If
@@ -239,7 +239,7 @@ Partial Public Class frmAutoODBCUpdate
             RaiseEvent PublishStatus(False)
             ClearTable()
             ListView1.Items.Clear()
-            If System.IO.File.Exists(CheckforSlash(modGeoSyncGo.g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt") = True Then arrFiles = System.IO.File.ReadAllLines(CheckforSlash(modGeoSyncGo.g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt")
+            If System.IO.File.Exists(CheckforSlash(modGeoSyncGo.g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt") = True Then arrFiles = System.IO.File.ReadAllLines(CheckforSlash(modGeoSyncGo.g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt")
             GetFormProcesses(i)
             BuildTree()
         Catch ex As Exception
@@ -254,7 +254,7 @@ Partial Public Class frmAutoODBCUpdate
             ' The file format is "process|publish", with each part converted to Boolean. A missing
             ' file, a file with fewer than two parts, or a value that can't be converted leaves or
             ' sets the boxes unchecked.
-            strSettings = System.IO.File.ReadAllText(CheckforSlash(modGeoSyncGo.g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Autostart.txt")
+            strSettings = System.IO.File.ReadAllText(CheckforSlash(modGeoSyncGo.g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Autostart.txt")
             arrSettings = strSettings.Split("|")
             If arrSettings.Length > 1 Then
                 Me.chkASProcess.Checked = arrSettings(0)

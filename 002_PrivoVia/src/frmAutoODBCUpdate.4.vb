@@ -243,7 +243,7 @@ Partial Public Class frmAutoODBCUpdate
 
         ' ASCII encoding turns any non-ASCII character into "?". The file is overwritten even when
         ' there are no rows.
-        System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt", _Edits, System.Text.Encoding.ASCII)
+        System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt", _Edits, System.Text.Encoding.ASCII)
 
         ' The list is rebuilt from the tree only when publishing is stopped. While it runs, the
         ' list built by butPublish is saved as it stands.
@@ -276,7 +276,7 @@ Partial Public Class frmAutoODBCUpdate
 
         Next
 
-        System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Publishing.txt", _Edits, System.Text.Encoding.ASCII)
+        System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Publishing.txt", _Edits, System.Text.Encoding.ASCII)
 
 
     End Sub

@@ -297,7 +297,7 @@ Partial Public Class frmAutoPublish
 
             ' This is a per-user file holding "process|publish", for example "True|False". If the
             ' file is missing or unreadable, both boxes stay unchecked.
-            strSettings = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_AutoPublish.txt")
+            strSettings = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_AutoPublish.txt")
             Dim arr() As String = strSettings.Split("|")
             If arr.Length > 1 Then
                 chkASProcess.Checked = arr(0)

@@ -89,13 +89,13 @@ Partial Public Class frmAutoPublish
 		Dim strWhatUID As String = ""
 		Try
 			If g_IsManager Then
-				If System.IO.File.Exists(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Publishing1.txt") Then strLayers = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Publishing1.txt")
-				If System.IO.File.Exists(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Publishing2.txt") Then strSearch = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Publishing2.txt")
+				If System.IO.File.Exists(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Publishing1.txt") Then strLayers = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Publishing1.txt")
+				If System.IO.File.Exists(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Publishing2.txt") Then strSearch = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Publishing2.txt")
 				strWhatUID = g_Blob.GoUser.GoUID
 			Else
 
-				If System.IO.File.Exists(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing1.txt") Then strLayers = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing1.txt")
-				If System.IO.File.Exists(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing2.txt") Then strSearch = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing2.txt")
+				If System.IO.File.Exists(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing1.txt") Then strLayers = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing1.txt")
+				If System.IO.File.Exists(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing2.txt") Then strSearch = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing2.txt")
 				strWhatUID = g_GoProject.GoUID
 			End If
 		Catch ex As Exception

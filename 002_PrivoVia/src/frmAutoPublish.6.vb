@@ -7,9 +7,9 @@ Partial Public Class frmAutoPublish
         Try
             Dim scc As String = ""
             ' The file holds the two choices as "True|False" text, saved per user under
-            ' common\preferences.
+            ' common\Preferences.
             scc = chkASProcess.Checked.ToString & "|" & chkASPublish.Checked.ToString
-            System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_AutoPublish.txt", scc, System.Text.Encoding.ASCII)
+            System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_AutoPublish.txt", scc, System.Text.Encoding.ASCII)
         Catch ex As Exception
             ' If the save fails, both boxes are cleared so the form does not show preferences that
             ' were never stored.

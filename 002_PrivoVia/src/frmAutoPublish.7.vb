@@ -140,13 +140,13 @@ Partial Public Class frmAutoPublish
             Next
             ' Each line is "ProjectID|path" ending in CRLF. ASCII encoding writes any non-ASCII
             ' character in a path as "?".
-            System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Publishing1.txt", strLine, System.Text.Encoding.ASCII)
+            System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Publishing1.txt", strLine, System.Text.Encoding.ASCII)
 
             strLine = ""
             For Each strRaw In m_PubList2
                 strLine &= strRaw & vbCrLf
             Next
-            System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Publishing2.txt", strLine, System.Text.Encoding.ASCII)
+            System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Publishing2.txt", strLine, System.Text.Encoding.ASCII)
 
 
         Catch ex As Exception

@@ -223,13 +223,13 @@ Public Class frmBuildGseXML
     End Sub
 
     ''' <summary>
-    ''' Checks the _temp copies: fills the preview, returns the feature count and column list, and
+    ''' Checks the _Temp copies: fills the preview, returns the feature count and column list, and
     ''' fills m_ExcludeList. Returns False on an out-of-range coordinate or any error.
     ''' </summary>
     Private Function AnalyzeShp(ByRef FeatureCnt As Integer, ByRef ColList As String) As Boolean
         Dim br As System.IO.BinaryReader = Nothing
         Try
-            Dim sTemp As String = g_RootData & "\_temp\temp.shp"
+            Dim sTemp As String = g_RootData & "\_Temp\temp.shp"
             Dim int As Integer
             Dim lat As Double
             Dim lng As Double
@@ -241,7 +241,7 @@ Public Class frmBuildGseXML
             Dim bLatLngErr As Boolean = False
             Dim bLngLatRev As Boolean = False
             Dim oTrans As clsEPSG9802 = Nothing
-            Dim ds As DataSet = modGetOdbcDataSet(g_RootData & "\_temp\temp.dbf", "select * from [temp]", "temp", "")
+            Dim ds As DataSet = modGetOdbcDataSet(g_RootData & "\_Temp\temp.dbf", "select * from [temp]", "temp", "")
             If Not ds Is Nothing Then
                 DataGridView2.DataSource = ds.Tables(0)
                 If Not m_Transformer Is Nothing Then
@@ -416,7 +416,7 @@ Public Class frmBuildGseXML
 
         Try
             m_ExcludeList = Nothing
-            Dim sTemp As String = g_RootData & "\_temp\temp.shp"
+            Dim sTemp As String = g_RootData & "\_Temp\temp.shp"
             Dim int As Integer
             Dim lat As Double
             Dim lng As Double
@@ -657,15 +657,15 @@ Public Class frmBuildGseXML
             Dim sColList As String = Nothing
             Dim iCnt As Integer
             butBuild.Enabled = False
-            modGeoSyncGo.CreateFolder(g_RootData & "\_temp")
+            modGeoSyncGo.CreateFolder(g_RootData & "\_Temp")
             lsvReport.Items.Clear()
             lsvReport.GridLines = True
             ' The source is copied under fixed names because AnalyzeShp reads temp.shp and queries
             ' the dbf as table [temp]. True overwrites the previous run's copies.
-            System.IO.File.Copy(txtSourceFile.Text, g_RootData & "\_temp\temp.shp", True)
+            System.IO.File.Copy(txtSourceFile.Text, g_RootData & "\_Temp\temp.shp", True)
             ' Swaps the last three characters for the sibling file: "C:\data\roads.shp" gives
             ' "C:\data\roads.dbf". This relies on a three-letter extension.
-            System.IO.File.Copy(txtSourceFile.Text.Substring(0, txtSourceFile.Text.Length - 3) & "dbf", g_RootData & "\_temp\temp.dbf", True)
+            System.IO.File.Copy(txtSourceFile.Text.Substring(0, txtSourceFile.Text.Length - 3) & "dbf", g_RootData & "\_Temp\temp.dbf", True)
             ' A .prj is optional. If it is missing or ReadProjection returns False, m_Transformer
             ' stays Nothing and the raw coordinates are range-checked.
             If System.IO.File.Exists(txtSourceFile.Text.Substring(0, txtSourceFile.Text.Length - 3) & "prj") = True Then
@@ -734,14 +734,14 @@ Public Class frmBuildGseXML
 
             ' A table without a stored projection is rejected before any analysis.
             If sProjection = "" Then AddtoLog("Failed", "No Projection Found", "failed") : DataGridView1.Columns.Clear() : Return
-            modGeoSyncGo.CreateFolder(g_RootData & "\_temp")
+            modGeoSyncGo.CreateFolder(g_RootData & "\_Temp")
             ' ReadProjection takes a file path, so the projection text is first written to
-            ' _temp\tmp.prj.
-            Dim sWrite As New IO.StreamWriter(g_RootData & "\_temp\tmp.prj")
+            ' _Temp\tmp.prj.
+            Dim sWrite As New IO.StreamWriter(g_RootData & "\_Temp\tmp.prj")
             sWrite.Write(sProjection)
             sWrite.Close()
             m_Transformer = New clsEPSG9802
-            If m_Transformer.ReadProjection(g_RootData & "\_temp\tmp.prj") = False Then m_Transformer = Nothing
+            If m_Transformer.ReadProjection(g_RootData & "\_Temp\tmp.prj") = False Then m_Transformer = Nothing
             ' Cleared before analysis. The three slots are filled only when the check passes, and
             ' butBuild_Click reads them back.
             ReDim m_MDBSettings(2)

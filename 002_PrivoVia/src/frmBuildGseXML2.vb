@@ -218,7 +218,7 @@ Public Class frmBuildGseXML2
     ''' </summary>
     Private Function AnalyzeShp(ByRef FeatureCnt As Integer, ByRef ColList As String) As Boolean
         Dim m_Shpreader As System.IO.BinaryReader = Nothing
-        Dim m_Path As String = g_RootData & "\_temp\temp.shp"
+        Dim m_Path As String = g_RootData & "\_Temp\temp.shp"
         Dim m_Table As DataSet
 
         Try
@@ -248,7 +248,7 @@ Public Class frmBuildGseXML2
 
             ' This reads the .dbf copied by ConnectShp as table [temp]. Its row count drives the
             ' binary record loop, so the .shp and .dbf must hold the same number of features.
-            m_Table = modGetOdbcDataSet(g_RootData & "\_temp\temp.dbf", "select * from [temp]", "temp", "")
+            m_Table = modGetOdbcDataSet(g_RootData & "\_Temp\temp.dbf", "select * from [temp]", "temp", "")
         If m_Table IsNot Nothing Then
             DataGridView2.DataSource = m_Table.Tables(0)
             If m_Transformer Is Nothing = False Then
@@ -430,7 +430,7 @@ Public Class frmBuildGseXML2
         Dim m_Table As DataSet
         Try
             m_ExcludeList = Nothing
-            m_Path = g_RootData & "\_temp\temp.shp"
+            m_Path = g_RootData & "\_Temp\temp.shp"
             Dim m_Valid As Boolean = False
             Dim aCount As Integer = 0
             Dim m_Multi As Boolean = False
@@ -699,16 +699,16 @@ Public Class frmBuildGseXML2
         Try
             Dim ColList As String = Nothing
             butBuild.Enabled = False
-            CreateFolder(g_RootData & "\_temp")
+            CreateFolder(g_RootData & "\_Temp")
 
             Dim aArr As Boolean
             lsvReport.Items.Clear()
             lsvReport.GridLines = True
-            File.Copy(txtSourceFile.Text, g_RootData & "\_temp\temp.shp", True)
+            File.Copy(txtSourceFile.Text, g_RootData & "\_Temp\temp.shp", True)
             ' The path is taken to end in a three-letter extension: "C:\data\roads.shp" gives
             ' "C:\data\roads.dbf" and "C:\data\roads.prj". Both copies overwrite the fixed temp
             ' names AnalyzeShp reads, so they must finish before it runs.
-            File.Copy(txtSourceFile.Text.Substring(0, txtSourceFile.Text.Length - 3) & "dbf", g_RootData & "\_temp\temp.dbf", True)
+            File.Copy(txtSourceFile.Text.Substring(0, txtSourceFile.Text.Length - 3) & "dbf", g_RootData & "\_Temp\temp.dbf", True)
             ' A missing or unreadable .prj leaves m_Transformer Nothing, and coordinates are then
             ' checked as stored.
             If File.Exists(txtSourceFile.Text.Substring(0, txtSourceFile.Text.Length - 3) & "prj") Then
@@ -787,15 +787,15 @@ Public Class frmBuildGseXML2
                 AddtoLog("Failed", "No Projection Found", "failed")
                 DataGridView1.Columns.Clear()
             Else
-                CreateFolder(g_RootData & "\_temp")
+                CreateFolder(g_RootData & "\_Temp")
                 ' The projection text goes into a temp .prj because ReadProjection takes a file
                 ' path.
-                Dim aFile As New StreamWriter(g_RootData & "\_temp\tmp.prj")
+                Dim aFile As New StreamWriter(g_RootData & "\_Temp\tmp.prj")
                 aFile.Write(aPrj)
                 aFile.Close()
                 m_Transformer = New clsEPSG9802
                 With m_Transformer
-                    If .ReadProjection(g_RootData & "\_temp\tmp.prj") = False Then
+                    If .ReadProjection(g_RootData & "\_Temp\tmp.prj") = False Then
                         m_Transformer = Nothing
                     End If
                 End With

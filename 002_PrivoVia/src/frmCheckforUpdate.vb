@@ -8,7 +8,7 @@ Public Class frmCheckforUpdate
     Private Function DownloadPackage(Optional ByVal argTarget As String = "") As Boolean
         Try
             Dim query As List(Of GoCloudBlob) = blob.QueryBlobs(m_CloudFolder)
-            If argTarget = "" Then argTarget = CheckforSlash(g_RootData) & "_temp"
+            If argTarget = "" Then argTarget = CheckforSlash(g_RootData) & "_Temp"
             For Each blob1 As GoCloudBlob In query
                 If g_Form Is Nothing Then
                     If blob1.Name.ToLower = "setupprivovia.msi.2" Then
@@ -48,9 +48,9 @@ Public Class frmCheckforUpdate
                 For Each blob1 As GoCloudBlob In query2
                     If g_Form Is Nothing Then
                         If blob1.Name.ToLower = "setupprivovia.msi.2.txt" Then
-                            blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_temp")
-                            strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
-                            DeleteFile2(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
+                            blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_Temp")
+                            strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
+                            DeleteFile2(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
                             strAr = strTempversion.Split("|")
                             strCurrent = Application.ProductVersion.ToString.Replace("2.0.", "")
                             strNew = strAr(0).Replace("2.0.", "")
@@ -61,9 +61,9 @@ Public Class frmCheckforUpdate
                     Else
                         If g_IsManager Then
                             If blob1.Name.ToLower = "setupprivovia.msi.txt" Then
-                                blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_temp")
-                                strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
-                                DeleteFile2(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
+                                blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_Temp")
+                                strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
+                                DeleteFile2(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
                                 strAr = strTempversion.Split("|")
                                 If strAr(0) <> Application.ProductVersion Then
                                     Return True
@@ -73,9 +73,9 @@ Public Class frmCheckforUpdate
                         If blob1.Name.ToLower.EndsWith(".msi.txt") Then
                             If g_SupportObj.IsActive Then
                                 If blob1.Name.ToLower = "setupgeosyncgotransfer.msi.txt" Then
-                                    blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_temp")
-                                    strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
-                                    DeleteFile2(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
+                                    blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_Temp")
+                                    strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
+                                    DeleteFile2(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
                                     strAr = strTempversion.Split("|")
                                     If strAr(0) <> Application.ProductVersion Then
                                         Return True
@@ -83,9 +83,9 @@ Public Class frmCheckforUpdate
                                 End If
                             ElseIf g_IsManager Then
                                 If blob1.Name.ToLower = "setupprivovia.msi.txt" Then
-                                    blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_temp")
-                                    strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
-                                    DeleteFile2(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
+                                    blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_Temp")
+                                    strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
+                                    DeleteFile2(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
                                     strAr = strTempversion.Split("|")
                                     If strAr(0) <> Application.ProductVersion Then
                                         Return True
@@ -93,9 +93,9 @@ Public Class frmCheckforUpdate
                                 End If
                             Else
                                 If blob1.Name.ToLower = "setupgeosyncgopc.msi.txt" Then
-                                    blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_temp")
-                                    strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
-                                    DeleteFile2(CheckforSlash(g_RootData) & "_temp\" & blob1.Name)
+                                    blob.DownloadTo(theProjectFolder, blob1.Name, CheckforSlash(g_RootData) & "_Temp")
+                                    strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
+                                    DeleteFile2(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
                                     strAr = strTempversion.Split("|")
                                     If strAr(0) <> Application.ProductVersion Then
                                         Return True
@@ -144,21 +144,21 @@ Public Class frmCheckforUpdate
             p.StartInfo.UseShellExecute = True
             If g_Form Is Nothing Then
                 Try
-                    System.IO.File.Delete(CheckforSlash(g_RootData) & "_temp\SetupPrivoVia.msi")
+                    System.IO.File.Delete(CheckforSlash(g_RootData) & "_Temp\SetupPrivoVia.msi")
                 Catch ex As Exception
                 End Try
-                System.IO.File.Move(CheckforSlash(g_RootData) & "_temp\SetupPrivoVia.msi.2", CheckforSlash(g_RootData) & "_temp\SetupPrivoVia.msi")
-                p.StartInfo.FileName = CheckforSlash(g_RootData) & "_temp\SetupPrivoVia.msi"
+                System.IO.File.Move(CheckforSlash(g_RootData) & "_Temp\SetupPrivoVia.msi.2", CheckforSlash(g_RootData) & "_Temp\SetupPrivoVia.msi")
+                p.StartInfo.FileName = CheckforSlash(g_RootData) & "_Temp\SetupPrivoVia.msi"
                 p.Start()
                 ShowWorkingGo(False, "")
                 g_Form2.Close()
             Else
                 If g_SupportObj.IsActive Then
-                    p.StartInfo.FileName = CheckforSlash(g_RootData) & "_temp\SetupGeoSyncGoTransfer.msi"
+                    p.StartInfo.FileName = CheckforSlash(g_RootData) & "_Temp\SetupGeoSyncGoTransfer.msi"
                 ElseIf g_IsManager Then
-                    p.StartInfo.FileName = CheckforSlash(g_RootData) & "_temp\SetupPrivoVia.msi"
+                    p.StartInfo.FileName = CheckforSlash(g_RootData) & "_Temp\SetupPrivoVia.msi"
                 Else
-                    p.StartInfo.FileName = CheckforSlash(g_RootData) & "_temp\SetupGeoSyncGoPC.msi"
+                    p.StartInfo.FileName = CheckforSlash(g_RootData) & "_Temp\SetupGeoSyncGoPC.msi"
                 End If
                 p.Start()
                 ShowWorkingGo(False, "")

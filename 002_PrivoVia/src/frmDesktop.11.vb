@@ -285,13 +285,13 @@ Partial Public Class frmDesktop
                 End If
                 searchList.Add(txtlayername)
             Next
-            CreateFolder(CheckforSlash(g_RootData) & "Common\Renderer")
+            CreateFolder(CheckforSlash(g_RootData) & "common\Renderer")
 
             For Each bname In exceedLayer
                 ' The local copy is deleted first, so no stale file stays behind the freshly
                 ' downloaded one.
-                DeleteFile2(CheckforSlash(g_RootData) & "Common\Renderer\" & bname)
-                g_Blob.DownloadTo("gotemplate", bname, CheckforSlash(g_RootData) & "Common\Renderer")
+                DeleteFile2(CheckforSlash(g_RootData) & "common\Renderer\" & bname)
+                g_Blob.DownloadTo("gotemplate", bname, CheckforSlash(g_RootData) & "common\Renderer")
             Next
 
             For Each bname In searchList
@@ -365,7 +365,7 @@ Partial Public Class frmDesktop
 
 
     Private Sub InitialDamageReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InitialDamageReportToolStripMenuItem.Click
-        Dim RptFullName As String = CheckforSlash(g_RootData) & "Common\EM\Damage_initialreport2.exe"
+        Dim RptFullName As String = CheckforSlash(g_RootData) & "common\EM\Damage_initialreport2.exe"
         If File.Exists(RptFullName) = True Then
             Dim o As ODBCConnection
             Dim connectString As String = ""

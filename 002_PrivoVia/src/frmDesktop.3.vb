@@ -357,8 +357,8 @@ Partial Public Class frmDesktop
                     cboServerName.Visible = True
                     ' The server file is per account, named by the lowercased GoUID plus
                     ' "SQLServer.txt".
-                    If File.Exists(CheckforSlash(g_RootData) & "Common\Preferences\" & g_Blob.GoUID.ToLower & "SQLServer.txt") Then
-                        cboServerName.Text = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_Blob.GoUID.ToLower & "SQLServer.txt")
+                    If File.Exists(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUID.ToLower & "SQLServer.txt") Then
+                        cboServerName.Text = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUID.ToLower & "SQLServer.txt")
                         g_ServerName = cboServerName.Text
                     Else
                         'Set to local
@@ -367,7 +367,7 @@ Partial Public Class frmDesktop
                     End If
 
                     'Get the stored credentials
-                    Dim xFile As String = CheckforSlash(g_RootData) & "Common\Preferences\" & g_Blob.GoUID.ToLower & "Info.txt"
+                    Dim xFile As String = CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUID.ToLower & "Info.txt"
                     Dim xUser() As String
                     ' Credentials are cleared first so a previous account's values never carry
                     ' over.
@@ -408,8 +408,8 @@ Partial Public Class frmDesktop
                     Application.DoEvents()
                 Else
 
-                    If File.Exists(CheckforSlash(g_RootData) & "Common\Preferences\" & g_Blob.GoUID.ToLower & "SQLServer.txt") Then
-                        cboServerName.Text = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_Blob.GoUID.ToLower & "SQLServer.txt")
+                    If File.Exists(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUID.ToLower & "SQLServer.txt") Then
+                        cboServerName.Text = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUID.ToLower & "SQLServer.txt")
                         g_ServerName = cboServerName.Text
                     Else
                         'Set to local
@@ -417,7 +417,7 @@ Partial Public Class frmDesktop
                         g_ServerName = cboServerName.Text
                     End If
                     'Get the stored credentials
-                    Dim xFile As String = CheckforSlash(g_RootData) & "Common\Preferences\" & g_Blob.GoUID.ToLower & "Info.txt"
+                    Dim xFile As String = CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUID.ToLower & "Info.txt"
                     Dim xUser() As String
                     g_CWPwd = ""
                     g_CWUser = ""

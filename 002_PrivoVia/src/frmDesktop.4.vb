@@ -343,7 +343,7 @@ Partial Public Class frmDesktop
 
                     'read the _ProjectDefault.txt file
                     Try
-                        Dim prdefault As String = CheckforSlash(g_RootData) & "common\preferences"
+                        Dim prdefault As String = CheckforSlash(g_RootData) & "common\Preferences"
                         prdefault = prdefault & "\" & g_Blob.GoUser.GoUID & "-ProjectDefault.txt"
                         ' A missing or unreadable default file leaves pname empty. The file's
                         ' whole text is compared with the descriptions, ignoring case only, so any

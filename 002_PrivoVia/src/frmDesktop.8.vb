@@ -87,27 +87,27 @@ Partial Public Class frmDesktop
             ' This inner catch lets the renderer, layer and form setup continue even if the
             ' preference templates fail.
             Try
-              File.Copy(initMonitorPath, CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", True)
-              File.Copy(initPublishPath, CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", True)
+              File.Copy(initMonitorPath, CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", True)
+              File.Copy(initPublishPath, CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", True)
 
               Dim xmlfile As String
-              xmlfile = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
+              xmlfile = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
               ' The template placeholder is replaced with this project's ID so each project gets
               ' its own settings.
               xmlfile = xmlfile.Replace("[ma2]", g_GoProject.GoProjectID)
-              File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", xmlfile)
+              File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", xmlfile)
 
-              xmlfile = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+              xmlfile = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
               xmlfile = xmlfile.Replace("[ma2]", g_GoProject.GoProjectID)
               ' "<gopath>" is replaced with the project's GeoSearchLayers folder.
               xmlfile = xmlfile.Replace("<gopath>", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers")
-              File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", xmlfile)
+              File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", xmlfile)
 
             Catch ex As Exception
 
             End Try
-            CreateFolder(CheckforSlash(g_RootData) & "Common\Renderer")
-            File.Copy(initPrefsPath & "AllDA.gse.xml.ini", CheckforSlash(g_RootData) & "Common\Renderer\AllDA.gse.xml.ini", True)
+            CreateFolder(CheckforSlash(g_RootData) & "common\Renderer")
+            File.Copy(initPrefsPath & "AllDA.gse.xml.ini", CheckforSlash(g_RootData) & "common\Renderer\AllDA.gse.xml.ini", True)
             File.Copy(initPrefsPath & "AllDA.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\AllDA.gse.xml", True)
             File.Copy(initPrefsPath & "DA_Individual.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\DA_Individual.gse.xml", True)
             File.Copy(initPrefsPath & "DA_Casualty.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\DA_Casualty.gse.xml", True)
@@ -200,20 +200,20 @@ Partial Public Class frmDesktop
             ' not overwrite. If the publishing file already exists without the monitoring file,
             ' the copy throws and the catch below skips all the later layer, dashboard and form
             ' steps.
-            If File.Exists(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt") = False Then
+            If File.Exists(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt") = False Then
 
-              File.Copy(initMonitorPath, CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
-              File.Copy(initPublishPath, CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+              File.Copy(initMonitorPath, CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
+              File.Copy(initPublishPath, CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
 
               Dim xmlfile As String
-              xmlfile = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
+              xmlfile = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
               xmlfile = xmlfile.Replace("[ma]", g_GoProject.GoProjectID)
-              File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", xmlfile)
+              File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", xmlfile)
 
-              xmlfile = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+              xmlfile = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
               xmlfile = xmlfile.Replace("[ma]", g_GoProject.GoProjectID)
               xmlfile = xmlfile.Replace("<gopath>", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers")
-              File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", xmlfile)
+              File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", xmlfile)
 
             End If
 
@@ -316,7 +316,7 @@ Partial Public Class frmDesktop
       preferenceuid = g_GoProject.GoUID.ToLower
     End If
     ' The UID is joined directly to "Info.txt" with no separator.
-    Dim preferencefile As String = CheckforSlash(g_RootData) & "Common\Preferences\" & preferenceuid & "Info.txt"
+    Dim preferencefile As String = CheckforSlash(g_RootData) & "common\Preferences\" & preferenceuid & "Info.txt"
     ' These are cleared first so a missing or unreadable file gives blank credentials.
     g_CWPwd = ""
     g_CWUser = ""
@@ -360,7 +360,7 @@ Partial Public Class frmDesktop
 
       preference = Encrypt(preference, g_EncKey)
       File.WriteAllText(preferencefile, preference)
-      File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & preferenceuid & "SQLServer.txt", f.TextBox3.Text)
+      File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & preferenceuid & "SQLServer.txt", f.TextBox3.Text)
 
       ' Once the new settings are saved, the database connection is tested in the background.
       ' RunWorkerAsync throws if an earlier test is still running.

@@ -165,9 +165,9 @@ Partial Public Class frmDesktop
         End If
 
         ' For example, with g_RootData "C:\Data" and web id "abc", this is
-        ' "C:\Data\Common\Preferences\abcInfo.txt". SQLServer.txt below uses the same folder and
+        ' "C:\Data\common\Preferences\abcInfo.txt". SQLServer.txt below uses the same folder and
         ' prefix.
-        Dim lFileName As String = CheckforSlash(g_RootData) & "Common\Preferences\" & lWebId & "Info.txt"
+        Dim lFileName As String = CheckforSlash(g_RootData) & "common\Preferences\" & lWebId & "Info.txt"
 
         g_CWPwd = ""
         g_CWUser = ""
@@ -207,7 +207,7 @@ Partial Public Class frmDesktop
             Dim lWriter As String = g_CWUser & ";" & g_CWPwd
             lWriter = Encrypt(lWriter, g_EncKey)
             File.WriteAllText(lFileName, lWriter)
-            File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & lWebId & "SQLServer.txt", lFrm.TextBox3.Text)
+            File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & lWebId & "SQLServer.txt", lFrm.TextBox3.Text)
 
             If Not m_WorkerTestDB.IsBusy Then
                 m_WorkerTestDB.RunWorkerAsync()

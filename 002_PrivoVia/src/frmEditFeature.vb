@@ -1803,8 +1803,7 @@ Public Class frmEditFeature
                     Try
                         If ot.ListBox1.SelectedItem = "Generic Report" Then
                             Dim genericreportViewer As New GarraNo.Form1
-                            ' This is the same folder as rootprint, since Windows paths ignore
-                            ' case.
+                            ' This is the same folder as rootprint.
                             genericreportViewer.ReportPath = CheckforSlash(g_RootData) & "_Temp\Printing"
                             genericreportViewer.ShowDialog()
                             genericreportViewer.Dispose()

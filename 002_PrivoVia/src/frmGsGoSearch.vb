@@ -142,8 +142,8 @@ Friend Class frmGsGoSearch
                             End If
                         End If
                     End If
-                    If IO.File.Exists(modGeoSyncGo.g_RootData & "\Common\Renderer\" & lvi.Text & ".ini") = True Then
-                        layerlist.Add(modGeoSyncGo.g_RootData & "\Common\Renderer\" & lvi.Text & ".ini")
+                    If IO.File.Exists(modGeoSyncGo.g_RootData & "\common\Renderer\" & lvi.Text & ".ini") = True Then
+                        layerlist.Add(modGeoSyncGo.g_RootData & "\common\Renderer\" & lvi.Text & ".ini")
                     End If
                 End If
             Next

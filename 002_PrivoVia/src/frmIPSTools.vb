@@ -110,14 +110,14 @@ Partial Public Class frmIPSTools
                     Exit Try
                 End If
 
-                modGeoSyncGo.CreateFolder(modGeoSyncGo.g_RootData & "\_temp")
+                modGeoSyncGo.CreateFolder(modGeoSyncGo.g_RootData & "\_Temp")
                 ' The layer is copied to fixed temp names, overwriting the previous copy, so that
                 ' the query below can always open the attributes as table "temp".
-                System.IO.File.Copy(txtParcelShp.Text, modGeoSyncGo.g_RootData & "\_temp\temp.shp", True)
+                System.IO.File.Copy(txtParcelShp.Text, modGeoSyncGo.g_RootData & "\_Temp\temp.shp", True)
                 ' The last three characters of the path are swapped for the sidecar extension, so
                 ' "C:\maps\parcels.shp" becomes "C:\maps\parcels.dbf". This assumes a three-letter
                 ' extension.
-                System.IO.File.Copy(txtParcelShp.Text.Substring(0, txtParcelShp.Text.Length - 3) & "dbf", modGeoSyncGo.g_RootData & "\_temp\temp.dbf", True)
+                System.IO.File.Copy(txtParcelShp.Text.Substring(0, txtParcelShp.Text.Length - 3) & "dbf", modGeoSyncGo.g_RootData & "\_Temp\temp.dbf", True)
                 ' The projection file is optional. If it is missing, or ReadProjection returns
                 ' False, m_Transformer stays Nothing and no transformer line is logged.
                 If System.IO.File.Exists(txtParcelShp.Text.Substring(0, txtParcelShp.Text.Length - 3) & "prj") = True Then
@@ -134,7 +134,7 @@ Partial Public Class frmIPSTools
                 End If
                 ds = Nothing
                 ' The table name "temp" depends on the copy name used above.
-                ds = modGeoSyncGo.modGetOdbcDataSet(modGeoSyncGo.g_RootData & "\_temp\temp.dbf", "select * from temp", "temp", "")
+                ds = modGeoSyncGo.modGetOdbcDataSet(modGeoSyncGo.g_RootData & "\_Temp\temp.dbf", "select * from temp", "temp", "")
                 If ds Is Nothing = False Then
                     dt = ds.Tables(0)
                     .Items.Add("Connected to Layer Attributes Successfully...")
@@ -439,8 +439,8 @@ Partial Public Class frmIPSTools
             End If
 
             Dim CLS As New clsToByteArray
-            Dim tds As DataSet = modGeoSyncGo.modGetOdbcDataSet(modGeoSyncGo.g_RootData & "\_temp\temp.dbf", "select * from temp", "temp", "")
-            br = New IO.BinaryReader(IO.File.OpenRead(modGeoSyncGo.g_RootData & "\_temp\temp.shp"))
+            Dim tds As DataSet = modGeoSyncGo.modGetOdbcDataSet(modGeoSyncGo.g_RootData & "\_Temp\temp.dbf", "select * from temp", "temp", "")
+            br = New IO.BinaryReader(IO.File.OpenRead(modGeoSyncGo.g_RootData & "\_Temp\temp.shp"))
             ' The 100-byte file header comes first.
             br.ReadBytes(100)
             ListBox1.Items.Add("Data Reader Created")

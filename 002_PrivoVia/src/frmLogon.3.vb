@@ -33,8 +33,8 @@ Partial Public Class frmLogon
 
                     ' A per-project server file, named by the lower-case GoUID, takes precedence
                     ' over the saved preference.
-                    If File.Exists(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID.ToLower & "SQLServer.txt") Then
-                        cboServerName.Text = File.ReadAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID.ToLower & "SQLServer.txt")
+                    If File.Exists(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID.ToLower & "SQLServer.txt") Then
+                        cboServerName.Text = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID.ToLower & "SQLServer.txt")
                         SaveSetting("GeoSyncGo", "Preferences", "ServerName", cboServerName.Text)
                         g_ServerName = cboServerName.Text
 
@@ -44,7 +44,7 @@ Partial Public Class frmLogon
 
                     End If
                     Dim argfile As String
-                    argfile = CheckforSlash(g_RootData) & "Common\Preferences\" & g_GoProject.GoUID.ToLower & "Info.txt"
+                    argfile = CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID.ToLower & "Info.txt"
                     ' Credentials are cleared first so a missing or unreadable file never leaves
                     ' the previous project's user and password in place.
                     g_CWPwd = ""
@@ -139,27 +139,27 @@ Partial Public Class frmLogon
                         ' these files do not survive the next logon. Placeholders are filled in
                         ' again each time.
                         Try
-                            File.Copy(tMonTemplate, CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt", True)
-                            File.Copy(tPubTemplate, CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt", True)
+                            File.Copy(tMonTemplate, CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", True)
+                            File.Copy(tPubTemplate, CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", True)
 
                             Dim tSTring As String
-                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
+                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
                             ' "[ma2]" becomes the project ID and "<gopath>" becomes the
                             ' GeoSearchLayers folder under g_RootWebIDPath.
                             tSTring = tSTring.Replace("[ma2]", g_GoProject.GoProjectID)
-                            File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt", tSTring)
-                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+                            File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", tSTring)
+                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
                             tSTring = tSTring.Replace("[ma2]", g_GoProject.GoProjectID)
                             tSTring = tSTring.Replace("<gopath>", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers")
-                            File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt", tSTring)
+                            File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", tSTring)
 
                         Catch ex As Exception
 
                         End Try
                         Dim tFolderPath As String
-                        tFolderPath = CheckforSlash(g_RootData) & "Common\Renderer"
+                        tFolderPath = CheckforSlash(g_RootData) & "common\Renderer"
                         CreateFolder(tFolderPath)
-                        File.Copy(tMAPath & "AllDA.gse.xml.ini", CheckforSlash(g_RootData) & "Common\Renderer\AllDA.gse.xml.ini", True)
+                        File.Copy(tMAPath & "AllDA.gse.xml.ini", CheckforSlash(g_RootData) & "common\Renderer\AllDA.gse.xml.ini", True)
                         File.Copy(tMAPath & "AllDA.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\AllDA.gse.xml", True)
                         File.Copy(tMAPath & "DA_Individual.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\DA_Individual.gse.xml", True)
                         File.Copy(tMAPath & "DA_Casualty.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\DA_Casualty.gse.xml", True)
@@ -254,18 +254,18 @@ Partial Public Class frmLogon
                         ' Unlike ma2, the ma templates are copied only when missing, so local
                         ' changes are kept. The monitoring file alone decides whether both files
                         ' are copied.
-                        If Not File.Exists(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt") Then
-                            File.Copy(tMonTemplate, CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
-                            File.Copy(tPubTemplate, CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+                        If Not File.Exists(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt") Then
+                            File.Copy(tMonTemplate, CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
+                            File.Copy(tPubTemplate, CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
 
                             Dim tSTring As String
-                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
+                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt")
                             tSTring = tSTring.Replace("[ma]", g_GoProject.GoProjectID)
-                            File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Monitoring.txt", tSTring)
-                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt")
+                            File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Monitoring.txt", tSTring)
+                            tSTring = File.ReadAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt")
                             tSTring = tSTring.Replace("[ma]", g_GoProject.GoProjectID)
                             tSTring = tSTring.Replace("<gopath>", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers")
-                            File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_GoProject.GoUID & "_Publishing.txt", tSTring)
+                            File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_GoProject.GoUID & "_Publishing.txt", tSTring)
                         End If
                         If Not File.Exists(CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GoFeature.gse.xml") Then
                             File.Copy(tMAPath & "GoFeature.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GoFeature.gse.xml", True)

@@ -135,10 +135,10 @@ Partial Public Class frmLogon
                         Label5.Visible = True
                         LLUserInfo.Visible = True
                         ' view server setting - it's the only one that can be visible on open.
-                        If System.IO.File.Exists(CheckforSlash(g_RootData) + "Common\Preferences\" + g_Blob.GoUID.ToLower + "SQLServer.txt") Then
+                        If System.IO.File.Exists(CheckforSlash(g_RootData) + "common\Preferences\" + g_Blob.GoUID.ToLower + "SQLServer.txt") Then
                             ' The per-account SQLServer.txt wins over the saved preference and is
                             ' written back to it.
-                            cboServerName.Text = System.IO.File.ReadAllText(CheckforSlash(g_RootData) + "Common\Preferences\" + g_Blob.GoUID.ToLower + "SQLServer.txt")
+                            cboServerName.Text = System.IO.File.ReadAllText(CheckforSlash(g_RootData) + "common\Preferences\" + g_Blob.GoUID.ToLower + "SQLServer.txt")
                             'reset on open. 
                             SaveSetting("GeoSyncGo", "Preferences", "ServerName", cboServerName.Text)
                             g_ServerName = cboServerName.Text
@@ -148,7 +148,7 @@ Partial Public Class frmLogon
                         End If
 
                         '- get user password from information
-                        Dim pInfoFile = CheckforSlash(g_RootData) + "Common\Preferences\" + g_Blob.GoUID.ToLower + "Info.txt"
+                        Dim pInfoFile = CheckforSlash(g_RootData) + "common\Preferences\" + g_Blob.GoUID.ToLower + "Info.txt"
                         ' The credentials are cleared first, so a missing or unreadable Info.txt
                         ' leaves them empty. If the decrypted text has no ';', g_CWUser is set and
                         ' g_CWPwd stays empty.
@@ -175,8 +175,8 @@ Partial Public Class frmLogon
                     Label5.Visible = True
                     LLUserInfo.Visible = True
                     ' view server setting - it's the only one that can be visible on open.
-                    If System.IO.File.Exists(CheckforSlash(g_RootData) + "Common\Preferences\" + g_Blob.GoUID.ToLower + "SQLServer.txt") Then
-                        cboServerName.Text = System.IO.File.ReadAllText(CheckforSlash(g_RootData) + "Common\Preferences\" + g_Blob.GoUID.ToLower + "SQLServer.txt")
+                    If System.IO.File.Exists(CheckforSlash(g_RootData) + "common\Preferences\" + g_Blob.GoUID.ToLower + "SQLServer.txt") Then
+                        cboServerName.Text = System.IO.File.ReadAllText(CheckforSlash(g_RootData) + "common\Preferences\" + g_Blob.GoUID.ToLower + "SQLServer.txt")
                         'reset on open. 
                         SaveSetting("GeoSyncGo", "Preferences", "ServerName", cboServerName.Text)
                         g_ServerName = cboServerName.Text
@@ -186,7 +186,7 @@ Partial Public Class frmLogon
                     End If
 
                     '- get user password from information
-                    Dim pInfoFile = CheckforSlash(g_RootData) + "Common\Preferences\" + g_Blob.GoUID.ToLower + "Info.txt"
+                    Dim pInfoFile = CheckforSlash(g_RootData) + "common\Preferences\" + g_Blob.GoUID.ToLower + "Info.txt"
                     g_CWPwd = ""
                     g_CWUser = ""
                     Try

@@ -455,7 +455,7 @@ Partial Public Class frmLogon
         End If
         ' Each user has a separate server file named "<GoUID>SQLServer.txt". It is rewritten on
         ' every text change, along with the registry setting.
-        Dim xFilePath As String = CheckforSlash(g_RootData) + "Common\Preferences\" + xUser + "SQLServer.txt"
+        Dim xFilePath As String = CheckforSlash(g_RootData) + "common\Preferences\" + xUser + "SQLServer.txt"
         File.WriteAllText(xFilePath, cboServerName.Text)
         SaveSetting("GeoSyncGo", "Preferences", "ServerName", cboServerName.Text)
         g_ServerName = cboServerName.Text
@@ -481,7 +481,7 @@ Partial Public Class frmLogon
             xUser = g_GoProject.GoUID.ToLower
 
         End If
-        Dim xFilePath As String = CheckforSlash(g_RootData) + "Common\Preferences\" + xUser + "Info.txt"
+        Dim xFilePath As String = CheckforSlash(g_RootData) + "common\Preferences\" + xUser + "Info.txt"
         ' Both values are cleared first so a missing or unreadable file leaves them blank.
         g_CWPwd = ""
         g_CWUser = ""

@@ -49,10 +49,10 @@ Partial Public Class frmMap
             HideMapProviderButtons(True)
             Application.DoEvents()
             GetBitMap(False)
-            g_BitMap.Save(CheckforSlash(g_RootData) & "_temp\exportmap.png", System.Drawing.Imaging.ImageFormat.Png)
+            g_BitMap.Save(CheckforSlash(g_RootData) & "_Temp\exportmap.png", System.Drawing.Imaging.ImageFormat.Png)
             Dim i As New System.Diagnostics.Process
             i.StartInfo.UseShellExecute = True
-            i.StartInfo.FileName = CheckforSlash(g_RootData) & "_temp\exportmap.png"
+            i.StartInfo.FileName = CheckforSlash(g_RootData) & "_Temp\exportmap.png"
             i.Start()
 
             HideMapProviderButtons(False)

@@ -28,13 +28,13 @@ Partial Public Class frmMapSettings
             Dim tb As DataTable
             Dim xml As String = g_RootWebIDPath & "\gosettings.xml"
             If Not File.Exists(xml) Then
-                xml = g_RootData & "\Common\Preferences\ManagerPreferences.xml"
+                xml = g_RootData & "\common\Preferences\ManagerPreferences.xml"
                 ds.ReadXml(xml, XmlReadMode.ReadSchema)
                 tb = ds.Tables(0)
             Else
                 ds.ReadXml(xml, XmlReadMode.ReadSchema)
                 If ds.Tables.Count = 1 Then
-                    xml = g_RootData & "\Common\Preferences\ManagerPreferences.xml"
+                    xml = g_RootData & "\common\Preferences\ManagerPreferences.xml"
                     ds.ReadXml(xml, XmlReadMode.ReadSchema)
                     tb = ds.Tables(0)
                 Else

@@ -44,7 +44,7 @@ Partial Public Class frmMapSettings
             aDR.Item(1) = chkAutoRefreshLayers.Checked.ToString
 
             aDS.AcceptChanges()
-            aDS.WriteXml(g_RootData & "\Common\Preferences\ManagerPreferences.xml", XmlWriteMode.WriteSchema)
+            aDS.WriteXml(g_RootData & "\common\Preferences\ManagerPreferences.xml", XmlWriteMode.WriteSchema)
         Catch ex As Exception
 
         End Try
@@ -162,7 +162,7 @@ Partial Public Class frmMapSettings
     End Sub
     Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
         Try
-            Dim pPath As String = CheckforSlash(g_RootData) & "common\preferences"
+            Dim pPath As String = CheckforSlash(g_RootData) & "common\Preferences"
             ' The project description is written to <GoUID>-ProjectDefault.txt, replacing any
             ' earlier file for that project.
             pPath = pPath & "\" & g_GoProject.GoUID & "-ProjectDefault.txt"

@@ -31,7 +31,7 @@ Public Class frmPreferences
 
         Next
 
-        strFile = modGeoSyncGo.CheckforSlash(m_AppPath) & "common\preferences"
+        strFile = modGeoSyncGo.CheckforSlash(m_AppPath) & "common\Preferences"
         ' The folder has to exist before WriteAllText, which does not create directories.
         modGeoSyncGo.CreateFolder(strFile)
 
@@ -54,7 +54,7 @@ Public Class frmPreferences
             strTemp &= modGeoSyncGo.Encrypt(m_ODBC.PWD, modGeoSyncGo.g_EncKey) & "|" & m_ODBC.Desc & vbCrLf
 
         Next
-        strFile = modGeoSyncGo.CheckforSlash(m_AppPath) & "common\preferences\ODBCConnections.txt"
+        strFile = modGeoSyncGo.CheckforSlash(m_AppPath) & "common\Preferences\ODBCConnections.txt"
         System.IO.File.WriteAllText(strFile, strTemp)
 
 
@@ -130,7 +130,7 @@ Public Class frmPreferences
     ''' </summary>
     Private Sub LoadManagerPreferences()
         Try
-            Dim strFile As String = modGeoSyncGo.g_RootData & "\Common\Preferences\ManagerPreferences.xml"
+            Dim strFile As String = modGeoSyncGo.g_RootData & "\common\Preferences\ManagerPreferences.xml"
             If System.IO.File.Exists(strFile) Then
 
                 Dim myDataSet As New DataSet
@@ -218,7 +218,7 @@ Public Class frmPreferences
             myrow(0) = "AutoRefreshLayers" : myrow(1) = chkAutoRefreshLayers.Checked.ToString()
 
             myDataSet.AcceptChanges()
-            myDataSet.WriteXml(modGeoSyncGo.g_RootData & "\Common\Preferences\ManagerPreferences.xml", XmlWriteMode.WriteSchema)
+            myDataSet.WriteXml(modGeoSyncGo.g_RootData & "\common\Preferences\ManagerPreferences.xml", XmlWriteMode.WriteSchema)
 
         Catch ex As Exception
 
@@ -364,8 +364,8 @@ Public Class frmPreferences
         m_AppPath = strRoot
         Dim dszTemp As String = ""
 
-        If System.IO.File.Exists(modGeoSyncGo.CheckforSlash(strRoot) & "common\preferences\ProjectCacheLocations.txt") = True Then
-            dszTemp = System.IO.File.ReadAllText(modGeoSyncGo.CheckforSlash(strRoot) & "common\preferences\ProjectCacheLocations.txt")
+        If System.IO.File.Exists(modGeoSyncGo.CheckforSlash(strRoot) & "common\Preferences\ProjectCacheLocations.txt") = True Then
+            dszTemp = System.IO.File.ReadAllText(modGeoSyncGo.CheckforSlash(strRoot) & "common\Preferences\ProjectCacheLocations.txt")
             ' The trailing '|' leaves an empty last piece, which fails the length check and is
             ' skipped.
             For Each s As String In dszTemp.Split(New Char() {"|"c})

@@ -376,11 +376,11 @@ Public Class frmProjectInfo
                 str = rtfbox.Rtf
             End With
 
-            System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "_temp\tmp.rtf", str)
+            System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "_Temp\tmp.rtf", str)
 
             Dim pid As Process = New Process()
             pid.StartInfo.UseShellExecute = True
-            pid.StartInfo.FileName = CheckforSlash(g_RootData) & "_temp\tmp.rtf"
+            pid.StartInfo.FileName = CheckforSlash(g_RootData) & "_Temp\tmp.rtf"
             pid.Start()
             pid.Dispose()
 

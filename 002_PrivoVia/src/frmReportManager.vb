@@ -419,7 +419,7 @@ Public Class frmReportManager
             Dim tmp As String = CheckforSlash(g_RootData)
             ' A new GUID folder per run keeps concurrent exports apart.
             Dim sFolderName As Guid = Guid.NewGuid
-            Dim sFolder As String = tmp & "_temp\" & sFolderName.ToString
+            Dim sFolder As String = tmp & "_Temp\" & sFolderName.ToString
             CreateFolder(sFolder)
             Dim fs As New clsExportShapeFile
 
@@ -719,7 +719,7 @@ Public Class frmReportManager
         Try
             Dim SourceString() As String
             Dim m_PMLines() As String
-            SourceString = File.ReadAllLines(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt")
+            SourceString = File.ReadAllLines(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt")
 
             For Each sLine As String In SourceString
                 m_PMLines = sLine.Split(",")

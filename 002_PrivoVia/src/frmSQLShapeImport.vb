@@ -93,13 +93,13 @@ Public Class frmSQLShapeImport
 
     ''' <summary>
     ''' The shapefile's attribute table (its .dbf, read as the layer builder reads it from
-    ''' g_RootData\_temp) with each record's shape added: muid_g, x1, y1, geometrytype and the WKT
+    ''' g_RootData\_Temp) with each record's shape added: muid_g, x1, y1, geometrytype and the WKT
     ''' geometry. Nothing when the files cannot be read (g_LastErrorMsg says why).
     ''' </summary>
     Friend Function ReadShapeFile(ByVal argShp As String) As DataTable
         Dim br As IO.BinaryReader = Nothing
         Try
-            Dim sTemp As String = g_RootData & "\_temp"
+            Dim sTemp As String = g_RootData & "\_Temp"
             CreateFolder(sTemp)
             IO.File.Copy(argShp, sTemp & "\temp.shp", True)
             IO.File.Copy(argShp.Substring(0, argShp.Length - 3) & "dbf", sTemp & "\temp.dbf", True)

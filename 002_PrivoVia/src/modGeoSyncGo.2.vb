@@ -533,14 +533,14 @@ Partial Module modGeoSyncGo
                                 ' WriteAllText does not create folders, so Common\Preferences must
                                 ' already exist under g_RootData. Otherwise the exception skips
                                 ' the project update and is shown in a message box.
-                                Dim iPath As String = CheckforSlash(g_RootData) & "Common\Preferences\" & goUID & "Info.txt"
+                                Dim iPath As String = CheckforSlash(g_RootData) & "common\Preferences\" & goUID & "Info.txt"
                                 g_ServerName = fd.TextBox2.Text
                                 Dim iValue As String = g_CWUser & ";" & g_CWPwd
                                 ' The credentials are saved encrypted with g_EncKey. The server
                                 ' name is saved as plain text.
                                 iValue = Encrypt(iValue, g_EncKey)
                                 System.IO.File.WriteAllText(iPath, iValue)
-                                System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "Common\Preferences\" & goUID & "SQLServer.txt", g_ServerName)
+                                System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & goUID & "SQLServer.txt", g_ServerName)
                             Else
                                 g_ServerName = "GeoSyncGoCloud"
                             End If

@@ -197,10 +197,10 @@ Partial Module modGeoSyncGo
             ' swallowed, so the list is left unset.
             g_ODBCList.Clear()
             foundGSGoCMCloud = False
-            'common\preferences\ODBCConnections.txt
+            'common\Preferences\ODBCConnections.txt
             Dim str As String = g_RootData
             str = CheckforSlash(str)
-            str += "common\preferences\ODBCConnections.txt"
+            str += "common\Preferences\ODBCConnections.txt"
             Dim Lines() As String
             Dim tv() As String
             Dim ODBC As ODBCConnection

@@ -244,8 +244,8 @@ Partial Module modGeoSyncGo
                     ' Autostart and auto-publish are both written off for the local database
                     ' server, and only on this first deployment.
                     swapString = "false|false"
-                    System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_Autostart.txt", swapString, System.Text.Encoding.ASCII)
-                    System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\preferences\" & g_Blob.GoUser.GoUID & "_AutoPublish.txt", swapString, System.Text.Encoding.ASCII)
+                    System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Autostart.txt", swapString, System.Text.Encoding.ASCII)
+                    System.IO.File.WriteAllText(CheckforSlash(g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_AutoPublish.txt", swapString, System.Text.Encoding.ASCII)
                 End If
             End If
         Catch ex As Exception

@@ -127,7 +127,7 @@ Partial Module modGeoSyncGo
 
     Friend Function CreateDBFfromDTReport(ByVal argDT As DataTable) As Boolean
         Try
-            Dim DBFPath As String = CheckforSlash(g_RootData) & "_temp\temp9x.dbf"
+            Dim DBFPath As String = CheckforSlash(g_RootData) & "_Temp\temp9x.dbf"
 
             DeleteFile2(DBFPath)
 

@@ -163,7 +163,7 @@ Partial Module modGeoSyncGo
     End Sub
 
     ''' <summary>
-    ''' Writes the .gse.xml layer of the shapefile frmBuildGseXML copied to g_RootData\_temp
+    ''' Writes the .gse.xml layer of the shapefile frmBuildGseXML copied to g_RootData\_Temp
     ''' (temp.shp and its table temp.dbf): points, polylines or polygons, reprojected to latitude
     ''' and longitude by argTransformer when the shapefile had a .prj. Rows of argExcludeList
     ''' ("row,reason", rows counted from 0) and shapes of more than argFilterLimit vertices are left
@@ -174,10 +174,10 @@ Partial Module modGeoSyncGo
         Try
             Dim dsGse As DataSet = BuildGseXMLDataset(argFields)
             If dsGse Is Nothing Then Exit Sub
-            Dim dsSource As DataSet = modGetOdbcDataSet(g_RootData & "\_temp\temp.dbf", "select * from [temp]", "temp", "")
+            Dim dsSource As DataSet = modGetOdbcDataSet(g_RootData & "\_Temp\temp.dbf", "select * from [temp]", "temp", "")
             If dsSource Is Nothing Then Exit Sub
 
-            br = New IO.BinaryReader(IO.File.OpenRead(g_RootData & "\_temp\temp.shp"))
+            br = New IO.BinaryReader(IO.File.OpenRead(g_RootData & "\_Temp\temp.shp"))
             ' The shape type sits at byte 32 of the 100-byte header.
             br.ReadBytes(32)
             Dim iShapeType As Integer = br.ReadInt32
@@ -474,7 +474,7 @@ Partial Module modGeoSyncGo
     ''' </summary>
     Friend Sub LoadManagerPreferences2()
         Try
-            Dim sFile As String = CheckforSlash(g_RootData) & "Common\Preferences\ManagerPreferences.xml"
+            Dim sFile As String = CheckforSlash(g_RootData) & "common\Preferences\ManagerPreferences.xml"
             If IO.File.Exists(sFile) Then
                 Dim ds As New DataSet
                 ds.ReadXml(sFile, XmlReadMode.ReadSchema)

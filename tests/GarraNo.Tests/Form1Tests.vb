@@ -1,7 +1,7 @@
 Imports ValreRenRichTextBoxPrintCntrl.ValreRenRichTextBoxPrintCtrl
 
 ' One class, so that the forms are made one after another. Each test gets its own report folder
-' with a printfeature.xml of two features, a map image for the first one and the logo.
+' with a PrintFeature.xml of two features, a map image for the first one and the logo.
 Public Class Form1Tests
     Implements IDisposable
 
@@ -19,7 +19,7 @@ Public Class Form1Tests
         t.Rows.Add("MUID_G", "M-1", "M-2")
         t.Rows.Add("Name", "Oak Street culvert", "Pine Road inlet")
         t.Rows.Add("GSArea", "", "12.5")
-        ds.WriteXml(Path.Combine(m_Folder, "printfeature.xml"), XmlWriteMode.WriteSchema)
+        ds.WriteXml(Path.Combine(m_Folder, "PrintFeature.xml"), XmlWriteMode.WriteSchema)
         Using img As New Bitmap(40, 30)
             img.Save(Path.Combine(m_Folder, "1_map.png"), Imaging.ImageFormat.Png)
             img.Save(Path.Combine(m_Folder, "genericlogo.png"), Imaging.ImageFormat.Png)
@@ -67,7 +67,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub Load_WithoutPrintfeatureXml_LeavesTheFormEmpty()
-        File.Delete(Path.Combine(m_Folder, "printfeature.xml"))
+        File.Delete(Path.Combine(m_Folder, "PrintFeature.xml"))
         Open()
         Assert.Empty(DataRows())
         Assert.Equal("", m_Form.rtfCntrl.Text)

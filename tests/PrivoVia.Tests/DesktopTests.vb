@@ -167,6 +167,54 @@ Public Class DesktopTests
     End Sub
 
     <Fact>
+    Public Sub ReportMonitoring_SaveWritesTheFile_ToGsGoUploadsIt_AutostartStaysTicked()
+        AddAccount("mon@example.org")
+        StartDesktop()
+        Assert.False(SignIn("mon@example.org", "CHANGE_ME"))
+        Dim uid As String = modGeoSyncGo.g_Blob.GoUser.GoUID
+        Dim sFile As String = Path.Combine(modGeoSyncGo.g_RootData, "common", "Preferences", uid & "_Monitoring.txt")
+        File.Delete(sFile)
+
+        ' Tools > Report Processing: Save, To GsGo, then the auto start box ticked and saved.
+        Answer(Of frmAutoODBCUpdate)(Sub(d)
+                                         d.TabControl2.SelectedTab = d.TabPage2
+                                         d.butSave.PerformClick()
+                                         d.Button3.PerformClick()
+                                         d.TabControl2.SelectedTab = d.TabPage5
+                                         d.chkASProcess.Checked = True
+                                         d.butSaveAS.PerformClick()
+                                         d.Close()
+                                     End Sub)
+        m_Desktop.ReportProcessingToolStripMenuItem.PerformClick()
+
+        Assert.True(File.Exists(sFile))
+        Assert.True(modGeoSyncGo.g_Blob.DownloadTo("preferences", uid & "_Monitoring.txt", m_Folder))
+        ' Reloaded, as the next sign-in does, the box stays ticked.
+        modGeoSyncGo.g_FMonitor.LoadTable()
+        Assert.True(modGeoSyncGo.g_FMonitor.chkASProcess.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub ManageAccount_PrintForm_WritesTheSummary()
+        AddAccount("sum@example.org")
+        StartDesktop()
+        Assert.False(SignIn("sum@example.org", "CHANGE_ME"))
+        Dim sFile As String = Path.Combine(modGeoSyncGo.g_RootData, "_Temp", "tmp.rtf")
+        File.Delete(sFile)
+
+        ' Tools > Manage Account > Print Form.
+        Answer(Of frmProjectInfo)(Sub(d)
+                                      d.butPrintForm.PerformClick()
+                                      d.Close()
+                                  End Sub)
+        m_Desktop.ManageAccountToolStripMenuItem.PerformClick()
+
+        Dim rtf As String = File.ReadAllText(sFile)
+        Assert.Contains("Account - Project Summary", rtf)
+        Assert.Contains("sum@example.org", rtf)
+    End Sub
+
+    <Fact>
     Public Sub PickTable_OK_GivesTheChosenEntry_CancelGivesNone()
         ' As the print button fills it (butPrintReport_Click).
         Dim drd As New frmPickTable

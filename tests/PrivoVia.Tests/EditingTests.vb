@@ -171,6 +171,30 @@ Public Class EditingTests
     End Sub
 
     <Fact>
+    Public Sub EditFeature_GenericReport_OpensIn001WithTheFeaturesRows()
+        Dim ds As DataSet = HydrantLayer()
+        OpenMap()
+        Dim rows As New List(Of String)
+        Using f As New frmEditFeature
+            f.LoadFeature(ds, 1, True)
+            f.Show()
+            ' Print: Generic Report (the first entry) opens 001's print window on the folder 002 wrote.
+            Answer(Of frmPickTable)(Sub(d) d.Button2.PerformClick())
+            Answer(Of GarraNo.Form1)(Sub(g)
+                                         With DirectCast(g.Controls.Find("TableLayoutPanel1", True)(0), TableLayoutPanel)
+                                             For r As Integer = 0 To .RowCount - 1
+                                                 rows.Add(.GetControlFromPosition(1, r).Text & "=" & .GetControlFromPosition(2, r).Text)
+                                             Next
+                                         End With
+                                         g.Close()
+                                     End Sub)
+            f.butPrint.PerformClick()
+        End Using
+        Assert.Contains("name=H-102", rows)
+        Assert.Contains("condition=BRK", rows)
+    End Sub
+
+    <Fact>
     Public Sub EditFeature_NextButtonSetsTheNextInspectionFromTheFrequency()
         Dim ds As DataSet = HydrantLayer()
         OpenMap()

@@ -219,8 +219,8 @@ Public Class FormsReportsTests
 
         ' The form is monitored (_Monitoring.txt as frmAutoODBCUpdate saves it), so its section
         ' also offers the SQL update.
-        Directory.CreateDirectory(Path.Combine(m_Folder, "common", "preferences"))
-        File.WriteAllText(Path.Combine(m_Folder, "common", "preferences", blob.GoUser.GoUID & "_Monitoring.txt"),
+        Directory.CreateDirectory(Path.Combine(m_Folder, "common", "Preferences"))
+        File.WriteAllText(Path.Combine(m_Folder, "common", "Preferences", blob.GoUser.GoUID & "_Monitoring.txt"),
                           "p-21,form-77," & modGeoSyncGo.Encrypt("DSN=GsGo|hydrants", modGeoSyncGo.g_EncKey) & ",GsGo,False,False" & vbCrLf)
         Dim rm As New frmReportManager
         rm.Show()

@@ -28,7 +28,7 @@ Public Class ReportMonitoringTests
         modGeoSyncGo.g_GoProject = Nothing
         modGeoSyncGo.g_DeviceID = "dev-23"
         modGeoSyncGo.g_RootData = Path.Combine(m_Folder, "data")
-        Directory.CreateDirectory(Path.Combine(m_Folder, "data", "common", "preferences"))
+        Directory.CreateDirectory(Path.Combine(m_Folder, "data", "common", "Preferences"))
         modGeoSyncGo.g_ChangeList.Clear()
     End Sub
 
@@ -230,7 +230,7 @@ Public Class ReportMonitoringTests
             ' Auto start is saved, but this computer may not run the processes.
             f.chkASProcess.Checked = True
             ClickOn(f.butSaveAS)
-            Assert.Equal("True|False", File.ReadAllText(modGeoSyncGo.g_RootData & "\common\preferences\" & blob.GoUser.GoUID & "_Autostart.txt"))
+            Assert.Equal("True|False", File.ReadAllText(modGeoSyncGo.g_RootData & "\common\Preferences\" & blob.GoUser.GoUID & "_Autostart.txt"))
             f.LoadTable()
             Assert.True(f.chkASProcess.Checked)
             Assert.False(f.chkAllowProcessing.Checked)
