@@ -100,7 +100,7 @@ Public Class Form1
 			Dim str As String
 			' Map images go in the first columns. The second pass continues from the same xcol, so
 			' both passes together never fill more than 4 columns.
-			Dim xfile() As String = System.IO.Directory.GetFiles(m_ReportPath, argCol.ToString & "_map.*")
+			Dim xfile() As String = System.IO.Directory.GetFiles(m_ReportPath, argCol.ToString & "_Map.*")
 
 			Dim xcol As Integer = 0
 			For Each str In xfile

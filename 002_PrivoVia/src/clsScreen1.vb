@@ -696,9 +696,9 @@ Public Class clsScreen1
                 Try
                     If frm.ListBox1.SelectedItem = "Generic Report" Then
                         Dim frmx As New GarraNo.Form1
-                        ' The generic print form reads from the _Temp\printing folder under the
+                        ' The generic print form reads from the _Temp\Printing folder under the
                         ' data root.
-                        frmx.ReportPath = CheckforSlash(g_RootData) & "_Temp\printing"
+                        frmx.ReportPath = CheckforSlash(g_RootData) & "_Temp\Printing"
                         frmx.ShowDialog()
                         frmx.Dispose()
                         frmx = Nothing

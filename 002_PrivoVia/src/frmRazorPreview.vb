@@ -179,7 +179,7 @@ Friend Class frmRazorPreview
         Dim str As String = razor.Execute(htmlContent,
                                           New With {.Name = sCommand,
                                           .Content = vPrinting.ToString,
-                                            .Logo = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\GeoSync Go\Manager\common\printing\logos\genericlogo.png"}).ToString()
+                                            .Logo = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\GeoSync Go\Manager\common\Printing\logos\genericlogo.png"}).ToString()
 
         WebBrowser1.DocumentText = str
 

@@ -21,7 +21,7 @@ Public Class Form1Tests
         t.Rows.Add("GSArea", "", "12.5")
         ds.WriteXml(Path.Combine(m_Folder, "PrintFeature.xml"), XmlWriteMode.WriteSchema)
         Using img As New Bitmap(40, 30)
-            img.Save(Path.Combine(m_Folder, "1_map.png"), Imaging.ImageFormat.Png)
+            img.Save(Path.Combine(m_Folder, "1_Map.png"), Imaging.ImageFormat.Png)
             img.Save(Path.Combine(m_Folder, "genericlogo.png"), Imaging.ImageFormat.Png)
         End Using
     End Sub
