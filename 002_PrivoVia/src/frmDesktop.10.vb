@@ -198,11 +198,11 @@ Partial Public Class frmDesktop
                 ' The tag holds a resource name. Each case selects the matching file that
                 ' SavePRJFiles writes. A tag that matches no case leaves src at its defaults.
                 Select Case txtAddressSearch.Tag.ToString.ToLower
-                    Case "gcs_wgs_1984_prj" : src.IsWGS84 = True : src.GoProjection = "wgs84.txt"
-                    Case "nad_1983_stateplane_kentucky_south_fips_1602_feet_prj" : src.GoProjection = "kysz.txt"
-                    Case "nad_1983_stateplane_kentucky_north_fips_1601_feet_prj" : src.GoProjection = "kynz.txt"
-                    Case "nad_1983_stateplane_kentucky_fips_1600_feet_prj" : src.GoProjection = "ky1z.txt"
-                    Case "nad_1983_stateplane_tennessee_fips_4100_feet_prj" : src.GoProjection = "tn1z.txt"
+                    Case "gcs_wgs_1984_prj" : src.IsWGS84 = True : src.GoProjection = "WGS84.txt"
+                    Case "nad_1983_stateplane_kentucky_south_fips_1602_feet_prj" : src.GoProjection = "KYSZ.txt"
+                    Case "nad_1983_stateplane_kentucky_north_fips_1601_feet_prj" : src.GoProjection = "KYNZ.txt"
+                    Case "nad_1983_stateplane_kentucky_fips_1600_feet_prj" : src.GoProjection = "KY1Z.txt"
+                    Case "nad_1983_stateplane_tennessee_fips_4100_feet_prj" : src.GoProjection = "TN1Z.txt"
                 End Select
             End If
 
@@ -256,11 +256,11 @@ Partial Public Class frmDesktop
             'Set the correct projection
             If txtAddressSearch.Tag IsNot Nothing Then
                 Select Case txtAddressSearch.Tag.ToString.ToLower
-                    Case "gcs_wgs_1984_prj" : src.IsWGS84 = True : src.GoProjection = "wgs84.txt"
-                    Case "nad_1983_stateplane_kentucky_south_fips_1602_feet_prj" : src.GoProjection = "kysz.txt"
-                    Case "nad_1983_stateplane_kentucky_north_fips_1601_feet_prj" : src.GoProjection = "kynz.txt"
-                    Case "nad_1983_stateplane_kentucky_fips_1600_feet_prj" : src.GoProjection = "ky1z.txt"
-                    Case "nad_1983_stateplane_tennessee_fips_4100_feet_prj" : src.GoProjection = "tn1z.txt"
+                    Case "gcs_wgs_1984_prj" : src.IsWGS84 = True : src.GoProjection = "WGS84.txt"
+                    Case "nad_1983_stateplane_kentucky_south_fips_1602_feet_prj" : src.GoProjection = "KYSZ.txt"
+                    Case "nad_1983_stateplane_kentucky_north_fips_1601_feet_prj" : src.GoProjection = "KYNZ.txt"
+                    Case "nad_1983_stateplane_kentucky_fips_1600_feet_prj" : src.GoProjection = "KY1Z.txt"
+                    Case "nad_1983_stateplane_tennessee_fips_4100_feet_prj" : src.GoProjection = "TN1Z.txt"
                 End Select
             End If
 
@@ -365,7 +365,7 @@ Partial Public Class frmDesktop
     End Function
 
     Private Sub FindCustomRDSearch()
-        If IO.File.Exists(g_RootWebIDPath & "\GeosearchLayers\GeoSyncGO.rdsearch.xml") Then
+        If IO.File.Exists(g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.rdsearch.xml") Then
             'We only want the street minus the number
             Dim iWord As Integer
             Dim argStreet As String = ""
@@ -386,7 +386,7 @@ Partial Public Class frmDesktop
             End Try
 
             Dim ds As New DataSet
-            ds.ReadXml(g_RootWebIDPath & "\GeosearchLayers\GeoSyncGO.rdsearch.xml", System.Data.XmlReadMode.ReadSchema)
+            ds.ReadXml(g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.rdsearch.xml", System.Data.XmlReadMode.ReadSchema)
 
             ' Case-insensitive prefix match on rdfid. The query is lazy, so it is evaluated again
             ' by each loop below.

@@ -113,8 +113,8 @@ Partial Public Class frmDesktop
             File.Copy(initPrefsPath & "DA_Casualty.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\DA_Casualty.gse.xml", True)
             File.Copy(initPrefsPath & "DA_Public.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\DA_Public.gse.xml", True)
             File.Copy(initPrefsPath & "DA_Business.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\DA_Business.gse.xml", True)
-            File.Copy(initPrefsPath & "DashboardActivity.go.txt", CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt", True)
-            File.Copy(initPrefsPath & "DashboardReportList.go.txt", CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt", True)
+            File.Copy(initPrefsPath & "DashboardActivity.go.txt", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt", True)
+            File.Copy(initPrefsPath & "DashboardReportList.go.txt", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt", True)
 
 
             'Now update the GsGoFieldOptions table
@@ -224,11 +224,11 @@ Partial Public Class frmDesktop
             If File.Exists(CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GoPlace.gse.xml") = False Then
               File.Copy(initPrefsPath & "GoPlace.gse.xml", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GoPlace.gse.xml", True)
             End If
-            If File.Exists(CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt") = False Then
-              File.Copy(initPrefsPath & "DashboardActivity.go.txt", CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt")
+            If File.Exists(CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt") = False Then
+              File.Copy(initPrefsPath & "DashboardActivity.go.txt", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardActivity.go.txt")
             End If
-            If File.Exists(CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt") = False Then
-              File.Copy(initPrefsPath & "DashboardReportList.go.txt", CheckforSlash(g_RootData) & "gsgo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt")
+            If File.Exists(CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt") = False Then
+              File.Copy(initPrefsPath & "DashboardReportList.go.txt", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\DashboardReportList.go.txt")
             End If
 
             'Load all of the xml forms

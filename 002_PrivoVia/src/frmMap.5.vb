@@ -551,13 +551,13 @@ Partial Public Class frmMap
         m_BaseLayer = Nothing
         Try
             If Directory.Exists(CheckforSlash(g_RootWebIDPath) & "SQLLayers") = True Then
-                If File.Exists(CheckforSlash(g_RootWebIDPath) & "SQLLayers\baselayers.lyr.ini") = True Then
+                If File.Exists(CheckforSlash(g_RootWebIDPath) & "SQLLayers\Baselayers.lyr.ini") = True Then
                     m_BaseLayer = New List(Of BaseLayer)
 
                     ' Only entries BASELAYER1 to BASELAYER19 are read, and a missing number does
                     ' not stop the loop.
                     For i = 1 To 19
-                        Dim sItem As String = ReadINI(CheckforSlash(g_RootWebIDPath) & "SQLLayers\baselayers.lyr.ini", "[BASELAYER" & i.ToString & "]")
+                        Dim sItem As String = ReadINI(CheckforSlash(g_RootWebIDPath) & "SQLLayers\Baselayers.lyr.ini", "[BASELAYER" & i.ToString & "]")
                         Dim oItem As BaseLayer
                         ' An entry is file|visible|group. For example
                         ' "roads.lyr.ini|false|Utilities" gives a hidden layer in group Utilities.

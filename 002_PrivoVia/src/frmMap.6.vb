@@ -62,7 +62,7 @@ Partial Public Class frmMap
                 ' Without the SQLLayers folder and baselayers.lyr.ini, no layer is read and
                 ' nothing is drawn.
                 If Directory.Exists(CheckforSlash(g_RootWebIDPath) & "SQLLayers") Then
-                    If File.Exists(CheckforSlash(g_RootWebIDPath) & "SQLLayers\baselayers.lyr.ini") Then
+                    If File.Exists(CheckforSlash(g_RootWebIDPath) & "SQLLayers\Baselayers.lyr.ini") Then
                         '
                         '   read each layer ini
                         '

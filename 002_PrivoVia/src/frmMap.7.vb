@@ -318,15 +318,15 @@ Partial Public Class frmMap
                         ' here at all.
                         Select Case g_Form2.txtAddressSearch.Tag.ToString.ToLower
                             Case Is = "nad_1983_stateplane_kentucky_south_fips_1602_feet_prj"
-                                frmSearch.GoProjection = "kysz.txt"
+                                frmSearch.GoProjection = "KYSZ.txt"
                             Case Is = "nad_1983_stateplane_kentucky_north_fips_1601_feet_prj"
-                                frmSearch.GoProjection = "kynz.txt"
+                                frmSearch.GoProjection = "KYNZ.txt"
                             Case Is = "nad_1983_stateplane_kentucky_fips_1600_feet_prj"
-                                frmSearch.GoProjection = "ky1z.txt"
+                                frmSearch.GoProjection = "KY1Z.txt"
                             Case Is = "nad_1983_stateplane_tennessee_fips_4100_feet_prj"
-                                frmSearch.GoProjection = "tn1z.txt"
+                                frmSearch.GoProjection = "TN1Z.txt"
                             Case Else
-                                frmSearch.GoProjection = "wgs84.txt"
+                                frmSearch.GoProjection = "WGS84.txt"
                         End Select
                     End If
                     frmSearch.SetLatLng(m_PickPnt.Position.Lat, m_PickPnt.Position.Lng)

@@ -51,9 +51,9 @@ Public Class frmPickFolder
                         folNode.ImageIndex = 0
 
 
-                        If File.Exists(sFullPath & "\GsGo.info.txt") Then
+                        If File.Exists(sFullPath & "\GsGo.Info.txt") Then
                             Try
-                                Dim sText As String = File.ReadAllText(sFullPath & "\GsGo.info.txt")
+                                Dim sText As String = File.ReadAllText(sFullPath & "\GsGo.Info.txt")
                                 ' The first field is appended to the team label and the second
                                 ' replaces the project label; a file with fewer than two fields
                                 ' throws, is caught, and leaves the folder names as they were.

@@ -30,19 +30,19 @@ Public Class frmRoadSearch
         If g_Form2.txtAddressSearch.Tag IsNot Nothing Then
             If g_Form2.txtAddressSearch.Tag.ToString.ToLower = "gcs_wgs_1984_prj" Then
                 gc.IsWGS84 = True
-                gc.GoProjection = "wgs84.txt"
+                gc.GoProjection = "WGS84.txt"
             Else
                 ' A projection name not listed here leaves GoProjection at the value clsXGGs
                 ' starts with.
                 Select Case g_Form2.txtAddressSearch.Tag.ToString.ToLower
                     Case "nad_1983_stateplane_kentucky_south_fips_1602_feet_prj"
-                        gc.GoProjection = "kysz.txt"
+                        gc.GoProjection = "KYSZ.txt"
                     Case "nad_1983_stateplane_kentucky_north_fips_1601_feet_prj"
-                        gc.GoProjection = "kynz.txt"
+                        gc.GoProjection = "KYNZ.txt"
                     Case "nad_1983_stateplane_kentucky_fips_1600_feet_prj"
-                        gc.GoProjection = "ky1z.txt"
+                        gc.GoProjection = "KY1Z.txt"
                     Case "nad_1983_stateplane_tennessee_fips_4100_feet_prj"
-                        gc.GoProjection = "tn1z.txt"
+                        gc.GoProjection = "TN1Z.txt"
                 End Select
             End If
         End If
@@ -113,7 +113,7 @@ Public Class frmRoadSearch
         ndc = dti.Columns.Add("XLong", GetType(System.Double))
         ndc = dti.Columns.Add("YLat", GetType(System.Double))
         Try
-            Dim m_GSEStr As String = CheckforSlash(g_RootWebIDPath) & "geosearchlayers\" & "addressgeosearch.gse"
+            Dim m_GSEStr As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & "AddressGeoSearch.gse"
             Dim rsOdbc As Data.DataTableReader = modGetOdbcDataReader(m_GSEStr, "select fid, fullname, city, state, county, zipcode, oddevenl, oddevenr, esn, high, low, lfrom, lto, rfrom, rto, x1, y1 from roadslayer", "roadslayer", "DB_PASSWORD_PLACEHOLDER")
             Dim numIDs As Integer
             numIDs = 0
@@ -465,7 +465,7 @@ Public Class frmRoadSearch
         ndc = dti.Columns.Add("XLong", GetType(System.Double))
         ndc = dti.Columns.Add("YLat", GetType(System.Double))
         Try
-            Dim m_GSEStr As String = CheckforSlash(g_RootWebIDPath) & "geosearchlayers\" & "addressgeosearch.gse"
+            Dim m_GSEStr As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & "AddressGeoSearch.gse"
             Dim rsOdbc As Data.DataTableReader = modGetOdbcDataReader(m_GSEStr, "select fid, fullname, city, state, county, zipcode, oddevenl, oddevenr, reversed, esn, high, low, lfrom, lto, rfrom, rto, length, x1, y1 from roadslayer", "roadslayer", "DB_PASSWORD_PLACEHOLDER")
             Dim numIDs As Integer
             numIDs = 0
@@ -683,7 +683,7 @@ Public Class frmRoadSearch
                 ' then throws, and the outer Catch ends the whole pass, leaving POINTS with only
                 ' the rows added so far.
                 Dim len As Double = FIDRow("length")
-                Dim m_GSEStr As String = CheckforSlash(g_RootWebIDPath) & "geosearchlayers\" & "addressgeosearch.gse"
+                Dim m_GSEStr As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & "AddressGeoSearch.gse"
                 Dim query As String
                 Dim rsOdbc As Data.DataTableReader
                 ' Only "Y", in either case, reads the pieces in reverse. Any other value,
@@ -831,14 +831,14 @@ Public Class frmRoadSearch
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         ListBox1.Items.Clear()
-        If IO.File.Exists(g_RootWebIDPath & "\GeosearchLayers\GeoSyncGO.rdsearch.xml") Then
+        If IO.File.Exists(g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.rdsearch.xml") Then
             ' The input is split on single spaces. Element 0 must be numeric and element 1 is the
             ' street prefix, so "123 Main St" matches on "main" alone. A missing street word or a
             ' non-numeric first word throws.
             Dim parmValues() As String = TextBox2.Text.Split(" ")
             Dim number As Integer = CInt(parmValues(0))
             Dim m_sourceDS As New DataSet
-            m_sourceDS.ReadXml(g_RootWebIDPath & "\GeosearchLayers\GeoSyncGO.rdsearch.xml", XmlReadMode.ReadSchema)
+            m_sourceDS.ReadXml(g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.rdsearch.xml", XmlReadMode.ReadSchema)
             ' The house number must satisfy low <= number < high. With low 100 and high 200,
             ' numbers 100 to 199 match, and 200 matches no row.
             Dim m_SelectedFids = From m_FidRows In m_sourceDS.Tables("fids").Rows _

@@ -383,8 +383,8 @@ Partial Module modGeoSyncGo
 
                 CreateFolder(g_RootData & "\GsGo\" & g_GoProject.GoUID & "\GISDatabases")
                 CreateFolder(g_RootData & "\GsGo\" & g_GoProject.GoUID & "\GISDatabases\Templates")
-                IO.File.Copy(Application.StartupPath & "\Templates\gisdatabases\_GISTemplate.lyr.ini", g_RootData & "\GsGo\" & g_GoProject.GoUID & "\GISDatabases\Templates\_GISTemplate.lyr.ini", True)
-                IO.File.Copy(Application.StartupPath & "\Templates\gisdatabases\_GISTemplate.mdf", g_RootData & "\GsGo\" & g_GoProject.GoUID & "\GISDatabases\Templates\_GISTemplate.mdf", True)
+                IO.File.Copy(Application.StartupPath & "\Templates\GISDatabases\_GISTemplate.lyr.ini", g_RootData & "\GsGo\" & g_GoProject.GoUID & "\GISDatabases\Templates\_GISTemplate.lyr.ini", True)
+                IO.File.Copy(Application.StartupPath & "\Templates\GISDatabases\_GISTemplate.mdf", g_RootData & "\GsGo\" & g_GoProject.GoUID & "\GISDatabases\Templates\_GISTemplate.mdf", True)
             Catch ex As Exception
 
             End Try
@@ -439,12 +439,12 @@ Partial Module modGeoSyncGo
             GetAddressSearchList()
 
             CreateFolder(g_RootWebIDPath & "\GeoSearchLayers")
-            CreateFolder(g_RootWebIDPath & "\INSP")
-            CreateFolder(g_RootWebIDPath & "\INSP_sent")
+            CreateFolder(g_RootWebIDPath & "\insp")
+            CreateFolder(g_RootWebIDPath & "\insp_sent")
             CreateFolder(g_RootWebIDPath & "\MediaSend")
             CreateFolder(g_RootWebIDPath & "\SQLLayers")
             If g_IsManager = False Then
-                CreateFolder(g_RootWebIDPath & "\FORMS")
+                CreateFolder(g_RootWebIDPath & "\Forms")
             End If
 
             Return True

@@ -315,8 +315,8 @@ Public Class FormsReportsTests
 
     <Fact>
     Public Sub MyReports_JoinSavedAndSentFolders_AMissingFolderAddsNothing()
-        Dim insp As String = Path.Combine(m_Folder, "web", "INSP")
-        Dim sent As String = Path.Combine(m_Folder, "web", "INSP_Sent")
+        Dim insp As String = Path.Combine(m_Folder, "web", "insp")
+        Dim sent As String = Path.Combine(m_Folder, "web", "insp_sent")
         Directory.CreateDirectory(insp)
         Directory.CreateDirectory(sent)
         MakeReport("r1", "38.25", "-85.76", "65").WriteXml(Path.Combine(insp, "r1.goreport.xml"), XmlWriteMode.WriteSchema)
