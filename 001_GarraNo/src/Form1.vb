@@ -100,7 +100,7 @@ Public Class Form1
 			Dim str As String
 			' Map images go in the first columns. The second pass continues from the same xcol, so
 			' both passes together never fill more than 4 columns.
-			Dim xfile() As String = System.IO.Directory.GetFiles(m_ReportPath, argCol.ToString & "_map.*")
+			Dim xfile() As String = System.IO.Directory.GetFiles(m_ReportPath, argCol.ToString & "_Map.*")
 
 			Dim xcol As Integer = 0
 			For Each str In xfile
@@ -171,7 +171,7 @@ Public Class Form1
 
 		Try
 			Dim xfile As String
-			xfile = m_ReportPath & "\printfeature.xml"
+			xfile = m_ReportPath & "\PrintFeature.xml"
 			If System.IO.File.Exists(xfile) Then
 				m_DS = New DataSet
 				m_DS.ReadXml(xfile, System.Data.XmlReadMode.ReadSchema)

@@ -219,8 +219,8 @@ Public Class FormsReportsTests
 
         ' The form is monitored (_Monitoring.txt as frmAutoODBCUpdate saves it), so its section
         ' also offers the SQL update.
-        Directory.CreateDirectory(Path.Combine(m_Folder, "common", "preferences"))
-        File.WriteAllText(Path.Combine(m_Folder, "common", "preferences", blob.GoUser.GoUID & "_Monitoring.txt"),
+        Directory.CreateDirectory(Path.Combine(m_Folder, "common", "Preferences"))
+        File.WriteAllText(Path.Combine(m_Folder, "common", "Preferences", blob.GoUser.GoUID & "_Monitoring.txt"),
                           "p-21,form-77," & modGeoSyncGo.Encrypt("DSN=GsGo|hydrants", modGeoSyncGo.g_EncKey) & ",GsGo,False,False" & vbCrLf)
         Dim rm As New frmReportManager
         rm.Show()
@@ -315,8 +315,8 @@ Public Class FormsReportsTests
 
     <Fact>
     Public Sub MyReports_JoinSavedAndSentFolders_AMissingFolderAddsNothing()
-        Dim insp As String = Path.Combine(m_Folder, "web", "INSP")
-        Dim sent As String = Path.Combine(m_Folder, "web", "INSP_Sent")
+        Dim insp As String = Path.Combine(m_Folder, "web", "insp")
+        Dim sent As String = Path.Combine(m_Folder, "web", "insp_sent")
         Directory.CreateDirectory(insp)
         Directory.CreateDirectory(sent)
         MakeReport("r1", "38.25", "-85.76", "65").WriteXml(Path.Combine(insp, "r1.goreport.xml"), XmlWriteMode.WriteSchema)
