@@ -198,8 +198,8 @@ Public Class Form1Tests
         Assert.True(File.Exists(Path.Combine(modGeoSyncGo.g_RootData, "common", "CurrentGPS.xml")))
 
         ' Manage Account: frmLogon lists the account's projects (it keeps the server choice in
-        ' the data folder's Common\Preferences, which the sign-in, LoginForm1, makes).
-        Directory.CreateDirectory(Path.Combine(modGeoSyncGo.g_RootData, "Common", "Preferences"))
+        ' the data folder's common\Preferences, which the sign-in, LoginForm1, makes).
+        Directory.CreateDirectory(Path.Combine(modGeoSyncGo.g_RootData, "common", "Preferences"))
         tv.SelectedNode = tv.Nodes("logon")
         Dim logon As Panel = ShownPanels.Single
         Assert.Contains(logon.Controls.Find("ListView2", True).Cast(Of ListView).Single.Items.Cast(Of ListViewItem), Function(i) i.Name = "sel15")

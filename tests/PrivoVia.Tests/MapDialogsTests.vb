@@ -151,7 +151,7 @@ Public Class MapDialogsTests
     Public Sub BaseLayers_AnIniYouMake_IsListedByGroup_AndTicking_ShowsIt()
         Dim sFolder As String = Path.Combine(m_Project, "SQLLayers")
         Directory.CreateDirectory(sFolder)
-        File.WriteAllLines(Path.Combine(sFolder, "baselayers.lyr.ini"), {"[BASELAYER1]", "roads.lyr.ini|false|Streets"})
+        File.WriteAllLines(Path.Combine(sFolder, "Baselayers.lyr.ini"), {"[BASELAYER1]", "roads.lyr.ini|false|Streets"})
         File.WriteAllLines(Path.Combine(sFolder, "roads.lyr.ini"), {"[LAYERNAME]", "Roads", "[LAYERTYPE]", "polyline", "[LAYERTABLE]", "roads"})
         m_Map.GetSQLBaseLayers()
         Assert.False(m_Map.BaseLayers(0).Visible)

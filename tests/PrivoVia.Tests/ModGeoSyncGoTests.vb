@@ -44,7 +44,7 @@ Public Class ModGeoSyncGoTests
 
 #Region "ODBC connections"
     Private Shared Sub WriteConnections(ByVal argRoot As String, ByVal ParamArray argLines As String()())
-        Dim lFolder As String = Path.Combine(argRoot, "common", "preferences")
+        Dim lFolder As String = Path.Combine(argRoot, "common", "Preferences")
         Directory.CreateDirectory(lFolder)
         Dim lText As String = ""
         For Each l As String() In argLines
