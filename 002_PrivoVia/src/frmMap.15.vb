@@ -555,7 +555,7 @@ Partial Public Class frmMap
 
     ''' <summary>
     ''' The three arrays grow together, so index i in each refers to the same click: the screen
-    ''' point, the projected map point, and longitude/latitude.
+    ''' point, the projected map point (metres from the first point), and longitude/latitude.
     ''' </summary>
     Private Sub AddtoMeasure(ByVal argPntF As PointF)
 
@@ -567,14 +567,15 @@ Partial Public Class frmMap
         If m_Measure Is Nothing Then
             ReDim m_Measure(orgLen)
             m_Measure(orgLen) = argPntF
-            ReDim m_MeasureMap(orgLen)
-            m_MeasureMap(orgLen) = ProjectScreenXY(argPntF)
             ReDim m_MeasureMapLL(orgLen)
             newPntLatLng = MainMap.FromLocalToLatLng(CInt(argPntF.X), CInt(argPntF.Y))
             ' Longitude and latitude are kept as Single, about 7 significant digits; -122.4194155
             ' is stored near -122.41942.
             m_MeasureMapLL(orgLen).X = CSng(newPntLatLng.Lng)
             m_MeasureMapLL(orgLen).Y = CSng(newPntLatLng.Lat)
+            ' After m_MeasureMapLL(0), from which ProjectScreenXY measures.
+            ReDim m_MeasureMap(orgLen)
+            m_MeasureMap(orgLen) = ProjectScreenXY(argPntF)
         Else
             ' orgLen is the old length and becomes the new last index. With 3 points, ReDim
             ' Preserve (3) makes 4 elements and the new point goes at index 3. Every click copies

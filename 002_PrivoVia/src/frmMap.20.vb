@@ -592,12 +592,19 @@ Partial Public Class frmMap
 
 #Region "Measure"
     ''' <summary>
-    ''' A screen point in UTM metres (easting X, northing Y) of its own zone, so that distances and
-    ''' areas between measured points come out in metres.
+    ''' A screen point in UTM metres (easting X, northing Y) of its own zone, taken from the
+    ''' measurement's first point (m_MeasureMapLL(0)) once there is one, so that the Single values
+    ''' stay small and distances and areas between measured points come out right in metres.
     ''' </summary>
     Friend Function ProjectScreenXY(ByVal argPntF As PointF) As PointF
         Dim ll As PointLatLng = MainMap.FromLocalToLatLng(CInt(argPntF.X), CInt(argPntF.Y))
-        Return ProjectLLtoUTM(New PointF(CSng(ll.Lng), CSng(ll.Lat)))
+        Dim p As PNT2D
+        Dim o As PointF
+        p.X = ll.Lng
+        p.Y = ll.Lat
+        p = ProjectLLtoUTM2(p)
+        If m_MeasureMapLL IsNot Nothing Then o = ProjectLLtoUTM(m_MeasureMapLL(0))
+        Return New PointF(CSng(p.X - o.X), CSng(p.Y - o.Y))
     End Function
 
     ''' <summary>

@@ -190,6 +190,31 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub Measure_AnAreaBoxGivesItsTrueAcres()
+        Dim map As frmMap = OpenMap()
+        map.MainMap.Zoom = 13
+        map.MainMap.Position = New PointLatLng(38.05, -84.5)
+        map.tlMeasure.PerformClick()
+        Dim frm As frmMeasure = Application.OpenForms.OfType(Of frmMeasure).First
+        frm.RadioButton2.Checked = True
+        ' An 80 x 70 px box clicked corner by corner, finished with a double-click on the last.
+        Dim corners() As Point = {New Point(400, 300), New Point(480, 300), New Point(480, 370), New Point(400, 370)}
+        Dim raise = Sub(argName As String, argAt As Point) GetType(Control).GetMethod(argName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(map.MainMap, {New MouseEventArgs(MouseButtons.Left, 1, argAt.X, argAt.Y, 0)})
+        For Each c As Point In corners
+            raise("OnMouseDown", c)
+            raise("OnMouseUp", c)
+        Next
+        raise("OnMouseDoubleClick", corners(3))
+
+        ' The box's sides on the ground (great circle, metres) give its true area.
+        Dim ll() As PointLatLng = corners.Select(Function(c) map.MainMap.FromLocalToLatLng(c.X, c.Y)).ToArray
+        Dim w As Double = modGeometry.GreatCircleDistance(ll(0).Lat, ll(0).Lng, ll(1).Lat, ll(1).Lng, True, True) * 1609.344
+        Dim h As Double = modGeometry.GreatCircleDistance(ll(1).Lat, ll(1).Lng, ll(2).Lat, ll(2).Lng, True, True) * 1609.344
+        Dim acres As Double = w * h / 4046.8564
+        Assert.InRange(CDbl(frm.TextBox2.Text), acres * 0.99, acres * 1.01)
+    End Sub
+
+    <Fact>
     Public Sub MakeConvexHull_KeepsOnlyTheOuterCorners()
         Dim hull As New clsConvexHull
         Dim pts As New List(Of PointF) From {New PointF(0, 0), New PointF(2, 0), New PointF(1, 0), New PointF(2, 2),
