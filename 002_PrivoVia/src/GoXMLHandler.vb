@@ -375,7 +375,7 @@ Public Class GoXMLHandler
         drSet("MaxDrawFeatures") = 500
         drSet("sDate") = Date.Now
         drSet("geometrytype") = "point"
-        drSet("geometry") = ""
+        drSet("geometry") = New clsToByteArray().PointstoXML2({New PNT2D With {.X = minx, .Y = miny}, New PNT2D With {.X = minx, .Y = maxy}, New PNT2D With {.X = maxx, .Y = maxy}, New PNT2D With {.X = maxx, .Y = miny}}, "polygon")
         drSet("minx") = minx
         drSet("miny") = miny
         drSet("maxx") = maxx

@@ -434,7 +434,6 @@ Partial Module modGeoSyncGo
         dr("group") = If(d.Length > 3, d(3), "")
         dr("sDate") = Date.Now
         dr("geometrytype") = argGeometryType
-        dr("geometry") = ""
 
         Dim dt As DataTable = argDS.Tables("GsLayer")
         Dim minx As Double = 0, miny As Double = 0, maxx As Double = 0, maxy As Double = 0
@@ -449,6 +448,8 @@ Partial Module modGeoSyncGo
         dr("miny") = miny
         dr("maxx") = maxx
         dr("maxy") = maxy
+        ' The extent's outline, as the map's DrawExtentPolygon reads it and Zoom to layer uses it.
+        dr("geometry") = New clsToByteArray().PointstoXML2({New PNT2D With {.X = minx, .Y = miny}, New PNT2D With {.X = minx, .Y = maxy}, New PNT2D With {.X = maxx, .Y = maxy}, New PNT2D With {.X = maxx, .Y = miny}}, "polygon")
         Return dr
     End Function
 

@@ -215,6 +215,40 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub ZoomToLayer_ShowsTheWholeGeoSearchReferenceAndReportLayer()
+        Dim layer As String = MakeLayer()
+        ' Two saved reports, as frmReport keeps them, for the report layer.
+        Dim folder As String = Path.Combine(m_Folder, "gsgo", "uid1", "proj1", "insp")
+        Directory.CreateDirectory(folder)
+        For Each f As String() In {New String() {"r1", "38.03", "-84.53"}, New String() {"r2", "38.04", "-84.52"}}
+            Dim ds As New DataSet
+            Dim t As DataTable = ds.Tables.Add("report")
+            For Each c As String In {"name", "prompt", "type", "value"}
+                t.Columns.Add(c)
+            Next
+            t.Rows.Add("reportid", "", "text", f(0))
+            t.Rows.Add("latitude", "", "text", f(1))
+            t.Rows.Add("longitude", "", "text", f(2))
+            ds.WriteXml(Path.Combine(folder, f(0) & ".goreport.xml"), XmlWriteMode.WriteSchema)
+        Next
+        Dim map As frmMap = OpenMap()
+        map.SetActiveGSLayer(layer)
+        map.MakeReferenceLayerToolStripMenuItem.PerformClick()
+        Dim hydrants() As PointLatLng = {New PointLatLng(38.045, -84.51), New PointLatLng(38.056, -84.492)}
+        Dim reports() As PointLatLng = {New PointLatLng(38.03, -84.53), New PointLatLng(38.04, -84.52)}
+        ' Each layer's corners, from afar (zoom 5, elsewhere) back to the layer.
+        For Each c As Tuple(Of String, ToolStripMenuItem, PointLatLng()) In {Tuple.Create(layer, map.GeoSearchLayerZoomTo, hydrants),
+                Tuple.Create("Saved Reports", map.GeoSearchLayerZoomTo, reports), Tuple.Create("Saved Reports", map.ReferenceLayerZoomTo, hydrants)}
+            map.SetActiveGSLayer(c.Item1)
+            map.MainMap.Zoom = 5
+            map.MainMap.Position = New PointLatLng(40.0, -100.0)
+            c.Item2.PerformClick()
+            Assert.True(map.MainMap.Zoom >= 12, c.Item1 & " zoom " & map.MainMap.Zoom)
+            Assert.All(c.Item3, Sub(p) Assert.True(map.MainMap.CurrentViewArea.Contains(p), c.Item1))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub MakeConvexHull_KeepsOnlyTheOuterCorners()
         Dim hull As New clsConvexHull
         Dim pts As New List(Of PointF) From {New PointF(0, 0), New PointF(2, 0), New PointF(1, 0), New PointF(2, 2),
