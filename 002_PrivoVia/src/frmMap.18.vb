@@ -295,9 +295,10 @@ Partial Public Class frmMap
         g_MapForm.ClearNodeMarkers()
         Dim ndFnd As List(Of Integer)
         ndFnd = clsnets.FNDValve
-        ' A node counts as found only when its status is 2; every other status goes to the
-        ' not-found list, and the last entry of stat is never visited.
-        For n As Integer = 0 To stat.Length - 2
+        ' The network's nodes are numbered 1 to stat.Length - 2 (stat(0) and the last entry of
+        ' stat are no node). A node counts as found only when its status is 2; every other status
+        ' goes to the not-found list.
+        For n As Integer = 1 To stat.Length - 2
             If stat(n) = 2 Then
                 g_MapForm.AddNodeMarkers(clsnets.GetNodeY(n), clsnets.GetNodeX(n), clsnets.GetNodeName(n), True)
                 Dim r As DataRow = dsNodeFound.Tables(0).Rows.Add

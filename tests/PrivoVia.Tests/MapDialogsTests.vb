@@ -347,4 +347,43 @@ Public Class MapDialogsTests
         Assert.Equal("Water Co", p.Organization)
         f.Dispose()
     End Sub
+
+    <Fact>
+    Public Sub TraceNetwork_ListsTheNetworksNodesOnly_TheLastOneToo()
+        ' Three pipes in a row over nodes 1-2-3-4, a polyline layer with the builders' columns.
+        Dim ds As DataSet = modGeoSyncGo.BuildGseXMLDataset({"name"})
+        Dim x() As Double = {-85.0, -85.001, -85.002, -85.003}, y() As Double = {37.0, 37.0005, 37.001, 37.0015}
+        For i As Integer = 0 To 2
+            Dim dr As DataRow = ds.Tables("GsLayer").Rows.Add()
+            dr("name") = "P" & i
+            dr("muid_g") = Guid.NewGuid.ToString
+            dr("x1") = x(i) : dr("y1") = y(i) : dr("minx") = x(i + 1) : dr("maxx") = x(i) : dr("miny") = y(i) : dr("maxy") = y(i + 1)
+            dr("geometry") = New clsToByteArray().PointstoXML({New PointF(CSng(x(i)), CSng(y(i))), New PointF(CSng(x(i + 1)), CSng(y(i + 1)))}, "polyline")
+            dr("geometrytype") = "polyline"
+        Next
+        Dim st As DataRow = ds.Tables("Settings").Rows.Add()
+        st("SearchPrompt") = "Search by name" : st("MinimumZoom") = 0 : st("MaximumZoom") = 18 : st("MaxDrawFeatures") = 500 : st("geometrytype") = "polyline"
+        ds.WriteXml(GseFile("Pipes.gse.xml"), XmlWriteMode.WriteSchema)
+        m_Map.MainMap.Zoom = 16
+        m_Map.MainMap.Position = New PointLatLng(37.00075, -85.0015)
+        m_Map.SetActiveGSLayer("Pipes.gse.xml")
+        ' Network > Build Network, named Pipes, then the network layer, its middle pipe picked and traced.
+        Answer(Of frmCreateNetwork)(Sub(d)
+                                        d.txtName.Text = "Pipes"
+                                        d.cboFilter.Text = "None"
+                                        Answer(Of GPS2GIS.frmMessage)(Sub(m) m.Close())
+                                        d.Button1.PerformClick()
+                                        d.Close()
+                                    End Sub)
+        m_Map.BuildNetworkMenuItem1.PerformClick()
+        m_Map.SetActiveGSLayer("Pipes_Network.gse.xml")
+        m_Map.IdentifyMarker(m_Map.GsOverlay.Markers.First(Function(m) CInt(m.Tag) = 1))
+        m_Map.TraceNetworkMenuItem1.PerformClick()
+
+        Dim f As frmNetwork = Application.OpenForms.OfType(Of frmNetwork).Single
+        Dim ids = Function(g As DataGridView) CType(g.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CInt(r("ID"))).OrderBy(Function(n) n).ToArray
+        Assert.Equal({1, 2, 3, 4}, ids(f.gridNodesFnd))
+        Assert.Empty(ids(f.gridNodesNotFnd))
+        f.Close()
+    End Sub
 End Class
