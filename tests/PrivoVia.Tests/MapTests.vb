@@ -190,6 +190,65 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub Measure_AnAreaBoxGivesItsTrueAcres()
+        Dim map As frmMap = OpenMap()
+        map.MainMap.Zoom = 13
+        map.MainMap.Position = New PointLatLng(38.05, -84.5)
+        map.tlMeasure.PerformClick()
+        Dim frm As frmMeasure = Application.OpenForms.OfType(Of frmMeasure).First
+        frm.RadioButton2.Checked = True
+        ' An 80 x 70 px box clicked corner by corner, finished with a double-click on the last.
+        Dim corners() As Point = {New Point(400, 300), New Point(480, 300), New Point(480, 370), New Point(400, 370)}
+        Dim raise = Sub(argName As String, argAt As Point) GetType(Control).GetMethod(argName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(map.MainMap, {New MouseEventArgs(MouseButtons.Left, 1, argAt.X, argAt.Y, 0)})
+        For Each c As Point In corners
+            raise("OnMouseDown", c)
+            raise("OnMouseUp", c)
+        Next
+        raise("OnMouseDoubleClick", corners(3))
+
+        ' The box's sides on the ground (great circle, metres) give its true area.
+        Dim ll() As PointLatLng = corners.Select(Function(c) map.MainMap.FromLocalToLatLng(c.X, c.Y)).ToArray
+        Dim w As Double = modGeometry.GreatCircleDistance(ll(0).Lat, ll(0).Lng, ll(1).Lat, ll(1).Lng, True, True) * 1609.344
+        Dim h As Double = modGeometry.GreatCircleDistance(ll(1).Lat, ll(1).Lng, ll(2).Lat, ll(2).Lng, True, True) * 1609.344
+        Dim acres As Double = w * h / 4046.8564
+        Assert.InRange(CDbl(frm.TextBox2.Text), acres * 0.99, acres * 1.01)
+    End Sub
+
+    <Fact>
+    Public Sub ZoomToLayer_ShowsTheWholeGeoSearchReferenceAndReportLayer()
+        Dim layer As String = MakeLayer()
+        ' Two saved reports, as frmReport keeps them, for the report layer.
+        Dim folder As String = Path.Combine(m_Folder, "gsgo", "uid1", "proj1", "insp")
+        Directory.CreateDirectory(folder)
+        For Each f As String() In {New String() {"r1", "38.03", "-84.53"}, New String() {"r2", "38.04", "-84.52"}}
+            Dim ds As New DataSet
+            Dim t As DataTable = ds.Tables.Add("report")
+            For Each c As String In {"name", "prompt", "type", "value"}
+                t.Columns.Add(c)
+            Next
+            t.Rows.Add("reportid", "", "text", f(0))
+            t.Rows.Add("latitude", "", "text", f(1))
+            t.Rows.Add("longitude", "", "text", f(2))
+            ds.WriteXml(Path.Combine(folder, f(0) & ".goreport.xml"), XmlWriteMode.WriteSchema)
+        Next
+        Dim map As frmMap = OpenMap()
+        map.SetActiveGSLayer(layer)
+        map.MakeReferenceLayerToolStripMenuItem.PerformClick()
+        Dim hydrants() As PointLatLng = {New PointLatLng(38.045, -84.51), New PointLatLng(38.056, -84.492)}
+        Dim reports() As PointLatLng = {New PointLatLng(38.03, -84.53), New PointLatLng(38.04, -84.52)}
+        ' Each layer's corners, from afar (zoom 5, elsewhere) back to the layer.
+        For Each c As Tuple(Of String, ToolStripMenuItem, PointLatLng()) In {Tuple.Create(layer, map.GeoSearchLayerZoomTo, hydrants),
+                Tuple.Create("Saved Reports", map.GeoSearchLayerZoomTo, reports), Tuple.Create("Saved Reports", map.ReferenceLayerZoomTo, hydrants)}
+            map.SetActiveGSLayer(c.Item1)
+            map.MainMap.Zoom = 5
+            map.MainMap.Position = New PointLatLng(40.0, -100.0)
+            c.Item2.PerformClick()
+            Assert.True(map.MainMap.Zoom >= 12, c.Item1 & " zoom " & map.MainMap.Zoom)
+            Assert.All(c.Item3, Sub(p) Assert.True(map.MainMap.CurrentViewArea.Contains(p), c.Item1))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub MakeConvexHull_KeepsOnlyTheOuterCorners()
         Dim hull As New clsConvexHull
         Dim pts As New List(Of PointF) From {New PointF(0, 0), New PointF(2, 0), New PointF(1, 0), New PointF(2, 2),
