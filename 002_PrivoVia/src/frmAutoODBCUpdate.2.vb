@@ -240,6 +240,30 @@ Partial Public Class frmAutoODBCUpdate
             ClearTable()
             ListView1.Items.Clear()
             If System.IO.File.Exists(CheckforSlash(modGeoSyncGo.g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt") = True Then arrFiles = System.IO.File.ReadAllLines(CheckforSlash(modGeoSyncGo.g_RootData) & "common\Preferences\" & g_Blob.GoUser.GoUID & "_Monitoring.txt")
+            ' Each saved line (as butSave writes it) becomes a row again, filled as a user's choices
+            ' fill it; a line whose project or form is no longer there is skipped.
+            If Not arrFiles Is Nothing Then
+                For Each strLine As String In arrFiles
+                    Dim arrLine() As String = strLine.Split(",")
+                    project = m_Projects.Find(Function(p) p.GoProjectID = arrLine(0))
+                    If project Is Nothing Then Continue For
+                    perm = g_Blob.QueryGoPForms(project.GoProjectID).Find(Function(f) f.FormID = arrLine(1))
+                    If perm Is Nothing Then Continue For
+                    AddTableRow()
+                    oCtrl = TableLayoutPanel1.GetControlFromPosition(1, i)
+                    DirectCast(oCtrl, ComboBox).SelectedIndex = m_Projects.IndexOf(project)
+                    oCtrl = TableLayoutPanel1.GetControlFromPosition(2, i)
+                    DirectCast(oCtrl, ComboBox).SelectedIndex = m_Forms.FindIndex(Function(f) f.FormID = perm.FormID)
+                    oCtrl = TableLayoutPanel1.GetControlFromPosition(3, i)
+                    oCtrl.Tag = Decrypt(arrLine(2), g_EncKey)
+                    oCtrl.Text = arrLine(3)
+                    DirectCast(TableLayoutPanel1.GetControlFromPosition(6, i), CheckBox).Checked = CType(arrLine(4), Boolean)
+                    DirectCast(TableLayoutPanel1.GetControlFromPosition(7, i), CheckBox).Checked = CType(arrLine(5), Boolean)
+                    itm = ListView1.Items(ListView1.Items.Count - 1)
+                    itm.SubItems(1).Text = project.Description & ":" & perm.FormName
+                    i = i + 1
+                Next
+            End If
             GetFormProcesses(i)
             BuildTree()
         Catch ex As Exception

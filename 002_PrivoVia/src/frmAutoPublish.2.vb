@@ -15,8 +15,9 @@ Partial Public Class frmAutoPublish
     End Property
     Private Sub butHide_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butHide.Click
 
-        ' The form is only hidden, not closed. The map's layer list is refreshed afterwards.
-        Me.Hide()
+        ' Closed as a user closes it, so a dialog ends; the form is kept, and publishing goes on.
+        ' The map's layer list is refreshed afterwards.
+        Me.Close()
         g_MapForm.GetGSLayers2()
 
     End Sub

@@ -60,10 +60,16 @@ Public Class frmNetwork
         Return t.Rows.Count
     End Function
 
+    ''' <summary>
+    ''' The trace status has one entry before the first node and one after the last, and the
+    ''' network table holds a pipe (its GsID) once for each direction it may be travelled.
+    ''' </summary>
     Private Sub ShowSummary()
         Dim lNodes As Integer = 0
-        If m_Nodes IsNot Nothing Then lNodes = m_Nodes.Length
-        labSummary.Text = "Network pipes: " & RowCount(m_NetworkDS) & "   Layer features: " & RowCount(m_LayerDS) & "   Nodes: " & lNodes
+        If m_Nodes IsNot Nothing Then lNodes = m_Nodes.Length - 2
+        Dim lPipes As Integer = 0
+        If TableOf(m_NetworkDS) IsNot Nothing Then lPipes = TableOf(m_NetworkDS).DefaultView.ToTable(True, "GsID").Rows.Count
+        labSummary.Text = "Network pipes: " & lPipes & "   Layer features: " & RowCount(m_LayerDS) & "   Nodes: " & lNodes
     End Sub
 
     ''' <summary>Centres the map on the selected pipe (its x1, y1) or node (its X, Y).</summary>

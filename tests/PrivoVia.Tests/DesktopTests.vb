@@ -195,6 +195,20 @@ Public Class DesktopTests
     End Sub
 
     <Fact>
+    Public Sub Publishing_Hide_EndsTheDialog_AndTheDesktopCanBeUsedAgain()
+        AddAccount("hide@example.org")
+        StartDesktop()
+        Assert.False(SignIn("hide@example.org", "CHANGE_ME"))
+
+        ' Tools > Publishing, then its Hide.
+        Answer(Of frmAutoPublish)(Sub(d) d.butHide.PerformClick())
+        m_Desktop.PublishingToolStripMenuItem.PerformClick()
+
+        Assert.True(m_Desktop.Enabled)
+        Assert.False(modGeoSyncGo.g_FPublish.Visible)
+    End Sub
+
+    <Fact>
     Public Sub ManageAccount_PrintForm_WritesTheSummary()
         AddAccount("sum@example.org")
         StartDesktop()

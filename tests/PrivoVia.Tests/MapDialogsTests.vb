@@ -384,6 +384,8 @@ Public Class MapDialogsTests
         Dim ids = Function(g As DataGridView) CType(g.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CInt(r("ID"))).OrderBy(Function(n) n).ToArray
         Assert.Equal({1, 2, 3, 4}, ids(f.gridNodesFnd))
         Assert.Empty(ids(f.gridNodesNotFnd))
+        Assert.StartsWith("Network pipes: 3 ", f.labSummary.Text)
+        Assert.EndsWith(" Nodes: 4", f.labSummary.Text)
         f.Close()
     End Sub
 End Class

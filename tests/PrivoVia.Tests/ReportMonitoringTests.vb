@@ -252,6 +252,38 @@ Public Class ReportMonitoringTests
         Assert.Equal("processsecurity=" & (My.Computer.Name & ".dev-23").ToLower & "|", blob2.QueryGoUser("sec@example.org", blob.GoUser.GoUID).Settings)
     End Sub
 
+    <Fact>
+    Public Sub SavedProcesses_ComeBackOnReload_AndStartAllStartsThem()
+        Dim blob As GsGoBlobService = SignIn("save@example.org")
+        AddProject(blob, "p-6", "ServiceCall", "")
+        AddProject(blob, "p-7", "Inspection", "")
+
+        Using f As New frmAutoODBCUpdate
+            f.LoadTable()
+            f.Show()
+            ' Two processes added as the user adds them: Add, project, form, then "..." (SetODBC).
+            For Each vTable As String In {"GsCitizenCall", "tblEvent_ID"}
+                ClickOn(f.Button1)
+                Dim vRow As Integer = f.TableLayoutPanel1.RowCount - 1
+                DirectCast(f.TableLayoutPanel1.GetControlFromPosition(1, vRow), ComboBox).SelectedIndex = vRow
+                DirectCast(f.TableLayoutPanel1.GetControlFromPosition(2, vRow), ComboBox).SelectedIndex = 0
+                f.TableLayoutPanel1.GetControlFromPosition(3, vRow).Tag = "DSN=GsGoCMCloud;UID=;PWD=;|" & vTable
+                f.TableLayoutPanel1.GetControlFromPosition(3, vRow).Text = "GsGoCMCloud|" & vTable
+            Next
+            ClickOn(f.butSave)
+            ' A line of a project that is gone is skipped.
+            File.AppendAllText(modGeoSyncGo.g_RootData & "\common\Preferences\" & blob.GoUser.GoUID & "_Monitoring.txt", "p-gone,f-gone,x,GsGoCMCloud|x,False,False" & vbCrLf)
+
+            f.LoadTable()
+            Assert.Equal(2, f.TableLayoutPanel1.RowCount)
+            Assert.Equal({"Hydrants:ServiceCall", "Hydrants:Inspection"}, f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray())
+            Assert.Equal("GsGoCMCloud|tblEvent_ID", f.TableLayoutPanel1.GetControlFromPosition(3, 1).Text)
+            ClickOn(f.Button5)
+            Assert.Equal({"Running", "Running"}, f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text).ToArray())
+            f.CloseProcesses()
+        End Using
+    End Sub
+
 #End Region
 
 #Region "Publishing"
