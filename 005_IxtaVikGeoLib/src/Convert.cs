@@ -37,9 +37,9 @@ namespace IxtaVik.GeoLib
             // in the input.
             xmlDocument.XmlResolver = null;
             xmlDocument.LoadXml(xmlString);
-            // FirstChild is the first node of the document, so a leading XML declaration or
-            // comment would be read here instead of the element holding the coordinates.
-            XmlNode firstChild = xmlDocument.FirstChild;
+            // DocumentElement is the root element of the document, so a leading XML declaration or
+            // comment is skipped and the element holding the coordinates is read.
+            XmlNode firstChild = xmlDocument.DocumentElement;
             List<object> list4 = new List<object>();
             if (firstChild.HasChildNodes)
             {
@@ -76,7 +76,7 @@ namespace IxtaVik.GeoLib
             XmlDocument xmlDocument = new XmlDocument();
             xmlDocument.XmlResolver = null;
             xmlDocument.LoadXml(xmlString);
-            XmlNode firstChild = xmlDocument.FirstChild;
+            XmlNode firstChild = xmlDocument.DocumentElement;
             if (firstChild.HasChildNodes)
             {
                 for (int i = 0; i < firstChild.ChildNodes.Count; i += 2)
