@@ -39,6 +39,18 @@ public class ConvertTests
     }
 
     [Fact]
+    public void PolygonAndPolylineToJson_ReadThePositionsAfterAnXmlDeclaration()
+    {
+        const string positions = "<x>5</x><y>6</y><x>7</x><y>8</y><x>5</x><y>6</y>";
+        var polygon = JObject.Parse(GeoConvert.PolygonToJson(5, 6,
+            "<?xml version=\"1.0\"?><!-- outline --><ring>" + positions + "</ring>"));
+        Assert.Equal(3, polygon["geometries"][1]["coordinates"].ToObject<double[][][]>()[0].Length);
+        var line = JObject.Parse(GeoConvert.PolylineToJson(5, 6,
+            "<?xml version=\"1.0\"?><line>" + positions + "</line>"));
+        Assert.Equal(new[] { 7.0, 8.0 }, line["geometries"][1]["coordinates"].ToObject<double[][]>()[1]);
+    }
+
+    [Fact]
     public void PolygonToJson_RefusesXmlThatIsNotWellFormed()
     {
         Assert.Throws<XmlException>(() => GeoConvert.PolygonToJson(0, 0, "<ring><x>1</x>"));
