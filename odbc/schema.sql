@@ -59,7 +59,7 @@ CREATE TABLE IF NOT EXISTS GsLayers (
   FeatureCnt INT, minx FLOAT, miny FLOAT, maxx FLOAT, maxy FLOAT, ZoomMin INT, ZoomMax INT,
   LayerStyle NVARCHAR(250) COLLATE NOCASE);
 
--- Tables clsAutoProcess writes besides the table a process is set to (J2): UpdateCallResolved on
+-- Tables clsAutoProcess writes besides the table a process is set to: UpdateCallResolved on
 -- GsCitizenCall, UpdateNextInspDate on the other three. They are workflow tables, so they carry
 -- the columns of clsWorkFlows.CreateWorkFlow (point type, with its defaults), WebID (read for
 -- "ma"/"ma2" accounts) and the columns clsAutoProcess sets. A process may also write straight

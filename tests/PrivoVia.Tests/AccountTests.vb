@@ -1,9 +1,9 @@
-' Issue 16: the account screens on the account web service: frmAddAccount (add, update, change
+' The account screens on the account web service: frmAddAccount (add, update, change
 ' password), frmAccountInfo as Form1's "info" screen (clsScreen1; pc mode's tree) shows and saves it, and
 ' frmAccountLookup as frmLogon opens it (search by WebID or the open-plan SQL). Every call goes
 ' through the program's own client g_Web (XgGsService.Service1) to the stand-in server
 ' stubs/XgGsService, which the fixture starts on the port of the program's setting.
-' For tests/PrivoVia.Tests once 002 compiles; needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />
+' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />
 ' (the globals and the forms' controls are Friend), <Reference Include="System.Web.Services" />, a
 ' ProjectReference to ..\..\stubs\XgGsService\XgGsService.vbproj (its exe is copied beside the
 ' tests), the ODBC environment of tests/run.sh (DSN GsGo on a fresh data folder) and Collection.vb.

@@ -1,5 +1,5 @@
-' Issue 24: the admin tool, shared projects, messages, media import, map export/import and the
-' layer export, for tests/PrivoVia.Tests once 002 compiles. Needs 002's
+' The admin tool, shared projects, messages, media import, map export/import and the
+' layer export. Needs 002's
 ' <InternalsVisibleTo Include="PrivoVia.Tests" /> (the forms' controls and the globals are Friend),
 ' the stubs 002 references (StorageClient, SimpleCrypto, VB6Compat) and the collection
 ' "PrivoVia globals" (Collection.vb). Each test keeps its cloud (GSGO_CLOUD) and files in a new

@@ -1,6 +1,6 @@
-' Issue 14: frmDesktop, the main window: sign-in through LoginForm1, the project list it fills, the
-' expiry check, and the pick dialogs the jobs read (frmPickTable, frmGrid). For tests/PrivoVia.Tests
-' once 002 compiles; needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" /> (modGeoSyncGo and
+' frmDesktop, the main window: sign-in through LoginForm1, the project list it fills, the
+' expiry check, and the pick dialogs the jobs read (frmPickTable, frmGrid). Needs
+' 002's <InternalsVisibleTo Include="PrivoVia.Tests" /> (modGeoSyncGo and
 ' the forms' controls are Friend). Each test keeps its cloud in a new folder (GSGO_CLOUD) and makes
 ' its account with the admin tool (frmManageContainers' Add, answered in frmIDMaker). The program's
 ' data folder is the user's, as frmDesktop_Load sets it (Documents\GeoSync Go\Manager).

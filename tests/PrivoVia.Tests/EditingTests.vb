@@ -1,6 +1,6 @@
-' Issue 22: feature editing (frmEditFeature), inspection updates (frmInspectionUpdate), building a
-' layer from an ODBC table (frmBuildGseXML2) and the print template (frmRazorPreview), for
-' tests/PrivoVia.Tests once 002 compiles. Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />
+' Feature editing (frmEditFeature), inspection updates (frmInspectionUpdate), building a
+' layer from an ODBC table (frmBuildGseXML2) and the print template (frmRazorPreview).
+' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />
 ' and the ODBC environment of tests/run.sh (odbc/env.sh, MONO_IOMAP=all). The DSN GsGoCMCloud is the
 ' account's database: GetConnectionString turns it into Database=<WebID>L, the SQLite file of that
 ' name in the working folder, so each test runs in its own temp folder with its own WebID and makes

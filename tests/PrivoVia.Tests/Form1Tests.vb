@@ -1,9 +1,9 @@
-' Issue 15: Form1, the older Manager shell: the tree of screens for a manager account, a node's
+' Form1, the older Manager shell: the tree of screens for a manager account, a node's
 ' screen shown in the right-hand panel, frmSupport's lists (cloud folder and local folder) and
 ' the screens written for it (GPS console, storage, linked media, media monitor, SQL import);
-' issue 26: the account's devices, a screen the tree now reaches; issue 31: the MCM/BMP summary's
+' the account's devices, a screen the tree now reaches; the MCM/BMP summary's
 ' reports in the project's Reports folder, and frmSupport's download of checked cloud files.
-' For tests/PrivoVia.Tests once 002 compiles; needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />,
+' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />,
 ' the ODBC environment of tests/run.sh (GsGo DSN) and Collection.vb ("PrivoVia globals").
 ' Form1 is never shown here: its Load reads the mode from the command line and ends the process
 ' for any other; its content is shown in a plain window instead.

@@ -1,5 +1,5 @@
-' Issue 21: the form builder (frmManageForms), the report form (frmReport), the report manager
-' (frmReportManager) and GoXMLHandler's report layers, for tests/PrivoVia.Tests once 002 compiles.
+' The form builder (frmManageForms), the report form (frmReport), the report manager
+' (frmReportManager) and GoXMLHandler's report layers.
 ' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" /> (the forms' controls and
 ' modGeoSyncGo are Friend), the stubs 002 references and the ODBC environment of tests/run.sh.
 ' Each test keeps its cloud (GSGO_CLOUD) and its data folders in a new temp folder and makes its

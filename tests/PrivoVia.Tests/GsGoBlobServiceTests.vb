@@ -1,4 +1,4 @@
-' Issue 11: GsGoBlobService, the program's cloud class, for tests/PrivoVia.Tests once 002 compiles.
+' GsGoBlobService, the program's cloud class.
 ' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" /> (entity keys, GoUser's session
 ' fields and modGeoSyncGo are Friend) and the stubs 002 references (StorageClient, SimpleCrypto).
 ' Each test keeps its cloud in a new folder (GSGO_CLOUD); the collection "PrivoVia globals"

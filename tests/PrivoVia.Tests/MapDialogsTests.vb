@@ -1,7 +1,7 @@
-' Issue 19: the map dialogs: map settings (frmMapSettings, gosettings.xml), base layers
+' The map dialogs: map settings (frmMapSettings, gosettings.xml), base layers
 ' (frmBaseLayers), Find XY (frmFindXY), the search file builder (frmGsGoSearch), the address search (frmSearchAddress), the tile option
 ' (frmTileBuilder, frmPickOption), the layer merge (frmLayerSettings, frmMergeXML), IPS tools and
-' new maps (frmAddPublicMap). For tests/PrivoVia.Tests once 002 compiles; needs 002's
+' new maps (frmAddPublicMap). Needs 002's
 ' <InternalsVisibleTo Include="PrivoVia.Tests" />, the ODBC environment of tests/run.sh and
 ' Collection.vb ("PrivoVia globals"). Each test keeps its cloud (GSGO_CLOUD) and data folder in a
 ' new folder and makes its account and project through the program's own cloud class. The web

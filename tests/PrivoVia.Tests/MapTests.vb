@@ -1,6 +1,6 @@
-' Issues 17 and 18: frmMap (its Load, layers, search, identify, measure, the relates and media tabs,
-' the live reference-layer refresh), clsConvexHull, GMapMarker_AVA and clsSyncMedia. For
-' tests/PrivoVia.Tests once 002 compiles; needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />
+' frmMap (its Load, layers, search, identify, measure, the relates and media tabs,
+' the live reference-layer refresh), clsConvexHull, GMapMarker_AVA and clsSyncMedia. Needs
+' 002's <InternalsVisibleTo Include="PrivoVia.Tests" />
 ' and the ODBC environment of tests/run.sh (odbc/env.sh: the GsGo DSN on SQLite). Each test makes its
 ' own tables (unique names), its project folder and its cloud (GSGO_CLOUD) in a new lower-case temp
 ' folder, and its account as the admin tool does (AddGoContainer, then the account's fields).

@@ -1,4 +1,4 @@
-' Issue 13: modGeoSyncGo's shared helpers and types, for tests/PrivoVia.Tests once 002 compiles.
+' modGeoSyncGo's shared helpers and types.
 ' The project needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" /> (the helpers are Friend),
 ' the stubs 002 references (CryptoXML for GetMapSetting) and the ODBC environment of tests/run.sh
 ' (odbc/env.sh: the GsGo DSN on SQLite). Paths are absolute, so MONO_IOMAP=all maps the program's

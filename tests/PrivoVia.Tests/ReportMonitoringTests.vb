@@ -1,5 +1,5 @@
-' Issue 23: report monitoring and publishing (frmAutoODBCUpdate, clsAutoProcess, clsGoHydrantCalc,
-' frmAutoPublish, clsCacheTiles, frmODBCEventID), for tests/PrivoVia.Tests once 002 compiles.
+' Report monitoring and publishing (frmAutoODBCUpdate, clsAutoProcess, clsGoHydrantCalc,
+' frmAutoPublish, clsCacheTiles, frmODBCEventID).
 ' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />, the stubs 002 references
 ' (StorageClient, GMap.NET, SimpleCrypto) and the ODBC environment of tests/run.sh (odbc/env.sh).
 ' Each test keeps its cloud (GSGO_CLOUD) and data in a new folder and works there: the account's

@@ -1,5 +1,5 @@
-' Issue 25: the road and address tools on the gsgofpcloud tables, the water network, clsToByteArray.
-' For tests/PrivoVia.Tests once 002 compiles; needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />
+' The road and address tools on the gsgofpcloud tables, the water network, clsToByteArray.
+' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />
 ' (LoadTool, OpenRoadTool, clsNetwork and the forms' controls are Friend) and the ODBC environment of
 ' tests/run.sh (odbc/env.sh). GetConnectionString turns "dsn=gsgofpcloud" into a SQL Server string
 ' with Database=<WebID>L, which SQLite opens in the working folder: each test works in a new folder

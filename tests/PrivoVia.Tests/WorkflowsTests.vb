@@ -4,7 +4,7 @@ Imports PrivoVia
 Imports PrivoVia.GeoSyncGo
 
 ''' <summary>
-''' WorkflowWizard (issue 20) as the desktop opens it: a signed-in account with a project, the
+''' WorkflowWizard as the desktop opens it: a signed-in account with a project, the
 ''' "GsGO Cloud Connection" (DSN GsGoCMCloud, which GetConnectionString turns into the account's
 ''' database, the SQLite file &lt;WebID&gt;L in the working folder, made from odbc/schema.sql) and
 ''' the cloud stand-in (GSGO_CLOUD). Dialogs are answered as a user would. The owner probe and
