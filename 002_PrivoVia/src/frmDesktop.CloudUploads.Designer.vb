@@ -1,4 +1,0 @@
-Partial Class frmDesktop
-    Inherits System.Windows.Forms.Form
-
-End Class
