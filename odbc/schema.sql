@@ -1,14 +1,14 @@
 -- Tables the program's jobs read and write, in SQLite's dialect. odbc/env.sh makes each DSN's
 -- file (gsgo, gsgocmcloud, gsgofpcloud, gsgoips) from this one schema, so every file has every
 -- table. Columns and types come from the code's own CREATE TABLE statements (clsWorkFlows.vb,
--- frmGISSpatial.2.vb), which are T-SQL and fail on SQLite, or, where the code has none, from the
+-- frmGISSpatial.Layers.vb), which are T-SQL and fail on SQLite, or, where the code has none, from the
 -- columns the code reads and writes. GsID is the key OdbcCommandBuilder needs; text columns
 -- without a length in the code are NVARCHAR(250), as in the code's own tables. No rows. Text
 -- columns are COLLATE NOCASE: they compare without regard to case, as under SQL Server's default.
 
 -- DSN GsGoCMCloud (the workflow database).
 -- Workflow list: WorkflowWizard, frmWorkflows, frmAutoODBCUpdate (reportlocaltime), frmDesktop.
--- clsWorkFlows.CreateWorkFlowTable; WorkFlowWizard.7.vb FillWorkflows adds the last six columns
+-- clsWorkFlows.CreateWorkFlowTable; WorkflowWizard.Views.vb FillWorkflows adds the last six columns
 -- and fills them with 0 and ''.
 CREATE TABLE IF NOT EXISTS GsWorkflows (
   GsID INTEGER PRIMARY KEY AUTOINCREMENT,

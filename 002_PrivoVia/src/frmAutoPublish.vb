@@ -58,7 +58,7 @@ Partial Public Class frmAutoPublish
 
     Private m_DTLast As DataTable
     ''' <summary>
-    ''' Friend, like its delegate, so the desktop (frmDesktop.12.vb) can handle it.
+    ''' Friend, like its delegate, so the desktop (frmDesktop.MenuCommands.vb) can handle it.
     ''' </summary>
     Friend Event PublishStatus As PublishStatusEventHandler
 End Class

@@ -13,7 +13,7 @@ Friend Class frmSelectWorkflow
         End Get
     End Property
 
-    ''' <summary>The folder the template export writes to (WorkflowWizard.9.vb).</summary>
+    ''' <summary>The folder the template export writes to (WorkflowWizard.ImportExport.vb).</summary>
     Friend Shared Function TemplateFolder() As String
         Return Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\GeoSync Go\Export\WorkFlowTemplates"
     End Function

@@ -33,7 +33,7 @@ Public Class OdbcTests
         Run("INSERT INTO GsGoFieldOptions (GsFieldName, GsFieldOption, WebID) VALUES (?, ?, ?)", "roof", "NA;NA,Hip;Hip", "template")
         Run("INSERT INTO GsGoFieldOptions (GsFieldName, GsFieldOption, WebID) VALUES (?, ?, ?)", "wall", "NA;NA", "web1")
 
-        ' The template options, as frmLogon reads them (002 frmLogon.3.vb:181).
+        ' The template options, as frmLogon reads them (002 frmLogon.OpenProject.vb:181).
         Dim cn As New clsCN
         Dim ds As DataSet = cn.modGetOdbcDataSet(CS, "select * from gsgofieldoptions where webid = 'template'", "gsgo", "")
 

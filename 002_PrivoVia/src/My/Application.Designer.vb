@@ -8,7 +8,7 @@ Namespace My
 
         ''' <summary>
         ''' frmDesktop is the main window; a first argument of one of Form1's modes (manager,
-        ''' ixtavik, support, pc; Form1.2.vb) starts the older Manager shell instead.
+        ''' ixtavik, support, pc; Form1.Startup.vb) starts the older Manager shell instead.
         ''' </summary>
         Protected Overrides Sub OnCreateMainForm()
             ' Lets OdbcConnection.GetSchema list an ODBC source's tables under Mono (003's OdbcMetaData).
