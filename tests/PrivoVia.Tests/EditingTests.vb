@@ -78,7 +78,7 @@ Public Class EditingTests
                 sDir = sDir.Parent
             End While
         Next
-        Return "/work/main/odbc/schema.sql"
+        Return ""
     End Function
 
     Private Shared Sub Exec(ByVal argSQL As String)

@@ -1,7 +1,7 @@
 ' Form1, the older Manager shell: the tree of screens for a manager account, a node's
 ' screen shown in the right-hand panel, frmSupport's lists (cloud folder and local folder) and
-' the screens written for it (GPS console, storage, linked media, media monitor, SQL import);
-' the account's devices, a screen the tree now reaches; the MCM/BMP summary's
+' the tree's other screens (GPS console, storage, linked media, media monitor, SQL import);
+' the account's devices screen; the MCM/BMP summary's
 ' reports in the project's Reports folder, and frmSupport's download of checked cloud files.
 ' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" />,
 ' the ODBC environment of tests/run.sh (GsGo DSN) and Collection.vb ("PrivoVia globals").

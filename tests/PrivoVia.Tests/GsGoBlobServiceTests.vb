@@ -2,7 +2,7 @@
 ' Needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" /> (entity keys, GoUser's session
 ' fields and modGeoSyncGo are Friend) and the stubs 002 references (StorageClient, SimpleCrypto).
 ' Each test keeps its cloud in a new folder (GSGO_CLOUD); the collection "PrivoVia globals"
-' (defined with the modGeoSyncGo tests) runs the tests that touch g_Blob one at a time.
+' (Collection.vb) runs the tests that touch g_Blob one at a time.
 Imports PrivoVia
 Imports PrivoVia.GeoSyncGo
 

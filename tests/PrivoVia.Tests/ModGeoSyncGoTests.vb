@@ -2,8 +2,8 @@
 ' The project needs 002's <InternalsVisibleTo Include="PrivoVia.Tests" /> (the helpers are Friend),
 ' the stubs 002 references (CryptoXML for GetMapSetting) and the ODBC environment of tests/run.sh
 ' (odbc/env.sh: the GsGo DSN on SQLite). Paths are absolute, so MONO_IOMAP=all maps the program's
-' backslashes. The collection "PrivoVia globals" (Collection.vb beside this file; keep one
-' definition in the project) runs the tests that touch the module's globals one at a time.
+' backslashes. The collection "PrivoVia globals" (Collection.vb) runs the tests that touch the
+' module's globals one at a time.
 Imports System.Data.Odbc
 Imports PrivoVia
 Imports PrivoVia.GeoSyncGo
