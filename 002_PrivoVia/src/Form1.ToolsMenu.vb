@@ -359,11 +359,11 @@ Partial Public Class Form1
                             ' Only the exact text "Generic Report" opens the built-in viewer; any
                             ' other choice is run as a program from PrintBin.
                             If fPrint.ListBox1.SelectedItem = "Generic Report" Then
-                                Dim sPicker As New GarraNo.Form1
-                                sPicker.ReportPath = CheckforSlash(g_RootData) & "_Temp\Printing"
-                                sPicker.ShowDialog()
-                                sPicker.Dispose()
-                                sPicker = Nothing
+                                Dim reportViewer As New GarraNo.Form1
+                                reportViewer.ReportPath = CheckforSlash(g_RootData) & "_Temp\Printing"
+                                reportViewer.ShowDialog()
+                                reportViewer.Dispose()
+                                reportViewer = Nothing
 
                             Else
                                 Dim myProcess As New Process()

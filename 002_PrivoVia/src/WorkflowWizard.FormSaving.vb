@@ -1,9 +1,8 @@
 ''' <summary>
-''' The WorkflowWizard jobs whose controls had no handler: the form list's Add, Update, Save and
-''' Cancel with the project assignment, the workflow definition's add column, move up, pick
-''' options and feature drag, the map layer's order and build, and the data import. GetProjects
-''' and ImportDBF, which the wizard calls but only frmManageForms and frmWorkflows had, are here
-''' in the wizard's own form.
+''' WorkflowWizard's form list (Add, Update, Save and Cancel, with the project assignment), the
+''' workflow definition's add column, move up, pick options and feature drag, the map layer's
+''' order and build, and the data import; GetProjects and ImportDBF are the wizard's own, like
+''' the members of those names in frmManageForms and frmWorkflows.
 ''' </summary>
 Partial Public Class WorkflowWizard
 
@@ -24,7 +23,7 @@ Partial Public Class WorkflowWizard
                     gform.FormDefinition = ""
                     gform.WorkflowID = g_Blob.GoUser.WebID & "." & txtWFTable.Text
                     gform.OfficeProcess = "Simple WF:vw" & txtWFTable.Text & "|False|False"
-                    gform.InUse = 0
+                    gform.InUse = GeoSyncGo.InUseTypes.NotInUse
                     If g_Blob.UpdateGoForm(gform) Then
                         gform = g_Blob.QueryGoForm(g_Blob.GoUser.WebID, guidform)
                         Dim rs As ListViewItem = lsvForms.Items.Add(gform.FormName)
@@ -187,8 +186,8 @@ Partial Public Class WorkflowWizard
                     If pf.FormID.ToLower = gform.FormID.ToLower Then
                         li.Checked = True
                         If m_ActiveItem.SubItems.Count > 1 Then m_ActiveItem.SubItems(1).Text = "Yes"
-                        If gform.InUse = 0 Then
-                            gform.InUse = 1
+                        If gform.InUse = GeoSyncGo.InUseTypes.NotInUse Then
+                            gform.InUse = GeoSyncGo.InUseTypes.InUse
                             g_Blob.UpdateGoForm(gform)
                         End If
                     End If
@@ -558,8 +557,8 @@ Partial Public Class WorkflowWizard
             Dim aFields As String() = GetMapLayerFieldList()
             For Each item As ListViewItem In ListView4.Items
                 If item.Checked Then
-                    Dim obj As GoProjectEntity = item.Tag
-                    Dim szFile As String = szFolder & obj.GoProjectID & "\GeoSearchLayers\" & txtWFName.Text & If(bInspection, "Inspection", "") & ".gse.xml"
+                    Dim project As GoProjectEntity = item.Tag
+                    Dim szFile As String = szFolder & project.GoProjectID & "\GeoSearchLayers\" & txtWFName.Text & If(bInspection, "Inspection", "") & ".gse.xml"
                     WriteODBCtoXML(aFields, m_ODBC.CS, "lyr" & gTable, 1, "MUID_G", szFile, szKeyFields, New List(Of String), txtMapDefaults.Text, txtRelates.Text, "", gTable, lAutoPublish)
                 End If
             Next

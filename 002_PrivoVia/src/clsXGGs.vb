@@ -106,7 +106,7 @@ Public Class clsXGGs
         m_Results = NewResults("Address")
         Dim parts() As String = argText.Trim.Split(New Char() {" "c}, 2, StringSplitOptions.RemoveEmptyEntries)
         If parts.Length < 2 OrElse Not IsNumeric(parts(0)) Then Return False
-        Dim num As Integer = CInt(Val(parts(0)))
+        Dim houseNumber As Integer = CInt(Val(parts(0)))
         Dim street As String = parts(1).Trim.ToUpper
         Dim roads As DataTable = ReadTable("select * from roadslayer", "roadslayer")
         If roads Is Nothing Then Return False
@@ -114,12 +114,12 @@ Public Class clsXGGs
         For Each rw As DataRow In roads.Rows
             If Not rw("fullname").ToString.ToUpper.StartsWith(street) Then Continue For
             Dim t As Double
-            If Not InRange(num, rw("lfrom"), rw("lto"), t) AndAlso Not InRange(num, rw("rfrom"), rw("rto"), t) Then Continue For
+            If Not InRange(houseNumber, rw("lfrom"), rw("lto"), t) AndAlso Not InRange(houseNumber, rw("rfrom"), rw("rto"), t) Then Continue For
             If pnts Is Nothing Then pnts = ReadTable("select * from pnts", "pnts")
             Dim x, y As Double
             PointAlong(rw, pnts, t, x, y)
             ConvertXY(x, y)
-            AddResult(num.ToString & " " & rw("fullname").ToString, rw, x, y)
+            AddResult(houseNumber.ToString & " " & rw("fullname").ToString, rw, x, y)
         Next
         Return m_Results.Tables(0).Rows.Count > 0
     End Function
@@ -215,11 +215,11 @@ Public Class clsXGGs
             Else
                 rFrom = CInt(Val(bestRow("rfrom").ToString)) : rTo = CInt(Val(bestRow("rto").ToString))
             End If
-            Dim num As Integer = CInt(rFrom + bestT * (rTo - rFrom))
+            Dim houseNumber As Integer = CInt(rFrom + bestT * (rTo - rFrom))
             ' The number takes the odd/even of its range, one step back toward the range's start.
-            If rFrom <> 0 AndAlso (num Mod 2) <> (rFrom Mod 2) Then num -= Math.Sign(rTo - rFrom)
+            If rFrom <> 0 AndAlso (houseNumber Mod 2) <> (rFrom Mod 2) Then houseNumber -= Math.Sign(rTo - rFrom)
             m_CalcStreet = bestRow("fullname").ToString
-            m_CalcAddress = num.ToString & " " & m_CalcStreet
+            m_CalcAddress = houseNumber.ToString & " " & m_CalcStreet
             m_CalcCounty = bestRow("county").ToString
             m_CalcState = bestRow("state").ToString
             If bestRow("city").ToString <> "" Then m_CalcPlace = "Place:" & bestRow("city").ToString

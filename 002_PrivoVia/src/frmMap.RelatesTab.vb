@@ -338,17 +338,17 @@ Partial Public Class frmMap
     Friend Sub AddXMLFeature()
         Try
             If m_ActiveDS Is Nothing OrElse m_PickPnt Is Nothing OrElse m_PickPnt.IsVisible = False Then Exit Sub
-            Dim ff As Double = m_PickPnt.Position.Lng
-            Dim ss As Double = m_PickPnt.Position.Lat
+            Dim lng As Double = m_PickPnt.Position.Lng
+            Dim lat As Double = m_PickPnt.Position.Lat
             Dim dr As DataRow = m_ActiveDS.Tables(0).Rows.Add()
             dr("fid") = m_ActiveDS.Tables(0).Rows.Count - 1
             If DataTableColumnExists(m_ActiveDS.Tables(0), "muid_g") Then dr("muid_g") = Guid.NewGuid.ToString
-            dr("x1") = ff
-            dr("y1") = ss
-            dr("minx") = ff
-            dr("maxx") = ff
-            dr("miny") = ss
-            dr("maxy") = ss
+            dr("x1") = lng
+            dr("y1") = lat
+            dr("minx") = lng
+            dr("maxx") = lng
+            dr("miny") = lat
+            dr("maxy") = lat
             dr("geometrytype") = "point"
             SaveActiveDSLayer()
             DrawFeatures(m_GsOverlay, m_ActiveDS, True)
@@ -384,25 +384,25 @@ Partial Public Class frmMap
             If DataTableColumnExists(dt, "filter") AndAlso Not IsDBNull(dt.Rows(0).Item("filter")) Then filter = dt.Rows(0).Item("filter")
             Dim workflowId As String = ""
             If DataTableColumnExists(dt, "workflowid") AndAlso Not IsDBNull(dt.Rows(0).Item("workflowid")) Then workflowId = dt.Rows(0).Item("workflowid")
-            Dim MaxDrawFeatures As String = dt.Rows(0).Item("minimumzoom") & "," & dt.Rows(0).Item("maximumzoom") & "," & dt.Rows(0).Item("maxdrawfeatures") & ","
-            If DataTableColumnExists(dt, "group") AndAlso Not IsDBNull(dt.Rows(0).Item("group")) Then MaxDrawFeatures &= dt.Rows(0).Item("group") & ","
+            Dim sMapDefaults As String = dt.Rows(0).Item("minimumzoom") & "," & dt.Rows(0).Item("maximumzoom") & "," & dt.Rows(0).Item("maxdrawfeatures") & ","
+            If DataTableColumnExists(dt, "group") AndAlso Not IsDBNull(dt.Rows(0).Item("group")) Then sMapDefaults &= dt.Rows(0).Item("group") & ","
             Dim relates As String = ""
             If DataTableColumnExists(dt, "relates") AndAlso Not IsDBNull(dt.Rows(0).Item("relates")) Then relates = dt.Rows(0).Item("relates")
             ' The feature fields and their types, up to muid_g, as for the active layer.
-            Dim Select1 As String = ""
+            Dim sFields As String = ""
             For Each dCol As DataColumn In ds.Tables(0).Columns
                 If dCol.Caption.ToLower = "muid_g" Then Exit For
                 Dim sType As String = dCol.DataType.Name.ToLower
                 If sType = "double" OrElse sType = "integer" OrElse sType = "int32" Then
-                    Select1 &= dCol.Caption & "^(number),"
+                    sFields &= dCol.Caption & "^(number),"
                 ElseIf sType = "date" OrElse sType = "datetime" Then
-                    Select1 &= dCol.Caption & "^(date),"
+                    sFields &= dCol.Caption & "^(date),"
                 Else
-                    Select1 &= dCol.Caption & "^(string),"
+                    sFields &= dCol.Caption & "^(string),"
                 End If
             Next
-            Dim cols() As String = Select1.TrimEnd(","c).Split(","c)
-            WriteODBCtoXML(cols, cs, tbl, 1, "MUID_G", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\Reference\" & sRefLayer, myFields, New List(Of String), MaxDrawFeatures, relates, filter, workflowId, 0)
+            Dim cols() As String = sFields.TrimEnd(","c).Split(","c)
+            WriteODBCtoXML(cols, cs, tbl, 1, "MUID_G", CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\Reference\" & sRefLayer, myFields, New List(Of String), sMapDefaults, relates, filter, workflowId, 0)
         Catch ex As Exception
         End Try
     End Sub
