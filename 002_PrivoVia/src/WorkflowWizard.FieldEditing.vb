@@ -371,7 +371,7 @@ Partial Public Class WorkflowWizard
 
             ' Once the form is in use, the field name can no longer be changed. A Date field also
             ' keeps its type.
-            If m_Form.InUse = 1 Then
+            If m_Form.InUse = GeoSyncGo.InUseTypes.InUse Then
                 If dlg.cboType.Text.ToLower = "date" Then
                     dlg.txtName.Enabled = False
                     dlg.cboType.Enabled = False

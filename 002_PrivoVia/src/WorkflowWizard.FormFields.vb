@@ -133,7 +133,7 @@ Partial Public Class WorkflowWizard
                     ' WF:vwInsp|False|False".
                     GFItem.WorkflowID = g_Blob.GoUser.WebID & "." & txtWFTable.Text
                     GFItem.OfficeProcess = "Simple WF:vw" & txtWFTable.Text & "|False|False"
-                    GFItem.InUse = 0                         ' Set in use to false
+                    GFItem.InUse = GeoSyncGo.InUseTypes.NotInUse                         ' Set in use to false
                     Found = g_Blob.UpdateGoForm(GFItem)
                     If Found = True Then
                         '
@@ -230,7 +230,7 @@ Partial Public Class WorkflowWizard
                         ' butCopy_Click relies on Name holding the FormID to find the source form.
                         rs.Name = GoForm.FormID
                         ' An InUse of 0 shows "No"; any other value shows "Yes".
-                        If GoForm.InUse = 0 Then
+                        If GoForm.InUse = GeoSyncGo.InUseTypes.NotInUse Then
                             rs.SubItems.Add("No")
                         Else
                             rs.SubItems.Add("Yes")

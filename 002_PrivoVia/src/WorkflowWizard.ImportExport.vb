@@ -497,7 +497,7 @@ Partial Public Class WorkflowWizard
                         ' WF:vwHydrant|False|False".
                         goForm.WorkflowID = g_Blob.GoUser.WebID & "." & txtWFTable.Text
                         goForm.OfficeProcess = "Simple WF:vw" & txtWFTable.Text & "|False|False"
-                        goForm.InUse = 0
+                        goForm.InUse = GeoSyncGo.InUseTypes.NotInUse
                         If g_Blob.UpdateGoForm(goForm) = True Then
                             'trigger loading of the form in the formmanager screen
 

@@ -164,7 +164,7 @@ Partial Public Class frmDesktop
                     goform.FormName = objform.Name
                     goform.FormDescription = objform.GoForm.FormDescription
                     goform.FormDefinition = objform.GoForm.FormDefinition
-                    goform.InUse = 0
+                    goform.InUse = GeoSyncGo.InUseTypes.NotInUse
                     If modGeoSyncGo.g_Blob.UpdateGoForm(goform) Then
                       Dim gopform As New GoPFormEntity(modGeoSyncGo.g_GoProject.GoProjectID, objform.ID)
                       With gopform
@@ -246,7 +246,7 @@ Partial Public Class frmDesktop
                     goform.FormName = objform.Name
                     goform.FormDescription = objform.GoForm.FormDescription
                     goform.FormDefinition = objform.GoForm.FormDefinition
-                    goform.InUse = 0
+                    goform.InUse = GeoSyncGo.InUseTypes.NotInUse
                     If modGeoSyncGo.g_Blob.UpdateGoForm(goform) Then
                       Dim gopform As New GoPFormEntity(modGeoSyncGo.g_GoProject.GoProjectID, objform.ID)
                       With gopform

@@ -221,7 +221,7 @@ Partial Public Class frmLogon
                                         tDefinition.FormDescription = tItem.GoForm.FormDescription
                                         tDefinition.FormDefinition = tItem.GoForm.FormDefinition
                                         ' New forms start with InUse set to 0.
-                                        tDefinition.InUse = 0
+                                        tDefinition.InUse = GeoSyncGo.InUseTypes.NotInUse
                                         If g_Blob.UpdateGoForm(tDefinition) Then
                                             Dim tpDefinition As New GoPFormEntity(g_GoProject.GoProjectID, tItem.ID)
                                             With tpDefinition
@@ -298,7 +298,7 @@ Partial Public Class frmLogon
                                         tDefinition.FormName = tItem.Name
                                         tDefinition.FormDescription = tItem.GoForm.FormDescription
                                         tDefinition.FormDefinition = tItem.GoForm.FormDefinition
-                                        tDefinition.InUse = 0
+                                        tDefinition.InUse = GeoSyncGo.InUseTypes.NotInUse
                                         If g_Blob.UpdateGoForm(tDefinition) Then
                                             Dim tpDefinition As New GoPFormEntity(g_GoProject.GoProjectID, tItem.ID)
                                             With tpDefinition

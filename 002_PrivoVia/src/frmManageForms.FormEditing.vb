@@ -15,7 +15,7 @@ Partial Public Class frmManageForms
         UserDef.Dock = DockStyle.Fill
         ' InUse = 2 locks the field layout: no adding or deleting fields and no form tools. Any
         ' other value unlocks them.
-        If argItem.InUse = 2 Then
+        If argItem.InUse = GeoSyncGo.InUseTypes.NoEditsAllowed Then
             butAddField.Enabled = False
             butDeleteField.Enabled = False
             ToolStripDropDownButton1.Enabled = False
@@ -260,7 +260,7 @@ Partial Public Class frmManageForms
             End If
 
             ' On a form in use, the field name is locked. Date fields also lock their type.
-            If argTItem.InUse = 1 Then
+            If argTItem.InUse = GeoSyncGo.InUseTypes.InUse Then
                 If argFormItem.cboType.Text.ToLower = "date" Then
 
                     argFormItem.txtName.Enabled = False
@@ -372,8 +372,8 @@ Partial Public Class frmManageForms
                                 If litem Is Nothing = False Then
                                     ' A form used by a project moves from InUse 0 to 1 and is
                                     ' saved. Forms at InUse 2 keep that value.
-                                    If litem.InUse = 0 Then
-                                        litem.InUse = 1
+                                    If litem.InUse = GeoSyncGo.InUseTypes.NotInUse Then
+                                        litem.InUse = GeoSyncGo.InUseTypes.InUse
                                         g_Blob.UpdateGoForm(litem)
                                     End If
                                 End If
@@ -526,7 +526,7 @@ Partial Public Class frmManageForms
                 ' Only forms marked InUse = 1 push the new definition to project copies. The match
                 ' on FormID ignores case. Projects are read from ListView2, so GetProjects must
                 ' have filled it first.
-                If argFormItem.InUse = 1 Then
+                If argFormItem.InUse = GeoSyncGo.InUseTypes.InUse Then
                     For Each litem As ListViewItem In ListView2.Items
                         Dim argproject As frmManageForms.Project = litem.Tag
                         For Each pitem As GeoSyncGo.GoPFormEntity In argproject.GetList()

@@ -40,7 +40,7 @@ Partial Public Class frmManageForms
                 ' Keying the item by FormID lets the list's Items collection find it by ID.
                 Item.Name = itm.FormID
                 ' Any nonzero InUse counts as in use and is shown in green.
-                If itm.InUse = 0 Then
+                If itm.InUse = GeoSyncGo.InUseTypes.NotInUse Then
                     Item.SubItems.Add("No")
                 Else
                     Item.SubItems.Add("Yes")
@@ -79,7 +79,7 @@ Partial Public Class frmManageForms
                     ' distinct.
                     gform.FormName = "NewForm-" & gform.FormID
                     gform.FormDefinition = ""
-                    gform.InUse = 0
+                    gform.InUse = GeoSyncGo.InUseTypes.NotInUse
                     If g_Blob.UpdateGoForm(gform) Then
                         ' Re-read after the update so the item's Tag holds the record as stored.
                         gform = g_Blob.QueryGoForm(g_Blob.GoUser.WebID, guidform)
@@ -114,7 +114,7 @@ Partial Public Class frmManageForms
                     gform.FormName = argFrm.Name
                     gform.FormDescription = argFrm.GoForm.FormDescription
                     gform.FormDefinition = argFrm.GoForm.FormDefinition
-                    gform.InUse = 0
+                    gform.InUse = GeoSyncGo.InUseTypes.NotInUse
                     If g_Blob.UpdateGoForm(gform) Then
                         gform = g_Blob.QueryGoForm(g_Blob.GoUser.WebID, guidform)
                         Dim Item = Me.lsvForms.Items.Add(gform.FormName)

@@ -178,7 +178,7 @@ Partial Public Class frmManageForms
                     ' The copy is written under the new GUID, so the source form is left as it
                     ' was.
                     objGoForm.RowKey = strGuid
-                    objGoForm.InUse = 0
+                    objGoForm.InUse = GeoSyncGo.InUseTypes.NotInUse
 
                     If g_Blob.UpdateGoForm(objGoForm) Then
                         ' Read back by the new key so the list item holds the stored copy.

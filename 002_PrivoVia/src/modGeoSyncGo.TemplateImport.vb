@@ -175,7 +175,7 @@ Partial Module modGeoSyncGo
                                     .WorkflowID = g_Blob.GoUser.WebID & "." & wfName
                                     .OfficeProcess = newformImport.OfficeProcess
                                     ' Imported forms start out marked as not in use.
-                                    .InUse = 0
+                                    .InUse = GeoSyncGo.InUseTypes.NotInUse
                                 End With
 
                                 If g_Blob.UpdateGoForm(currentForm) = True Then

@@ -429,7 +429,7 @@ Partial Module modGeoSyncGo
                                 ' example, WebID "w1" and "Valves" give "w1.Valves".
                                 form.WorkflowID = g_Blob.GoUser.WebID & "." & wfName
                                 form.OfficeProcess = f.OfficeProcess
-                                form.InUse = 0
+                                form.InUse = GeoSyncGo.InUseTypes.NotInUse
                                 tf = g_Blob.UpdateGoForm(form)
                                 If tf = True Then
                                     Dim form2 As GoPFormEntity = g_Blob.QueryGoPForm(g_GoProject.GoProjectID, f.ID)
@@ -620,7 +620,7 @@ Partial Module modGeoSyncGo
                                 form.FormDefinition = f.GoForm.FormDefinition
                                 form.WorkflowID = g_Blob.GoUser.WebID & "." & wfName
                                 form.OfficeProcess = f.OfficeProcess
-                                form.InUse = 0
+                                form.InUse = GeoSyncGo.InUseTypes.NotInUse
                                 tf = g_Blob.UpdateGoForm(form)
                                 If tf = True Then
                                     Dim form2 As GoPFormEntity = g_Blob.QueryGoPForm(g_GoProject.GoProjectID, f.ID)
