@@ -88,6 +88,7 @@ Partial Public Class frmManageForms
                         Item.Tag = gform
                         ' Keyed by FormID as GetForms keys its items; Copy and GetProjects look it up.
                         Item.Name = gform.FormID
+                        Item.SubItems.Add("No")
                         Item.Selected = True
                     Else
                         MsgBox("Unable to complete process ")
@@ -122,6 +123,7 @@ Partial Public Class frmManageForms
                         Item.Tag = gform
                         ' Keyed by FormID as GetForms keys its items; Copy and GetProjects look it up.
                         Item.Name = gform.FormID
+                        Item.SubItems.Add("No")
                         Item.Selected = True
                     Else
                     End If

@@ -189,6 +189,7 @@ Partial Public Class frmManageForms
                         lsvItem.ImageKey = "bluearrow"
                         lsvItem.Tag = objGoForm
                         lsvItem.Name = objGoForm.FormID
+                        lsvItem.SubItems.Add("No")
                         lsvItem.Selected = True
                     Else
                         MsgBox("Unable to complete process ")

@@ -73,6 +73,8 @@ Public Class FormsReportsTests
         Assert.True(blob.AddGoProject("p-21"))
         Dim project As GoProjectEntity = blob.QueryGoProject("p-21")
         project.Description = "Hydrants"
+        project.ProjectType = "Private"
+        project.IsActive = 1
         project.WebID = blob.GoUser.WebID
         Assert.True(blob.UpdateGoProject(project))
         modGeoSyncGo.g_GoProject = project
@@ -154,6 +156,29 @@ Public Class FormsReportsTests
         Dim layout As TableLayoutPanel = tabs.SelectedTab.Controls.OfType(Of TableLayoutPanel).Single()
         Assert.Equal({"Group2", "psi", ""}, layout.Controls.Cast(Of Control).Select(Function(c) c.Text))
         Assert.IsType(Of TextBox)(layout.Controls(2))
+    End Sub
+
+    <Fact>
+    Public Sub FormBuilder_AssigningANewFormToTheProject_MarksItInUse()
+        SignInWithProject("ann@example.org")
+        Dim frm As New frmManageForms
+        frm.GetForms()
+        frm.GetProjects()
+        frm.Show()
+        frm.butAdd.PerformClick()
+        ' Assign tab: the project picked, the form checked in Add Form(s), then Update.
+        frm.TabControl1.SelectedIndex = 1
+        frm.ListView2.Items(0).Selected = True
+        Answer(Of frmPickDevice)(Sub(d)
+                                     d.lsv.Items(0).Checked = True
+                                     d.Button2.PerformClick()
+                                 End Sub)
+        frm.tlAddDevices.PerformClick()
+        frm.tlUpdateFormAssignments.PerformClick()
+
+        Dim saved As GoFormEntity = modGeoSyncGo.g_Blob.QueryGoForms(modGeoSyncGo.g_Blob.GoUser.WebID).Single()
+        Assert.Equal(CInt(InUseTypes.InUse), CInt(saved.InUse))
+        Assert.Equal("Yes", frm.lsvForms.Items(0).SubItems(1).Text)
     End Sub
 
     <Fact>
