@@ -25,7 +25,7 @@ Public Class clsRTF
         Return "\tab "
     End Function
     Function RTF_u(argText As String) As String
-        Return "\u " & argText & "\u0"
+        Return "\ul " & argText & "\ul0"
     End Function
     Function RTF_b(argText As String) As String
 
@@ -44,8 +44,8 @@ Public Class clsRTF
         Return "\qc " & argText
     End Function
     Function RTF_Justify(argText As String) As String
-        ' \ql sets left alignment.
-        Return "\ql " & argText
+        ' \qj sets justified alignment.
+        Return "\qj " & argText
     End Function
 
     ''' <summary>
@@ -137,6 +137,8 @@ Public Class clsRTF
                 Clipboard.SetImage(thumbnail1)
                 .Paste()
             End With
+            thumbnail1.Dispose()
+            img.Dispose()
         Next
 
         Return rtb.Rtf
@@ -154,6 +156,7 @@ Public Class clsRTF
         Dim g As Graphics = rtb.CreateGraphics
         Dim f As New Font("Segoe UI", 10, FontStyle.Bold)
         Dim fSize As SizeF = g.MeasureString(argText1, f)
+        g.Dispose()
 
         argText1 = "  " & argText1.ToUpper & "" & vbTab & "  "
         rtb.Text = argText1 & argText2
@@ -165,7 +168,9 @@ Public Class clsRTF
         rtb.Select(argText1.Length, argText2.Length)
         rtb.SelectionFont = New Font(New FontFamily("Segoe UI"), 11, FontStyle.Regular, GraphicsUnit.Point)
 
-        Return rtb.Rtf
+        Dim result As String = rtb.Rtf
+        rtb.Dispose()
+        Return result
     End Function
     ''' <summary>
     ''' Small text is 10 point; the two flags combine into four font styles.
@@ -265,8 +270,8 @@ Public Class clsRTF
 
             rtf = rtf & "{"
             For col = 1 To ColCount
-                ' Field values are written as they come, in column order.
-                rtf = rtf & myDr(col - 1) & "\cell "
+                ' Field values are escaped and written in column order.
+                rtf = rtf & RtfEscape(myDr(col - 1)) & "\cell "
             Next
             rtf = rtf & "}"
 
@@ -282,5 +287,9 @@ Public Class clsRTF
         Next
 
         Return rtf
+    End Function
+    Private Function RtfEscape(value As Object) As String
+        Dim s As String = value & ""
+        Return s.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
     End Function
 End Class

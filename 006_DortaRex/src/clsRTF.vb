@@ -21,7 +21,7 @@ Public Class clsRTF
         RTF_tab = "\tab "
     End Function
     Public Function RTF_u(ByVal argText As String) As String
-        RTF_u = "\u " & argText & "\u0"
+        RTF_u = "\ul " & argText & "\ul0"
     End Function
     Public Function RTF_b(ByVal argText As String) As String
         ' The space ends the opening control word. The closing \b0 has none, so text after it must
@@ -40,7 +40,7 @@ Public Class clsRTF
         RTF_Center = "\qc " & argText
     End Function
     Public Function RTF_Justify(ByVal argText As String) As String
-        RTF_Justify = "\ql " & argText
+        RTF_Justify = "\qj " & argText
     End Function
     Public Function RTF_H1(ByVal argText As String, Optional ByVal argUnderline As Boolean = False) As String
         ' A hidden RichTextBox builds the RTF, so the result is a whole RTF document with its own
@@ -235,8 +235,8 @@ Public Class clsRTF
 
             For cell = 1 To NumFields
                 ' The reader index is zero-based while cell counts from 1. Values are appended as
-                ' they are, without escaping.
-                RTF_BuildTable = RTF_BuildTable & myReader(cell - 1) & "\cell "
+                ' text with backslashes and braces escaped.
+                RTF_BuildTable = RTF_BuildTable & Replace(Replace(Replace(myReader(cell - 1) & "", "\", "\\"), "{", "\{"), "}", "\}") & "\cell "
             Next
             RTF_BuildTable = RTF_BuildTable & "}"
 
