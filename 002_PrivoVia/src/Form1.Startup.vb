@@ -77,6 +77,7 @@ Partial Public Class Form1
                             fsi.Dispose()
                             fsi = Nothing
                             Me.Close()
+                            Exit Sub
                         Else
                             ' Values are lowercased before saving, so the settings and
                             ' g_SupportObj always hold lowercase type, id, project and account.
