@@ -52,8 +52,8 @@ Partial Public Class Form1
         Try
             Dim url As String
             url = "http://www.mapquestapi.com/geocoding/v1/address?key=YOUR_MAPQUEST_KEY&outFormat=json&location="
-            ' The search text is appended to the query string as typed.
-            url = url & txtAddressSearch.Text & "&callback=renderGeocode"
+            ' The search text is escaped before it is appended to the query string.
+            url = url & Uri.EscapeDataString(txtAddressSearch.Text) & "&callback=renderGeocode"
 
             Dim request As HttpWebRequest = DirectCast(WebRequest.Create(url), HttpWebRequest)
 
@@ -249,6 +249,8 @@ Partial Public Class Form1
             End If
             DataGridView2.DataSource = gsDS.Tables(0)
             txtAddressSearch.AutoCompleteMode = AutoCompleteMode.Suggest
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' Runs whether the search succeeds or throws, so the response is closed on every path.
             If Not response Is Nothing Then response.Close()
@@ -283,11 +285,11 @@ Partial Public Class Form1
                         ' it.
                         retDS.Tables(0).Rows(i)("fid") = i 'set fid on listview splits
                     Next
+                    DataGridView2.DataSource = retDS.Tables(0)
                 End If
-                DataGridView2.DataSource = retDS.Tables(0)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -321,13 +323,12 @@ Partial Public Class Form1
                     For i = 0 To retDS.Tables(0).Rows.Count - 1
                         retDS.Tables(0).Rows(i)("fid") = i 'set fid on listview splits
                     Next
+                    DataGridView2.DataSource = retDS.Tables(0)
+                    DataGridView2.Columns(0).Width = 200
                 End If
-
-                DataGridView2.DataSource = retDS.Tables(0)
-                DataGridView2.Columns(0).Width = 200
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -469,7 +470,7 @@ Partial Public Class Form1
                         ' Only the MUID_G column supplies muid; without it FillDisplayGrid gets
                         ' "".
                         If dr2(0).ToString.ToUpper = "MUID_G" Then
-                            muid = dr(indx)
+                            muid = dr(indx).ToString
                         End If
                         ' DBNull values show as empty text in the rebuilt Field/Value table.
                         If Not IsDBNull(dr(indx)) Then
@@ -486,7 +487,7 @@ Partial Public Class Form1
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -566,7 +567,7 @@ Partial Public Class Form1
         Dim encryptor As New CryptoXML.XMLEncryptor("YOUR_ENCRYPTOR_ID", "YOUR_ENCRYPTOR_KEY")
         Dim ebeds As DataSet = encryptor.ReadEncryptedXML(g_RootData & "\test.gse.xml.enc")
         Dim row As Object
-        Dim rows = ebeds.Tables(0).Rows.Cast(Of Object).Where(Function(get_row) get_row.PipeID = "15693")
+        Dim rows = ebeds.Tables(0).Rows.Cast(Of DataRow).Where(Function(get_row) get_row("PipeID").ToString = "15693")
         For Each row In rows
             Debug.WriteLine(row("pipeid"))
         Next
@@ -580,7 +581,7 @@ Partial Public Class Form1
         ds.ReadXml(st)
         Dim list As String = ""
         For Each row As Object In ds.Tables(1).Rows
-            If Not list.Contains(row("countryname")) Then
+            If Not ("|" & list).Contains("|" & row("countryname") & "|") Then
                 list = list & row("countryname") & "|"
             End If
         Next

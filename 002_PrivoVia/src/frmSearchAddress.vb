@@ -36,7 +36,7 @@ Public Class frmSearchAddress
         LinkLabel2.Enabled = False
         Try
             Dim strURL As String = "http://www.mapquestapi.com/geocoding/v1/address?key=YOUR_MAPQUEST_KEY&inFormat=kvp&outFormat=json&location="
-            strURL &= txtStreet.Text & "," & txtCity.Text & "," & cboState.Text & "," & txtZipcode.Text
+            strURL &= Uri.EscapeDataString(txtStreet.Text & "," & txtCity.Text & "," & cboState.Text & "," & txtZipcode.Text)
             strURL &= "&MaxResults=100&callback=renderGeocode"
             ' http://www.mapquestapi.com/geocoding/v1/address?key=KEY&inFormat=kvp&outFormat=json&location=Washington,DC
             'http://dev.virtualearth.net/REST/v1/Locations?countryRegion=Us&locality=<CITY>&adminDistrict=<STATE>&postalCode=<ZIP>&addressLine=<STREET>&key=<API KEY>
