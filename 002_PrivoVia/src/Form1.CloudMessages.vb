@@ -117,7 +117,7 @@ Partial Public Class Form1
                 ShowWorking(False, "")
             End If
         Catch ex As Exception
-
+            ShowWorking(False, "")
         End Try
     End Sub
 
@@ -240,7 +240,7 @@ Partial Public Class Form1
                             ' Field and office types look the user up by WebID and password. Any
                             ' other type queries a fixed support account keyed by the lower-cased
                             ' type.
-                            If g_SupportObj.Type = "field" Or g_SupportObj.Type.ToLower = "office" Then
+                            If g_SupportObj.Type.ToLower = "field" Or g_SupportObj.Type.ToLower = "office" Then
                                 g_BlobSupport.QueryGoUserbyWebID(g_SupportObj.WebID.ToLower, g_SupportObj.PWD)
                             Else
                                 g_BlobSupport.QueryGoUser("support@vendor.example", g_SupportObj.Type.ToLower)
@@ -521,6 +521,7 @@ Partial Public Class Form1
 
         Catch ex As Exception
             modGeoSyncGo.ShowWaitCursor(False)
+            ShowWorking(False, "")
         End Try
     End Sub
 
