@@ -135,9 +135,11 @@ Partial Public Class Form1
             Else
                 fODBC.Dispose()
                 fODBC = Nothing
+                m_Dashboard = Nothing
             End If
         Catch ex As Exception
-
+            m_Dashboard = Nothing
+            g_Form.ShowMessage2(False, ex.Message)
         End Try
     End Sub
     Private Sub MS4DashboardToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles MS4DashboardToolStripMenuItem.Click
@@ -379,7 +381,7 @@ Partial Public Class Form1
                             End If
 
                         Catch ex As Exception
-
+                            g_Form.ShowMessage2(False, ex.Message)
                         End Try
                     End If
                     fPrint.Dispose()
@@ -389,7 +391,7 @@ Partial Public Class Form1
             End If
 
         Catch ex As Exception
-
+            g_Form.ShowMessage2(False, ex.Message)
         End Try
     End Sub
 
@@ -425,7 +427,7 @@ Partial Public Class Form1
                 g_Form.ShowMessage2(False, "GeoSearch Builder not found")
             End If
         Catch ex As Exception
-
+            g_Form.ShowMessage2(False, ex.Message)
         End Try
     End Sub
 
