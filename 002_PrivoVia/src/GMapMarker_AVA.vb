@@ -138,6 +138,7 @@ Public Class GMapMarker_AVA
                 fontLabel = New Font("Arial", 9.0!, FontStyle.Bold)
                 Dim szString As System.Drawing.SizeF
                 szString = g.MeasureString(sTextString, fontLabel)
+                fontLabel.Dispose()
                 Dim ptLP As GMap.NET.GPoint
                 ptLP = modGeoSyncGo.g_MapForm.MainMap.FromLatLngToLocal(Me.Position)
                 ' The label anchor sits 10 pixels right of and 4 pixels above the marker.
@@ -145,8 +146,10 @@ Public Class GMapMarker_AVA
                 ptLP.Y = ptLP.Y - 4
                 pLabel = modGeoSyncGo.g_MapForm.MainMap.FromLocalToLatLng(ptLP.X, ptLP.Y)
                 matrix.RotateAt(sngAngle, New Point(ptLP.X, ptLP.Y))
-                path.AddString(sTextString, New FontFamily("Arial"), CInt(FontStyle.Regular), CSng(9), New Point(ptLP.X, ptLP.Y), StringFormat.GenericDefault)
-                OutlinePath.AddString(sTextString, New FontFamily("Arial"), CInt(FontStyle.Bold), CSng(9), New Point(ptLP.X, ptLP.Y), StringFormat.GenericDefault)
+                Dim familyArial As New FontFamily("Arial")
+                path.AddString(sTextString, familyArial, CInt(FontStyle.Regular), CSng(9), New Point(ptLP.X, ptLP.Y), StringFormat.GenericDefault)
+                OutlinePath.AddString(sTextString, familyArial, CInt(FontStyle.Bold), CSng(9), New Point(ptLP.X, ptLP.Y), StringFormat.GenericDefault)
+                familyArial.Dispose()
                 pBase = pLabel
 
                 ' Bounds are taken after rotation, so the overlap tests use the rotated extent of
