@@ -75,6 +75,10 @@ Public Class GMapMarker_Centroid
         PenSym.Color = Color.Black
         PenSym.Width = 1
         archGraph.DrawEllipse(PenSym, iRad)
+        PenSym.Dispose()
+        BrushBKG.Dispose()
+        BrushSym.Dispose()
+        hindKochi.Dispose()
         '----------------------------------------------------------------------------------------------------------
     End Sub
 
