@@ -99,6 +99,10 @@ Public Class GMapMarker_GPS
                 End If
             Next
         End If
+        PenSym.Dispose()
+        BrushBKG.Dispose()
+        BrushSym.Dispose()
+        hindKochi.Dispose()
     End Sub
 
 End Class
