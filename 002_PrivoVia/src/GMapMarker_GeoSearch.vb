@@ -55,6 +55,10 @@ Public Class GMapMarker_GeoSearch
         PenSym.Color = Color.Red
         PenSym.Width = 3
         archGraph.DrawEllipse(PenSym, iRad)
+        PenSym.Dispose()
+        BrushBKG.Dispose()
+        BrushSym.Dispose()
+        hindKochi.Dispose()
         '----------------------------------------------------------------------------------------------------------
 
     End Sub
