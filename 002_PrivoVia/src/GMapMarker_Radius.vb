@@ -47,8 +47,13 @@ Public Class GMapMarker_Radius
             dCalcR = modGeoSyncGo.g_Radius * modGeoSyncGo.g_UnitLat
             dCalcC = modGeoSyncGo.g_Radius * modGeoSyncGo.g_UnitLng
             rRadius = New Rectangle(p(0).X - dCalcC, p(0).Y - dCalcR, dCalcC * 2, dCalcR * 2)
-            g.DrawEllipse(New Pen(Brushes.Blue, 2), rRadius)
+            Using bluePen As New Pen(Brushes.Blue, 2)
+                g.DrawEllipse(bluePen, rRadius)
+            End Using
         End If
+        redPen.Dispose()
+        BrushTxt.Dispose()
+        fontLabel.Dispose()
     End Sub
     ''' <summary>
     ''' Outlines the g_RadiusR box in orange and captions its width and height.
@@ -123,6 +128,10 @@ Public Class GMapMarker_Radius
         ptPos.X = Me.LocalPosition.X
         ptPos.Y = Me.LocalPosition.Y
         DrawRadius(g)
+        PenSym.Dispose()
+        BrushBKG.Dispose()
+        BrushSym.Dispose()
+        hindKochi.Dispose()
 
     End Sub
 
