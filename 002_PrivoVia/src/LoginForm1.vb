@@ -42,7 +42,7 @@ Public Class LoginForm1
                 ' found
                 Dim bFound As Boolean = False
                 For Each sItem As String In UsernameTextBox.Items
-                    If sItem.ToLower.StartsWith(sWeb) Then bFound = True
+                    If sItem.ToLower.StartsWith(sWeb.ToLower) Then bFound = True
                 Next
                 If Not bFound Then
                     Dim sUser As String() = New String(nCount) {}
@@ -330,6 +330,8 @@ Public Class LoginForm1
             End If
 
         Catch ex As Exception
+            g_Blob.ClearGoUser()
+            ShowMessageGo(False, "Error: " & ex.Message)
         End Try
     End Sub
 
