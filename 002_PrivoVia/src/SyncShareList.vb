@@ -56,7 +56,7 @@ Public Class SyncShareList
                 ' never enters the loop, so it never divides by zero.
                 RaiseEvent ProgressPCT(iPct / m_FList.Count * 100, True)
 
-                CreateFolder(CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name)
+                CreateFolder(CheckforSlash(argTargetFolder) & folder)
                 'now loop through all files and copy from share
                 If Directory.Exists(CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name) Then
 
@@ -103,16 +103,20 @@ Public Class SyncShareList
                 If Directory.Exists(CheckforSlash(argTargetFolder) & folder) Then
 
                     For Each fName In Directory.GetFiles(CheckforSlash(argTargetFolder) & folder)
-                        GetFileName(fName, fileName, path)
-                        If File.Exists(CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name & "\" & fileName) Then
-                            'now check if file in output folder is newer than file in input folder
-                            If NewerFile(fName, CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name & "\" & fileName) Then
+                        Try
+                            GetFileName(fName, fileName, path)
+                            If File.Exists(CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name & "\" & fileName) Then
+                                'now check if file in output folder is newer than file in input folder
+                                If NewerFile(fName, CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name & "\" & fileName) Then
+                                    File.Copy(fName, CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name & "\" & fileName, True)
+                                End If
+                            Else
+                                'file does not exist copy
                                 File.Copy(fName, CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name & "\" & fileName, True)
                             End If
-                        Else
-                            'file does not exist copy
-                            File.Copy(fName, CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name & "\" & fileName, True)
-                        End If
+                        Catch ex As Exception
+
+                        End Try
                     Next 'file name
                 End If 'directory.exists
             Next 'folder
