@@ -328,7 +328,7 @@ Partial Public Class WorkflowWizard
                 ds = Nothing
             Next
         Catch ex As Exception
-
+            modGeoSyncGo.ShowMessageGo(False, "Could not export all forms.")
         End Try
     End Sub
 
@@ -437,6 +437,10 @@ Partial Public Class WorkflowWizard
         Dim wf As New clsWorkFlows()
         Dim ds As DataSet
         ds = modGetOdbcDataSet(m_ODBC.CS, "Select * from gsworkflows", "wf")
+        If ds Is Nothing Then
+            modGeoSyncGo.ShowMessageGo(False, "Could not connect to GsWorkflows.")
+            Exit Sub
+        End If
         ' Older gsworkflows tables get each missing column added and backfilled with 0 or '' so
         ' existing rows hold a value. The columns are added after ds was read, so the rows listed
         ' here and kept in m_WFDs do not include them.
