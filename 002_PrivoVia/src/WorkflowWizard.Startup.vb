@@ -85,7 +85,7 @@ Partial Public Class WorkflowWizard
 
                 m_WFDs = wfds
 
-                If g_GoProject.IxtaVikType.ToLower = "em" Then
+                If g_GoProject IsNot Nothing AndAlso g_GoProject.IxtaVikType.ToLower = "em" Then
 
                 End If
             End If
@@ -145,7 +145,7 @@ Partial Public Class WorkflowWizard
 
                 Try
                     ' Blanking both fields detaches the form from its workflow. If the update
-                    ' throws, the item is still removed from the list.
+                    ' throws, the item stays in the list.
                     gofe.WorkflowID = ""
                     gofe.OfficeProcess = ""
 
@@ -153,7 +153,7 @@ Partial Public Class WorkflowWizard
                     g_Blob.UpdateGoForm(gofe)
 
                 Catch delEx As Exception
-
+                    Throw
                 End Try
 
                 lsvForms.Items.Remove(m_ActiveItem)
@@ -171,6 +171,7 @@ Partial Public Class WorkflowWizard
             ShowWaitCursor(False)
         Catch ex As Exception
             ShowWaitCursor(False)
+            MessageBox.Show(ex.Message)
         End Try
 
 
@@ -210,7 +211,7 @@ Partial Public Class WorkflowWizard
 
             Next
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
