@@ -29,7 +29,7 @@ Partial Public Class WorkflowWizard
 #End Region
 
     ''' <summary>
-    ''' Any exception ends the sync silently, leaving projects already processed in their new state.
+    ''' Any exception ends the sync and is reported, leaving projects already processed in their new state.
     ''' </summary>
     Private Sub SaveFormAssignments()
         Try
@@ -98,7 +98,7 @@ Partial Public Class WorkflowWizard
 
             Next
         Catch ex As Exception
-
+            MsgBox("Unable to complete process " & ex.Message)
         End Try
 
 
@@ -108,8 +108,8 @@ Partial Public Class WorkflowWizard
 
     Private Sub butCopy_Click(sender As Object, e As System.EventArgs) Handles butCopy.Click
 
+        Dim NewFormID = Guid.NewGuid.ToString
         Try
-            Dim NewFormID = Guid.NewGuid.ToString
             Dim Found As Boolean
             ShowWaitCursor(True)
 
@@ -144,6 +144,7 @@ Partial Public Class WorkflowWizard
                         rs = lsvForms.Items.Add(GFItem.FormName)                      'Put it in the list.
                         rs.ImageKey = "bluearrow"
                         rs.Tag = GFItem
+                        rs.Name = GFItem.FormID
                         rs.Selected = True                                                   'Select it so it looks nice
                     Else
                         MsgBox("Unable to complete process ")
@@ -154,6 +155,14 @@ Partial Public Class WorkflowWizard
             ShowWaitCursor(False)
         Catch ex As Exception
             ShowWaitCursor(False)
+            Try
+                If Not lsvForms.Items.ContainsKey(NewFormID) Then
+                    Dim Orphan As GeoSyncGo.GoFormEntity = g_Blob.QueryGoForm(g_Blob.GoUser.WebID, NewFormID)
+                    If Not Orphan Is Nothing Then g_Blob.DeleteGoForm(Orphan)
+                End If
+            Catch
+            End Try
+            MsgBox("Unable to complete process " & ex.Message)
         End Try
     End Sub
 
@@ -241,7 +250,7 @@ Partial Public Class WorkflowWizard
             If lsvForms.Items.Count > 0 Then lsvForms.Items(0).Selected = True
 
         Catch ex As Exception
-
+            MsgBox("Unable to load forms " & ex.Message)
         End Try
     End Sub
 
@@ -275,7 +284,7 @@ Partial Public Class WorkflowWizard
 
         Try
             Dim frmField As New frmEditField
-            Dim sValues As String
+            Dim sValues As String = ""
             Dim sValue As String
             Dim myC As DataGridViewRow
             Dim myV As String
@@ -308,7 +317,8 @@ Partial Public Class WorkflowWizard
                 myC.Cells(1).Value = frmField.txtPrompt.Text
                 myC.Cells(2).Value = frmField.cboType.Text
                 myC.Cells(3).Value = ""
-                If frmField.cboType.Text.ToLower = "list" Then
+                If frmField.cboType.Text.ToLower = "list" Or frmField.cboType.Text.ToLower = "list - yes,no,na" Then
+                    myC.Cells(2).Value = "List"
                     For Each myV In frmField.ListBox1.Items
                         ' Blank list entries are skipped and the rest are comma-joined, so "A",
                         ' "", "B" gives "A,B". A list with no entries leaves cell 3 empty.
@@ -565,8 +575,9 @@ Partial Public Class WorkflowWizard
                     ' returns False or 999 attempts are done.
                     If WFS.WorkflowExists(m_ODBC.CS, sName) Then
                         Dim idx As Integer
+                        Dim sBase As String = sName
                         For idx = 1 To 999
-                            sName = sName + idx.ToString
+                            sName = sBase + idx.ToString
                             If WFS.WorkflowExists(m_ODBC.CS, sName) = False Then Exit For
                         Next
                     End If
@@ -615,6 +626,8 @@ Partial Public Class WorkflowWizard
             frm.Dispose()
             frm = Nothing
         Else
+            frm.Dispose()
+            frm = Nothing
         End If
 
     End Sub
