@@ -155,7 +155,10 @@ Partial Public Class WorkflowWizard
 
                 End With
             End If
+            _ODBC.Dispose()
+            _ODBC = Nothing
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
         End Try
     End Sub
@@ -204,6 +207,7 @@ Partial Public Class WorkflowWizard
             _ODBC.Dispose()
             _ODBC = Nothing
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
         End Try
     End Sub
@@ -255,6 +259,7 @@ Partial Public Class WorkflowWizard
             _ODBC.Dispose()
             _ODBC = Nothing
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
         End Try
     End Sub
@@ -314,8 +319,9 @@ Partial Public Class WorkflowWizard
         End Try
     End Sub
     Private Sub EditFieldRow(ByVal argRow As Integer)
+        Dim dlg As frmEditField = Nothing
         Try
-            Dim dlg As New frmEditField
+            dlg = New frmEditField
             Dim _row As DataGridViewRow = UserDef.Rows(argRow)
             Dim m_Form As GeoSyncGo.GoFormEntity = m_ActiveItem.Tag
             dlg.cboType.Text = "Text"
@@ -439,6 +445,8 @@ Partial Public Class WorkflowWizard
             dlg.Dispose()
             dlg = Nothing
         Catch ex As Exception
+            If dlg IsNot Nothing Then dlg.Dispose()
+            MessageBox.Show(ex.Message)
 
         End Try
     End Sub
