@@ -9,8 +9,10 @@ Partial Public Class WorkflowWizard
     ''' </summary>
     Private Sub ImportGSEXML()
         Dim g_ConnectionString As String
+        Dim dlg As OpenFileDialog = Nothing
+        Dim sel As frmPickTable = Nothing
         Try
-            Dim dlg As New OpenFileDialog()
+            dlg = New OpenFileDialog()
             With dlg
                 .Filter = "GSE.XML files (*.gse.xml)|*.gse.xml"
                 .FilterIndex = 1
@@ -26,7 +28,7 @@ Partial Public Class WorkflowWizard
 
                 If tblNum <> "" Then
                     'bring in list for selection
-                    Dim sel As New frmPickTable
+                    sel = New frmPickTable
                     sel.Text = "Select Columns..."
                     sel.ListBox1.SelectionMode = Windows.Forms.SelectionMode.MultiSimple
 
@@ -103,12 +105,15 @@ Partial Public Class WorkflowWizard
                     sel = Nothing
                     'now delete temp files after we are done working with them...
                 End If
-                System.IO.File.Delete(g_ConnectionString & "temp99.dbf")
+                If g_ConnectionString <> "" Then System.IO.File.Delete(g_ConnectionString & "temp99.dbf")
             End If
             dlg.Dispose()
             dlg = Nothing
         Catch ex As Exception
             MsgBox("Error: " & ex.Message)
+        Finally
+            If sel IsNot Nothing Then sel.Dispose()
+            If dlg IsNot Nothing Then dlg.Dispose()
         End Try
     End Sub
 
@@ -202,6 +207,7 @@ Partial Public Class WorkflowWizard
             dlg.Dispose()
             dlg = Nothing
         Catch ex As Exception
+            MsgBox("Error: " & ex.Message)
         End Try
     End Sub
 
@@ -277,6 +283,7 @@ Partial Public Class WorkflowWizard
                 sel = Nothing
             End If
         Catch ex As Exception
+            MsgBox("Error: " & ex.Message)
         End Try
     End Sub
 
