@@ -61,9 +61,9 @@ Partial Public Class WorkflowWizard
                                     ' m_FieldList is filled when a table is chosen. Until then,
                                     ' every non-group field is marked LightCoral as missing.
                                     If Not m_FieldList Is Nothing Then
-                                        ' A field counts as present if its lowercased name plus a
-                                        ' comma appears in m_FieldList.
-                                        If Not m_FieldList.ToLower.Contains(dr(0).ToString.ToLower & ",") Then
+                                        ' A field counts as present if its lowercased name, with a
+                                        ' comma before and after, appears in m_FieldList.
+                                        If Not ("," & m_FieldList.ToLower).Contains("," & dr(0).ToString.ToLower & ",") Then
                                             rowX.Cells(0).Style.BackColor = Color.LightCoral
                                         End If
                                     Else
@@ -270,9 +270,9 @@ Partial Public Class WorkflowWizard
 
             Dim flds() As String = txtMapDefaults.Text.Split(",")
 
-            ' With fewer than 4 parts the settings are reset to the six-part default, which has no
+            ' With fewer than 6 parts the settings are reset to the six-part default, which has no
             ' relates entry.
-            If flds.Length < 4 Then
+            If flds.Length < 6 Then
                 txtMapDefaults.Text = "2,19,500,,True,True"
                 flds = txtMapDefaults.Text.Split(",")
             End If
@@ -338,6 +338,7 @@ Partial Public Class WorkflowWizard
                         ' string column added.
                         If Not DataTableColumnExists(dsx.Tables(0), "ReportTemplate") Then
                             wf.AddField(GetConnectionString(m_ODBC.CS), "gsworkflowsrelates", "ReportTemplate", "string", 250)
+                            dsx = modGetOdbcDataSet(m_ODBC.CS, "Select * from GsWorkflowsRelates where wfname = '" & CStr(dr("wfname")).Replace("'", "''") & "'", "relates", "")
                         End If
                         For Each drx As DataRow In dsx.Tables(0).Rows
                             If Not IsDBNull(drx("reporttemplate")) Then
@@ -432,7 +433,7 @@ Partial Public Class WorkflowWizard
 
                 Else
                     If Not m_FieldList Is Nothing Then
-                        If Not m_FieldList.ToLower.Contains(rowX.Cells(0).Value.ToString.ToLower & ",") Then
+                        If Not ("," & m_FieldList.ToLower).Contains("," & rowX.Cells(0).Value.ToString.ToLower & ",") Then
                             rowX.Cells(0).Style.BackColor = Color.LightCoral
                         End If
                     Else
