@@ -71,6 +71,8 @@ Partial Public Class WorkflowWizard
         Button1_Click(Button1, New System.EventArgs)
         ShowWorkingGo(True, "Building Custom Layer")
 
+        Dim oldXMLEdit As Boolean = g_AllowXMLEdit
+        Dim oldODBCEdit As Boolean = g_AllowODBCEdit
         Try
             Dim gRelatePath As String = g_RootData & "\GsGo\" & g_Blob.GoUser.GoUID & "\"
             Dim gSaveLoc As String = ""
@@ -86,8 +88,6 @@ Partial Public Class WorkflowWizard
 
             Dim aMapDefaults As String = txtMapDefaults.Text
 
-            Dim oldXMLEdit As Boolean = g_AllowXMLEdit
-            Dim oldODBCEdit As Boolean = g_AllowODBCEdit
             g_AllowXMLEdit = False
             g_AllowODBCEdit = chkCustomEdit.Checked
 
@@ -114,11 +114,12 @@ Partial Public Class WorkflowWizard
                     WriteODBCtoXML(GetMapLayerFieldList(), m_ODBC.CS, "lyr" & gTable, 1, "MUID_G", gSaveLoc, gSettings, gLoadAllowed, aMapDefaults, txtRelates.Text, m_ActiveLayer.SubItems(1).Text, txtWFTable.Text, aPublishVal)
                 End If
             Next
-            g_AllowXMLEdit = oldXMLEdit
-            g_AllowODBCEdit = oldODBCEdit
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+        Finally
+            g_AllowXMLEdit = oldXMLEdit
+            g_AllowODBCEdit = oldODBCEdit
         End Try
 
         ShowWorkingGo(False, "")
@@ -216,7 +217,7 @@ Partial Public Class WorkflowWizard
             End If
 
             For Each item As ListViewItem In ListView4.Items
-                If item.Checked Then
+                If cboProject.Text = item.Text Then
                     Dim qProject As GoProjectEntity = DirectCast(item.Tag, GoProjectEntity)
                     gSaveLoc = gRelatePath & qProject.GoProjectID & "\GeoSearchLayers"
                     If File.Exists(gSaveLoc & "\" & m_ActiveLayer.Text) Then
@@ -360,7 +361,7 @@ Partial Public Class WorkflowWizard
             Else
                 appListItem = RelateFrm.ListView1.Items.Add(sInfoArr(0))
                 appListItem.SubItems.Add(sInfoArr(1))
-                appListItem.SubItems.Add(sInfoArr(2))
+                appListItem.SubItems.Add(If(sInfoArr.Length > 2, sInfoArr(2), "LINKID"))
                 If sInfoArr.Length = 4 Then
                     appListItem.SubItems.Add(sInfoArr(3))
                 Else
