@@ -449,8 +449,8 @@ Partial Public Class WorkflowWizard
         For iCounter = 0 To lsvFeature.SelectedItems.Count - 1
             Dim lsiTemp As ListViewItem = lsiArray(iCounter)
             Dim iTempPos As Integer = iPos
-            ' Dropping an item onto itself ends the drop; GotFocus clears flgLoading again.
-            If lsiTemp.Index = iPos Then Exit Sub
+            ' Dropping an item onto itself ends the drop; the items moved so far are saved.
+            If lsiTemp.Index = iPos Then Exit For
             If lsiTemp.Index < iPos Then
                 iTempPos += 1
             Else
@@ -532,6 +532,8 @@ Partial Public Class WorkflowWizard
     Private Sub butBuildLayer_Click(ByVal sender As Object, ByVal e As EventArgs) Handles butBuildLayer.Click
         ShowWorkingGo(True, "Building Layer...")
         Application.DoEvents()
+        Dim flgOrigXMLEdit As Boolean = g_AllowXMLEdit
+        Dim flgOrigODBCEdit As Boolean = g_AllowODBCEdit
         Try
             Dim bInspection As Boolean = (cboMapLayerType.SelectedIndex = 1)
             Dim gTable As String = txtWFTable.Text & If(bInspection, "Inspection", "")
@@ -550,8 +552,6 @@ Partial Public Class WorkflowWizard
             Dim lAutoPublish As Integer = If(chkAutoPublish.Checked, 1, 0)
             Dim szFolder As String = g_RootData & "\GsGo\" & g_Blob.GoUser.GoUID & "\"
             Dim szKeyFields As String() = {"xlong", "ylat"}
-            Dim flgOrigXMLEdit As Boolean = g_AllowXMLEdit
-            Dim flgOrigODBCEdit As Boolean = g_AllowODBCEdit
             g_AllowXMLEdit = chkAllowAdd.Checked
             g_AllowODBCEdit = chkAllowEdit.Checked
             Dim aFields As String() = GetMapLayerFieldList()
@@ -562,10 +562,11 @@ Partial Public Class WorkflowWizard
                     WriteODBCtoXML(aFields, m_ODBC.CS, "lyr" & gTable, 1, "MUID_G", szFile, szKeyFields, New List(Of String), txtMapDefaults.Text, txtRelates.Text, "", gTable, lAutoPublish)
                 End If
             Next
+        Catch ex As Exception
+            MsgBox("Error: " & ex.Message)
+        Finally
             g_AllowXMLEdit = flgOrigXMLEdit
             g_AllowODBCEdit = flgOrigODBCEdit
-        Catch ex As Exception
-
         End Try
         ShowWorkingGo(False, "")
     End Sub

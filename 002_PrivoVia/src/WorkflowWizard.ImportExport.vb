@@ -8,7 +8,7 @@ Partial Public Class WorkflowWizard
     ''' <summary>
     ''' This writes &lt;Documents&gt;\GeoSync Go\Export\WorkFlowTemplates\&lt;name&gt;\ containing
     ''' &lt;name&gt;.ini.xml, &lt;name&gt;.ini, &lt;name&gt;.ini.table.txt and a forms folder. Any
-    ''' failure is swallowed without a message.
+    ''' failure is reported in a message.
     ''' </summary>
     Private Sub llExportTemplate_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llExportTemplate.LinkClicked
         Try
@@ -173,7 +173,7 @@ Partial Public Class WorkflowWizard
             ShowMessageGo(False, "Template exported.")
 
         Catch ex As Exception
-
+            ShowMessageGo(False, "Template export failed: " & ex.Message)
         End Try
 
     End Sub
@@ -233,6 +233,7 @@ Partial Public Class WorkflowWizard
             g_AllowXMLEdit = Me.chkAllowAdd.Checked
             g_AllowODBCEdit = Me.chkAllowEdit.Checked
 
+            Try
             For Each item As ListViewItem In Me.ListView4.Items
                 If item.Checked = True Then
                     Dim obj As GoProjectEntity = item.Tag
@@ -244,11 +245,13 @@ Partial Public Class WorkflowWizard
                 End If
             Next
 
-            g_AllowXMLEdit = flgOrigXMLEdit
-            g_AllowODBCEdit = flgOrigODBCEdit
+            Finally
+                g_AllowXMLEdit = flgOrigXMLEdit
+                g_AllowODBCEdit = flgOrigODBCEdit
+            End Try
 
         Catch ex As Exception
-
+            ShowMessageGo(False, "Updating views failed: " & ex.Message)
         End Try
         ' This sits outside the Try, so the working indicator is cleared even after an error.
         ShowWorkingGo(False, "")
@@ -412,10 +415,10 @@ Partial Public Class WorkflowWizard
             lsiTemp = CType(lsiArray(iCounter), ListViewItem)
 
             Dim iTempPos As Integer = iPos
-            ' Dropping an item onto its own position ends the whole drop, skips SaveViews and
-            ' leaves flgLoading set until the list regains focus.
+            ' Dropping an item onto its own position ends the whole drop, and the items moved so
+            ' far are saved.
             If lsiTemp.Index = iPos Then
-                Exit Sub
+                Exit For
             End If
             ' An item from above the target is inserted one past it, because removing the original
             ' shifts the rest up. With A B C D, dragging A onto C inserts at 3 (A B C A' D), and
@@ -604,7 +607,7 @@ Partial Public Class WorkflowWizard
             End If
 
         Catch ex As Exception
-
+            ShowMessageGo(False, "Form export failed: " & ex.Message)
         End Try
     End Sub
 
