@@ -447,7 +447,7 @@ Public Class clsAutoProcess
             ' street becomes "UNKNOWN".
             If xIxtaVikType.ToLower = "ad" Then
                 If m_FormName.ToLower = "address points" Then
-                    Dim xNumS As String
+                    Dim xNumS As String = "0"
                     xRow("flag_1") = "NEW"
                     If IsDBNull(xRow("stnum")) Then
                         xRow("stnum") = 0
@@ -631,7 +631,7 @@ Public Class clsAutoProcess
                                 If xHasReInsp Then
                                     If Not IsDBNull(xRow("reinspection")) Then
                                         xRInsp = xRow("reinspection")
-                                        If xRInsp.ToLower = "na" Then xRInsp = ""
+                                        If xRInsp.ToLower = "na" Or xRInsp.ToLower = "n/a" Then xRInsp = ""
                                     Else
                                         xRInsp = "5-years"
                                     End If
@@ -1088,7 +1088,7 @@ Public Class clsAutoProcess
 
 
         Catch ex As Exception
-
+            xMUID_G = ""
         End Try
 
         Return xMUID_G
@@ -1158,6 +1158,10 @@ Public Class clsAutoProcess
 
             Dim xSQL As String = ""
             For Each xHeader As GoReportHeaderEntity In xReportList
+                If m_Worker.CancellationPending Then
+                    e.Cancel = True
+                    Exit For
+                End If
                 If xHeader.FormID.ToLower = m_FormID.ToLower Then
                     ' Counters are reset only at start, so in timed mode they add up over passes.
                     ' A report still in storage is counted again each pass.
@@ -1322,7 +1326,10 @@ Public Class clsAutoProcess
             If xData.Tables.Count > 0 Then
                 m_CheckODBC = True
                 m_ODBCStartCount = xData.Tables(0).Rows.Count
-                m_Worker.RunWorkerAsync()
+                ' A pass still finishing from the last run schedules the next one when it completes.
+                If Not m_Worker.IsBusy Then
+                    m_Worker.RunWorkerAsync()
+                End If
             End If
         End If
 
