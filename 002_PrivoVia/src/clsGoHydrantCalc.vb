@@ -30,7 +30,7 @@ Public Class clsGoHydrantCalc
         On Error GoTo L0
         Dim lFlow As Double
         lFlow = 29.83 * mvarHydrant_Diameter ^ 2 * mvarHydrant_Coef * argFlowPressure ^ 0.5
-        CalculateHydrantFlow_GPM = Val(Format(lFlow, "0.0"))
+        CalculateHydrantFlow_GPM = Math.Round(lFlow, 1, MidpointRounding.AwayFromZero)
 L0:
     End Function
 
@@ -46,7 +46,7 @@ L0:
         Dim lFlow As Double
         If (argStaticPressure > argResidualPressure) Then
             lFlow = argFlowGPM * (argStaticPressure - 20) ^ 0.54 / (argStaticPressure - argResidualPressure) ^ 0.54
-            CalculateHydrantFlow_20PSI = Val(Format(lFlow, "0.0"))
+            CalculateHydrantFlow_20PSI = Math.Round(lFlow, 1, MidpointRounding.AwayFromZero)
             Exit Function
         End If
         CalculateHydrantFlow_20PSI = -1
