@@ -14,6 +14,7 @@ Public Class CustomGMapPolygon
     Private _points As List(Of PointLatLng)
     Private _layer As clsLayer
     Private _label As String
+    Private _fill As System.Drawing.Brush
 
     Public Sub New(ByVal iPoints As List(Of PointLatLng), ByVal sName As String, ByVal argLayer As clsLayer, ByVal argLabel As String)
         MyBase.New(iPoints, sName)
@@ -59,8 +60,8 @@ Public Class CustomGMapPolygon
             If oLayer.DrawVertices Then
                 ' Draws a 10-pixel blue cross at vertex i. The last vertex gets none because the
                 ' loop ends at Count - 2.
-                g.DrawLine(New Pen(System.Drawing.Brushes.Blue), LocalPoints(i).X - 5, LocalPoints(i).Y, LocalPoints(i).X + 5, LocalPoints(i).Y)
-                g.DrawLine(New Pen(System.Drawing.Brushes.Blue), LocalPoints(i).X, LocalPoints(i).Y + 5, LocalPoints(i).X, LocalPoints(i).Y - 5)
+                g.DrawLine(System.Drawing.Pens.Blue, LocalPoints(i).X - 5, LocalPoints(i).Y, LocalPoints(i).X + 5, LocalPoints(i).Y)
+                g.DrawLine(System.Drawing.Pens.Blue, LocalPoints(i).X, LocalPoints(i).Y + 5, LocalPoints(i).X, LocalPoints(i).Y - 5)
             End If
         Next i
 
@@ -71,6 +72,8 @@ Public Class CustomGMapPolygon
 
         newPen = New System.Drawing.SolidBrush(System.Drawing.Color.FromName(oLayer.LayerFillColor))
 
+        If Not _fill Is Nothing Then _fill.Dispose()
+        _fill = newPen
         Me.Fill = newPen
 
         'Load render width
@@ -92,6 +95,8 @@ Public Class CustomGMapPolygon
                 ' Alpha 100 of 255 gives a fill of about 39% opacity.
                 Me.Fill = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(100, System.Drawing.Color.FromName(renderColor)))
             End If
+            newPen.Dispose()
+            _fill = Me.Fill
         End If
         MyBase.OnRender(g)
 
@@ -173,8 +178,8 @@ Public Class CustomGMapRoute
             distance += modGeometry.GreatCircleDistance(c1.Lat, c1.Lng, c2.Lat, c2.Lng, True, True)
 
             If oLayer.DrawVertices Then
-                g.DrawLine(New Pen(System.Drawing.Brushes.Blue), LocalPoints(i).X - 5, LocalPoints(i).Y, LocalPoints(i).X + 5, LocalPoints(i).Y)
-                g.DrawLine(New Pen(System.Drawing.Brushes.Blue), LocalPoints(i).X, LocalPoints(i).Y + 5, LocalPoints(i).X, LocalPoints(i).Y - 5)
+                g.DrawLine(System.Drawing.Pens.Blue, LocalPoints(i).X - 5, LocalPoints(i).Y, LocalPoints(i).X + 5, LocalPoints(i).Y)
+                g.DrawLine(System.Drawing.Pens.Blue, LocalPoints(i).X, LocalPoints(i).Y + 5, LocalPoints(i).X, LocalPoints(i).Y - 5)
             End If
         Next i
 
@@ -266,6 +271,7 @@ Public Class CustomGMapRoute
 
         labelFont = New Font("Arial", 9, FontStyle.Bold)
         textSize = g.MeasureString(renderString, labelFont)
+        labelFont.Dispose()
 
 
         ' Past ±90 degrees the text would read upside down. The angle is recomputed from the far
@@ -298,6 +304,10 @@ Public Class CustomGMapRoute
                 gOutLine.AddString(renderString, New FontFamily("Arial"), 1, 9, New System.Drawing.Point(testpoint.X, testpoint.Y), StringFormat.GenericDefault)
                 c1 = g_MapForm.MainMap.FromLocalToLatLng(testpoint.X, testpoint.Y)
             Else
+                sm.Dispose()
+                gOutLine.Dispose()
+                gp.Dispose()
+                newPen.Dispose()
                 Exit Sub
             End If
 
