@@ -310,30 +310,30 @@ Public Class clsNetwork
                 ' neither.
                 If m_NFilter = "none" Or m_NFilter = "ft" Then
                     isValid = True
-                    If onewayExists = True Then
-                        Select Case oneway.ToUpper.Trim
-                            Case "FT", "Y", "F"
-                                stateOK = True
-                            Case Else
-                                stateOK = False
-                        End Select
-                    End If
+                End If
+                If onewayExists = True Then
+                    Select Case oneway.ToUpper.Trim
+                        Case "FT", "Y", "F"
+                            stateOK = True
+                        Case Else
+                            stateOK = False
+                    End Select
                 End If
 
 
                 Dim isValid2 As Boolean = False, stateOK2 As Boolean = False
                 If m_NFilter = "none" Or m_NFilter = "tf" Then
                     isValid2 = True
-                    If onewayExists = True Then
-                        Select Case oneway.ToUpper.Trim
-                            Case "TF", "X"
-                                stateOK2 = True
-                            Case "T"
-                                stateOK2 = True
-                            Case Else
-                                stateOK2 = False
-                        End Select
-                    End If
+                End If
+                If onewayExists = True Then
+                    Select Case oneway.ToUpper.Trim
+                        Case "TF", "X"
+                            stateOK2 = True
+                        Case "T"
+                            stateOK2 = True
+                        Case Else
+                            stateOK2 = False
+                    End Select
                 End If
 
                 If isValid = True Then
@@ -1063,7 +1063,8 @@ Public Function FindShortestPath(ByRef retPath As String(), ByVal fromNode As In
                                     m_PBuffer(thisNode).Y = m_Nodes(thisNode).Y + dy * (argDist - xd) / m_LineDist(thisNode, x)
 
                                     m_PBufferDist(thisNode) = xd
-                                Else
+                                    tt = True
+                                ElseIf tt = False Then
                                     m_PBuffer(thisNode) = Nothing
                                     m_PBufferDist(thisNode) = False
                                 End If
