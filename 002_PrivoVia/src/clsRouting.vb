@@ -558,6 +558,7 @@ Partial Friend Class clsRouting
             m_DSNetwork.WriteXml(m_File & ".nwk", XmlWriteMode.WriteSchema)
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -638,6 +639,7 @@ Partial Friend Class clsRouting
             m_DSNetwork.WriteXml(m_File & ".nwk", XmlWriteMode.WriteSchema)
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -820,7 +822,7 @@ Partial Friend Class clsRouting
                                         m_PBuffer(I).Y = m_Nodes(I).Y + (yDist * (argDist - currDist)) / m_LineDist(I, J)
                                         m_PBufferDist(I) = currDist
 
-                                    Else
+                                    ElseIf m_PBuffer(I).IsEmpty Then
                                         m_PBuffer(I) = New PointF(0, 0)
                                         m_PBufferDist(I) = 0
                                     End If
@@ -1092,6 +1094,8 @@ Partial Friend Class clsRouting
                                     End If
                                 End If
                             End If
+                        Else
+                            isBetween = False
                         End If
 
                         If isBetween Then
@@ -1140,6 +1144,8 @@ Partial Friend Class clsRouting
                         If GetPerp(perpX, perpY, SPoint, SPoint2, ptTo) Then
                             isBetween = perpX >= Math.Min(SPoint.X, SPoint2.X) And perpX <= Math.Max(SPoint.X, SPoint2.X) And
                                         perpY >= Math.Min(SPoint.Y, SPoint2.Y) And perpY <= Math.Max(SPoint.Y, SPoint2.Y)
+                        Else
+                            isBetween = False
                         End If
                         If isBetween Then
                             Dim dist12 As Double = ((ptTo.X - perpX) ^ 2 + (ptTo.Y - perpY) ^ 2) ^ 0.5
