@@ -40,7 +40,7 @@ Public Class clsScreen1
     End Property
     ''' <summary>
     ''' GetScreen must run first, because m_Panel is null until then. Any exception here is
-    ''' swallowed, so a failed map load or logon step leaves the screen shown without data.
+    ''' shown in a message box, and the screen stays shown without its data.
     ''' </summary>
     Friend Sub ScreenVisible(ByVal argVisible As Boolean)
         Try
@@ -79,7 +79,7 @@ Public Class clsScreen1
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox("Error showing screen " & ex.Message)
         End Try
     End Sub
     Friend Sub SetActiveGsLayer(ByVal argFile As String, ByVal argDS As DataSet)
@@ -619,7 +619,7 @@ Public Class clsScreen1
             End If
 
         Catch ex As Exception
-
+            MsgBox("Error editing row " & ex.Message)
         End Try
         g_AllowODBCEdit = aedit
     End Sub
@@ -658,9 +658,10 @@ Public Class clsScreen1
 
             End If
         Catch ex As Exception
-
+            MsgBox("Error downloading dashboard settings " & ex.Message)
         End Try
     End Sub
+    Private Declare Function ReleaseDC Lib "user32" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
     Private Function GetGridBitMap(ByVal argGrid As DataGridView) As Bitmap
         Try
             Dim ptr As New IntPtr(GetWindowDC(argGrid.Handle))
@@ -674,6 +675,9 @@ Public Class clsScreen1
             BitBlt(hdc2, 0, 0, argGrid.Width, argGrid.Height, hdc1, 0, 0, &HCC0020)
             g.ReleaseHdc(hdc1)
             gr.ReleaseHdc(hdc2)
+            g.Dispose()
+            gr.Dispose()
+            ReleaseDC(argGrid.Handle, ptr)
 
             ' On any exception the function returns Nothing. The caller's b.Save then fails, and
             ' that handler's outer Try ends it before the picker is shown.
@@ -687,7 +691,11 @@ Public Class clsScreen1
             Dim b As Bitmap = GetGridBitMap(argGrid)
             ' The image is saved as PNG before the report picker opens, so it exists even if the
             ' user cancels.
-            b.Save(argFile, System.Drawing.Imaging.ImageFormat.Png)
+            Try
+                b.Save(argFile, System.Drawing.Imaging.ImageFormat.Png)
+            Finally
+                If b IsNot Nothing Then b.Dispose()
+            End Try
             Dim frm As New frmPickTable
             frm.Button2.Enabled = True
             frm.Text = "Pick Feature Report..."
@@ -730,7 +738,7 @@ Public Class clsScreen1
             ' The full local path is passed for upload to the "dashboard" container.
             g_Blob.UploadTo("dashboard", argFile, "")
         Catch ex As Exception
-
+            MsgBox("Error uploading dashboard settings " & ex.Message)
         End Try
     End Sub
 
