@@ -62,6 +62,7 @@ Public Class clsSyncMedia
             RaiseEvent ProgressPCT(0, False)
 
         Catch ex As Exception
+            RaiseEvent ProgressPCT(0, False)
         End Try
 
     End Sub
@@ -351,10 +352,10 @@ Public Class clsSyncMedia
                 strFolderInfo = itm.Split(";"c)
                 Dim strfolderPath() As String
                 strfolderPath = strFolderInfo(0).Split("\"c)
-                ' Matching is a case-insensitive substring test and the first entry wins. Local
-                ' "a.jpg" matches both "[guid]a.jpg" and "[guid]ba.jpg", whichever comes first in
-                ' the manifest.
-                If (strfolderPath(1).ToLower.Contains(strFilename.ToLower) = True) Then
+                ' Matching ignores case and needs the whole name, alone or after the "[guid]"
+                ' prefix; the first entry wins. Local "a.jpg" matches "[guid]a.jpg" but not
+                ' "[guid]ba.jpg".
+                If (strfolderPath(1).ToLower = strFilename.ToLower OrElse strfolderPath(1).ToLower.EndsWith("]" & strFilename.ToLower) = True) Then
                     If (argSubFolder.ToLower = strfolderPath(0).ToLower) Then
                         retETAG = strFolderInfo(1)
                         retCloudName = strfolderPath(1)
