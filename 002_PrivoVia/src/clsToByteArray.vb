@@ -9,7 +9,7 @@ Public Class clsToByteArray
 
         Try
 
-            Dim stream = New System.IO.FileStream(argFile, System.IO.FileMode.Open)
+            Dim stream = New System.IO.FileStream(argFile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             Dim reader = New System.IO.BinaryReader(stream)
             ' CInt overflows for files of 2 GB or more; the exception is caught and Nothing is
             ' returned.
@@ -71,13 +71,13 @@ Public Class clsToByteArray
             If argType.ToLower = "polyline" Then
                 lstr = "LINESTRING ("
             Else
-                lstr = "POLYGON ("
+                lstr = "POLYGON (("
             End If
 
             For Each apxpt In argPoints
 
 
-                lstr &= CStr(apxpt.X) & " " & CStr(apxpt.Y) & ", "
+                lstr &= Convert.ToString(apxpt.X, System.Globalization.CultureInfo.InvariantCulture) & " " & Convert.ToString(apxpt.Y, System.Globalization.CultureInfo.InvariantCulture) & ", "
             Next
 
             ' Trim the space first and then the comma, to drop the trailing ", ". Points
@@ -85,7 +85,11 @@ Public Class clsToByteArray
             lstr = lstr.TrimEnd(" ")
             lstr = lstr.TrimEnd(",")
 
-            lstr &= ")"
+            If argType.ToLower = "polyline" Then
+                lstr &= ")"
+            Else
+                lstr &= "))"
+            End If
 
             Return lstr
 
@@ -113,7 +117,7 @@ Public Class clsToByteArray
             For Each apxpt In argPoints
 
 
-                lstr &= CStr(apxpt.X) & " " & CStr(apxpt.Y) & ", "
+                lstr &= Convert.ToString(apxpt.X, System.Globalization.CultureInfo.InvariantCulture) & " " & Convert.ToString(apxpt.Y, System.Globalization.CultureInfo.InvariantCulture) & ", "
             Next
 
             lstr = lstr.TrimEnd(" ")
