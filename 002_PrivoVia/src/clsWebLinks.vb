@@ -31,8 +31,8 @@ Public Class clsWebLinks
         Dim proc As New System.Diagnostics.Process
         proc.StartInfo.UseShellExecute = True
         proc.StartInfo.FileName = webAddress
-        proc.Start()
         Try
+            proc.Start()
         Catch ex As System.Exception
         End Try
     End Sub
