@@ -53,6 +53,8 @@ Friend Class clsWorkFlows
             cmd.ExecuteNonQuery()
         Catch ex As Exception
 
+        Finally
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
 
     End Sub
@@ -81,6 +83,8 @@ Friend Class clsWorkFlows
 
         Catch ex As Exception
             Return False
+        Finally
+            cn.Dispose()
         End Try
 
         Return True
@@ -147,7 +151,7 @@ Friend Class clsWorkFlows
             Return False
         End Try
 
-        Return Nothing
+        Return True
     End Function
 
     ''' <summary>
@@ -218,6 +222,8 @@ Friend Class clsWorkFlows
 
         Catch ex As Exception
 
+        Finally
+            cn.Dispose()
         End Try
 
     End Sub
@@ -428,6 +434,8 @@ Friend Class clsWorkFlows
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             Return False
+        Finally
+            cn.Dispose()
         End Try
 
         Return True
@@ -897,6 +905,8 @@ Friend Class clsWorkFlows
 
         Catch ex As Exception
 
+        Finally
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
 
     End Sub
@@ -949,6 +959,8 @@ Friend Class clsWorkFlows
 
         Catch ex As Exception
 
+        Finally
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
     End Sub
 
@@ -1274,7 +1286,7 @@ Friend Class clsWorkFlows
         Dim cn As New Odbc.OdbcConnection(modGeoSyncGo.GetConnectionString(argConn))
 
         cn.Open()
-        Dim cmdText As String = "RESTORE [c:\projects\cwixtavikL.mdf] from DISK = 'c:\Projects\cwixtavikl.bac'" ' data and log files need to change from path specific to file only 
+        Dim cmdText As String = "RESTORE DATABASE " & QuoteIdentifier(argTarget) & " FROM DISK = '" & Replace(argSource, "'", "''") & "'" ' data and log files need to change from path specific to file only 
         cmd = New Odbc.OdbcCommand(cmdText, cn)
         cmd.ExecuteNonQuery()
 
@@ -1439,6 +1451,8 @@ Friend Class clsWorkFlows
 
         Catch ex As Exception
 
+        Finally
+            cn.Dispose()
         End Try
 
 
@@ -1525,6 +1539,8 @@ Friend Class clsWorkFlows
 
         Catch ex As Exception
 
+        Finally
+            cn.Dispose()
         End Try
 
 
@@ -1758,6 +1774,8 @@ Friend Class clsWorkFlows
         Catch ex As Exception
 
         End Try
+
+        cn.Dispose()
 
     End Sub
 
