@@ -63,7 +63,7 @@ Public Class frmAccountInfo
             Else
                 txtPlanType.Text = "Not Set"
             End If
-            txtWebid.Text = CStr(dr.Item("goaccount"))
+            If Not IsDBNull(dr.Item("goaccount")) Then txtWebid.Text = CStr(dr.Item("goaccount"))
             ' These checks run after the ones above, so a null country, county or state ends up
             ' showing "Not Set".
             If Not IsDBNull(dr.Item("country")) Then
@@ -97,6 +97,7 @@ Public Class frmAccountInfo
             End If
 
         Catch ex As Exception
+            MsgBox("Error: " & ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -109,14 +110,14 @@ Public Class frmAccountInfo
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
-            ' The text is written back as shown, so a "Not Set" or "NA" left from FillInfo is
+            ' The text is written back as shown, so a "Not Set" organization left from FillInfo is
             ' stored as a real value.
             g_DSAccount.Tables(0).Rows(0)("organization") = txtOrganization.Text
-            g_DSAccount.Tables(0).Rows(0)("country") = cboCountry.Text
-            g_DSAccount.Tables(0).Rows(0)("state") = cboState.Text
-            g_DSAccount.Tables(0).Rows(0)("county") = cboCounty.Text
+            If Not (cboCountry.Text = "Not Set" AndAlso IsDBNull(g_DSAccount.Tables(0).Rows(0)("country"))) Then g_DSAccount.Tables(0).Rows(0)("country") = cboCountry.Text
+            If Not (cboState.Text = "Not Set" AndAlso IsDBNull(g_DSAccount.Tables(0).Rows(0)("state"))) Then g_DSAccount.Tables(0).Rows(0)("state") = cboState.Text
+            If Not (cboCounty.Text = "Not Set" AndAlso IsDBNull(g_DSAccount.Tables(0).Rows(0)("county"))) Then g_DSAccount.Tables(0).Rows(0)("county") = cboCounty.Text
             g_DSAccount.Tables(0).Rows(0)("lastupdated") = Date.Now
-            g_DSAccount.Tables(0).Rows(0)("webid") = txtIxtaVikID.Text
+            If Not (txtIxtaVikID.Text = "NA" AndAlso IsDBNull(g_DSAccount.Tables(0).Rows(0)("webid"))) Then g_DSAccount.Tables(0).Rows(0)("webid") = txtIxtaVikID.Text
             g_DSAccount.Tables(0).Rows(0)("password") = "PASSWORD_PLACEHOLDER"
             g_DSAccount.Tables(0).Rows(0)("keyword") = txtKeyWord.Text
             g_DSAccount.Tables(0).Rows(0)("description") = txtDescription.Text
