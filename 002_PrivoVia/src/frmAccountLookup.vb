@@ -22,6 +22,7 @@ Public Class frmAccountLookup
 #Region " Control Events "
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        m_Cancel = False
         RaiseEvent AccountSelected()
         ' Shown with ShowDialog: the result ends it and frees the owner (Mono leaves the owner
         ' disabled when a modal form only hides).
@@ -30,6 +31,7 @@ Public Class frmAccountLookup
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        m_Cancel = True
         Me.DialogResult = DialogResult.Cancel
         Me.Hide()
     End Sub
@@ -102,7 +104,7 @@ Public Class frmAccountLookup
                 ListView2.Sort()
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub FillListOpen(ByVal argSQL As String)
@@ -135,7 +137,7 @@ Public Class frmAccountLookup
                 ListView1.Sort()
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub butSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSearch.Click
