@@ -36,11 +36,11 @@ Public Class frmAddAccount
                 sOut = sOut & aryLetters(Mid(sYear, i + 1, 1))
             Next
             sYear = sOut & "-"
-            ' Hour, minute and second are not zero-padded, so 9:05:07 adds "957" and the code
-            ' length varies.
-            sYear = sYear & DateTime.Now.Hour.ToString 'add current hour
-            sYear = sYear & DateTime.Now.Minute.ToString 'add current minute
-            sYear = sYear & DateTime.Now.Second.ToString 'add current second
+            ' Hour, minute and second are zero-padded to two digits, so 9:05:07 adds "090507".
+            Dim dtNow As DateTime = DateTime.Now
+            sYear = sYear & dtNow.Hour.ToString.PadLeft(2, "0") 'add current hour
+            sYear = sYear & dtNow.Minute.ToString.PadLeft(2, "0") 'add current minute
+            sYear = sYear & dtNow.Second.ToString.PadLeft(2, "0") 'add current second
             sOut = sYear
 
 
@@ -80,6 +80,7 @@ Public Class frmAddAccount
             End If
 
         Catch ex As Exception
+            MsgBox("Add Failed: " & ex.Message)
         End Try
     End Sub
     ''' <summary>
