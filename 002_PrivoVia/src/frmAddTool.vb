@@ -133,7 +133,7 @@ Public Class frmAddTool
                         ' five digits are not padded.
                         stNum = rDR.Item("stnum").ToString.PadLeft(5, "0"c)
                         Dim listItem As ListViewItem = ListView1.Items.Add(stNum)
-                        If rDR.Item("flagdelete") = 1 Then
+                        If Not IsDBNull(rDR.Item("flagdelete")) AndAlso rDR.Item("flagdelete") = 1 Then
                             listItem.BackColor = System.Drawing.Color.Red
                             stNum = "DELETED"
                             listItem.SubItems.Add(stNum)
@@ -584,12 +584,17 @@ Public Class frmAddTool
         ByVal e As System.EventArgs) Handles tlOnScreen.Click
         ' LoadTool fills the list with every street. The second fill replaces it with only those
         ' inside the current map view.
-        LoadTool()
+        tlRefreshRoads_Click(sender, e)
         FillRoadsList(True)
     End Sub
 
     Private Sub tlRefreshRoads_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlRefreshRoads.Click
         LoadTool()
+        ListView1.Tag = Nothing
+        ListView1.Items.Clear()
+        ClearRoadNameTab()
+        ClearStNumTab()
+        ClearAttributes()
 
 
     End Sub

@@ -59,6 +59,9 @@ Partial Public Class frmRoadsTool
                 m_DS = Nothing
             End If
             m_DS = modGetOdbcDataSet("dsn=gsgofpcloud", m_SQL, "roadslayer", "")
+            ListView1.Items.Clear()
+            ListView2.Items.Clear()
+            ListView2.Tag = Nothing
             Dim aCnt As Integer = m_DS.Tables(0).Rows.Count
             Debug.WriteLine(aCnt.ToString)
             Me.FillRoadsList(False)
