@@ -158,10 +158,9 @@ Partial Public Class frmAutoODBCUpdate
                                     End If
                                     If oNode.Checked = False Then
                                         ' The AutoPublish flag decides only when no saved entry
-                                        ' checked the node. The file needs a second table with at
-                                        ' least one row; otherwise the exception ends the whole
-                                        ' tree build, not just this file.
-                                        If DataTableColumnExists(aDS.Tables(1), "AutoPublish") = True Then
+                                        ' checked the node. A file without a second table, a row
+                                        ' or a flag value is left unchecked.
+                                        If aDS.Tables.Count > 1 AndAlso aDS.Tables(1).Rows.Count > 0 AndAlso DataTableColumnExists(aDS.Tables(1), "AutoPublish") = True AndAlso Not IsDBNull(aDS.Tables(1).Rows(0)("AutoPublish")) Then
                                             If aDS.Tables(1).Rows(0)("AutoPublish") = 1 Then
                                                 oNode.Checked = True
                                             Else
@@ -195,8 +194,13 @@ Partial Public Class frmAutoODBCUpdate
 
     Private Sub ClearTable()
         Dim iRow As Integer
+        Dim oPage As TabPage
         With TableLayoutPanel1
+            Do While .Controls.Count > 0
+                .Controls(0).Dispose()
+            Loop
             .Controls.Clear()
+            m_FormsByCombo.Clear()
             ' RowCount goes back to 0, so the numbering of new rows restarts at "Process 1".
             .RowCount = 0
             .AutoScroll = True
@@ -207,7 +211,9 @@ Partial Public Class frmAutoODBCUpdate
         chkRestrictPublishing.Checked = False
         ' This always removes index 1, Count-1 times, so only the first tab page is kept.
         For iRow = 1 To TabControl1.TabPages.Count - 1
+            oPage = TabControl1.TabPages(1)
             TabControl1.TabPages.RemoveAt(1)
+            oPage.Dispose()
         Next
         TreeView1.Nodes.Clear()
         ' For "ma" and "ma2" sync types, non-admin users get the job panel disabled, and nothing
