@@ -93,7 +93,7 @@ Partial Public Class frmAutoODBCUpdate
             lvi = ListView1.Items(ctl.Text.TrimEnd("*"))
             ' The item Tag is a dot-separated name; its segments are used below to find the row in
             ' gsworkflows.
-            lvitag = lvi.Tag
+            If Not lvi Is Nothing Then lvitag = lvi.Tag
 
             sender.tag = "running"
             btn.FlatStyle = FlatStyle.Flat : btn.BackColor = Color.LightGreen
@@ -173,10 +173,10 @@ Partial Public Class frmAutoODBCUpdate
 
                 ' XYGPS and UseLinkID are assigned before StartProcess is called.
                 ctl = TableLayoutPanel1.GetControlFromPosition(6, row) : chk = ctl
-                oodbc.XYGPS = chk.Checked
+                oodbc.XYGPS = Not chk Is Nothing AndAlso chk.Checked
 
                 ctl = TableLayoutPanel1.GetControlFromPosition(7, row) : chk = ctl 'CheckBoxUseLinkID
-                oodbc.UseLinkID = chk.Checked
+                oodbc.UseLinkID = Not chk Is Nothing AndAlso chk.Checked
 
                 msg = oodbc.StartProcess(proj.GoProjectID, form.FormID, form.FormName, table(0), table(1))
 
@@ -199,9 +199,12 @@ Partial Public Class frmAutoODBCUpdate
                 ctl = TableLayoutPanel1.GetControlFromPosition(2, row) : ctl.Enabled = True
                 ctl = TableLayoutPanel1.GetControlFromPosition(3, row) : ctl.Enabled = True
                 ctl = TableLayoutPanel1.GetControlFromPosition(4, row) : ctl.Enabled = True : ctl.Text = "Stopped"
+                ctl = TableLayoutPanel1.GetControlFromPosition(5, row) : If Not ctl Is Nothing Then ctl.Enabled = True
+                ctl = TableLayoutPanel1.GetControlFromPosition(6, row) : If Not ctl Is Nothing Then ctl.Enabled = True
+                ctl = TableLayoutPanel1.GetControlFromPosition(7, row) : If Not ctl Is Nothing Then ctl.Enabled = True
 
                 ctl = TableLayoutPanel1.GetControlFromPosition(0, row)
-                lvi = ListView1.Items(ctl.Text)
+                lvi = ListView1.Items(ctl.Text.TrimEnd("*"))
                 If Not lvi Is Nothing Then
                     lvi.ImageIndex = 2
                     lvi.SubItems(2).Text = "Stopped"
@@ -283,7 +286,7 @@ Partial Public Class frmAutoODBCUpdate
             Dim lvitag As String = ""
             ctl = TableLayoutPanel1.GetControlFromPosition(0, row)
             lvi = ListView1.Items(ctl.Text.TrimEnd("*"))
-            lvitag = lvi.Tag
+            If Not lvi Is Nothing Then lvitag = lvi.Tag
 
             sender.tag = "running"
             btn.FlatStyle = FlatStyle.Flat : btn.BackColor = Color.LightGreen
@@ -349,10 +352,10 @@ Partial Public Class frmAutoODBCUpdate
                 End Try
 
                 ctl = TableLayoutPanel1.GetControlFromPosition(6, row) : chk = ctl
-                oodbc.XYGPS = chk.Checked
+                oodbc.XYGPS = Not chk Is Nothing AndAlso chk.Checked
 
                 ctl = TableLayoutPanel1.GetControlFromPosition(7, row) : chk = ctl 'CheckBoxUseLinkID
-                oodbc.UseLinkID = chk.Checked
+                oodbc.UseLinkID = Not chk Is Nothing AndAlso chk.Checked
 
                 msg = oodbc.StartProcess(proj.GoProjectID, form.FormID, form.FormName, table(0), table(1))
 
@@ -375,9 +378,12 @@ Partial Public Class frmAutoODBCUpdate
                 ctl = TableLayoutPanel1.GetControlFromPosition(2, row) : ctl.Enabled = True
                 ctl = TableLayoutPanel1.GetControlFromPosition(3, row) : ctl.Enabled = True
                 ctl = TableLayoutPanel1.GetControlFromPosition(4, row) : ctl.Enabled = True : ctl.Text = "Stopped"
+                ctl = TableLayoutPanel1.GetControlFromPosition(5, row) : If Not ctl Is Nothing Then ctl.Enabled = True
+                ctl = TableLayoutPanel1.GetControlFromPosition(6, row) : If Not ctl Is Nothing Then ctl.Enabled = True
+                ctl = TableLayoutPanel1.GetControlFromPosition(7, row) : If Not ctl Is Nothing Then ctl.Enabled = True
 
                 ctl = TableLayoutPanel1.GetControlFromPosition(0, row)
-                lvi = ListView1.Items(ctl.Text)
+                lvi = ListView1.Items(ctl.Text.TrimEnd("*"))
                 If Not lvi Is Nothing Then
                     lvi.ImageIndex = 2
                     lvi.SubItems(2).Text = "Stopped"
@@ -475,6 +481,7 @@ Partial Public Class frmAutoODBCUpdate
 
                 End With
             End If
+            f2.Dispose()
 
         Catch ex As Exception
 
@@ -482,14 +489,19 @@ Partial Public Class frmAutoODBCUpdate
 
     End Sub
 
+    ' Form lists loaded by ProjectSelectedIndex, keyed by the form combo they fill.
+    Private m_FormsByCombo As New Dictionary(Of Control, List(Of GoPFormEntity))
+
     ''' <summary>
-    ''' The form is taken from m_Forms by position. This matches the combo items only while they
-    ''' were filled from the current m_Forms by ProjectSelectedIndex.
+    ''' The form is taken by position from the list that ProjectSelectedIndex loaded for this
+    ''' combo, or from m_Forms when no list was loaded for it.
     ''' </summary>
     Private Sub FormSelectedIndex(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim cb As ComboBox = sender
         Dim row As Integer = TableLayoutPanel1.GetRow(sender)
-        Dim form As GoPFormEntity = m_Forms(cb.SelectedIndex)
+        Dim rowForms As List(Of GoPFormEntity) = Nothing
+        If Not m_FormsByCombo.TryGetValue(cb, rowForms) Then rowForms = m_Forms
+        Dim form As GoPFormEntity = rowForms(cb.SelectedIndex)
         cb.Tag = form
 
     End Sub
@@ -508,8 +520,10 @@ Partial Public Class frmAutoODBCUpdate
         cb.Tag = proj
 
         cb = TableLayoutPanel1.GetControlFromPosition(2, row)
+        m_FormsByCombo(cb) = forms
         ' Clearing the items drops any earlier form choice for this row.
         cb.Items.Clear()
+        cb.Tag = Nothing
 
         For Each form As GoPFormEntity In m_Forms
             cb.Items.Add(form.FormName)
