@@ -94,7 +94,7 @@ Partial Public Class frmAutoPublish
 
                     dsTemp.ReadXml(strPub, XmlReadMode.ReadSchema)
 
-                    If dsTemp.Tables.Count > 0 Then
+                    If dsTemp.Tables.Count > 1 Then
                         ' Table 1 holds the single row of layer settings. Table 0 holds the
                         ' feature columns that are read further down.
                         dtTemp = dsTemp.Tables(1)
@@ -106,16 +106,16 @@ Partial Public Class frmAutoPublish
                                 strConnectionString = dtTemp.Rows(0)("connectionstring")
 
                                 ' The stored connection string is encrypted with g_EncKey. An
-                                ' empty result after decrypting stops the whole method, so later
-                                ' entries in both lists are not published.
+                                ' empty result after decrypting skips only this layer; later
+                                ' entries in both lists are still published.
                                 strConnectionString = Decrypt(strConnectionString, g_EncKey)
                                 If strConnectionString = "" Then
 
-                                    Exit Sub
+                                    Continue For
                                 End If
                             Else
                                 strConnectionString = ""
-                                Exit Sub
+                                Continue For
                             End If
 
                             If Not IsDBNull(dtTemp.Rows(0)("table")) Then
@@ -123,7 +123,7 @@ Partial Public Class frmAutoPublish
 
                             Else
                                 strConnectionTable = ""
-                                Exit Sub
+                                Continue For
                             End If
 
                             If Not IsDBNull(dtTemp.Rows(0)("xsourcefield")) Then
@@ -131,7 +131,7 @@ Partial Public Class frmAutoPublish
 
                             Else
                                 strSourceX = ""
-                                Exit Sub
+                                Continue For
                             End If
 
                             If Not IsDBNull(dtTemp.Rows(0)("ysourcefield")) Then
@@ -139,7 +139,7 @@ Partial Public Class frmAutoPublish
 
                             Else
                                 strSourceY = ""
-                                Exit Sub
+                                Continue For
                             End If
 
                             strFilter = ""
@@ -161,6 +161,7 @@ Partial Public Class frmAutoPublish
                                 strRelates = dtTemp.Rows(0)("relates")
                             End If
 
+                            Try
                             ' Each layer starts with editing off and is granted it only by its own
                             ' settings row.
                             g_AllowODBCEdit = False
@@ -230,8 +231,10 @@ Partial Public Class frmAutoPublish
                                     End If
                             End Select
 
+                            Finally
                             g_AllowODBCEdit = bPerviousAllowODBCAccess
                             g_AllowXMLEdit = bPerviousAllowXMLEdit
+                            End Try
 
                         End If
 
