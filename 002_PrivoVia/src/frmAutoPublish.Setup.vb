@@ -124,6 +124,7 @@ Partial Public Class frmAutoPublish
 					layer1.Name = strPath
 					layer1.Tag = pj
 					For Each foo In System.IO.Directory.GetFiles(strPath)
+						Try
 						Dim f As New IO.FileInfo(foo)
 						Dim strPrefix As String
 						Dim strName As String
@@ -207,6 +208,9 @@ Partial Public Class frmAutoPublish
 								tree1.Checked = True
 							End If
 						End If
+						Catch exFile As Exception
+							Debug.WriteLine(exFile.Message)
+						End Try
 					Next
 
 				End If
