@@ -356,7 +356,7 @@ Partial Public Class frmAutoODBCUpdate
                 m_PubRunning = True
                 m_PublishRunOnce = False
 
-                If m_PubWorker Is Nothing Then
+                If m_PubWorker Is Nothing OrElse m_PubWorker.IsBusy Then
                     m_PubWorker = New System.ComponentModel.BackgroundWorker
                     m_PubWorker.WorkerSupportsCancellation = True
                 End If
@@ -364,10 +364,10 @@ Partial Public Class frmAutoODBCUpdate
                     m_PubTimer = New Timer
                     ' The interval is set but the timer stays off. The worker starts the first
                     ' publish at once.
-                    m_PubTimer.Interval = GetPublishTime()
+                    If GetPublishTime() > 0 Then m_PubTimer.Interval = GetPublishTime()
                     m_PubTimer.Enabled = False
                 Else
-                    m_PubTimer.Interval = GetPublishTime()
+                    If GetPublishTime() > 0 Then m_PubTimer.Interval = GetPublishTime()
                     m_PubTimer.Enabled = False
                 End If
                 m_PubWorker.RunWorkerAsync()

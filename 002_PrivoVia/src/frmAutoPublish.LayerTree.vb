@@ -99,7 +99,7 @@ Partial Public Class frmAutoPublish
                 txtAutoPublish.Text = "Running... Publishing"
                 m_PubRunning = True
                 m_PublishRunOnce = True
-                If m_PubWorker Is Nothing Then
+                If m_PubWorker Is Nothing OrElse m_PubWorker.IsBusy Then
                     m_PubWorker = New System.ComponentModel.BackgroundWorker
                     ' Cancellation must be enabled here, or the CancelAsync call in the stop
                     ' branch throws InvalidOperationException.

@@ -82,7 +82,7 @@ Partial Public Class frmAutoPublish
                 m_PubRunning = True
                 m_PublishRunOnce = False 'means wont publish on form open next time
 
-                If m_PubWorker Is Nothing Then
+                If m_PubWorker Is Nothing OrElse m_PubWorker.IsBusy Then
                     m_PubWorker = New BackgroundWorker
                     m_PubWorker.WorkerSupportsCancellation = True
                 End If
@@ -90,10 +90,10 @@ Partial Public Class frmAutoPublish
                 If m_PubTimer Is Nothing Then
                     m_PubTimer = New Windows.Forms.Timer
                     ' The timer stays disabled here. Only the worker is started.
-                    m_PubTimer.Interval = GetPublishTime()
+                    If GetPublishTime() > 0 Then m_PubTimer.Interval = GetPublishTime()
                     m_PubTimer.Enabled = False
                 Else
-                    m_PubTimer.Interval = GetPublishTime()
+                    If GetPublishTime() > 0 Then m_PubTimer.Interval = GetPublishTime()
                     m_PubTimer.Enabled = False
                 End If
 
