@@ -79,7 +79,7 @@ Partial Public Class frmAutoPublish
 
                 'test if search xml & exclude it.
                 'if this looks funny.. I suppose this is to exclude search files from being published via this tool
-                If strLine.ToLower.EndsWith("search.xml") = True Then
+                If strLine.ToLower.EndsWith("search.xml") = True AndAlso strLine.ToLower.EndsWith(".rdsearch.xml") = False Then
 
                 Else
                     ' After Stop (CancelAsync) Cancel is set, and this loop skips the remaining
@@ -108,21 +108,20 @@ Partial Public Class frmAutoPublish
                                 ' nor uploaded by this pass.
                                 If DataTableColumnExists(pDT, "connectionstring") Then
 
-                                    ' Every Exit Sub in this block ends the whole job, not just
-                                    ' this layer. That covers an empty decrypted connection string
-                                    ' or a null connectionstring, table, xsourcefield or
-                                    ' ysourcefield. All remaining entries in both lists are then
-                                    ' skipped.
+                                    ' Each Continue For in this block skips only this layer and
+                                    ' moves on to the next entry. That covers an empty decrypted
+                                    ' connection string or a null connectionstring, table,
+                                    ' xsourcefield or ysourcefield.
                                     If IsDBNull(pDT.Rows(0)("connectionstring")) = False Then
                                         strConnection = CType(pDT.Rows(0)("connectionstring"), String)
                                         strConnection = Decrypt(strConnection, g_EncKey)
                                         If strConnection = "" Then
                                             'most likely a bad password in .config files or a bad Project file
-                                            Exit Sub
+                                            Continue For
                                         End If
                                     Else
                                         strConnection = ""
-                                        Exit Sub
+                                        Continue For
                                     End If
 
 
@@ -130,21 +129,21 @@ Partial Public Class frmAutoPublish
                                         strTable = CType(pDT.Rows(0)("table"), String)
                                     Else
                                         strTable = ""
-                                        Exit Sub
+                                        Continue For
                                     End If
 
                                     If IsDBNull(pDT.Rows(0)("xsourcefield")) = False Then
                                         strXField = CType(pDT.Rows(0)("xsourcefield"), String)
                                     Else
                                         strXField = ""
-                                        Exit Sub
+                                        Continue For
                                     End If
 
                                     If IsDBNull(pDT.Rows(0)("ysourcefield")) = False Then
                                         strYField = CType(pDT.Rows(0)("ysourcefield"), String)
                                     Else
                                         strYField = ""
-                                        Exit Sub
+                                        Continue For
                                     End If
 
                                     strFilter = ""
@@ -289,32 +288,32 @@ Partial Public Class frmAutoPublish
                                                 strConnection = Decrypt(strConnection, g_EncKey)
                                                 If strConnection = "" Then
                                                     'most likely a bad password in .config files or a bad Project file
-                                                    Exit Sub
+                                                    Continue For
                                                 End If
                                             Else
                                                 strConnection = ""
-                                                Exit Sub
+                                                Continue For
                                             End If
 
                                             If IsDBNull(pDT.Rows(0)("table")) = False Then
                                                 strTable = CType(pDT.Rows(0)("table"), String)
                                             Else
                                                 strTable = ""
-                                                Exit Sub
+                                                Continue For
                                             End If
 
                                             If IsDBNull(pDT.Rows(0)("xsourcefield")) = False Then
                                                 strXField = CType(pDT.Rows(0)("xsourcefield"), String)
                                             Else
                                                 strXField = ""
-                                                Exit Sub
+                                                Continue For
                                             End If
 
                                             If IsDBNull(pDT.Rows(0)("ysourcefield")) = False Then
                                                 strYField = CType(pDT.Rows(0)("ysourcefield"), String)
                                             Else
                                                 strYField = ""
-                                                Exit Sub
+                                                Continue For
                                             End If
 
 
@@ -388,7 +387,7 @@ Partial Public Class frmAutoPublish
                                                     ' when CheckValidODBCConnection passes, and here
                                                     ' they are not uploaded one by one.
                                                     If CheckValidODBCConnection(pDS, blnTest) Then
-                                                        WriteODBCtoXML(pAExportODBC, strConnection, strTable, 1, "MUID_G", strTemp & "\" & xFile, pAXMLFields, pAKey, strGroup, strRelates, strFilter, strWF, 0)
+                                                        WriteODBCtoXML(pAExportODBC, strConnection, strTable, 1, "MUID_G", strFile, pAXMLFields, pAKey, strGroup, strRelates, strFilter, strWF, 0)
                                                     End If
 
                                             End Select
@@ -405,7 +404,8 @@ Partial Public Class frmAutoPublish
                             g_Blob.UploadTo(strContainer, m_File, "")
 
                         Catch ex As Exception
-
+                            g_AllowODBCEdit = blnODBCEdit
+                            g_AllowXMLEdit = blnXMLEdit
                         End Try
                     Else
                         If File.Exists(strFile) = True Then
@@ -511,10 +511,16 @@ Partial Public Class frmAutoPublish
                     ' A layer whose file or search column is missing adds no rows to the index;
                     ' the other layers still do.
                     If DataTableColumnExists(pFDS_Data.Tables(0), strSearchField) = True Then
-                        ' A desc field that is missing from the layer is blanked, so its
-                        ' description part is skipped rather than throwing.
+                        ' A desc, item or table field that is missing from the layer is
+                        ' blanked, so its description part is skipped rather than throwing.
                         If DataTableColumnExists(pFDS_Data.Tables(0), strDesc) = False Then
                             strDesc = ""
+                        End If
+                        If DataTableColumnExists(pFDS_Data.Tables(0), strItem) = False Then
+                            strItem = ""
+                        End If
+                        If DataTableColumnExists(pFDS_Data.Tables(0), strTable) = False Then
+                            strTable = ""
                         End If
 
                         For Each pDR_1 In pFDS_Data.Tables(0).Rows
@@ -540,9 +546,8 @@ Partial Public Class frmAutoPublish
                                     pDR_Search("description") = ""
                                 End If
                             End If
-                            ' The item and table columns are not checked for existence, unlike
-                            ' desc. A missing one throws and ends the build through the outer
-                            ' catch, so nothing is written.
+                            ' The item and table parts are appended only when their fields
+                            ' exist in the layer.
                             If strItem <> "" Then
                                 If IsDBNull(pDR_1(strItem)) = False Then
                                     If blnURL Then
