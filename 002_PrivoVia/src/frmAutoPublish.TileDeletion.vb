@@ -59,7 +59,7 @@ Partial Public Class frmAutoPublish
             Next
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -76,8 +76,10 @@ Partial Public Class frmAutoPublish
             Dim aFolders As New List(Of String)
             For Each fileName In CheckedListBox2.CheckedItems
                 ' This reverses the padding, so "05" becomes "5". A folder shown as "00" becomes
-                ' an empty string.
-                aFolders.Add(fileName.ToString.TrimStart(CChar("0")))
+                ' "0".
+                Dim sFolder As String = fileName.ToString.TrimStart(CChar("0"))
+                If sFolder = "" Then sFolder = "0"
+                aFolders.Add(sFolder)
             Next
 
             ' The button stays disabled until PubDeleteProcessComplete re-enables it, so only one
