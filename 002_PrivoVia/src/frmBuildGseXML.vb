@@ -502,6 +502,7 @@ Public Class frmBuildGseXML
                             End If
                         Next
                     End If
+                    iCount += 1
                 End While
                 Pass = Not bLatLngErr
                 If bMultiParts = True Then
@@ -713,6 +714,7 @@ Public Class frmBuildGseXML
             End If
 
         Catch ex As Exception
+            AddtoLog("Error", ex.Message, "failed")
         End Try
     End Sub
 
@@ -765,8 +767,12 @@ Public Class frmBuildGseXML
                         Dim sExt As String
                         GetFileName(s(1), sName, sExt)
                         txtTarget.Text = sName
+                        If s.Length > 5 Then txtGroup.Text = s(5) Else txtGroup.Text = ""
                         DataGridView1.Rows(0).Cells(1).Value = s(2)
                         s = s(0).Split("|")
+                        For i As Integer = 1 To DataGridView1.Rows.Count - 1
+                            DataGridView1.Rows(i).Cells(1).Value = "None"
+                        Next
                         For i As Integer = 0 To CInt(s.Length) - 1
                             DataGridView1.Rows(i + 1).Cells(1).Value = s(i)
                         Next
@@ -814,6 +820,7 @@ Public Class frmBuildGseXML
                 Dim sODBC() As String = m_MDBSettings(0).Split(";")
                 Dim sPath As String = ""
                 sPath = CheckforSlash(g_RootData) & "common\odbclookup\"
+                CreateFolder(CheckforSlash(g_RootData) & "common\odbclookup")
                 ' sODBC(0) is "DSN=<name>", so Mid from 5 leaves the name. Example: DSN "gis" and
                 ' table "wells" give common\odbclookup\gis.wells.gse.go.
                 sPath &= Mid(sODBC(0), 5) & "." & m_MDBSettings(1) & ".gse.go"
@@ -844,6 +851,7 @@ Public Class frmBuildGseXML
                             li.SubItems.Add("")
                             li.SubItems.Add(sODBCLine(0))
                         End If
+                        ofrmODBC.ListView1.Items(ofrmODBC.ListView1.Items.Count - 1).Tag = sODBCLine
 
                     Next
                 End If
@@ -853,12 +861,17 @@ Public Class frmBuildGseXML
                 Dim sODBCSave(ofrmODBC.ListView1.Items.Count - 1) As String
                 For i As Integer = 0 To ofrmODBC.ListView1.Items.Count - 1
                     With ofrmODBC.ListView1
-                        ' The file is rewritten from the dialog list with six fields: the link
-                        ' field fixed to MUID_G and the current X/Y choice. A group at index 6 is
-                        ' not written back.
+                        Dim sLink As String = "MUID_G" : Dim sGroup As String = ""
+                        If TypeOf .Items(i).Tag Is String() Then
+                            Dim sOld() As String = DirectCast(.Items(i).Tag, String())
+                            If sOld.Length > 2 Then sLink = sOld(2)
+                            If sOld.Length > 6 Then sGroup = ";" & sOld(6)
+                        End If
+                        ' The file is rewritten from the dialog list with the current X/Y choice.
+                        ' New lines get MUID_G and no group; saved lines keep theirs.
                         sODBCSave(i) = .Items(i).SubItems(2).Text & ";" & _
-                       CheckforSlash(g_RootData) & "_GeoSearchLayers\" & .Items(i).Text & ";MUID_G;" & m_XYFields(0) & ";" & m_XYFields(1) & ";" & _
-                       .Items(i).SubItems(1).Text
+                       CheckforSlash(g_RootData) & "_GeoSearchLayers\" & .Items(i).Text & ";" & sLink & ";" & m_XYFields(0) & ";" & m_XYFields(1) & ";" & _
+                       .Items(i).SubItems(1).Text & sGroup
                     End With
                 Next
 
@@ -878,6 +891,7 @@ Public Class frmBuildGseXML
                 GetFileName(s(1), sName, sExt)
                 txtTarget.Text = sName
                 txtFilter.Text = m_MDBSettings(3)
+                If s.Length > 6 Then txtGroup.Text = s(6)
                 DataGridView1.Rows(0).Cells(1).Value = s(2)
                 s = s(0).Split("|")
                 For i As Integer = 0 To s.Length - 1
@@ -950,9 +964,10 @@ Public Class frmBuildGseXML
             sText = sText.TrimEnd(",")
             sCols = sText.Split(",")
 
-            ' Prefill starts at the third user column and stops before the last. Example: user
-            ' columns A,B,C,D,E give SearchField = C and INFO1 = D; all later rows stay None.
-            If y < CInt(sCols.Length - 1) Then
+            ' sCols starts with None and AutoGenerate, so prefill starts at the first user column
+            ' and runs to the last. Example: user columns A,B,C give SearchField = A, INFO1 = B,
+            ' INFO2 = C; all later rows stay None.
+            If y < CInt(sCols.Length) Then
                 row.Cells(1).Value = sCols(y)
                 y += 1
             End If
@@ -963,7 +978,7 @@ Public Class frmBuildGseXML
                 row = DataGridView1.Rows(i)
                 row.Cells(0).Value = "INFO" & x.ToString
                 row.Cells(1).Value = "None"
-                If y < CInt(sCols.Length - 1) Then
+                If y < CInt(sCols.Length) Then
                     If sCols(y) <> "" Then row.Cells(1).Value = sCols(y)
                 End If
                 y += 1
