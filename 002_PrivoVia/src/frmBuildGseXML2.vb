@@ -525,6 +525,7 @@ Public Class frmBuildGseXML2
                         Next
 
                     End If
+                    LayerCount += 1
                 End While
 
 
@@ -764,6 +765,7 @@ Public Class frmBuildGseXML2
                 DataGridView1.Columns.Clear()
             End If
         Catch ex As Exception
+            AddtoLog("Error", ex.Message, "failed")
 
         End Try
 
@@ -822,8 +824,12 @@ Public Class frmBuildGseXML2
                             Dim aName As String : Dim aExt As String
                             GetFileName(aStr2(1), aName, aExt)
                             txtTarget.Text = aName
+                            If aStr2.Length > 5 Then txtGroup.Text = aStr2(5) Else txtGroup.Text = ""
                             DataGridView1.Rows(0).Cells(1).Value = aStr2(2)
                             aStr2 = aStr2(0).Split("|")
+                            For rw As Integer = 1 To DataGridView1.Rows.Count - 1
+                                DataGridView1.Rows(rw).Cells(1).Value = "None"
+                            Next
                             For n As Integer = 0 To aStr2.Length - 1
                                 DataGridView1.Rows(n + 1).Cells(1).Value = aStr2(n)
                             Next
@@ -884,6 +890,7 @@ Public Class frmBuildGseXML2
                 Dim aSource() As String = aArr2.Split(";")
                 Dim aName7 As String = ""
                 aName7 = CheckforSlash(g_RootData) & "common\odbclookup\"
+                CreateFolder(CheckforSlash(g_RootData) & "common\odbclookup")
 
                 ' aSource(0) is "DSN=name" because the connection string is built with DSN first.
                 ' DSN "gis" and table ROADS give "gis.ROADS.gse.go". Both this line and butBuild
@@ -912,6 +919,7 @@ Public Class frmBuildGseXML2
                             aItem2.SubItems.Add("")
                             aItem2.SubItems.Add(aList(0))
                         End If
+                        aItem2.Tag = aList
                     Next
                 End If
 
@@ -924,8 +932,15 @@ Public Class frmBuildGseXML2
                 Dim aStr(aOdbc.ListView1.Items.Count - 1) As String
                 For i As Integer = 0 To aOdbc.ListView1.Items.Count - 1
                     With aOdbc.ListView1
-                        ' Line layout: mapped fields;output path;MUID_G;X field;Y field;filter.
-                        aStr(i) = .Items(i).SubItems(2).Text & ";" & CheckforSlash(g_RootData) & "_GeoSearchLayers\" & .Items(i).Text & ";MUID_G;" & m_XYFields(0) & ";" & m_XYFields(1) & ";" & .Items(i).SubItems(1).Text
+                        ' Line layout: mapped fields;output path;link field;X field;Y field;filter;
+                        ' group. New lines get MUID_G and no group; saved lines keep theirs.
+                        Dim aLink As String = "MUID_G" : Dim aGroup As String = ""
+                        If TypeOf .Items(i).Tag Is String() Then
+                            Dim aOld() As String = DirectCast(.Items(i).Tag, String())
+                            If aOld.Length > 2 Then aLink = aOld(2)
+                            If aOld.Length > 6 Then aGroup = ";" & aOld(6)
+                        End If
+                        aStr(i) = .Items(i).SubItems(2).Text & ";" & CheckforSlash(g_RootData) & "_GeoSearchLayers\" & .Items(i).Text & ";" & aLink & ";" & m_XYFields(0) & ";" & m_XYFields(1) & ";" & .Items(i).SubItems(1).Text & aGroup
                     End With
                 Next
                 File.WriteAllLines(aName7, aStr)
@@ -941,6 +956,7 @@ Public Class frmBuildGseXML2
                 GetFileName(aArr3(1), aName, aExt)
                 txtTarget.Text = aName
                 txtFilter.Text = m_MDBSettings(3)
+                If aArr3.Length > 6 Then txtGroup.Text = aArr3(6)
                 DataGridView1.Rows(0).Cells(1).Value = aArr3(2)
                 aArr3 = aArr3(0).Split("|")
                 For n As Integer = 0 To aArr3.Length - 1
@@ -1021,7 +1037,7 @@ Public Class frmBuildGseXML2
             infoList = infoList.TrimEnd(",")
 
             aArr = infoList.Split(",")
-            If m_Search < aArr.Length - 1 Then
+            If m_Search < aArr.Length Then
                 aRow.Cells(1).Value = aArr(m_Search)
                 m_Search += 1
             End If
@@ -1032,7 +1048,7 @@ Public Class frmBuildGseXML2
                 aRow = DataGridView1.Rows(lRow)
                 aRow.Cells(0).Value = "INFO" & r.ToString
                 aRow.Cells(1).Value = "None"
-                If m_Search < aArr.Length - 1 Then
+                If m_Search < aArr.Length Then
                     If aArr(m_Search) <> "" Then
                         aRow.Cells(1).Value = aArr(m_Search)
                     End If
