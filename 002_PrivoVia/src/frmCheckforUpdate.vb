@@ -4,6 +4,7 @@ Public Class frmCheckforUpdate
     Private blob As GsGoBlobService = New GsGoBlobService()
     Private m_flgUpdate As Boolean = False
     Private m_CloudFolder As String = ""
+    Private m_CheckFailed As Boolean = False
 
     Private Function DownloadPackage(Optional ByVal argTarget As String = "") As Boolean
         Try
@@ -30,6 +31,7 @@ Public Class frmCheckforUpdate
             Next
             Return False
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
     End Function
@@ -39,6 +41,7 @@ Public Class frmCheckforUpdate
         Dim strCurrent As String
         Dim strNew As String
         Try
+            m_CheckFailed = False
             If blob.ConnecttoAzure = True Then
                 blob.QueryGoUser("updates@vendor.example", "YOUR_PASSWORD")
                 Dim ggps As List(Of GoProjectEntity) = blob.QueryGoProjects(True)
@@ -54,7 +57,7 @@ Public Class frmCheckforUpdate
                             strAr = strTempversion.Split("|")
                             strCurrent = Application.ProductVersion.ToString.Replace("2.0.", "")
                             strNew = strAr(0).Replace("2.0.", "")
-                            If strNew > strCurrent Then
+                            If New Version(strAr(0).Trim()) > New Version(Application.ProductVersion.Split("+"c)(0)) Then
                                 Return True
                             End If
                         End If
@@ -106,10 +109,12 @@ Public Class frmCheckforUpdate
                     End If
                 Next
             Else
+                m_CheckFailed = True
                 Return False
             End If
             Return False
         Catch ex As Exception
+            m_CheckFailed = True
             Return False
         End Try
     End Function
@@ -123,6 +128,8 @@ Public Class frmCheckforUpdate
             m_flgUpdate = True
             Label1.Text = "Update Found..."
             Button1.Enabled = True
+        ElseIf m_CheckFailed Then
+            Label1.Text = "Unable to check for updates..."
         Else
             Label1.Text = "Software is current..."
         End If
@@ -174,19 +181,21 @@ Public Class frmCheckforUpdate
             If o.ShowDialog(g_Form) <> System.Windows.Forms.DialogResult.Cancel Then
                 ShowWorkingGo(True, "Downloading...")
                 System.Windows.Forms.Application.DoEvents()
-                DownloadPackage(o.SelectedPath)
+                Dim ok As Boolean = DownloadPackage(o.SelectedPath)
                 ShowWorkingGo(False, "")
-                Dim p As New Process()
-                p.StartInfo.UseShellExecute = True
-                p.StartInfo.FileName = o.SelectedPath
-                p.Start()
-                p.Dispose()
-                p = Nothing
-                o.Dispose()
-                o = Nothing
-                Me.Close()
+                If ok Then
+                    Dim p As New Process()
+                    p.StartInfo.UseShellExecute = True
+                    p.StartInfo.FileName = o.SelectedPath
+                    p.Start()
+                    p.Dispose()
+                    p = Nothing
+                    o.Dispose()
+                    o = Nothing
+                    Me.Close()
+                End If
             End If
-            o.Dispose()
+            If o IsNot Nothing Then o.Dispose()
             o = Nothing
         Catch ex As Exception
         End Try
