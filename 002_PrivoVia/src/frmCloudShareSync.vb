@@ -129,7 +129,7 @@ Public Class frmCloudShareSync
             NList.Add(nFolder)
         Next
 
-        m_Worker.RunWorkerAsync(NList)
+        If Not m_Worker.IsBusy Then m_Worker.RunWorkerAsync(NList)
         ShowWorkingGo(False, "Updating File Counts and Size...")
 
     End Sub
@@ -140,6 +140,7 @@ Public Class frmCloudShareSync
 
     Private Sub DataGridView1_CellMouseDoubleClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDoubleClick
         Dim dRow As DataGridViewRow
+        If e.RowIndex < 0 Then Return
         dRow = DataGridView1.Rows(e.RowIndex)
         Dim strLabel As String = dRow.Cells.Item(cboLabelField.Text).Value
         Dim strMUIDG As String = dRow.Cells.Item("muid_g").Value
@@ -285,7 +286,7 @@ Public Class frmCloudShareSync
         e.Result = Nothing
         For index As Integer = 0 To NList.Count - 1
             Dim nFolder As ShareFolder = NList(index)
-            If e.Cancel Then Return
+            If CType(sender, ComponentModel.BackgroundWorker).CancellationPending Then Return
             If IO.Directory.Exists(nFolder.SourcePath) Then
                 Dim strFiles() As String = IO.Directory.GetFiles(nFolder.SourcePath)
                 nFolder.Cnt = strFiles.Length
@@ -304,7 +305,7 @@ Public Class frmCloudShareSync
     ''' </summary>
     Private Sub m_Worker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_Worker.RunWorkerCompleted
         Dim Size As Double = 0
-        If Not e.Result Is Nothing Then
+        If e.Error Is Nothing AndAlso Not e.Cancelled AndAlso Not e.Result Is Nothing Then
             Dim NList As List(Of ShareFolder) = CType(e.Result, List(Of ShareFolder))
             For Each lItem As ListViewItem In ListView1.Items
                 Dim strMUIDG As String = lItem.SubItems(2).Text
@@ -382,7 +383,7 @@ Public Class frmCloudShareSync
             NList.Add(nFolder)
         Next
 
-        m_Worker.RunWorkerAsync(NList)
+        If Not m_Worker.IsBusy Then m_Worker.RunWorkerAsync(NList)
         ShowWorkingGo(False, "Updating File Counts and Size...")
 
     End Sub
