@@ -68,7 +68,7 @@ Partial Public Class frmDesktop
             Dim request As System.Net.HttpWebRequest
             Dim response As System.Net.HttpWebResponse = Nothing
             Dim url As String = "http://203.0.113.10/street2coordinates/"
-            url &= txtAddressSearch.Text
+            url &= Uri.EscapeDataString(txtAddressSearch.Text).Replace("%20", " ").Replace("%2C", ",")
             ' Two passes collapse runs of up to four spaces to one before spaces become "+". "12
             ' Main St, Springfield" becomes "12+Main+St,+Springfield".
             url = url.Replace("  ", " ")
@@ -88,6 +88,8 @@ Partial Public Class frmDesktop
             Dim argLng As String = "0"
 
             mString = responder.ReadToEnd()
+            responder.Close()
+            response.Close()
             Debug.WriteLine(mString)
             mString = mString.Replace("""", "")
 
@@ -150,6 +152,8 @@ Partial Public Class frmDesktop
             End If
 
         Catch ex As Exception
+            DataGridView2.DataSource = Nothing
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -235,8 +239,8 @@ Partial Public Class frmDesktop
                             tvGC.Nodes.Clear()
                         End If
                     Next
+                    DataGridView2.DataSource = ds.Tables(0)
                 End If
-                DataGridView2.DataSource = ds.Tables(0)
             End If
         Catch ex As Exception
         End Try
@@ -279,7 +283,6 @@ Partial Public Class frmDesktop
                     For mi As Integer = 0 To ds.Tables(0).Rows.Count - 1
                         ds.Tables(0).Rows(mi).Item("fid") = mi
                     Next
-                End If
                 For Each mrw In ds.Tables(0).Rows
                     mTN = tvGC.Nodes.Add(mrw(0))
                     mTN.ImageIndex = 1
@@ -297,6 +300,7 @@ Partial Public Class frmDesktop
                 DataGridView2.DataSource = ds.Tables(0)
                 ' Column 0 holds the intersection name and is widened to 200 pixels to show it.
                 DataGridView2.Columns(0).Width = 200
+                End If
             End If
         Catch ex As Exception
         End Try
@@ -433,7 +437,7 @@ Partial Public Class frmDesktop
                         Dim xlong As Double
                         Dim ylat As Double
                         Dim numSteps As Integer
-                        Dim drD As DataRow = dtTable.Rows.Add()
+                        Dim drD As DataRow = dtTable.NewRow()
                         ' Walks the road's points in table order and stops at the first gsnum at
                         ' or above the number, so the points for one rdfid must be listed in
                         ' ascending gsnum order.
@@ -446,6 +450,7 @@ Partial Public Class frmDesktop
                                 drD("lng") = drRW("xlong")
                                 drD("fid") = iRoads
                                 drD("type") = "roadpoint"
+                                If iRW > 0 Then
                                 ' Always greater than zero here, because iLow only takes a gsnum
                                 ' that was already below the number.
                                 numSteps = drRW("gsnum") - iLow
@@ -455,8 +460,11 @@ Partial Public Class frmDesktop
                                 ' 200 at x=-85.20, number 150 gives ratio 0.5 and x=-85.15.
                                 drD("lng") = xlong + (((argNumber - iLow) / numSteps) * (drRW("xlong") - xlong))
                                 drD("lat") = ylat + (((argNumber - iLow) / numSteps) * (drRW("ylat") - ylat))
+                                End If
+                                dtTable.Rows.Add(drD)
                                 Exit For
                             Else
+                                iRW += 1
                                 iLow = drRW("gsnum")
                                 xlong = drRW("xlong")
                                 ylat = drRW("ylat")
