@@ -300,11 +300,12 @@ Partial Public Class frmDesktop
             Next
 
         Catch ex As Exception
-
+            ShowWorkingGo(False, "")
+            ShowMessageGo(False, "Layers could not be downloaded: " & ex.Message)
         End Try
         ShowWorkingGo(False, "")
         ShowWaitCursor(False)
-        s.Close()
+        s.Dispose()
         s = Nothing
 
     End Sub
