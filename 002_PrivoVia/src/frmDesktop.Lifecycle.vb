@@ -160,12 +160,12 @@ Partial Public Class frmDesktop
             modGeoSyncGo.ReadODBCConnections()
             modGeoSyncGo.CreateFolder(g_RootData & "\_Temp")
 
-            ' g_Form2 is set last. If any step above throws, it stays unset, and ShowMessage2 and
-            ' ShowWorking use it for centring and ownership.
+            ' g_Form2 is set last. If any step above throws, it is set in the handler below, since
+            ' ShowMessage2 and ShowWorking use it for centring and ownership.
             g_Form2 = Me
 
         Catch ex As Exception
-
+            g_Form2 = Me
         End Try
     End Sub
 
@@ -318,7 +318,7 @@ Partial Public Class frmDesktop
             Next
 
 
-            If Me.cboProjects.SelectedIndex = 0 Then
+            If Me.cboProjects.SelectedIndex = -1 AndAlso Me.cboProjects.Items.Count > 0 Then
                 Me.cboProjects.SelectedIndex = 0
             End If
 
