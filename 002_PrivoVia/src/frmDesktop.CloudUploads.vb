@@ -78,7 +78,10 @@ Partial Public Class frmDesktop
     End Sub
 
 #Region "Media Functions Desktop"
+    Private m_MediaUploaded As Boolean = False
+
     Private Sub MediaAddtoCloud(ByVal argFile As String, ByVal argMUIDG As String)
+        m_MediaUploaded = False
 
         Try
             Dim xName As String
@@ -102,14 +105,16 @@ Partial Public Class frmDesktop
                     For Each Tmp As GoCloudBlob In xFiles
                         If Tmp.Name.ToLower = xName.ToLower Then
                             xExists = True
+                            m_MediaUploaded = True
                             Exit For
                         End If
                     Next
 
                     If xExists = False Then
-                        ' The upload result is not acted on, so a failed upload raises no message
-                        ' here.
+                        ' A failed upload raises no message here.
                         If g_Blob.UploadTo("lm/" & argMUIDG, argFile, "") = False Then
+                        Else
+                            m_MediaUploaded = True
                         End If
                     End If
                 End If
@@ -144,9 +149,13 @@ Partial Public Class frmDesktop
                         File.Move(xfile, CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1))
                         MediaAddtoCloud(CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1), xstr(0))
                         Try
-                            ' The local copy is removed once MediaAddtoCloud returns, whatever the
-                            ' upload's outcome.
-                            DeleteFile2(CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1))
+                            ' The local copy is removed only once the file is in the cloud;
+                            ' otherwise it gets its queued name back for the next run.
+                            If m_MediaUploaded Then
+                                DeleteFile2(CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1))
+                            Else
+                                File.Move(CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1), xfile)
+                            End If
                         Catch ex As Exception
                             'Do Nothing
                         End Try
@@ -176,6 +185,7 @@ Partial Public Class frmDesktop
             ' If the insp folder is missing, GetFiles throws and no report is sent.
             Dim xInspfiles() As String = Directory.GetFiles(CheckforSlash(g_RootWebIDPath) & "insp", "*.xml")
             For Each xinspfile As String In xInspfiles
+              Try
 
                 GetFileName(xinspfile, xName, xRelative)
                 xterr += 1
@@ -189,8 +199,8 @@ Partial Public Class frmDesktop
                 Dim ClearFile As String = xinspfile
                 Dim ClearinspFile As String = CheckforSlash(g_RootWebIDPath) & "insp_sent\" & xName
                 Dim xRows As IEnumerable(Of Object) = xDS.Tables(0).Rows.Cast(Of Object)().Where(AddressOf IsReportIdRow)
-                ' If no report id row exists, indexing the Nothing result throws. The outer Catch
-                ' then abandons all remaining files.
+                ' If no report id row exists, indexing the Nothing result throws. The per-file
+                ' Catch then skips this file only.
                 Dim xReport As GoReportEntity = g_Blob.QueryGoReport(g_GoProject.GoProjectID, xRows.ElementAtOrDefault(0)("value").ToString)
                 Dim ireportExists As Boolean = False
                 ' A record returned with an empty ReportID or FormID is skipped, and its file
@@ -278,6 +288,9 @@ Partial Public Class frmDesktop
                     End If
                 End If
 
+              Catch ex As Exception
+                Debug.WriteLine(ex.Message)
+              End Try
             Next
 
         Catch ex As Exception
@@ -337,6 +350,8 @@ Partial Public Class frmDesktop
             CreateFolder(xRootMedia & "\GeoSync Go\GsGo\" & g_Blob.GoUser.GoUID & "\LM")
             CreateFolder(xRootMedia & "\GeoSync Go\GsGo\" & g_Blob.GoUser.GoUID & "\LM\Map")
             CreateFolder(xRootMedia & "\GeoSync Go\GsGo\" & g_Blob.GoUser.GoUID & "\LM\Report")
+            CreateFolder(xRootMedia & "\GeoSync Go\GsGo\" & g_Blob.GoUser.GoUID & "\LR")
+            CreateFolder(xRootMedia & "\GeoSync Go\GsGo\" & g_Blob.GoUser.GoUID & "\LRM")
 
             g_RootMediaMapFolder = xRootMedia & "\GeoSync Go\GsGo\" & g_Blob.GoUser.GoUID & "\LM"
             g_RootMediaRepFolder = xRootMedia & "\GeoSync Go\GsGo\" & g_Blob.GoUser.GoUID & "\LR"

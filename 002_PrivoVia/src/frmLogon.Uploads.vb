@@ -186,6 +186,7 @@ Partial Public Class frmLogon
             Dim xInspFiles() As String = Directory.GetFiles(CheckforSlash(g_RootWebIDPath) + "insp", "*.xml")
 
             For Each xFile As String In xInspFiles
+              Try
                 Dim xFileName As String
                 Dim xSentFileName As String
                 GetFileName(xFile, xFileName, xSentFileName)
@@ -206,8 +207,8 @@ Partial Public Class frmLogon
 
                 ' Report files are read as name/value rows: the first column holds the field name,
                 ' compared without case, and the "value" column holds its data. If a file has no
-                ' "reportid", "linkid" or "formid" row, xRows(0) throws and the outer catch ends
-                ' the loop, so later files wait for the next send.
+                ' "reportid", "linkid" or "formid" row, xRows(0) throws and the per-file catch
+                ' skips this file only.
                 xRows = From xNode As Object In xDataSet.Tables(0).Rows Where xNode(0).ToString.ToLower = "reportid"
                 xReport = g_Blob.QueryGoReport(g_GoProject.GoProjectID, xRows(0)("value").ToString)
                 If xReport Is Nothing Then
@@ -271,6 +272,9 @@ Partial Public Class frmLogon
                     End If
                 End If
 
+              Catch exf As Exception
+                Debug.WriteLine(exf.Message)
+              End Try
             Next
 
         Catch ex1 As Exception
@@ -339,7 +343,7 @@ Partial Public Class frmLogon
 
     End Sub
 
-    Private Sub MediaAddtoCloud(ByVal argFile As String, ByVal argMUIDG As String)
+    Private Function MediaAddtoCloud(ByVal argFile As String, ByVal argMUIDG As String) As Boolean
         Try
             Dim xName As String
             Dim xSentFileName As String
@@ -365,17 +369,16 @@ Partial Public Class frmLogon
 
                     Next
                     If Not xFound Then
-                        If Not g_Blob.UploadTo("lm/" + argMUIDG, argFile, "") Then
-
-                        End If
+                        Return g_Blob.UploadTo("lm/" + argMUIDG, argFile, "")
                     End If
+                    Return True
                 End If
             End If
         Catch ex As Exception
             MsgBox("Error AddtoCloud: " + ex.Message)
         End Try
-
-    End Sub
+        Return False
+    End Function
 
     Private Sub LLSendReports_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LLSendReports.Click
         If Not g_Blob.IsConnected Then
@@ -411,9 +414,10 @@ Partial Public Class frmLogon
                             ' File.Move throws if the short name already exists in MediaSend; the
                             ' outer catch then stops the remaining files.
                             File.Move(xFile, CheckforSlash(g_RootWebIDPath) + "MediaSend\" + xUID(1))
-                            MediaAddtoCloud(CheckforSlash(g_RootWebIDPath) + "MediaSend\" + xUID(1), xUID(0))
+                            Dim xSent As Boolean = MediaAddtoCloud(CheckforSlash(g_RootWebIDPath) + "MediaSend\" + xUID(1), xUID(0))
                             Try
-                                DeleteFile2(CheckforSlash(g_RootWebIDPath) + "MediaSend\" + xUID(1))
+                                ' A file that did not reach the cloud gets its queued name back.
+                                If xSent Then DeleteFile2(CheckforSlash(g_RootWebIDPath) + "MediaSend\" + xUID(1)) Else File.Move(CheckforSlash(g_RootWebIDPath) + "MediaSend\" + xUID(1), xFile)
                             Catch ex As Exception
 
                             End Try
