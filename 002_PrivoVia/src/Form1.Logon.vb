@@ -36,8 +36,9 @@ Partial Public Class Form1
 
 
     Private Sub tlLogon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlLogon.Click
+        Dim frmLogon As LoginForm1 = Nothing
         Try
-            Dim frmLogon = New LoginForm1
+            frmLogon = New LoginForm1
             Import911ToolStripMenuItem.Visible = False
             IPSToolsToolStripMenuItem.Visible = False
             SQLImportToolStripMenuItem.Visible = False
@@ -222,6 +223,7 @@ Partial Public Class Form1
             frmLogon = Nothing
             ShowWaitCursor(False)
         Catch ex As Exception
+            If frmLogon IsNot Nothing Then frmLogon.Dispose()
 
         End Try
 

@@ -31,9 +31,10 @@ Partial Public Class frmDesktop
     ''' </summary>
     Private Sub tlLogon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlLogon2.Click
 
+        Dim Dlg As LoginForm1 = Nothing
         Try
 
-            Dim Dlg As New LoginForm1
+            Dlg = New LoginForm1
             ' These tools are reset before the dialog opens, so a cancelled or failed sign-in
             ' leaves them hidden or disabled.
             SyncLocalFolders = False
@@ -419,7 +420,7 @@ Partial Public Class frmDesktop
             Dlg = Nothing
 
         Catch ex As Exception
-
+            If Dlg IsNot Nothing Then Dlg.Dispose()
         End Try
 
         SplitContainer1.Visible = True
