@@ -553,7 +553,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub m_WorkerGetMedia_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_WorkerGetMedia.RunWorkerCompleted
         LabelSyncMedia.BackColor = Color.Green
-        If e.Cancelled Then
+        If e.Cancelled OrElse g_Blob.GoUser Is Nothing Then
         Else
             If Not m_TimerGetMedia Is Nothing Then m_TimerGetMedia.Enabled = True
         End If

@@ -67,12 +67,14 @@ Partial Public Class frmDesktop
                 End If
             Next
 
-            Me.LabelReportsPending.Visible = True
-            If iTotal = 0 Then
-                Me.LabelReportsPending.Image = My.Resources.lightoff
-            Else
-                Me.LabelReportsPending.Image = My.Resources.lighton
-            End If
+            Me.BeginInvoke(New MethodInvoker(Sub()
+                                                 Me.LabelReportsPending.Visible = True
+                                                 If iTotal = 0 Then
+                                                     Me.LabelReportsPending.Image = My.Resources.lightoff
+                                                 Else
+                                                     Me.LabelReportsPending.Image = My.Resources.lighton
+                                                 End If
+                                             End Sub))
 
         Catch ex As Exception
 
@@ -216,7 +218,7 @@ Partial Public Class frmDesktop
                             DeleteFile2(file)
                         End If
 
-                    ElseIf file.ToLower() = "gsgodefault.jpg" Then
+                    ElseIf System.IO.Path.GetFileName(file).ToLower() = "gsgodefault.jpg" Then
                         b = True
                     ElseIf file.ToLower.EndsWith(".gomedia.txt") Then
                         'don't upload 
@@ -267,7 +269,7 @@ Partial Public Class frmDesktop
         Catch ex As Exception
 
         End Try
-        If e.Cancelled = False Then
+        If e.Cancelled = False AndAlso g_Blob.GoUser IsNot Nothing Then
             If (m_TimerGetMedia IsNot Nothing) Then
                 m_TimerGetMedia.Enabled = True
             End If
