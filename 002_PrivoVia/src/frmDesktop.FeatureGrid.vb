@@ -112,7 +112,7 @@ Partial Public Class frmDesktop
                 End If
             Else
                 ' Only "active" equal to "true", in any case, shows the panel.
-                If varActive.ToLower = "true" Then
+                If varActive IsNot Nothing AndAlso varActive.ToLower = "true" Then
                     panGs.Visible = True
                 Else
                     panGs.Visible = False
@@ -530,7 +530,8 @@ Partial Public Class frmDesktop
                 ShowWorking(False, "")
             End If
         Catch ex As Exception
-
+            ShowWorkingGo(False, "")
+            MsgBox(ex.Message)
         End Try
 
 
