@@ -18,6 +18,8 @@ Imports System.Math
 Partial Public Class frmDesktop
     Inherits System.Windows.Forms.Form
 
+    Private m_RetestDBPending As Boolean = False
+
     Private Sub m_WorkerTestDB_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles m_WorkerTestDB.DoWork
         Dim lSuccess As Boolean = True
         ' Reset first so that a failed or skipped test never leaves the flag set from an earlier
@@ -142,6 +144,10 @@ Partial Public Class frmDesktop
             End If
 
         End If
+        If m_RetestDBPending Then
+            m_RetestDBPending = False
+            m_WorkerTestDB.RunWorkerAsync()
+        End If
     End Sub
 
     Private Sub LabelDatabase_Click(sender As Object, e As EventArgs) Handles LabelDatabase.Click
@@ -149,10 +155,10 @@ Partial Public Class frmDesktop
 
         Dim lODBC As ODBCConnection = Nothing
 
-        ' When no entry matches, For Each leaves lODBC on the last item of g_ODBCList, or Nothing
-        ' if the list is empty. That value is passed to SetOdbc.
-        For Each lODBC In g_ODBCList
-            If lODBC.Name.ToLower = "gsgo cloud connection" Then
+        ' When no entry matches, lODBC stays Nothing. That value is passed to SetOdbc.
+        For Each lItem As ODBCConnection In g_ODBCList
+            If lItem.Name.ToLower = "gsgo cloud connection" Then
+                lODBC = lItem
                 Exit For
             End If
         Next
@@ -212,10 +218,10 @@ Partial Public Class frmDesktop
             If Not m_WorkerTestDB.IsBusy Then
                 m_WorkerTestDB.RunWorkerAsync()
             Else
-                ' As in StartBackup, CancelAsync does not stop a running test. RunWorkerAsync then
-                ' throws while the worker is busy, and nothing here catches it.
+                ' As in StartBackup, CancelAsync does not stop a running test, so the test is run
+                ' again once the running one completes.
                 m_WorkerTestDB.CancelAsync()
-                m_WorkerTestDB.RunWorkerAsync()
+                m_RetestDBPending = True
             End If
         Else
             g_CWUser = lUser
@@ -496,18 +502,18 @@ Partial Public Class frmDesktop
         Dim lConnected As Boolean = False
         If g_IsManager Then
             ' Managers use RefreshODBCLayers, which defaults to True. Others use
-            ' RefreshODBCLayers2, which defaults to False. When the setting is on, refresh is
-            ' stopped before the connection check.
+            ' RefreshODBCLayers2, which defaults to False. When the setting is on and the layer is
+            ' valid, refresh is stopped before the add.
             If GetSetting("GeoSyncGo", "Preferences", "RefreshODBCLayers", CStr(True)).ToLower = "true" Then
                 lConnected = g_IsValidODBCLayer
-                g_MapForm.StopRefresh()
+                If lConnected Then g_MapForm.StopRefresh()
             Else
                 lConnected = False
             End If
         Else
             If GetSetting("GeoSyncGo", "Preferences", "RefreshODBCLayers2", CStr(False)).ToLower = "true" Then
                 lConnected = g_IsValidODBCLayer
-                g_MapForm.StopRefresh()
+                If lConnected Then g_MapForm.StopRefresh()
             Else
                 lConnected = False
             End If
@@ -572,8 +578,8 @@ Partial Public Class frmDesktop
                 If Not lFile.StartsWith("<") Then
                     File.Copy(lFile, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\AddressGeoSearch.gse", True)
                 End If
-                txtAddressSearch.Tag = lTable.Rows(0).Item("projection")
                 lProjection = CStr(lTable.Rows(0).Item("active"))
+                txtAddressSearch.Tag = lTable.Rows(0).Item("projection")
             Catch ex As Exception
 
             End Try

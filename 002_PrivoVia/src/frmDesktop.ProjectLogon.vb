@@ -296,10 +296,10 @@ Partial Public Class frmDesktop
   Private Sub DatabaseConnectionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DatabaseConnectionToolStripMenuItem.Click
     'now update the sqlserver.txt file and save to settings
     Dim cw As New ODBCConnection
-    ' If no entry matches, cw keeps the last list item. If the list is empty, it keeps the new
-    ' blank connection.
-    For Each cw In g_ODBCList
-      If cw.Name.ToLower = "gsgo cloud connection" Then
+    ' If no entry matches, cw keeps the new blank connection.
+    For Each lItem As ODBCConnection In g_ODBCList
+      If lItem.Name.ToLower = "gsgo cloud connection" Then
+        cw = lItem
         'found it.
         Exit For
       End If
@@ -365,7 +365,7 @@ Partial Public Class frmDesktop
       ' Once the new settings are saved, the database connection is tested in the background.
       ' RunWorkerAsync throws if an earlier test is still running.
       m_WorkerTestDB.WorkerSupportsCancellation = True
-      m_WorkerTestDB.RunWorkerAsync()
+      If m_WorkerTestDB.IsBusy Then m_RetestDBPending = True Else m_WorkerTestDB.RunWorkerAsync()
     Else
       ' On cancel the old values are restored, and the server name is still written back to the
       ' saved settings.
