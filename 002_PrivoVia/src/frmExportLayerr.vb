@@ -18,7 +18,6 @@ Public Class frmExportLayerr
         If BlnExist = False Then
 
             Dim m_ds As DataSet = g_MapForm.GetActiveDS.Copy
-            g_MapForm.GetActiveDS.WriteXml(txtOutPthShp.Text & "\" & (txtOutNmShp.Text) & ".gse.xml", XmlWriteMode.WriteSchema)
             Dim DS As DataSet = g_MapForm.GetActiveDS().Copy
 
             ' Only the copy is edited, so the layer held by the map keeps its own geometry types;
@@ -61,6 +60,7 @@ Public Class frmExportLayerr
                 frm = Nothing
 
 
+                g_MapForm.GetActiveDS.WriteXml(txtOutPthShp.Text & "\" & (txtOutNmShp.Text) & ".gse.xml", XmlWriteMode.WriteSchema)
                 DS.WriteXml(txtOutPthShp.Text & "\" & (txtOutNmShp.Text) & ".gse.xml", XmlWriteMode.WriteSchema)
 
                 ' The exported file is also copied into GeoSearchLayers under the web root path,
@@ -69,6 +69,8 @@ Public Class frmExportLayerr
 
                 ShowMessageGo(False, "File exported." & vbNewLine & txtOutPthShp.Text & "\" & (txtOutNmShp.Text) & ".gse.xml")
             Else
+                frm.Dispose()
+                frm = Nothing
                 ShowMessageGo(False, "Process Cancelled.")
             End If
 
@@ -85,7 +87,7 @@ Public Class frmExportLayerr
             Dim blnExist As Boolean
 
             blnExist = System.IO.File.Exists(txtOutPthShp.Text & "\" & (txtOutNmShp.Text) & ".shp")
-            blnExist = System.IO.File.Exists(txtOutPthShp.Text & "\" & (txtOutNmShp.Text) & ".dbf")
+            blnExist = blnExist Or System.IO.File.Exists(txtOutPthShp.Text & "\" & (txtOutNmShp.Text) & ".dbf")
             If blnExist = True Then
                 Dim bln As Boolean = ShowMessageGo(True, "Output file already exists. Do you want to overwrite?")
                 If bln = True Then blnExist = False Else Exit Sub
