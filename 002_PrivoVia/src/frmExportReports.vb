@@ -18,7 +18,7 @@ Public Class frmExportReports
             Dim ret As Boolean = False
 
             ret = IO.File.Exists(txtOutPthShp.Text & "\" & txtOutNmShp.Text & ".shp")
-            ret = IO.File.Exists(txtOutPthShp.Text & "\" & txtOutNmShp.Text & ".dbf")
+            ret = ret OrElse IO.File.Exists(txtOutPthShp.Text & "\" & txtOutNmShp.Text & ".dbf")
 
             If ret = True Then
 
