@@ -22,9 +22,9 @@ Public Class frmFindXY
         Dim bWest As Boolean = False
         ' The sign comes from the degrees box only and must be read before Abs strips it. Example:
         ' -75 and 30 gives -(75 + 30/60) = -75.5.
-        If Val(txtLngDM1.Text) < 0 Then bWest = True
+        If Val(txtLngDM1.Text) < 0 OrElse txtLngDM1.Text.Trim().StartsWith("-") Then bWest = True
         Dim bSouth As Boolean = False
-        If Val(txtLatDM1.Text) < 0 Then bSouth = True
+        If Val(txtLatDM1.Text) < 0 OrElse txtLatDM1.Text.Trim().StartsWith("-") Then bSouth = True
         '
         dLng = Val(txtLngDM2.Text)
         dLat = Val(txtLatDM2.Text)
@@ -53,9 +53,9 @@ Public Class frmFindXY
         '
         'prep for the west, south
         Dim bWest As Boolean = False
-        If Val(txtLngDMS1.Text) < 0 Then bWest = True
+        If Val(txtLngDMS1.Text) < 0 OrElse txtLngDMS1.Text.Trim().StartsWith("-") Then bWest = True
         Dim bSouth As Boolean = False
-        If Val(txtLatDMS1.Text) < 0 Then bSouth = True
+        If Val(txtLatDMS1.Text) < 0 OrElse txtLatDMS1.Text.Trim().StartsWith("-") Then bSouth = True
         '
         dLng = Val(txtLngDMS3.Text)
         dLat = Val(txtLatDMS3.Text)
