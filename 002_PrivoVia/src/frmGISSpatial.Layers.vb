@@ -79,7 +79,12 @@ Partial Public Class frmGISSpatial
             Dim newItem As ListViewItem
             newItem = Me.ListView1.Items.Add(rName, lName, 0)
             ' The table is built from whatever fields are checked in ListView2 at this moment.
-            CreateLayerTable(m_CS, rName)
+            If CreateLayerTable(m_CS, rName) = False Then
+                DeleteLayer(m_CS, rName)
+                Me.ListView1.Items.Remove(newItem)
+                ShowWorkingGo(False, "")
+                ShowMessageGo(False, "Could not create layer table")
+            End If
         Else
             ' Error on insert of new layer
             ShowWorkingGo(False, "")
@@ -115,11 +120,12 @@ Partial Public Class frmGISSpatial
             For Each rw In ds.Tables(0).Rows
                 ' The key is the layer id and the text is the layer name. Selection and delete
                 ' rely on this key.
-                newItem = Me.ListView1.Items.Add(rw("layerid"), rw("layername"), 0)
+                newItem = Me.ListView1.Items.Add(rw("layerid") & "", rw("layername") & "", 0)
             Next
         Catch ex As Exception
-            ' On any error the list keeps whatever rows were added so far, and no message is
+            ' On any error the list keeps whatever rows were added so far, and a message is
             ' shown.
+            ShowMessageGo(False, "Could not load layer list")
             Exit Sub
         End Try
     End Sub
@@ -155,12 +161,11 @@ Partial Public Class frmGISSpatial
             da.Fill(ds, "wf")
             If ds.Tables(0).Rows.Count > 0 Then
                 Dim sRow As DataRow = ds.Tables(0).Rows(0)
-                ' A NULL in these columns throws. The Catch then leaves the remaining boxes as
-                ' ClearLayerInfo set them.
-                txtID.Text = sRow("layerid")
-                txtName.Text = sRow("layername")
-                cboWfType.Text = sRow("layertype")
-                txtDesc.Text = sRow("layerdescription")
+                ' A NULL in these columns becomes an empty string.
+                txtID.Text = sRow("layerid").ToString()
+                txtName.Text = sRow("layername").ToString()
+                cboWfType.Text = sRow("layertype").ToString()
+                txtDesc.Text = sRow("layerdescription").ToString()
                 txtYMax.Text = sRow("maxy").ToString()
                 txtXMax.Text = sRow("maxx").ToString()
                 txtXMin.Text = sRow("minx").ToString()
@@ -365,8 +370,11 @@ Partial Public Class frmGISSpatial
         If m_ActiveLayer <> "" And ListView1.Tag IsNot Nothing Then
             ' The list item's Name and Text are set from the form so the list key follows the
             ' stored id.
+            If UpdateGsLayer(m_ActiveLayer) = False Then
+                ShowMessageGo(False, "Could not update layer")
+                Exit Sub
+            End If
             m_ActiveLayer = txtID.Text
-            UpdateGsLayer(m_ActiveLayer)
             Dim item As ListViewItem = ListView1.Tag
             item.Text = txtName.Text
             item.Name = m_ActiveLayer
@@ -462,6 +470,8 @@ Partial Public Class frmGISSpatial
 
         Catch ex As Exception
             Return False
+        Finally
+            conn.Dispose()
         End Try
         Return True
     End Function
@@ -542,6 +552,8 @@ Partial Public Class frmGISSpatial
 
         Catch ex As Exception
             Return False
+        Finally
+            conn.Dispose()
         End Try
         Return True
     End Function
