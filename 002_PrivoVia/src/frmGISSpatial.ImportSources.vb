@@ -79,6 +79,8 @@ Partial Public Class frmGISSpatial
 
         Catch ex As Exception
             Return False
+        Finally
+            cn.Dispose()
         End Try
 
         Return True
@@ -154,6 +156,8 @@ Partial Public Class frmGISSpatial
         Catch ex As Exception
             AddtoToolLog("Error: " & ex.Message)
             Return False
+        Finally
+            cn.Dispose()
         End Try
 
         Return True
@@ -436,7 +440,7 @@ Partial Public Class frmGISSpatial
                     End If
 
 
-                    Dim reader As New BinaryReader(System.IO.File.OpenRead(tmpShp))
+                    Using reader As New BinaryReader(System.IO.File.OpenRead(tmpShp))
                     ' The shapefile main header starts with the file code, five unused integers,
                     ' the length and the version, which is 32 bytes. Shape type follows at byte 32
                     ' and the bounding box at byte 36. Both are little-endian, which matches
@@ -506,6 +510,7 @@ Partial Public Class frmGISSpatial
                     butImportSHP.Enabled = True
                     TextBox1.Text &= vbCrLf & "Ready to import"
                     reader.Close()
+                    End Using
 
                 End If
 
@@ -542,6 +547,7 @@ Partial Public Class frmGISSpatial
             cn.Close()
             cn.Dispose()
         Catch ex As Exception
+            cn.Dispose()
             Return False
         End Try
 
