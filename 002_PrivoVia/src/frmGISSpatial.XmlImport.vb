@@ -100,6 +100,7 @@ Partial Public Class frmGISSpatial
                             Try
                                 odap2.Update(ds2, "import")
                             Catch ex1 As Exception
+                                Throw
 
                             End Try
                             builder.Dispose()
@@ -139,9 +140,9 @@ Partial Public Class frmGISSpatial
 
                             ' WKT puts longitude first. For example, x1 = -97.5 and y1 = 35.2 give
                             ' "point (-97.5 35.2)".
-                            geoList = "point (" + dr("x1").ToString + " " + dr("y1").ToString + ")"
+                            geoList = "point (" + Convert.ToString(dr("x1"), System.Globalization.CultureInfo.InvariantCulture) + " " + Convert.ToString(dr("y1"), System.Globalization.CultureInfo.InvariantCulture) + ")"
                         Case "polygon", "polyline"
-                            newRow("geometry") = dr("geometry")
+                            If dt.Columns.Contains("geometry") Then newRow("geometry") = dr("geometry")
                             ' m_sList is indexed by position in the XML (rowCount - 1), so it must
                             ' hold one entry per XML row in file order, skipped rows included.
                             geoList = m_sList(rowCount - 1)
@@ -168,13 +169,13 @@ Partial Public Class frmGISSpatial
                 odap2 = Nothing
                 odap.Dispose()
                 odap = Nothing
-                ds.Dispose()
+                If ds IsNot Nothing Then ds.Dispose()
                 ds2.Dispose()
                 ds = Nothing
                 ds2 = Nothing
                 dr = Nothing
             Catch ex As Exception
-
+                Throw
             End Try
 
             ' geometrytype holds the type of the last XML row read. It stays empty when the XML
@@ -259,6 +260,7 @@ Partial Public Class frmGISSpatial
 
         Catch ex As Exception
             Debug.WriteLine(cnt.ToString)
+            TextBox1.Text &= vbCrLf & "Import failed: " & ex.Message
         End Try
 
     End Sub
@@ -363,10 +365,10 @@ Partial Public Class frmGISSpatial
                 For j = 0 To argPoints.Length - 1
                     vert = argPoints(j)
                     If j = argPoints.Length - 1 Then
-                        ' Doubles are concatenated with the current culture's number format.
-                        v2.Append(vert.X & " " & vert.Y)
+                        ' Doubles are written with the invariant culture's number format.
+                        v2.Append(vert.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & " " & vert.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                     Else
-                        v2.Append(vert.X & " " & vert.Y & ", ")
+                        v2.Append(vert.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & " " & vert.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", ")
                     End If
 
                 Next
