@@ -26,6 +26,7 @@ Partial Public Class frmGISSpatial
             ' Any exception ends the loop through the Catch below, and rows already updated keep
             ' their geojson.
             For Each dr In dt.Rows
+                json = ""
                 Select Case dr("geometrytype").ToString.ToLower
                     Case "point"
                         json = IxtaVik.GeoLib.Convert.PointToJson(dr("xlong"), dr("ylat"))
@@ -64,6 +65,7 @@ Partial Public Class frmGISSpatial
         'Reads *.shp
         'transfers to active table, active table should be an empty GeoSyncGo created table
 
+        Dim binReader As IO.BinaryReader = Nothing
         Try
             Dim xy2LL As IxtaVik.GeoLib.clsEPSG9802 = Nothing
             Dim strx As String = m_CS
@@ -103,7 +105,6 @@ Partial Public Class frmGISSpatial
             '== Grab rowData from DBF for attribute insertion.
 
             Dim y_ As Integer
-            Dim binReader As IO.BinaryReader
             binReader = New IO.BinaryReader(IO.File.OpenRead(tmpShp))
             ' The 32 skipped bytes, the 4-byte shape type and 64 more bytes make up the 100-byte
             ' file header, and every record read below starts right after it. This one file-level
@@ -225,6 +226,9 @@ Partial Public Class frmGISSpatial
                         ' One Double consumes the two Int32 fields that start each record, the
                         ' record number and the content length.
                         shpLen = binReader.ReadDouble() '== RecordNumber and content length
+                        binReader.BaseStream.Position -= 4
+                        Dim recEnd As Long = 2L * System.Net.IPAddress.NetworkToHostOrder(binReader.ReadInt32)
+                        recEnd += binReader.BaseStream.Position
                         vShapeNumber = binReader.ReadInt32 '== ShapeType
                         binReader.ReadBytes(32) '== Box
                         Dim NumParts As Integer = binReader.ReadInt32
@@ -247,7 +251,6 @@ Partial Public Class frmGISSpatial
                         For count_ = 0 To NumPoints - 1 '== Get Each Points
                             xlong = binReader.ReadDouble
                             ylat = binReader.ReadDouble
-                            If shapeType = 13 Or shapeType = 15 Then ZVal = binReader.ReadDouble
                             ' intPoint is the start index of the second part, so only the first
                             ' part is kept. For 2 parts starting at 0 and 120 with 200 points,
                             ' dbLine holds 120 points, and the other 80 are still read so the
@@ -266,6 +269,7 @@ Partial Public Class frmGISSpatial
                                 dbLine(count_).Y = ylat
                             End If
                         Next
+                        If shapeType = 13 Or shapeType = 15 Then binReader.BaseStream.Position = recEnd '== Z and M blocks follow all XY points
 
                         If dbLine Is Nothing = False Then
                             If shapeType = 3 Or shapeType = 13 Then
@@ -377,7 +381,7 @@ Partial Public Class frmGISSpatial
                         row("ylat") = ylat
                         ' The point is stored as WKT text for the STGeomFromText step after the
                         ' load.
-                        row("geolist") = "point (" + xlong.ToString + " " + ylat.ToString + ")"
+                        row("geolist") = "point (" + xlong.ToString(System.Globalization.CultureInfo.InvariantCulture) + " " + ylat.ToString(System.Globalization.CultureInfo.InvariantCulture) + ")"
                     End If
 
                 Catch ex As Exception
@@ -438,6 +442,8 @@ Partial Public Class frmGISSpatial
             End If
         Catch ex As Exception
             TextBox1.Text &= vbCrLf & "Import failed: " & ex.Message
+        Finally
+            If binReader IsNot Nothing Then binReader.Close()
         End Try
         GC.Collect()
     End Sub
