@@ -45,6 +45,7 @@ Partial Public Class frmGISSpatial
                         Select Case geomTypeName.ToLower
                             Case "point"
                                 geoList = ""
+                                aList.Add(Nothing)
 
                             Case "polyline", "polygon"
                                 l = Not IsDBNull(dRow("geometry"))
@@ -55,6 +56,8 @@ Partial Public Class frmGISSpatial
                                 Else
                                     aList.Add(Nothing)
                                 End If
+                            Case Else
+                                aList.Add(Nothing)
                         End Select
                         ' Every row in range ends with an empty geomlist, because geoList is never
                         ' changed.
@@ -63,12 +66,14 @@ Partial Public Class frmGISSpatial
                         aList.Add(Nothing)
                     End If
                 Catch ex As Exception
-
+                    If aList.Count < rowCount Then aList.Add(Nothing)
+                    m_Exception = ex
                 End Try
+                ggList.Add(geomTypeName)
             Next
             GC.Collect()
         Catch ex As Exception
-
+            m_Exception = ex
         End Try
 
         ' m_TmpDS is gone after this, so it must be loaded again before the worker runs again.
@@ -77,8 +82,7 @@ Partial Public Class frmGISSpatial
         GC.Collect()
 
         Dim c As Integer = 0
-        ' Point rows add no entry to aList, so slots in m_sList line up with table rows only when
-        ' the table holds no points.
+        ' Each row adds one entry to aList, so slots in m_sList line up with table rows.
         ReDim m_sList((aList.Count - 1))
 
         c = 0
@@ -91,9 +95,8 @@ Partial Public Class frmGISSpatial
 
             Try
                 If Not geo Is Nothing Then
-                    ' geomTypeName still holds the type of the last row read in the first loop, so
-                    ' every entry is converted with that one type.
-                    Dim t As String = GetGeomList(geomTypeName.ToLower, geo)
+                    ' Each entry is converted with the type of its own row, kept in ggList.
+                    Dim t As String = GetGeomList(ggList(c - 1).ToLower, geo)
                     m_sList(c - 1) = t
                 Else
                     m_sList(c - 1) = Nothing
@@ -111,8 +114,8 @@ Partial Public Class frmGISSpatial
         GC.Collect()
     End Sub
     Private Sub m_Worker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_Worker.RunWorkerCompleted
-        ' m_Exception is set only by the conversion loop. Failures in the row loop are swallowed
-        ' and do not stop the import.
+        ' m_Exception is set by the row loop or the conversion loop. Any such failure stops the
+        ' import.
         If m_Exception Is Nothing Then
             TextBox1.Text = TextBox1.Text & vbCrLf & "Background process complete"
             ImportGseXML(False, 1, 100000)
