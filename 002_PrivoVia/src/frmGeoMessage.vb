@@ -25,7 +25,7 @@ Public Class frmGeoMessage
 
         Dim dDay As Integer = DateTime.Now.Day
         Dim dYear As Integer = DateTime.Now.Year
-        Dim dDate As Date = CDate(System.DateTime.Now.Month & "/" & System.DateTime.Now.Day & "/" & System.DateTime.Now.Year)
+        Dim dDate As Date = DateTime.Today
 
 
         ' Presets lock both pickers, and only Custom unlocks them.
@@ -39,29 +39,29 @@ Public Class frmGeoMessage
                 dateStart = DateAdd(DateInterval.Day, -30, dDate)
 
             Case "This Month"
-                dateStart = dCurrentMonth & "/01/" & dYear
+                dateStart = New Date(dYear, dCurrentMonth, 1)
                 ' DaysInMonth gives the last day; February 2024 gives 29.
-                dateEnd = dCurrentMonth & "/" & Date.DaysInMonth(dYear, dCurrentMonth) & "/" & dYear
+                dateEnd = New Date(dYear, dCurrentMonth, Date.DaysInMonth(dYear, dCurrentMonth))
 
             Case "This Year to Date"
                 dateStart = "1/1/" & dYear
                 dateEnd = dDate
 
             Case "Last Year"
-                dateStart = "1/1/" & dYear - 1
-                dateEnd = "12/31/" & dYear - 1
+                dateStart = New Date(dYear - 1, 1, 1)
+                dateEnd = New Date(dYear - 1, 12, 31)
 
             Case "Last Month"
 
                 ' The previous month is 12 only when the current month is January, so that month
                 ' falls in the prior year; January 2024 gives 12/1/2023 to 12/31/2023.
                 If dPreviousMonth = 12 Then
-                    dateStart = dPreviousMonth & "/1/" & dYear - 1
-                    dateEnd = dPreviousMonth & "/" & Date.DaysInMonth(dYear - 1, dPreviousMonth) & "/" & dYear - 1
+                    dateStart = New Date(dYear - 1, dPreviousMonth, 1)
+                    dateEnd = New Date(dYear - 1, dPreviousMonth, Date.DaysInMonth(dYear - 1, dPreviousMonth))
 
                 Else
-                    dateStart = dPreviousMonth & "/1/" & dYear
-                    dateEnd = dPreviousMonth & "/" & Date.DaysInMonth(dYear, dPreviousMonth) & "/" & dYear
+                    dateStart = New Date(dYear, dPreviousMonth, 1)
+                    dateEnd = New Date(dYear, dPreviousMonth, Date.DaysInMonth(dYear, dPreviousMonth))
                 End If
 
             Case "This Quarter"
@@ -72,19 +72,19 @@ Public Class frmGeoMessage
 
                     Case 0, 1, 2 'Q1
                         dateStart = "1/1/" & dYear
-                        dateEnd = "3/31/" & dYear
+                        dateEnd = New Date(dYear, 3, 31)
 
                     Case 3, 4, 5 'Q2
-                        dateStart = "4/1/" & dYear
-                        dateEnd = "6/30/" & dYear
+                        dateStart = New Date(dYear, 4, 1)
+                        dateEnd = New Date(dYear, 6, 30)
 
                     Case 6, 7, 8 'Q3
-                        dateStart = "7/1/" & dYear
-                        dateEnd = "9/30/" & dYear
+                        dateStart = New Date(dYear, 7, 1)
+                        dateEnd = New Date(dYear, 9, 30)
 
                     Case 9, 10, 11 'Q4
-                        dateStart = "10/1/" & dYear
-                        dateEnd = "12/31/" & dYear
+                        dateStart = New Date(dYear, 10, 1)
+                        dateEnd = New Date(dYear, 12, 31)
 
                 End Select
 
@@ -94,20 +94,20 @@ Public Class frmGeoMessage
 
                     Case 3, 4, 5 'Q1
                         dateStart = "1/1/" & dYear
-                        dateEnd = "3/31/" & dYear
+                        dateEnd = New Date(dYear, 3, 31)
 
                     Case 6, 7, 8 'Q2
-                        dateStart = "4/1/" & dYear
-                        dateEnd = "6/30/" & dYear
+                        dateStart = New Date(dYear, 4, 1)
+                        dateEnd = New Date(dYear, 6, 30)
 
                     Case 9, 10, 11 'Q3
-                        dateStart = "7/1/" & dYear
-                        dateEnd = "9/30/" & dYear
+                        dateStart = New Date(dYear, 7, 1)
+                        dateEnd = New Date(dYear, 9, 30)
 
                     ' January to March reports Q4 of the prior year.
                     Case 0, 1, 2 'Q4
-                        dateStart = "10/1/" & dYear - 1
-                        dateEnd = "12/31/" & dYear - 1
+                        dateStart = New Date(dYear - 1, 10, 1)
+                        dateEnd = New Date(dYear - 1, 12, 31)
 
                 End Select
 

@@ -681,7 +681,7 @@ Friend Class frmManageContainers
 
         ' Parsing the date without a time gives midnight today, so every preset range starts and
         ' ends at midnight.
-        Dim dtCur As Date = CType(strCur, Date)
+        Dim dtCur As Date = Date.Today
         Me.dtTo.Enabled = False
         Me.dtFrom.Enabled = False
         Select Case Me.ComboBox1.Text
@@ -692,8 +692,8 @@ Friend Class frmManageContainers
                 beginMonth = DateAdd(DateInterval.Day, -30, dtCur)
 
             Case "This Month"
-                beginMonth = CType(curMonth & "/" & "01" & "/" & CType(curYear, String), Date)
-                endMonth = CType(curMonth & "/" & DateTime.DaysInMonth(curYear, curMonth) & "/" & CType(curYear, String), Date)
+                beginMonth = New Date(curYear, curMonth, 1)
+                endMonth = New Date(curYear, curMonth, DateTime.DaysInMonth(curYear, curMonth))
 
             Case "This Year to Date"
                 beginMonth = CType("1/1/" & CType(curYear, String), Date)
@@ -701,19 +701,17 @@ Friend Class frmManageContainers
 
             Case "Last Year"
                 beginMonth = CType("1/1/" & CType(curYear - 1, String), Date)
-                endMonth = CType("12/31/" & CType(curYear - 1, String), Date)
+                endMonth = New Date(curYear - 1, 12, 31)
 
             Case "Last Month"
                 ' A previous month of December means the current month is January, so the range
                 ' falls in last year.
                 If lastMonth = 12 Then
-                    beginMonth = CType(lastMonth & "/1" & "/" & CType(curYear - 1, String), Date)
-                    endMonth = CType(lastMonth & "/" & DateTime.DaysInMonth(curYear - 1, lastMonth) & "/" & _
-                                     CType(curYear - 1, String), Date)
+                    beginMonth = New Date(curYear - 1, lastMonth, 1)
+                    endMonth = New Date(curYear - 1, lastMonth, DateTime.DaysInMonth(curYear - 1, lastMonth))
                 Else
-                    beginMonth = CType(lastMonth & "/1" & "/" & CType(curYear, String), Date)
-                    endMonth = CType(lastMonth & "/" & DateTime.DaysInMonth(curYear, lastMonth) & "/" & _
-                                     CType(curYear, String), Date)
+                    beginMonth = New Date(curYear, lastMonth, 1)
+                    endMonth = New Date(curYear, lastMonth, DateTime.DaysInMonth(curYear, lastMonth))
                 End If
 
             Case "This Quarter"
@@ -722,16 +720,16 @@ Friend Class frmManageContainers
                 Select Case curMonth - 1
                     Case 0, 1, 2
                         beginMonth = CType("1/1/" & CType(curYear, String), Date)
-                        endMonth = CType("3/31/" & CType(curYear, String), Date)
+                        endMonth = New Date(curYear, 3, 31)
                     Case 3, 4, 5
-                        beginMonth = CType("4/1/" & CType(curYear, String), Date)
-                        endMonth = CType("6/30/" & CType(curYear, String), Date)
+                        beginMonth = New Date(curYear, 4, 1)
+                        endMonth = New Date(curYear, 6, 30)
                     Case 6, 7, 8
-                        beginMonth = CType("7/1/" & CType(curYear, String), Date)
-                        endMonth = CType("9/30/" & CType(curYear, String), Date)
+                        beginMonth = New Date(curYear, 7, 1)
+                        endMonth = New Date(curYear, 9, 30)
                     Case 9, 10, 11
-                        beginMonth = CType("10/1/" & CType(curYear, String), Date)
-                        endMonth = CType("12/31/" & CType(curYear, String), Date)
+                        beginMonth = New Date(curYear, 10, 1)
+                        endMonth = New Date(curYear, 12, 31)
 
                 End Select
 
@@ -739,18 +737,18 @@ Friend Class frmManageContainers
                 Select Case curMonth - 1
                     Case 3, 4, 5
                         beginMonth = CType("1/1/" & CType(curYear, String), Date)
-                        endMonth = CType("3/31/" & CType(curYear, String), Date)
+                        endMonth = New Date(curYear, 3, 31)
                     Case 6, 7, 8
-                        beginMonth = CType("4/1/" & CType(curYear, String), Date)
-                        endMonth = CType("6/30/" & CType(curYear, String), Date)
+                        beginMonth = New Date(curYear, 4, 1)
+                        endMonth = New Date(curYear, 6, 30)
                     Case 9, 10, 11
-                        beginMonth = CType("7/1/" & CType(curYear, String), Date)
-                        endMonth = CType("9/30/" & CType(curYear, String), Date)
+                        beginMonth = New Date(curYear, 7, 1)
+                        endMonth = New Date(curYear, 9, 30)
                     ' In the first quarter, the previous quarter is October to December of last
                     ' year.
                     Case 0, 1, 2
-                        beginMonth = CType("10/1/" & CType(curYear - 1, String), Date)
-                        endMonth = CType("12/31/" & CType(curYear - 1, String), Date)
+                        beginMonth = New Date(curYear - 1, 10, 1)
+                        endMonth = New Date(curYear - 1, 12, 31)
                 End Select
             ' Custom leaves the pickers unchanged and only enables them for editing.
             Case "Custom"
