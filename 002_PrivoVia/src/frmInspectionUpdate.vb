@@ -85,7 +85,7 @@ Public Class frmInspectionUpdate
                             ' The xyupdate column is optional. XY updating is switched on only
                             ' when the column exists and holds 1.
                             If DataTableColumnExists(dt, "xyupdate") Then
-                                If dr("xyupdate") = 1 Then
+                                If Not IsDBNull(dr("xyupdate")) AndAlso dr("xyupdate") = 1 Then
                                     m_XYUpdate = True
                                 End If
                             End If
@@ -355,6 +355,7 @@ Public Class frmInspectionUpdate
 
             Dim action As String
             Dim dtu As DataTable = m_DSUpdateSource.Tables(0)
+            Dim failedCount As Integer = 0
             For i = 0 To m_UpdateList.Count - 1
                 action = m_UpdateListAction(i)
                 ' An override replaces every per-record action. Because it supplies lowercase
@@ -367,9 +368,17 @@ Public Class frmInspectionUpdate
                         action = "accept"
                 End Select
                 Dim uuid As String = m_UpdateList(i)
+                Try
                 ' Row i must be the row for id i. This holds because both come from the same
                 ' dataset in BuildUpdateList.
                 Dim dr As DataRow = dtu.Rows(i)
+                ' The row is read again so changes saved since the list was built are used.
+                If action.ToLower <> "nothing" Then
+                    Dim dsRow As DataSet = modGeoSyncGo.modGetOdbcDataSet(m_UpdateCS, "select * from " & TextBox1.Text & " where muid_g = '" & uuid.Replace("'", "''") & "'", TextBox1.Text, "")
+                    If dsRow IsNot Nothing AndAlso dsRow.Tables.Count > 0 AndAlso dsRow.Tables(0).Rows.Count > 0 Then
+                        dr = dsRow.Tables(0).Rows(0)
+                    End If
+                End If
 
                 Dim linkid As String = ""
                 If Not IsDBNull(dr("linkid")) Then
@@ -392,8 +401,14 @@ Public Class frmInspectionUpdate
                     Case "delete"
                         ap.UpdateFlagProcess(GetConnectionString(m_UpdateCS), TextBox1.Text, "muid_g = '" & uuid.Replace("'", "''") & "'", action, "")
                 End Select
+                Catch exRow As Exception
+                    failedCount += 1
+                End Try
 
             Next
+            If failedCount > 0 Then
+                MessageBox.Show(failedCount.ToString & " record(s) could not be processed.")
+            End If
         Catch ex As Exception
 
         End Try
@@ -442,7 +457,7 @@ Public Class frmInspectionUpdate
 
             Next
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
         ShowWorkingGo(False, "")
