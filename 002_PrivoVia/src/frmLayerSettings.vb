@@ -165,9 +165,9 @@ Public Class frmLayerSettings
             dr("description") = txtDescription.Text
             Try
 
-                dr("table") = txtTable.Text
                 dr("filter") = txtFilter.Text
                 dr("workflowid") = txtWorkflowID.Text
+                dr("table") = txtTable.Text
             Catch ex As Exception
 
             End Try
@@ -205,13 +205,13 @@ Public Class frmLayerSettings
 
             End Try
             ' The path is built from the item's file name, while loading used the full path in the
-            ' item's Name. If nothing is selected or the write fails, the error is discarded and
-            ' no message is shown.
+            ' item's Name. If nothing is selected or the write fails, the error is shown in a
+            ' message.
             m_DS.WriteXml(CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & ListView2.SelectedItems(0).Text, XmlWriteMode.WriteSchema)
             ShowMessageGo(False, "GsGo Layer Updated")
 
         Catch ex As Exception
-
+            MsgBox("Error: " & ex.Message)
         End Try
 
     End Sub
@@ -259,7 +259,11 @@ Public Class frmLayerSettings
                 Case Else
                     lvirelates = argfrmRelates.ListView1.Items.Add(strValue.Split(":")(0))
                     lvirelates.SubItems.Add(strValue.Split(":")(1))
-                    lvirelates.SubItems.Add(strValue.Split(":")(2))
+                    If strValue.Split(":").Length > 2 Then
+                        lvirelates.SubItems.Add(strValue.Split(":")(2))
+                    Else
+                        lvirelates.SubItems.Add("LINKID")
+                    End If
                     If strValue.Split(":").Length = 4 Then
                         lvirelates.SubItems.Add(strValue.Split(":")(3))
                     Else
@@ -394,7 +398,8 @@ Public Class frmLayerSettings
             End If
             SetDS(argDS)
         Catch ex As Exception
-
+            m_DS = Nothing
+            MsgBox("Error: " & ex.Message)
         End Try
         ShowWorkingGo(False, "")
     End Sub
