@@ -40,7 +40,7 @@ Partial Public Class frmLogon
 
                     Else
                         cboServerName.Text = GetSetting("GeoSyncGo", "Preferences", "ServerName", "GeoSyncGoLocalDB")
-                        g_ServerName = "GeoSyncGoLocalDB"
+                        g_ServerName = cboServerName.Text
 
                     End If
                     Dim argfile As String
