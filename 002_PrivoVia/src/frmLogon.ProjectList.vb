@@ -144,7 +144,7 @@ Partial Public Class frmLogon
                             g_ServerName = cboServerName.Text
                         Else
                             cboServerName.Text = GetSetting("GeoSyncGo", "Preferences", "ServerName", "GeoSyncGoLocalDB")
-                            g_ServerName = "GeoSyncGoLocalDB"
+                            g_ServerName = cboServerName.Text
                         End If
 
                         '- get user password from information
@@ -166,7 +166,7 @@ Partial Public Class frmLogon
                         Catch ex As Exception
                         End Try
                     Else
-                        SaveSetting("GeoSyncGo", "Preferences", "ServerName", "GeoSyncGoCloud")
+                        SaveSetting("GeoSyncGo", "Preferences", "ServerName", "GeoSyncGoLocalDB")
                         g_ServerName = "GeoSyncGoLocalDB"
                     End If
 
@@ -182,7 +182,7 @@ Partial Public Class frmLogon
                         g_ServerName = cboServerName.Text
                     Else
                         cboServerName.Text = GetSetting("GeoSyncGo", "Preferences", "ServerName", "GeoSyncGoLocalDB")
-                        g_ServerName = "GeoSyncGoLocalDB"
+                        g_ServerName = cboServerName.Text
                     End If
 
                     '- get user password from information
@@ -298,6 +298,7 @@ Partial Public Class frmLogon
                 End If
             End If
         Catch ex As Exception
+            MsgBox("Error: " + ex.Message)
         End Try
     End Sub
     ''' <summary>
