@@ -590,6 +590,8 @@ Partial Public Class frmLogon
             ShowWaitCursor(False)
         Catch ex As Exception
             ShowWaitCursor(False)
+            StatusPC.Text = "Sync failed..."
+            MsgBox("Error: " & ex.Message)
         End Try
 
     End Sub
