@@ -49,7 +49,7 @@ Partial Public Class frmManageForms
 
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
 
@@ -99,6 +99,7 @@ Partial Public Class frmManageForms
         Catch ex As Exception
             ' An exception skips the reset above, so the cursor is restored here as well.
             ShowWaitCursor(False)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -126,12 +127,14 @@ Partial Public Class frmManageForms
                         Item.SubItems.Add("No")
                         Item.Selected = True
                     Else
+                        MsgBox("Unable to complete process ")
                     End If
                 End If
             End If
             ShowWaitCursor(False)
         Catch ex As Exception
             ShowWaitCursor(False)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -174,7 +177,7 @@ Partial Public Class frmManageForms
                                         ' comma after each name and case ignored. With "ID,Depth,"
                                         ' the field "depth" is found, and "Width" gets the coral
                                         ' flag.
-                                        If Not m_FieldList.ToLower.Contains(drRow(0).ToString.ToLower & ",") Then
+                                        If Not ("," & m_FieldList.ToLower).Contains("," & drRow(0).ToString.ToLower & ",") Then
 
                                             gridRow.Cells(0).Style.BackColor = Color.LightCoral
                                         End If
