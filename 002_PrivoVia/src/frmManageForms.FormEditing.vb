@@ -199,8 +199,9 @@ Partial Public Class frmManageForms
                 argRow.Cells(1).Value = argFormItem.txtPrompt.Text
                 argRow.Cells(2).Value = argFormItem.cboType.Text
                 argRow.Cells(3).Value = ""
-                If argFormItem.cboType.Text.ToLower = "list" Then
-                    Dim strList As String
+                If argFormItem.cboType.Text.ToLower = "list" Or argFormItem.cboType.Text.ToLower = "list - yes,no,na" Then
+                    argRow.Cells(2).Value = "List"
+                    Dim strList As String = ""
                     For Each item As String In argFormItem.ListBox1.Items
                         ' Empty list entries are skipped and the last comma is trimmed, so items
                         ' "A", "", "B" give "A,B".
@@ -548,7 +549,7 @@ Partial Public Class frmManageForms
             lsvForms.Enabled = True
             butCancel.Enabled = False
         Catch ex As Exception
-
+            MessageBox.Show("The form could not be saved: " & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
