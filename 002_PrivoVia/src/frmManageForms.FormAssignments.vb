@@ -130,7 +130,8 @@ Partial Public Class frmManageForms
                     For Each Form As GoPFormEntity In project.GetList
                         ' A form is updated only after it has been added.
                         If g_Blob.AddGoPForm(project.ID, Form.FormID) Then
-                            If g_Blob.UpdateGoPForm(Form) Then
+                            If Not g_Blob.UpdateGoPForm(Form) Then
+                                MessageBox.Show("The definition of form " & Form.FormName & " could not be stored.")
                             End If
                         End If
                     Next
@@ -138,7 +139,7 @@ Partial Public Class frmManageForms
             Next
             GetProjects()
         Catch ex As Exception
-
+            MessageBox.Show("The form assignments could not be saved: " & ex.Message)
         End Try
 
     End Sub
@@ -294,8 +295,9 @@ Partial Public Class frmManageForms
                 rw.Cells(2).Value = dlg.cboType.Text
                 rw.Cells(3).Value = ""
 
-                If dlg.cboType.Text.ToLower = "list" Then
-                    Dim strValue As String
+                If dlg.cboType.Text.ToLower = "list" Or dlg.cboType.Text.ToLower = "list - yes,no,na" Then
+                    rw.Cells(2).Value = "List"
+                    Dim strValue As String = ""
                     For Each strLine As String In dlg.ListBox1.Items
                         ' List values are joined with commas, and blank entries are skipped. For
                         ' example, the entries "A", "", "B" give "A,B".
