@@ -200,7 +200,7 @@ Partial Public Class frmManageForms
             ShowWaitCursor(False)
         Catch ex As Exception
             ShowWaitCursor(False)
-
+            MsgBox("Unable to complete process " & ex.Message)
         End Try
     End Sub
 
@@ -221,9 +221,8 @@ Partial Public Class frmManageForms
 
             Return cnt
         Catch ex As Exception
-            ' Any failed query makes this return 0, so such a form is counted as having no reports
-            ' for this user and can end up in the purge tree.
-            Return 0
+            ' Any failed query is passed on to the caller, so the form is not counted as unused.
+            Throw
 
         End Try
     End Function
@@ -281,7 +280,7 @@ Partial Public Class frmManageForms
             ' Checkboxes are turned on only after the purge tree has been filled.
             trvPurge.CheckBoxes = True
         Catch ex As Exception
-
+            MsgBox("Error occurred: " & vbCrLf & ex.Message)
         End Try
 
         ShowWorkingGo(False, "")
@@ -328,15 +327,20 @@ Partial Public Class frmManageForms
 
                 For Each oNode As TreeNode In trvPurge.Nodes(0).Nodes
                     If oNode.Checked = True Then
+                        Dim blnRemoved As Boolean = True
                         For Each oUser As GeoSyncGo.GoContainerEntity In oUsers
                             ' All usages are removed for every user before the form itself is
                             ' deleted.
-                            DeleteForm(oNode.Name, oUser.GoUID)
+                            If Not DeleteForm(oNode.Name, oUser.GoUID) Then blnRemoved = False
                         Next
 
+                        If blnRemoved Then
                         Dim oForm As GeoSyncGo.GoFormEntity = g_Blob.QueryGoForm(g_Blob.GoUser.WebID, oNode.Name)
 
                         g_Blob.DeleteGoForm(oForm)
+                        Else
+                            MsgBox("Unable to remove all usages of " & oNode.Text)
+                        End If
                     End If
                 Next
 
@@ -414,6 +418,7 @@ Partial Public Class frmManageForms
             CreateFolder(strPath)
 
             For Each oitem As ListViewItem In lsvForms.Items
+                Try
                 Dim oForm As GeoSyncGo.GoFormEntity = oitem.Tag
 
                 ' This creates a Forms folder under g_RootWebIDPath, but the file is written to
@@ -450,6 +455,9 @@ Partial Public Class frmManageForms
 
                 oDs.Dispose()
                 oDs = Nothing
+                Catch exForm As Exception
+                    MsgBox("Unable to export form " & oitem.Text & ": " & vbCrLf & exForm.Message)
+                End Try
             Next
 
         Catch ex As Exception
