@@ -82,7 +82,7 @@ Partial Public Class frmManageForms
                     frmpick.Text = "Select Columns..."
                     frmpick.ListBox1.SelectionMode = SelectionMode.MultiSimple
 
-                    Dim ds As DataSet = modGetOdbcDataSetSchema(cMDB, "select * from " & cTable, cTable, "")
+                    Dim ds As DataSet = modGetOdbcDataSetSchema(cMDB, "select * from [" & cTable & "]", cTable, "")
 
                     If Not ds Is Nothing Then
 
@@ -379,6 +379,9 @@ Partial Public Class frmManageForms
 
             End If
 
+            ODBC.Dispose()
+            ODBC = Nothing
+
         Catch ex As Exception
 
         End Try
@@ -428,7 +431,7 @@ Partial Public Class frmManageForms
                     For Each row As DataGridViewRow In UserDef.Rows
                         If Not row.Cells(1).Value.ToString.ToUpper = "GROUP" Then
                             If row.Cells(2).Value.ToString.ToUpper = "LIST" Then
-                                If Not IsDBNull(row.Cells(3).Value.ToString) Then
+                                If Not String.IsNullOrEmpty(Convert.ToString(row.Cells(3).Value)) Then
                                     UpdateODBCFieldOption(cs, row.Cells(0).Value.ToString, row.Cells(3).Value.ToString)
                                 End If
                             End If
@@ -571,8 +574,8 @@ Partial Public Class frmManageForms
                 Dim _schema As DataTable = ds.Tables(0)
 
                 For Each _col As DataColumn In _schema.Columns
-                    ' Each name ends with a comma, so the check below matches "name," and a whole
-                    ' column name is needed at its end.
+                    ' Each name ends with a comma, so the check below matches ",name," and a whole
+                    ' column name is needed.
                     m_FieldList = m_FieldList & _col.Caption & ","
                 Next
             End If
@@ -589,7 +592,7 @@ Partial Public Class frmManageForms
                     row.Cells(3).Style.BackColor = Color.LightGreen
                 Else
                     If Not m_FieldList Is Nothing Then
-                        If Not m_FieldList.ToLower.Contains(row.Cells(0).Value.ToString.ToLower & ",") Then
+                        If Not ("," & m_FieldList.ToLower).Contains("," & row.Cells(0).Value.ToString.ToLower & ",") Then
                             row.Cells(0).Style.BackColor = Color.LightCoral
                         End If
                     Else
