@@ -250,11 +250,11 @@ Partial Public Class frmMap
                             If rd.Length = 1 Then
                                 RELATE.LayerField = "MUID_G"
                                 RELATE.RelateField = "LINKID"
+                                RELATE.PrintTemplate = ""
                             Else
-                                ' An entry with only one colon has no index 2. The throw ends the
-                                ' loop, and only the nodes added before it remain.
+                                ' An entry with only one colon relates to LINKID.
                                 RELATE.LayerField = rd(1)
-                                RELATE.RelateField = rd(2)
+                                RELATE.RelateField = If(rd.Length > 2, rd(2), "LINKID")
                                 RELATE.PrintTemplate = ""
                                 If rd.Length = 4 Then RELATE.PrintTemplate = rd(3)
                             End If
@@ -568,7 +568,7 @@ Partial Public Class frmMap
             Else
                 butPrevious.Enabled = True
             End If
-            If row = DataGridView1.Rows.Count Then   ''Last record? then disable Next
+            If row = DataGridView1.Rows.Count - 1 Then   ''Last record? then disable Next
                 butNext.Enabled = False
             Else
                 butNext.Enabled = True
