@@ -81,6 +81,7 @@ Partial Public Class frmMap
                 dlgMove = Nothing
             End If
         Catch ex As Exception
+            MessageBox.Show("The files could not all be moved: " & ex.Message, "Move Files", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
@@ -190,6 +191,7 @@ Partial Public Class frmMap
             Next
             DataGridView1.DataSource = m_ActiveDS.Tables(0)
         Catch ex As Exception
+            MessageBox.Show("The layer could not be saved: " & ex.Message, "Save Layer", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
@@ -479,7 +481,11 @@ Partial Public Class frmMap
         frmTile = Nothing
 
         REM instead turn it off
-        GMaps.Instance.Mode = GMap.NET.AccessMode.ServerAndCache
+        If tlChkUseCacheOnly.Checked Then
+            GMaps.Instance.Mode = GMap.NET.AccessMode.CacheOnly
+        Else
+            GMaps.Instance.Mode = GMap.NET.AccessMode.ServerAndCache
+        End If
         GMaps.Instance.UseMemoryCache = False
     End Sub
     Private Sub butDrawFeatures_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butDrawFeatures.Click
