@@ -27,10 +27,13 @@ Partial Public Class frmMap
             w = CInt(argW)
             h = CInt((w * vH) / vW)
             i = g_BitMap.GetThumbnailImage(w, h, Nothing, 0)
-            i.Save(argFile, System.Drawing.Imaging.ImageFormat.Png)
+            Using i
+                i.Save(argFile, System.Drawing.Imaging.ImageFormat.Png)
+            End Using
             HideMapProviderButtons(False)
         Catch ex As Exception
-
+            HideMapProviderButtons(False)
+            MsgBox("Could not export map: " & ex.Message)
         End Try
     End Sub
     Friend Sub ExportMap(ByVal argFile As String)
@@ -41,7 +44,8 @@ Partial Public Class frmMap
             g_BitMap.Save(argFile, System.Drawing.Imaging.ImageFormat.Png)
             HideMapProviderButtons(False)
         Catch ex As Exception
-
+            HideMapProviderButtons(False)
+            MsgBox("Could not export map: " & ex.Message)
         End Try
     End Sub
     Private Sub butExportMap_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butExportMap.Click
@@ -57,7 +61,8 @@ Partial Public Class frmMap
 
             HideMapProviderButtons(False)
         Catch ex As Exception
-
+            HideMapProviderButtons(False)
+            MsgBox("Could not export map: " & ex.Message)
         End Try
     End Sub
     Private Sub butClearFilterRadius_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butClearFilterRadius.Click
@@ -97,6 +102,7 @@ Partial Public Class frmMap
             Dim vF1 As String
             Dim vF2 As String
             GetFileName(e.Node.Name, vF1, vF2)
+            If e.Label Is Nothing Then Exit Sub
             e.Node.Text = e.Label
             Dim vFiles() As String = Directory.GetFiles(e.Node.Name)
             Try
@@ -344,7 +350,7 @@ Partial Public Class frmMap
                 Dim vArray() As String = vLine.Split(";")
                 Dim vSplit() As String
                 vSplit = vArray(0).Split("\")
-                If vSplit(1).ToLower.Contains(vF1.ToLower) Then
+                If StripBlobName(vSplit(1)).ToLower = vF1.ToLower Then
                     If argSubFolder.ToLower = vSplit(0).ToLower Then
                         retETAG = vArray(1)
                         retCloudName = vSplit(1)
@@ -501,7 +507,8 @@ Partial Public Class frmMap
                 End If
                 GetMapMediaFiles()
             Catch ex As Exception
-
+                MsgBox("Could not sync media: " & ex.Message)
+                GetMapMediaFiles()
             End Try
         Else
             GetMapMediaFiles()
