@@ -21,12 +21,10 @@ Partial Public Class frmMap
             ' uses "root".
             If TreeFolders.SelectedNode.Level = 2 Then rootTerm = TreeFolders.SelectedNode.Text
             Try
-                ' The old blob is deleted before the local rename, using the blob name
+                ' The old blob is deleted after the local rename succeeds, using the blob name
                 ' SyncFileFound reports in strBlob, so the cloud copy under the old name does not
                 ' outlive the rename.
-                If SyncFileFound(ListView2.Items(e.Item).Name, strTempPath, rootTerm, summed, strBlob) = True Then
-                    g_Blob.DeleteBlob(otherPathterm, strBlob)
-                End If
+                Dim blnSynced As Boolean = SyncFileFound(ListView2.Items(e.Item).Name, strTempPath, rootTerm, summed, strBlob)
 
                 ' "root" or empty means the file sits directly in the map folder. Only a real
                 ' subfolder name is added to the path.
@@ -35,6 +33,9 @@ Partial Public Class frmMap
                     strTempPath = strTempPath & "\" & rootTerm
                 End If
                 File.Move(ListView2.Items(e.Item).Name, strTempPath & "\" & e.Label)
+                If blnSynced = True Then
+                    g_Blob.DeleteBlob(otherPathterm, strBlob)
+                End If
 
                 route = e.Label
                 ' The upload name gets a bracketed GUID prefix, e.g. "site.jpg" becomes
@@ -131,10 +132,11 @@ Partial Public Class frmMap
                             System.IO.File.Copy(strFileName, CheckforSlash(objTn.Name) & strName, True)
                         Else
                             Try
-                                ' A failed move is skipped, and the loop goes on to the cloud step
-                                ' for that file.
+                                ' A failed move is reported, and the loop goes on to the next file.
                                 System.IO.File.Move(strFileName, CheckforSlash(objTn.Name) & strName)
                             Catch ex As Exception
+                                MsgBox("Could not move " & strName)
+                                Continue For
                             End Try
                         End If
                         strRoute = objTn.Tag
@@ -145,7 +147,7 @@ Partial Public Class frmMap
                             RelateAddtoCloud(CheckforSlash(objTn.Name) & strName, strRoute)
                         Else
                             If g_IsManager = False Then
-                                System.IO.File.Copy(strFileName, CheckforSlash(m_SendMediaFolder) & "(" & strRoute & ")" & strName, True)
+                                System.IO.File.Copy(CheckforSlash(objTn.Name) & strName, CheckforSlash(m_SendMediaFolder) & "(" & strRoute & ")" & strName, True)
                             End If
                         End If
                     Next
@@ -412,9 +414,9 @@ Partial Public Class frmMap
             If bm Is Nothing = False Then
                 If TreeFolders.Tag Is Nothing = False Then
                     Dim selectedNode As TreeNode = CType(TreeFolders.Tag, TreeNode)
-                    ' The name is built from minute and second with no padding, e.g. 5:07 gives
-                    ' "MapImage_57.jpg".
-                    bm.Save(CheckforSlash(selectedNode.Name) & "MapImage_" & Date.Now.Minute.ToString & Date.Now.Second.ToString & ".jpg", Imaging.ImageFormat.Jpeg)
+                    ' The name is built from the padded date and time to the second, e.g.
+                    ' "MapImage_20240301_050709.jpg".
+                    bm.Save(CheckforSlash(selectedNode.Name) & "MapImage_" & Date.Now.ToString("yyyyMMdd_HHmmss") & ".jpg", Imaging.ImageFormat.Jpeg)
                     If chkEditMode.Checked = True Then
                         m_MediaSynced = False
                         SyncMapMedia(selectedNode.Tag)

@@ -204,7 +204,7 @@ Partial Public Class frmMap
             Dim bm As Image = Clipboard.GetImage
             If bm Is Nothing Then Exit Sub
             CreateFolder(sFolder)
-            Dim sFile As String = CheckforSlash(sFolder) & "MapImage_" & Date.Now.Minute.ToString & Date.Now.Second.ToString & ".jpg"
+            Dim sFile As String = CheckforSlash(sFolder) & "MapImage_" & Date.Now.ToString("yyyyMMdd_HHmmss") & ".jpg"
             bm.Save(sFile, Imaging.ImageFormat.Jpeg)
             If g_Blob IsNot Nothing AndAlso g_Blob.IsConnected Then RelateAddtoCloud(sFile, CStr(lsvRelateMedia.Tag))
             GetRelateMedia(CStr(lsvRelateMedia.Tag))
