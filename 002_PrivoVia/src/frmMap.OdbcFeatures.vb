@@ -173,6 +173,7 @@ Partial Public Class frmMap
                             Else
                                 newEditRow("resource_type") = "UNK"
                             End If
+                            myFrm.Dispose()
                         End If
                     End If
 

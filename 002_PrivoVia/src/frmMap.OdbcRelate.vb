@@ -200,6 +200,7 @@ Partial Public Class frmMap
                             Else
                                 row("damagetype") = "UNK"
                             End If
+                            frmPick.Dispose()
                         End If
 
                         If DataTableColumnExists(tblTable, "resource_type") = True Then
@@ -231,6 +232,7 @@ Partial Public Class frmMap
                             Else
                                 row("resource_type") = "UNK"
                             End If
+                            frmPick.Dispose()
 
                         End If
 
@@ -275,8 +277,9 @@ Partial Public Class frmMap
             End If
 
         Catch ex As Exception
-            ' Failures are only written to debug output, and the user sees no message.
+            ' Failures are written to debug output and shown to the user.
             Debug.WriteLine(ex.Message)
+            MsgBox("Cannot create new record: " & ex.Message, MsgBoxStyle.Critical, "GeoSync Go")
         End Try
 
     End Sub
@@ -335,6 +338,7 @@ Partial Public Class frmMap
             Dim r As Object
 
             strReview = "No"
+            Dim failCount As Integer = 0
 
             Dim command As String
             Dim muid As String
@@ -352,14 +356,18 @@ Partial Public Class frmMap
                 command = command + " where muid_g = ?"
 
                 ' ODBC binds "?" placeholders by position, so the values must follow the order
-                ' flagreview, lastupdated, muid_g. The Boolean result is not checked, so a failed
-                ' row is skipped without notice.
-                UpdateODBCTable(constring, r("edittable"), command, strReview, Date.Now.ToString, muid)
+                ' flagreview, lastupdated, muid_g. A failed row is counted and reported after
+                ' the loop.
+                If Not UpdateODBCTable(constring, r("edittable"), command, strReview, Date.Now.ToString, muid) Then failCount += 1
 
             Next
 
-        Catch ex As Exception
+            If failCount > 0 Then
+                MsgBox(failCount & " record(s) could not be updated.", MsgBoxStyle.Exclamation, "GeoSync Go")
+            End If
 
+        Catch ex As Exception
+            MsgBox("Update stopped: " & ex.Message, MsgBoxStyle.Critical, "GeoSync Go")
         End Try
 
         ShowWorkingGo(False, "Clearing FlagReview...")
@@ -393,6 +401,8 @@ Partial Public Class frmMap
 
         Catch ep As Exception
             Return False
+        Finally
+            conn.Dispose()
         End Try
 
         Return (True)
@@ -450,6 +460,7 @@ Partial Public Class frmMap
             Dim r As Object
 
             strReview = "Yes"
+            Dim failCount As Integer = 0
 
             Dim command As String
             Dim muid As String
@@ -466,12 +477,16 @@ Partial Public Class frmMap
 
                 ' Values bind to the placeholders in order: "Yes", the current time as text, then
                 ' muid_g. An exception here ends the loop, leaving the remaining rows unchanged.
-                UpdateODBCTable(constring, r("edittable"), command, strReview, Date.Now.ToString, muid)
+                If Not UpdateODBCTable(constring, r("edittable"), command, strReview, Date.Now.ToString, muid) Then failCount += 1
 
             Next
 
-        Catch ex As Exception
+            If failCount > 0 Then
+                MsgBox(failCount & " record(s) could not be updated.", MsgBoxStyle.Exclamation, "GeoSync Go")
+            End If
 
+        Catch ex As Exception
+            MsgBox("Update stopped: " & ex.Message, MsgBoxStyle.Critical, "GeoSync Go")
         End Try
 
         ShowWorkingGo(False, "Clearing FlagReview...")
