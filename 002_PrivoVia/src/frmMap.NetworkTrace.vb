@@ -402,7 +402,7 @@ Partial Public Class frmMap
         For j As Integer = 0 To g2.Length - 1
             If Not g2(j) = System.Drawing.PointF.Empty Then lst.Add(g2(j))
         Next
-        ' Any failure while building the hull or polygon is swallowed, so the working message
+        ' Any failure while building the hull or polygon is reported, and the working message
         ' below is always cleared.
         Try
             Dim CH As New clsConvexHull
@@ -433,7 +433,8 @@ Partial Public Class frmMap
                 chkUseFilterPolygon.Enabled = True
             End If
         Catch ex As Exception
-
+            ShowWorkingGo(False, "")
+            ShowMessageGo(False, "Buffer polygon could not be created: " & ex.Message)
         End Try
 
 
