@@ -56,16 +56,14 @@ Partial Public Class frmMap
             nwkexists = False
         End If
 
-        ' The fallback checks only ever set a flag to True, never back to False. A flag already
-        ' True from the active layer stays True, even though nwklayer switches to the roads layer.
+        ' The fallback check for isValid only ever sets it to True. nwkexists is taken from the
+        ' roads layer's own .nwk file, since nwklayer switches to the roads layer.
         If isValid = False Or nwkexists = False Then
             If System.IO.File.Exists(CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GeoSyncGORoads_Network.gse.xml") Then
                 isValid = True
             End If
 
-            If System.IO.File.Exists(CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GeoSyncGORoads_Network.gse.xml.nwk") Then
-                nwkexists = True
-            End If
+            nwkexists = System.IO.File.Exists(CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\GeoSyncGORoads_Network.gse.xml.nwk")
 
             nwklayer = "GeoSyncGORoads_Network.gse.xml"
         Else
