@@ -45,6 +45,8 @@ Partial Public Class frmMap
         End Try
     End Function
 
+    Private Declare Function ReleaseWindowDC Lib "user32" Alias "ReleaseDC" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
+
     ''' <summary>
     ''' The map window is copied into a new bitmap. argMeasure picks which global gets it. If the
     ''' copy fails, the old global is kept.
@@ -61,10 +63,17 @@ Partial Public Class frmMap
             ' Both device contexts are released before the bitmap is stored for later use.
             gOld.ReleaseHdc(hDCNew)
             gNew.ReleaseHdc(hDCOld)
+            gNew.Dispose()
+            gOld.Dispose()
+            ReleaseWindowDC(MainMap.Handle, ptr)
             If argMeasure = False Then
+                Dim oldBmp As Image = g_BitMap
                 g_BitMap = bmp
+                If oldBmp IsNot Nothing Then oldBmp.Dispose()
             Else
+                Dim oldBmp As Image = g_BitMapMeasure
                 g_BitMapMeasure = bmp
+                If oldBmp IsNot Nothing Then oldBmp.Dispose()
             End If
         Catch ex As Exception
 
@@ -176,7 +185,6 @@ Partial Public Class frmMap
                                         poly.Stroke.Width = 2
                                     End If
                                     poly.Fill = Brushes.Transparent
-                                    poly.Stroke.Width = 3
                                     argOverlay.Polygons.Add(poly)
                                 Else
                                     Dim route As New GMapRoute(lst, featureID)
