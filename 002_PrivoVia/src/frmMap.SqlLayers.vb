@@ -53,7 +53,7 @@ Partial Public Class frmMap
             ' This holds the top-left and bottom-right corners as "lng lat,lng lat", e.g. "-1.5
             ' 52.3,-1.2 52.1". STEnvelope of that two-point LINESTRING is the visible rectangle,
             ' which each row's geo column must intersect in SRID 4326.
-            S = CStr(OKRect.LocationTopLeft.Lng) + " " + CStr(OKRect.LocationTopLeft.Lat) + "," + CStr(OKRect.LocationRightBottom.Lng) + " " + CStr(OKRect.LocationRightBottom.Lat)
+            S = OKRect.LocationTopLeft.Lng.ToString(System.Globalization.CultureInfo.InvariantCulture) + " " + OKRect.LocationTopLeft.Lat.ToString(System.Globalization.CultureInfo.InvariantCulture) + "," + OKRect.LocationRightBottom.Lng.ToString(System.Globalization.CultureInfo.InvariantCulture) + " " + OKRect.LocationRightBottom.Lat.ToString(System.Globalization.CultureInfo.InvariantCulture)
 
             Dim LayerList As New List(Of clsLayer)
             Dim oSQLLayer As clsLayer
