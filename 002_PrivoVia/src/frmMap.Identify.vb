@@ -80,7 +80,7 @@ Partial Public Class frmMap
                     drshow(0) = ds.Tables(0).Columns(i).Caption
                 End If
                 If (drshow(0).ToString.ToUpper = "MUID_G") Then
-                    muid_g = CType(rFind(i), String)
+                    muid_g = rFind(i).ToString
                     ' A feature with a blank muid_g still gets a unique key for the display grid,
                     ' e.g. "tmp-" followed by a new GUID.
                     If muid_g = "" Then
