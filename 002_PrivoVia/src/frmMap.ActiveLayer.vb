@@ -296,6 +296,17 @@ Partial Public Class frmMap
                 m_ActiveDS = Nothing
             End If
         Catch ex As Exception
+            Debug.WriteLine(ex.Message)
+            butExportGrid.Enabled = False
+            g_IsValidODBCLayer = False
+            g_AllowXMLEdit = False
+            g_AllowODBCEdit = False
+            m_GsOverlay.Markers.Clear()
+            m_GsOverlay.Routes.Clear()
+            m_GsOverlay.Polygons.Clear()
+            DataGridView1.DataSource = Nothing
+            m_ActiveDS = Nothing
+            MessageBox.Show("Unable to load layer " & argLayerName & ": " & ex.Message)
         End Try
     End Sub
 
@@ -351,12 +362,14 @@ Partial Public Class frmMap
                     End If
                 Catch ex As Exception
                     Debug.WriteLine(ex.Message)
+                    ds = Nothing
+                    MessageBox.Show("Unable to load layer " & CStr(ToolStripComboBox11.SelectedItem) & ": " & ex.Message)
                 End Try
 
                 m_ActiveDS = ds
                 If Not (m_ActiveDS Is Nothing) Then
 
-                    m_ActiveDS.Tables(0).Columns.Add("FID", System.Type.GetType("System.Int32"))
+                    If Not m_ActiveDS.Tables(0).Columns.Contains("FID") Then m_ActiveDS.Tables(0).Columns.Add("FID", System.Type.GetType("System.Int32"))
 
 
                     For Each dc As DataColumn In m_ActiveDS.Tables(0).Columns
