@@ -269,9 +269,7 @@ Partial Public Class frmMap
             m_GsExtentPoly = Nothing
             m_Ref1ExtentPoly = Nothing
 
-            ' m_RefLayer is set before the file loads, so a failed load leaves it naming the new
-            ' layer while m_RefDS and the overlay still hold the previous one.
-            m_RefLayer = argRefName
+            ' m_RefLayer is set only once the new layer's data is in place.
             If argRefName Is Nothing = False Then
                 Dim t_ds As New DataSet
                 If argRefName.ToString.ToUpper = "NONE" Then
@@ -279,6 +277,7 @@ Partial Public Class frmMap
                     m_RefOverlay.Routes.Clear()
                     m_RefOverlay.Polygons.Clear()
                     m_RefDS = Nothing
+                    m_RefLayer = argRefName
                     Exit Sub
                 End If
 
@@ -290,6 +289,7 @@ Partial Public Class frmMap
                 StatusRef.Text = t_ds.Tables(1).Rows(0).Item("description")
                 StatusRef.BackColor = Color.LightGreen
                 m_RefDS = t_ds
+                m_RefLayer = argRefName
                 Try
                     ' Add throws if the column already exists; swallowing it lets the numbering
                     ' below run on either kind of dataset.
@@ -335,8 +335,10 @@ Partial Public Class frmMap
                 m_RefOverlay.Routes.Clear()
                 m_RefOverlay.Polygons.Clear()
                 m_RefDS = Nothing
+                m_RefLayer = argRefName
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -345,9 +347,10 @@ Partial Public Class frmMap
 
         StopRefresh()
 
-        ' Waits with no timeout, without processing messages, for the refresh worker to go idle
+        ' Waits with no timeout, processing messages, for the refresh worker to go idle
         ' before the dialog edits m_ActiveDS.
         Do While m_ActiveRefreshWorker.IsBusy
+            Application.DoEvents()
         Loop
 
         Dim frm As New frmLayerSettings
