@@ -74,7 +74,7 @@ Public Class frmODBCEventID
             End If
 
         Catch ex As Exception
-
+            modGeoSyncGo.ShowMessageGo(False, "Error: " & ex.Message)
         End Try
     End Sub
 
@@ -209,7 +209,7 @@ Public Class frmODBCEventID
         End If
 
 
-        ' The new number is the row count plus one, raised past the last row's suffix when that is
+        ' The new number is the row count plus one, raised past the largest row suffix when that is
         ' larger. Example: rows 2015-1 and 2015-5 give 3, then 6, so the new id is 2015-6. An
         ' empty grid gives 2015-1.
         Dim count As Integer = Me.DataGridView1.Rows.Count
@@ -217,11 +217,16 @@ Public Class frmODBCEventID
         If count = 0 Then
             count = 1
         Else
-            Dim EventID As String = Me.DataGridView1.Rows(count - 1).Cells(0).Value.ToString
-            Dim saEventID() As String = EventID.Split("-")
+            Dim maxNum As Integer = 0
+            For Each gridRow As DataGridViewRow In Me.DataGridView1.Rows
+                Dim saEventID() As String = gridRow.Cells(0).Value.ToString.Split("-")
+                If CInt(Val(saEventID(1))) > maxNum Then
+                    maxNum = CInt(Val(saEventID(1)))
+                End If
+            Next
             count = count + 1
-            If Val(saEventID(1)) >= count Then
-                count = Val(saEventID(1)) + 1
+            If maxNum >= count Then
+                count = maxNum + 1
             End If
         End If
         NewEventID = Me.cboYear.Text & "-" & count.ToString
