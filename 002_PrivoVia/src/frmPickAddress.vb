@@ -69,7 +69,7 @@ Public Class frmPickAddress
         dSeconds = (dMinutes - Int(dMinutes)) * 60
         dMinutes = Int(dMinutes)
         If bNegative Then iDegrees = -1 * iDegrees
-        DegtoDMS = CInt(iDegrees).ToString & Chr(176)
+        DegtoDMS = If(bNegative AndAlso iDegrees = 0, "-", "") & CInt(iDegrees).ToString & Chr(176)
         DegtoDMS &= (Format(CInt(dMinutes), "00")) & "'"
         DegtoDMS &= Format(dSeconds, "0.000") & """"
     End Function
@@ -109,6 +109,8 @@ Public Class frmPickAddress
 
             myRead = New StreamReader(myRes.GetResponseStream())
             Dim responseStr As String = myRead.ReadToEnd()
+            myRead.Close()
+            myRes.Close()
             Dim arrItems() As String = Nothing
 
             Dim tmpBuffer As String = ""
@@ -347,6 +349,8 @@ Public Class frmPickAddress
 
             myRead = New StreamReader(myRes.GetResponseStream())
             Dim responseStr As String = myRead.ReadToEnd()
+            myRead.Close()
+            myRes.Close()
             Dim arrItems() As String = Nothing
 
             Dim tmpBuffer As String = ""

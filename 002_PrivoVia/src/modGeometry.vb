@@ -1056,7 +1056,7 @@ Module modGeometry
         Dim retval As String
         ' Chr(176) is the degree sign and Chr(34) the seconds mark. For example, 12.5 becomes
         ' 12°30'0.000".
-        retval = CStr(CInt(nDeg)) & Chr(176)
+        retval = If(nNeg AndAlso nDeg = 0, "-", "") & CStr(CInt(nDeg)) & Chr(176)
         retval = retval & Format(CInt(nMin), "00") & "'"
         retval = retval & Format(nSec, "0.000") & Chr(34)
 
