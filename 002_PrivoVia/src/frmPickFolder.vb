@@ -227,7 +227,11 @@ Public Class frmPickFolder
             If TreeView1.SelectedNode.Parent Is Nothing Then
             Else
                 ' Reloads the list so deleted files no longer appear.
-                FillListview(TreeView1.SelectedNode.Name & "\GeoSearchLayers")
+                If RadioButton2.Checked Then
+                    FillListview(TreeView1.SelectedNode.Name)
+                Else
+                    FillListview(TreeView1.SelectedNode.Name & "\GeoSearchLayers")
+                End If
             End If
         End If
 
