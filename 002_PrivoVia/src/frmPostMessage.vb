@@ -106,6 +106,7 @@ Public Class frmPostMessage
                 ' "A,B"; with nothing checked the field ends up empty and posting is blocked.
                 Me.TextBox1.Text = Me.TextBox1.Text.Trim(New Char() {CChar(",")})
             End If
+            frmPDev.Dispose()
         Catch ex As Exception
         End Try
     End Sub
@@ -136,6 +137,7 @@ Public Class frmPostMessage
             Cursor = Cursors.WaitCursor
 
             PostMessage(NewPost)
+            m_Cancel = False
 
             Cursor = Cursors.Default
             Close()
