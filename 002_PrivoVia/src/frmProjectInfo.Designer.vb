@@ -279,11 +279,11 @@ Partial Class frmProjectInfo
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(61, 15)
         Me.Label6.TabIndex = 6
-        Me.Label6.Text = "FirstName"
+        Me.Label6.Text = "LastName"
         '
         'txtFirstName
         '
-        Me.txtFirstName.Location = New System.Drawing.Point(150, -150)
+        Me.txtFirstName.Location = New System.Drawing.Point(33, 205)
         Me.txtFirstName.Name = "txtFirstName"
         Me.txtFirstName.ReadOnly = True
         Me.txtFirstName.Size = New System.Drawing.Size(342, 23)
@@ -296,7 +296,7 @@ Partial Class frmProjectInfo
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(60, 15)
         Me.Label4.TabIndex = 4
-        Me.Label4.Text = "LastName"
+        Me.Label4.Text = "FirstName"
         '
         'txtWebID
         '
