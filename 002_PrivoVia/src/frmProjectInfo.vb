@@ -268,6 +268,7 @@ Public Class frmProjectInfo
             End If
 
         Catch ex As Exception
+            ShowMessageGo(False, ex.Message)
             Exit Try
         End Try
 
@@ -300,11 +301,11 @@ Public Class frmProjectInfo
             sm = ""
             cn = ""
             smPWD = ""
-            If vs.Length > 0 Then
+            If vs.Length > 1 Then
                 vs2 = vs(1).Split("]"c)
                 vs = vs2(0).Split("|"c)
                 smAccount = vs(0)
-                sm = vs(1)
+                If vs.Length > 1 Then sm = vs(1)
             End If
 
             bc = New GsGoBlobService
@@ -427,7 +428,7 @@ Public Class frmProjectInfo
                 Dim dl As GoDeviceLog
 
 
-                If ListView2.Tag Is Nothing Then Exit Sub
+                If ListView2.Tag Is Nothing Then Exit Try
 
                 lvi = CType(ListView2.Tag, ListViewItem)
                 lp = CType(lvi.Tag, GoProjectEntity)
@@ -435,11 +436,12 @@ Public Class frmProjectInfo
 
                 m_Blob.ClearGoPForms(lp.GoProjectID)
 
-                Dim g As Guid = Guid.NewGuid
-                sid = g.ToString
+                Dim g As Guid
 
                 For Each row In DataGridView1.Rows
                     dev = CType(row.Cells(0).Tag, GoPDeviceEntity)
+                    g = Guid.NewGuid
+                    sid = g.ToString
                     If m_Blob.AddGoDeviceLog(lp.GoProjectID, sid) Then
                         dl = m_Blob.QueryGoDeviceLog(lp.GoProjectID, sid)
                         With dl
@@ -450,8 +452,8 @@ Public Class frmProjectInfo
                             .DeviceDesc = dev.DeviceDesc
                             .DeviceType = dev.DeviceType
                         End With
+                        m_Blob.UpdateGoDeviceLog(dl)
                     End If
-                    m_Blob.UpdateGoDeviceLog(dl)
 
                     m_Blob.ClearGoPDevices(dev.DeviceID, lp.GoProjectID)
                 Next row
@@ -466,9 +468,12 @@ Public Class frmProjectInfo
 
 
                 ListView2.Items.Clear()
+                ListView1.Items.Clear()
+                GetAccountInfo()
                 GetProjectInfo()
 
             Catch ex As Exception
+                ShowMessageGo(False, ex.Message)
                 Exit Try
             End Try
 
@@ -506,7 +511,7 @@ Public Class frmProjectInfo
                 Dim lp As GoProjectEntity
 
 
-                If ListView2.Tag Is Nothing Then Exit Sub
+                If ListView2.Tag Is Nothing Then Exit Try
 
                 lvi = CType(ListView2.Tag, ListViewItem)
                 lp = CType(lvi.Tag, GoProjectEntity)
@@ -526,6 +531,8 @@ Public Class frmProjectInfo
                 m_Blob.ClearStorageb(lp.GoProjectID)
 
                 ListView2.Items.Clear()
+                ListView1.Items.Clear()
+                GetAccountInfo()
                 GetProjectInfo()
 
             Catch ex As Exception
@@ -667,7 +674,7 @@ Public Class frmProjectInfo
 
                     If log.IsActive Then
                         If log.ActivateDate >= dtFrom.Value Then
-                            If log.ActivateDate <= dtTo.Value Then
+                            If log.ActivateDate < dtTo.Value.Date.AddDays(1) Then
                                 cellrow = DataGridView2.Rows(DataGridView2.Rows.Add())
                                 cellrow.Cells("project").Value = pdevice.GoProjectID & "->" & pdevice.Description
                                 cellrow.Cells("deviceid").Value = log.DeviceID & "->" & log.DeviceDesc
@@ -764,14 +771,16 @@ Public Class frmProjectInfo
                 x += ary.Width
                 th2 = System.Math.Max(th2, ary.Height)
             Next
-            newPage = False
             y += th2
 
-            mRow += 1
+            If newPage Then
+                newPage = False
+            Else
+                mRow += 1
+            End If
 
             If (y + th2) > e.MarginBounds.Bottom Then
                 e.HasMorePages = True
-                mRow = mRow - 1
                 newPage = True
                 Return
             End If
@@ -813,64 +822,66 @@ Public Class frmProjectInfo
         tmp = DateTime.Now.Day
         cyear = DateTime.Now.Year
 
-        dt = DateTime.Now.Month & "/" & DateTime.Now.Day & "/" & DateTime.Now.Year
+        dt = DateTime.Now.ToShortDateString
         cd = CDate(dt) 'default current date
 
         dtTo.Enabled = False
         dtFrom.Enabled = False
 
         sm = ComboBox1.Text
+        ' The built month/day/year strings below are read as such whatever the regional date format.
+        Dim MDY As Func(Of String, Date) = Function(v) Date.Parse(v, System.Globalization.CultureInfo.InvariantCulture)
 
         If sm = "Last 30 Days" Then
             dateTo = cd
             dateFrom = DateAdd(DateInterval.Day, -30, cd)
 
         ElseIf sm = "This Month" Then
-            dateFrom = CDate(currentmonth & "/" & "01" & "/" & cyear)
-            dateTo = CDate(currentmonth & "/" & DateTime.DaysInMonth(cyear, currentmonth) & "/" & cyear)
+            dateFrom = MDY(currentmonth & "/" & "01" & "/" & cyear)
+            dateTo = MDY(currentmonth & "/" & DateTime.DaysInMonth(cyear, currentmonth) & "/" & cyear)
         ElseIf sm = "This Year to Date" Then
-            dateFrom = CDate("1/1" & "/" & cyear)
+            dateFrom = MDY("1/1" & "/" & cyear)
             dateTo = cd
         ElseIf sm = "Last Year" Then
-            dateFrom = CDate("1/1" & "/" & cyear - 1)
-            dateTo = CDate("12/31" & "/" & cyear - 1)
+            dateFrom = MDY("1/1" & "/" & cyear - 1)
+            dateTo = MDY("12/31" & "/" & cyear - 1)
         ElseIf sm = "Last Month" Then
             If lastmonth = 12 Then
-                dateFrom = CDate(lastmonth & "/1" & "/" & cyear - 1)
-                dateTo = CDate(lastmonth & "/" & DateTime.DaysInMonth(cyear - 1, lastmonth) & "/" & cyear - 1)
+                dateFrom = MDY(lastmonth & "/1" & "/" & cyear - 1)
+                dateTo = MDY(lastmonth & "/" & DateTime.DaysInMonth(cyear - 1, lastmonth) & "/" & cyear - 1)
             Else
-                dateFrom = CDate(lastmonth & "/1" & "/" & cyear)
-                dateTo = CDate(lastmonth & "/" & DateTime.DaysInMonth(cyear, lastmonth) & "/" & cyear)
+                dateFrom = MDY(lastmonth & "/1" & "/" & cyear)
+                dateTo = MDY(lastmonth & "/" & DateTime.DaysInMonth(cyear, lastmonth) & "/" & cyear)
             End If
         ElseIf sm = "This Quarter" Then
             Select Case currentmonth - 1
                 Case 0, 1, 2
-                    dateFrom = CDate("1/1" & "/" & cyear)
-                    dateTo = CDate("3/31" & "/" & cyear)
+                    dateFrom = MDY("1/1" & "/" & cyear)
+                    dateTo = MDY("3/31" & "/" & cyear)
                 Case 3, 4, 5
-                    dateFrom = CDate("4/1" & "/" & cyear)
-                    dateTo = CDate("6/30" & "/" & cyear)
+                    dateFrom = MDY("4/1" & "/" & cyear)
+                    dateTo = MDY("6/30" & "/" & cyear)
                 Case 6, 7, 8
-                    dateFrom = CDate("7/1" & "/" & cyear)
-                    dateTo = CDate("9/30" & "/" & cyear)
+                    dateFrom = MDY("7/1" & "/" & cyear)
+                    dateTo = MDY("9/30" & "/" & cyear)
                 Case 9, 10, 11
-                    dateFrom = CDate("10/1" & "/" & cyear)
-                    dateTo = CDate("12/31" & "/" & cyear)
+                    dateFrom = MDY("10/1" & "/" & cyear)
+                    dateTo = MDY("12/31" & "/" & cyear)
             End Select
         ElseIf sm = "Last Quarter" Then
             Select Case currentmonth - 1
                 Case 3, 4, 5
-                    dateFrom = CDate("1/1" & "/" & cyear)
-                    dateTo = CDate("3/31" & "/" & cyear)
+                    dateFrom = MDY("1/1" & "/" & cyear)
+                    dateTo = MDY("3/31" & "/" & cyear)
                 Case 6, 7, 8
-                    dateFrom = CDate("4/1" & "/" & cyear)
-                    dateTo = CDate("6/30" & "/" & cyear)
+                    dateFrom = MDY("4/1" & "/" & cyear)
+                    dateTo = MDY("6/30" & "/" & cyear)
                 Case 9, 10, 11
-                    dateFrom = CDate("7/1" & "/" & cyear)
-                    dateTo = CDate("9/30" & "/" & cyear)
+                    dateFrom = MDY("7/1" & "/" & cyear)
+                    dateTo = MDY("9/30" & "/" & cyear)
                 Case 0, 1, 2
-                    dateFrom = CDate("10/1" & "/" & cyear - 1)
-                    dateTo = CDate("12/31" & "/" & cyear - 1)
+                    dateFrom = MDY("10/1" & "/" & cyear - 1)
+                    dateTo = MDY("12/31" & "/" & cyear - 1)
             End Select
         ElseIf sm = "Custom" Then
             dtTo.Enabled = True
