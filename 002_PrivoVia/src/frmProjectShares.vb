@@ -40,6 +40,8 @@ Public Class frmProjectShares
     End Sub
 
     Private Sub butAddShare_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butAddShare.Click
+        Dim NewShareProject As GoProjectEntity = Nothing
+        Dim NewShareID As String = Nothing
         Try
             ' ListView1.Tag holds the last selected project item, set in
             ' ListView1_SelectedIndexChanged; until a project is picked there is nothing to share.
@@ -55,6 +57,8 @@ Public Class frmProjectShares
                 ' The share record must exist before it can be queried and filled in; it is
                 ' created under a new GUID and then completed by UpdateGoShare.
                 g_Blob.AddGoShare(Project.GoProjectID, ShareID)
+                NewShareProject = Project
+                NewShareID = ShareID
                 Dim S As GoProjectShare = g_Blob.QueryGoShare(Project.GoProjectID, ShareID)
                 With S
                     .Description = Project.Description
@@ -68,6 +72,7 @@ Public Class frmProjectShares
                 End With
 
                 g_Blob.UpdateGoShare(S)
+                NewShareID = Nothing
 
                 Dim LI As ListViewItem = ListView2.Items.Add(S.Email)
                 LI.SubItems.Add(S.ShareStatus)
@@ -78,7 +83,13 @@ Public Class frmProjectShares
             dialog = Nothing
 
         Catch ex As Exception
-
+            If NewShareID IsNot Nothing Then
+                Try
+                    g_Blob.DeleteGoShare(NewShareProject.GoProjectID, NewShareID)
+                Catch
+                End Try
+            End If
+            MessageBox.Show("The share could not be added: " & ex.Message, "Add Share", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
