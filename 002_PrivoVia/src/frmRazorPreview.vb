@@ -183,7 +183,11 @@ Friend Class frmRazorPreview
 
         WebBrowser1.DocumentText = str
 
-        File.WriteAllText("c:\temp\test.html", str)
+        ' The copy of the page is optional: a missing c:\temp folder does not end the preview.
+        Try
+            File.WriteAllText("c:\temp\test.html", str)
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
