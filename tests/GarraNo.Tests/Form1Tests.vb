@@ -104,6 +104,33 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub RtfUnderline_UnderlinesTheText()
+        Dim rtf As New clsRTF
+        rtf.StartDoc()
+        rtf.AddText(rtf.RTF_u("Culvert"))
+        Using box As New RichTextBox
+            box.Rtf = rtf.EndDoc()
+            Assert.Equal("Culvert", box.Text.TrimEnd())
+            box.Select(0, 7)
+            Assert.True(box.SelectionFont.Underline)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RtfTable_KeepsBackslashesAndBracesOfAValue()
+        Dim t As New DataTable
+        t.Columns.Add("Photo")
+        t.Rows.Add("C:\Photos\{2024}\a.jpg")
+        Dim rtf As New clsRTF
+        rtf.StartDoc()
+        rtf.AddText(rtf.RTF_BuildTable(t))
+        Using box As New RichTextBox
+            box.Rtf = rtf.EndDoc()
+            Assert.Contains("C:\Photos\{2024}\a.jpg", box.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Print_ReturnsTheNextIndexAtAPageBreak()
         Using box As New RichTextBoxPrintCtrl, page As New Bitmap(400, 300), g As Graphics = Graphics.FromImage(page)
             Dim e As New PrintPageEventArgs(g, New Rectangle(10, 10, 380, 280), New Rectangle(0, 0, 400, 300), Nothing)

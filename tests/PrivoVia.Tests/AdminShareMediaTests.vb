@@ -251,6 +251,24 @@ Public Class AdminShareMediaTests
         ' A manager reads the posts without taking them from the cloud.
         Assert.Single(blob.QueryGoPosts(blob.GoUID))
     End Sub
+
+    <Fact>
+    Public Sub GeoMessage_DayFirstCulture_ThisMonthIsTheWholeMonth()
+        ' A machine that writes dates day first (en-GB) opens the date range and picks This Month.
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Using frm As New frmGeoMessage
+                frm.Show()
+                Dim today As Date = Date.Today
+                frm.ComboBox1.SelectedItem = "This Month"
+                Assert.Equal(New Date(today.Year, today.Month, 1), frm.dtFrom.Value.Date)
+                Assert.Equal(New Date(today.Year, today.Month, Date.DaysInMonth(today.Year, today.Month)), frm.dtTo.Value.Date)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+        End Try
+    End Sub
 #End Region
 
 #Region "Media, map files, layer export"
@@ -283,6 +301,20 @@ Public Class AdminShareMediaTests
         Assert.Equal("field b", File.ReadAllText(Path.Combine(master, "m2", "b.png")))
         Assert.Equal("master a", File.ReadAllText(Path.Combine(master, "m1", "a.jpg")))
         Assert.True(File.Exists(Path.Combine(field, "p-2403", "media", "m2", "b.png")))
+    End Sub
+
+    <Fact>
+    Public Sub ImportFromShare_FillsALocalMediaFolderThatDoesNotExistYet()
+        Dim share As String = Path.Combine(m_Folder, "Share")
+        Directory.CreateDirectory(Path.Combine(share, "Hydrant[m-25]"))
+        File.WriteAllText(Path.Combine(share, "Hydrant[m-25]", "h.jpg"), "shared h")
+        modGeoSyncGo.g_RootMediaMapFolder = Path.Combine(m_Folder, "LM")
+        Dim n As New ShareFolder With {.Name = "Hydrant[m-25]", .MUIDG = "m-25"}
+
+        Dim sync As New SyncShareList
+        sync.ImportFromShare(New List(Of String) From {"m-25"}, New List(Of ShareFolder) From {n}, share)
+
+        Assert.Equal("shared h", File.ReadAllText(Path.Combine(m_Folder, "LM", "m-25", "h.jpg")))
     End Sub
 
     <Fact>

@@ -338,6 +338,31 @@ Public Class EditingTests
         Assert.StartsWith("Duplicate found: name", message)
         Assert.False(File.Exists(Path.Combine(m_Folder, "_GeoSearchLayers", "hydrants.gse.xml")))
     End Sub
+
+    <Fact>
+    Public Sub BuildGseXML2_PrefillsTheTablesUserColumnsUpToTheLast()
+        Using f As New frmBuildGseXML2
+            f.Show()
+            ConnectHydrants(f, "")
+            ' The user columns name, condition, flow, insp_freq and next_insp fill SearchField and
+            ' INFO1 to INFO4, the last one included.
+            Assert.Equal("name", f.DataGridView1.Rows(1).Cells(1).Value)
+            Assert.Equal("next_insp", f.DataGridView1.Rows(5).Cells(1).Value)
+        End Using
+    End Sub
+#End Region
+
+#Region "frmDesktop media queue"
+    <Fact>
+    Public Sub SendUnsentMedia_NotConnected_KeepsTheQueuedFileForTheNextRun()
+        ' A photo queued as "(MUIDG)name" while the cloud is not connected.
+        Dim sQueue As String = Path.Combine(m_Folder, "gsgo", "uid1", "p1", "MediaSend")
+        Directory.CreateDirectory(sQueue)
+        File.WriteAllText(Path.Combine(sQueue, "(h-1)photo.jpg"), "jpg")
+        Assert.False(g_Blob.IsConnected)
+        GetType(frmDesktop).GetMethod("SendUnsentMedia", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g_Form2, Nothing)
+        Assert.True(File.Exists(Path.Combine(sQueue, "(h-1)photo.jpg")))
+    End Sub
 #End Region
 
 #Region "frmRazorPreview"

@@ -159,6 +159,29 @@ Public Class FormsReportsTests
     End Sub
 
     <Fact>
+    Public Sub FormBuilder_AddedYesNoNAField_IsAListWithItsThreeEntries()
+        SignInWithProject("ann@example.org")
+        Dim frm As New frmManageForms
+        frm.GetForms()
+        frm.GetProjects()
+        frm.Show()
+        frm.butAdd.PerformClick()
+        frm.lsvForms.Items(0).Selected = True
+        ' Add Field: the field dialog answered with the preset list type.
+        Answer(Of frmEditField)(Sub(d)
+                                    d.txtName.Text = "working"
+                                    d.cboType.Text = "List - Yes,No,NA"
+                                    d.butOK.PerformClick()
+                                End Sub)
+        frm.butAddField.PerformClick()
+
+        Dim row As DataGridViewRow = frm.DataGridView1.Rows(frm.DataGridView1.Rows.Count - 1)
+        Assert.Equal("working", row.Cells(0).Value)
+        Assert.Equal("List", row.Cells(2).Value)
+        Assert.Equal("NA;NA,Yes;Yes,No;No", row.Cells(3).Value)
+    End Sub
+
+    <Fact>
     Public Sub FormBuilder_AssigningANewFormToTheProject_MarksItInUse()
         SignInWithProject("ann@example.org")
         Dim frm As New frmManageForms

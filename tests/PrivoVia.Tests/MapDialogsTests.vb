@@ -208,6 +208,66 @@ Public Class MapDialogsTests
     End Sub
 
     <Fact>
+    Public Sub ExportLayer_Dataset_CancelledInTheColumnPicker_LeavesTheExistingFile()
+        WriteLayer("Hydrants.gse.xml", "HYD_ID", New Object() {"H-100", -85.7, 38.2})
+        m_Map.SetActiveGSLayer("Hydrants.gse.xml")
+        Dim f As New frmExportLayerr
+        f.Show()
+        f.RadioButton3.Checked = True
+        f.txtOutNmShp.Text = "hydrants19_" & Guid.NewGuid.ToString("N")
+        Dim outFile As String = f.txtOutPthShp.Text & "\" & f.txtOutNmShp.Text & ".gse.xml"
+        File.WriteAllText(outFile, "kept")
+        ' Overwrite? Yes; then the column picker is cancelled, and the "Process Cancelled." message closed.
+        Answer(Of GPS2GIS.frmMessage)(Sub(m)
+                                          Answer(Of frmPickTable)(Sub(p)
+                                                                      Answer(Of GPS2GIS.frmMessage)(Sub(m2) m2.Close())
+                                                                      p.Button1.PerformClick()
+                                                                  End Sub)
+                                          m.Button2.PerformClick()
+                                      End Sub)
+        f.butExportShapeFile.PerformClick()
+        Dim kept As String = File.ReadAllText(outFile)
+        File.Delete(outFile)
+        f.Dispose()
+        Assert.Equal("kept", kept)
+    End Sub
+
+    <Fact>
+    Public Sub FindXY_MinusZeroDegrees_KeepTheWestAndSouthSigns()
+        Dim f As New frmFindXY
+        f.Show()
+        f.TabControl1.SelectedTab = f.TabPage2
+        f.txtLatDM1.Text = "-0"
+        f.txtLatDM2.Text = "30"
+        f.txtLngDM1.Text = "-0"
+        f.txtLngDM2.Text = "15"
+        f.butFindDM.PerformClick()
+        Assert.Equal(-0.5, m_Map.MainMap.Position.Lat, 6)
+        Assert.Equal(-0.25, m_Map.MainMap.Position.Lng, 6)
+
+        f.TabControl1.SelectedTab = f.TabPage3
+        f.txtLatDMS1.Text = "-0"
+        f.txtLatDMS2.Text = "30"
+        f.txtLatDMS3.Text = "36"
+        f.txtLngDMS1.Text = "-0"
+        f.txtLngDMS2.Text = "45"
+        f.txtLngDMS3.Text = "0"
+        f.butFindDMS.PerformClick()
+        Assert.Equal(-0.51, m_Map.MainMap.Position.Lat, 6)
+        Assert.Equal(-0.75, m_Map.MainMap.Position.Lng, 6)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub PickAddress_DMS_KeepsTheWestSign_OfALongitudeJustWestOfGreenwich()
+        Using f As New frmPickAddress
+            Assert.Equal("-0" & Chr(176) & "30'0.000""", f.DegtoDMS(-0.5))
+            Assert.Equal("-84" & Chr(176) & "30'0.000""", f.DegtoDMS(-84.5))
+        End Using
+        Assert.Equal("-0" & Chr(176) & "30'0.000""", modGeometry.DegtoDMS(-0.5))
+    End Sub
+
+    <Fact>
     Public Sub GsGoSearch_DefinitionSaved_IsReadBack_AndTheBuiltFileFindsTheValue()
         WriteLayer("Hydrants.gse.xml", "HYD_ID", New Object() {"H-100", -85.7, 38.2}, New Object() {"H-200", -85.6, 38.3})
         Dim f As New frmGsGoSearch

@@ -218,6 +218,21 @@ Public Class ReportMonitoringTests
     End Sub
 
     <Fact>
+    Public Sub HydrantFlow_KeepsItsDecimal_UnderACommaDecimalCulture()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim h As New clsGoHydrantCalc
+            h.Hydrant_Diameter = 2.5
+            h.Hydrant_Coef = 0.9
+            Assert.Equal(671.2, h.CalculateHydrantFlow_GPM(16), 6)
+            Assert.Equal(1214.8, h.CalculateHydrantFlow_20PSI(80, 60, 671.2), 6)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ProcessesRestrictedToAnotherComputer_AreRefused_AndThisComputerCanBeAllowed()
         Dim blob As GsGoBlobService = SignIn("sec@example.org")
         Dim formID As String = AddProject(blob, "p-4", "ServiceCall", "cfg:GsCitizenCall|false|false")
@@ -316,6 +331,25 @@ Public Class ReportMonitoringTests
     End Sub
 
     <Fact>
+    Public Sub PublishLayer_ALayerFileWithOneTable_DoesNotStopTheLayersAfterIt()
+        Dim blob As GsGoBlobService = SignIn("pub1@example.org")
+        AddProject(blob, "p-6", "ServiceCall", "")
+        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
+        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-6\GeoSearchLayers"
+        Directory.CreateDirectory(layers.Replace("\", "/"))
+        ' A layer file of one table (no settings row), then a database layer.
+        Dim plain As New DataSet
+        plain.Tables.Add("features").Columns.Add("name", GetType(String))
+        plain.Tables(0).Rows.Add("a")
+        plain.WriteXml((layers & "\Notes.gse.xml").Replace("\", "/"), XmlWriteMode.WriteSchema)
+        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
+                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+
+        frmAutoPublish.PublishLayer(New List(Of String) From {"p-6|" & layers & "\Notes.gse.xml", "p-6|" & layers & "\Calls.gse.xml"}, New List(Of String))
+        Assert.Equal({"Calls.gse.xml"}, blob.QueryBlobs("p-6").Select(Function(b) b.Name).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub MapTiles_BuiltPublishedListedAndDeleted()
         Dim blob As GsGoBlobService = SignIn("tile@example.org")
         Dim map As String = "Tst23Map" & Guid.NewGuid.ToString("N").Substring(0, 6)
@@ -403,6 +437,23 @@ Public Class ReportMonitoringTests
         Dim dt As DataTable = Rows("select Event_ID, Active from tblEvent_ID order by Event_ID")
         Assert.Equal({"2018", "2018-1", "2018-2"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
         Assert.Equal({False, False, True}, dt.Rows.Cast(Of DataRow).Select(Function(r) CBool(r(1))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub EventIDs_NewEvent_TakesTheNumberAfterTheLargest_WhateverTheRowOrder()
+        SignIn("em2@example.org")
+        Run("INSERT INTO tblEvent_ID (Event_ID, Active, ActiveYR, Description) VALUES (?, ?, ?, ?)", "2017", 0, 1, "Year 2017")
+        ' The later event is stored first, so the grid lists 2017-3 before 2017-1.
+        Run("INSERT INTO tblEvent_ID (Event_ID, Active, ActiveYR, Description) VALUES (?, ?, ?, ?)", "2017-3", 0, 0, "Storm")
+        Run("INSERT INTO tblEvent_ID (Event_ID, Active, ActiveYR, Description) VALUES (?, ?, ?, ?)", "2017-1", 1, 0, "Flood")
+
+        Using f As New frmODBCEventID
+            f.LoadValues("DSN=GsGoCMCloud")
+            f.Show()
+            f.cboYear.Text = "2017"
+            ClickOn(f.Button1)
+            Assert.Equal({"2017-3", "2017-1", "2017-4"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+        End Using
     End Sub
 
 #End Region

@@ -258,6 +258,20 @@ Public Class RoadsNetworkTests
         Assert.Equal("UPDATESTNUM", dt.Rows(1)("flag_2"))
         at.Close()
     End Sub
+
+    <Fact>
+    Public Sub AddressTool_ListsEveryAddressOfTheStreet_WhenOneHasNoDeleteFlag()
+        Exec("CREATE TABLE xgstructures (gsid INTEGER PRIMARY KEY AUTOINCREMENT, muid_g NVARCHAR(50), stnum INT, street NVARCHAR(250), unit NVARCHAR(250), addtype NVARCHAR(250), addcompliant NVARCHAR(250), addvisible NVARCHAR(250), fulladdress NVARCHAR(250), fulladdressr NVARCHAR(250), flagdelete INT DEFAULT 0, placename NVARCHAR(250), strdir NVARCHAR(250), strname NVARCHAR(250), strtype NVARCHAR(250), suffix NVARCHAR(250), esn NVARCHAR(250), community NVARCHAR(250), xlong FLOAT, ylat FLOAT, lastupdated DATETIME, lasteditor NVARCHAR(250), flag_1 NVARCHAR(250), flag_2 NVARCHAR(250))")
+        ' The first point was added without a delete flag.
+        Exec("INSERT INTO xgstructures (muid_g, stnum, street, unit, flagdelete, xlong, ylat) VALUES ('a1', 10, 'MAIN ST', '', NULL, -85.0, 37.0)")
+        Exec("INSERT INTO xgstructures (muid_g, stnum, street, unit, xlong, ylat) VALUES ('a2', 12, 'MAIN ST', '', -85.001, 37.0)")
+        MakeMap()
+        m_Map.OpenAddressTool()
+        Dim at As frmAddTool = Tool(Of frmAddTool)()
+        at.ComboBox1.SelectedIndex = 0
+        Assert.Equal({"00010", "00012"}, at.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(s) s))
+        at.Close()
+    End Sub
 #End Region
 
 #Region "Water network (clsNetwork)"
@@ -341,6 +355,31 @@ Public Class RoadsNetworkTests
         Dim nodes As IEnumerable(Of Integer) = path.Select(Function(p) Array.FindIndex(m_Nodes, Function(n) Math.Abs(n(0) - p.X) < 0.0000001 AndAlso Math.Abs(n(1) - p.Y) < 0.0000001) + 1)
         Assert.Equal({6, 4, 3, 2, 1}, nodes)
         Assert.StartsWith("Start|" & NodeAt(net, 6), desc(0))
+    End Sub
+
+    <Fact>
+    Public Sub Network_FilterFT_BlocksTheForwardRowOfAToFromOneWay()
+        Dim layer As New DataSet
+        Dim dt As DataTable = layer.Tables.Add("features")
+        dt.Columns.Add("fid", GetType(Integer))
+        dt.Columns.Add("geometry", GetType(String))
+        dt.Columns.Add("oneway", GetType(String))
+        dt.Rows.Add(0, "<Polyline><X>-85</X><Y>37</Y><X>-85.001</X><Y>37</Y></Polyline>", "TF")
+        Dim info As DataTable = layer.Tables.Add("layerinfo")
+        For Each c As String In {"workflowid", "connectionstring", "table", "geometrytype"}
+            info.Columns.Add(c, GetType(String))
+        Next
+        info.Rows.Add("", "", "", "polyline")
+
+        Dim net As New clsNetwork
+        net.SetNetworkFilter("FT")
+        Assert.NotNull(net.CreateNetworkXML(layer))
+        net.SaveDsNetwork(Path.Combine(m_Folder, "OneWay"))
+        Dim saved As New DataSet
+        saved.ReadXml(Path.Combine(m_Folder, "OneWay_Network.gse.xml.nwk"), XmlReadMode.ReadSchema)
+        ' Only the from-to row is kept, and a TF line may not be travelled that way.
+        Dim row As DataRow = Assert.Single(saved.Tables("network").Rows.Cast(Of DataRow))
+        Assert.Equal(-1, CInt(row("dist")))
     End Sub
 #End Region
 
