@@ -78,10 +78,7 @@ Partial Public Class frmDesktop
     End Sub
 
 #Region "Media Functions Desktop"
-    Private m_MediaUploaded As Boolean = False
-
-    Private Sub MediaAddtoCloud(ByVal argFile As String, ByVal argMUIDG As String)
-        m_MediaUploaded = False
+    Private Function MediaAddtoCloud(ByVal argFile As String, ByVal argMUIDG As String) As Boolean
 
         Try
             Dim xName As String
@@ -105,26 +102,23 @@ Partial Public Class frmDesktop
                     For Each Tmp As GoCloudBlob In xFiles
                         If Tmp.Name.ToLower = xName.ToLower Then
                             xExists = True
-                            m_MediaUploaded = True
                             Exit For
                         End If
                     Next
 
                     If xExists = False Then
                         ' A failed upload raises no message here.
-                        If g_Blob.UploadTo("lm/" & argMUIDG, argFile, "") = False Then
-                        Else
-                            m_MediaUploaded = True
-                        End If
+                        Return g_Blob.UploadTo("lm/" & argMUIDG, argFile, "")
                     End If
+                    Return True
                 End If
             End If
 
         Catch ex As Exception
             MsgBox("Error AddtoCloud: " & ex.Message)
         End Try
-
-    End Sub
+        Return False
+    End Function
 
     Private Sub SendUnsentMedia()
 
@@ -147,11 +141,11 @@ Partial Public Class frmDesktop
                         ' that name already exists, Move throws and the outer Catch stops the
                         ' remaining files.
                         File.Move(xfile, CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1))
-                        MediaAddtoCloud(CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1), xstr(0))
+                        Dim xSent As Boolean = MediaAddtoCloud(CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1), xstr(0))
                         Try
                             ' The local copy is removed only once the file is in the cloud;
                             ' otherwise it gets its queued name back for the next run.
-                            If m_MediaUploaded Then
+                            If xSent Then
                                 DeleteFile2(CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1))
                             Else
                                 File.Move(CheckforSlash(g_RootWebIDPath) & "MediaSend\" & xstr(1), xfile)
