@@ -661,7 +661,6 @@ Public Class clsScreen1
             MsgBox("Error downloading dashboard settings " & ex.Message)
         End Try
     End Sub
-    Private Declare Function ReleaseDC Lib "user32" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
     Private Function GetGridBitMap(ByVal argGrid As DataGridView) As Bitmap
         Try
             Dim ptr As New IntPtr(GetWindowDC(argGrid.Handle))

@@ -45,8 +45,6 @@ Partial Public Class frmMap
         End Try
     End Function
 
-    Private Declare Function ReleaseWindowDC Lib "user32" Alias "ReleaseDC" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
-
     ''' <summary>
     ''' The map window is copied into a new bitmap. argMeasure picks which global gets it. If the
     ''' copy fails, the old global is kept.
@@ -65,7 +63,7 @@ Partial Public Class frmMap
             gNew.ReleaseHdc(hDCOld)
             gNew.Dispose()
             gOld.Dispose()
-            ReleaseWindowDC(MainMap.Handle, ptr)
+            ReleaseDC(MainMap.Handle, ptr)
             If argMeasure = False Then
                 Dim oldBmp As Image = g_BitMap
                 g_BitMap = bmp

@@ -125,6 +125,9 @@ Partial Module modGeoSyncGo
     Public Declare Function GetWindowDC _
             Lib "user32" (ByVal hwnd As Integer) As Integer
 
+    Public Declare Function ReleaseDC _
+            Lib "user32" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
+
     Public Declare Function DeleteObject _
             Lib "gdi32" (ByVal hObject As Integer) As Integer
 
