@@ -60,7 +60,6 @@ Public Class frmExportLayerr
                 frm = Nothing
 
 
-                g_MapForm.GetActiveDS.WriteXml(txtOutPthShp.Text & "\" & (txtOutNmShp.Text) & ".gse.xml", XmlWriteMode.WriteSchema)
                 DS.WriteXml(txtOutPthShp.Text & "\" & (txtOutNmShp.Text) & ".gse.xml", XmlWriteMode.WriteSchema)
 
                 ' The exported file is also copied into GeoSearchLayers under the web root path,
