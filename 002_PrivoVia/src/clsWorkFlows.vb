@@ -1286,8 +1286,9 @@ Friend Class clsWorkFlows
         Dim cn As New Odbc.OdbcConnection(modGeoSyncGo.GetConnectionString(argConn))
 
         cn.Open()
-        Dim cmdText As String = "RESTORE DATABASE " & QuoteIdentifier(argTarget) & " FROM DISK = '" & Replace(argSource, "'", "''") & "'" ' data and log files need to change from path specific to file only 
+        Dim cmdText As String = "RESTORE DATABASE " & QuoteIdentifier(argTarget) & " FROM DISK = ?" ' data and log files need to change from path specific to file only 
         cmd = New Odbc.OdbcCommand(cmdText, cn)
+        cmd.Parameters.AddWithValue("source", argSource)
         cmd.ExecuteNonQuery()
 
     End Sub
