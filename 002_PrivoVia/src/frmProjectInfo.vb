@@ -809,7 +809,6 @@ Public Class frmProjectInfo
         Dim currentmonth As Integer = DateTime.Now.Month
         Dim lastmonth As Integer
         Dim nextmonth As Integer = currentmonth + 1
-        Dim dt As String
         Dim cd As Date
         Dim cyear As Integer
         Dim sm As String
@@ -822,66 +821,63 @@ Public Class frmProjectInfo
         tmp = DateTime.Now.Day
         cyear = DateTime.Now.Year
 
-        dt = DateTime.Now.ToShortDateString
-        cd = CDate(dt) 'default current date
+        cd = DateTime.Today 'default current date
 
         dtTo.Enabled = False
         dtFrom.Enabled = False
 
         sm = ComboBox1.Text
-        ' The built month/day/year strings below are read as such whatever the regional date format.
-        Dim MDY As Func(Of String, Date) = Function(v) Date.Parse(v, System.Globalization.CultureInfo.InvariantCulture)
 
         If sm = "Last 30 Days" Then
             dateTo = cd
             dateFrom = DateAdd(DateInterval.Day, -30, cd)
 
         ElseIf sm = "This Month" Then
-            dateFrom = MDY(currentmonth & "/" & "01" & "/" & cyear)
-            dateTo = MDY(currentmonth & "/" & DateTime.DaysInMonth(cyear, currentmonth) & "/" & cyear)
+            dateFrom = New Date(cyear, currentmonth, 1)
+            dateTo = New Date(cyear, currentmonth, DateTime.DaysInMonth(cyear, currentmonth))
         ElseIf sm = "This Year to Date" Then
-            dateFrom = MDY("1/1" & "/" & cyear)
+            dateFrom = New Date(cyear, 1, 1)
             dateTo = cd
         ElseIf sm = "Last Year" Then
-            dateFrom = MDY("1/1" & "/" & cyear - 1)
-            dateTo = MDY("12/31" & "/" & cyear - 1)
+            dateFrom = New Date(cyear - 1, 1, 1)
+            dateTo = New Date(cyear - 1, 12, 31)
         ElseIf sm = "Last Month" Then
             If lastmonth = 12 Then
-                dateFrom = MDY(lastmonth & "/1" & "/" & cyear - 1)
-                dateTo = MDY(lastmonth & "/" & DateTime.DaysInMonth(cyear - 1, lastmonth) & "/" & cyear - 1)
+                dateFrom = New Date(cyear - 1, lastmonth, 1)
+                dateTo = New Date(cyear - 1, lastmonth, DateTime.DaysInMonth(cyear - 1, lastmonth))
             Else
-                dateFrom = MDY(lastmonth & "/1" & "/" & cyear)
-                dateTo = MDY(lastmonth & "/" & DateTime.DaysInMonth(cyear, lastmonth) & "/" & cyear)
+                dateFrom = New Date(cyear, lastmonth, 1)
+                dateTo = New Date(cyear, lastmonth, DateTime.DaysInMonth(cyear, lastmonth))
             End If
         ElseIf sm = "This Quarter" Then
             Select Case currentmonth - 1
                 Case 0, 1, 2
-                    dateFrom = MDY("1/1" & "/" & cyear)
-                    dateTo = MDY("3/31" & "/" & cyear)
+                    dateFrom = New Date(cyear, 1, 1)
+                    dateTo = New Date(cyear, 3, 31)
                 Case 3, 4, 5
-                    dateFrom = MDY("4/1" & "/" & cyear)
-                    dateTo = MDY("6/30" & "/" & cyear)
+                    dateFrom = New Date(cyear, 4, 1)
+                    dateTo = New Date(cyear, 6, 30)
                 Case 6, 7, 8
-                    dateFrom = MDY("7/1" & "/" & cyear)
-                    dateTo = MDY("9/30" & "/" & cyear)
+                    dateFrom = New Date(cyear, 7, 1)
+                    dateTo = New Date(cyear, 9, 30)
                 Case 9, 10, 11
-                    dateFrom = MDY("10/1" & "/" & cyear)
-                    dateTo = MDY("12/31" & "/" & cyear)
+                    dateFrom = New Date(cyear, 10, 1)
+                    dateTo = New Date(cyear, 12, 31)
             End Select
         ElseIf sm = "Last Quarter" Then
             Select Case currentmonth - 1
                 Case 3, 4, 5
-                    dateFrom = MDY("1/1" & "/" & cyear)
-                    dateTo = MDY("3/31" & "/" & cyear)
+                    dateFrom = New Date(cyear, 1, 1)
+                    dateTo = New Date(cyear, 3, 31)
                 Case 6, 7, 8
-                    dateFrom = MDY("4/1" & "/" & cyear)
-                    dateTo = MDY("6/30" & "/" & cyear)
+                    dateFrom = New Date(cyear, 4, 1)
+                    dateTo = New Date(cyear, 6, 30)
                 Case 9, 10, 11
-                    dateFrom = MDY("7/1" & "/" & cyear)
-                    dateTo = MDY("9/30" & "/" & cyear)
+                    dateFrom = New Date(cyear, 7, 1)
+                    dateTo = New Date(cyear, 9, 30)
                 Case 0, 1, 2
-                    dateFrom = MDY("10/1" & "/" & cyear - 1)
-                    dateTo = MDY("12/31" & "/" & cyear - 1)
+                    dateFrom = New Date(cyear - 1, 10, 1)
+                    dateTo = New Date(cyear - 1, 12, 31)
             End Select
         ElseIf sm = "Custom" Then
             dtTo.Enabled = True
