@@ -181,9 +181,10 @@ Partial Public Class frmRoadsTool
                             aListItem.BackColor = Color.Yellow
                         End If
                     End If
-                    ' A null gslength throws here, which leaves a partial list and the status
-                    ' labels not updated.
-                    aGSLength += aDR("gslength")
+                    ' A null gslength adds nothing to the total.
+                    If Not IsDBNull(aDR("gslength")) Then
+                        aGSLength += aDR("gslength")
+                    End If
                 End If
                 aCnt += 1
             Loop
@@ -226,27 +227,32 @@ Partial Public Class frmRoadsTool
             Dim aPointCount As Integer = aBR.ReadInt32
             aCalcWriter.Write(aPointCount)
 
-            ' Part start indices are written unchanged. With a single part the only index is 0, so
-            ' it stays valid.
+            ' Part start indices are rewritten for the reversed point order, in which the parts
+            ' also appear in reverse order. With a single part the only index is 0.
+            Dim aParts(aPartCount - 1) As Integer
             For x As Integer = 0 To aPartCount - 1
-                Dim aPart As Integer = aBR.ReadInt32
-                aCalcWriter.Write(aPart)
+                aParts(x) = aBR.ReadInt32
+            Next
+            For x As Integer = 0 To aPartCount - 1
+                If x = 0 Then
+                    aCalcWriter.Write(0)
+                Else
+                    aCalcWriter.Write(aPointCount - aParts(aPartCount - x))
+                End If
             Next
 
             ' A point count of 0 gives an empty array, and the reversed output then holds only the
             ' header.
-            Dim aPoints(aPointCount - 1) As PointF
+            Dim aXs(aPointCount - 1) As Double
+            Dim aYs(aPointCount - 1) As Double
             For x As Integer = 0 To aPointCount - 1
-                Dim aPoint As New PointF
-                aPoint.X = aBR.ReadDouble
-                aPoint.Y = aBR.ReadDouble
-                aPoints(x) = aPoint
+                aXs(x) = aBR.ReadDouble
+                aYs(x) = aBR.ReadDouble
             Next
 
             For x As Integer = aPointCount - 1 To 0 Step -1
-                Dim aPoint As PointF = aPoints(x)
-                aCalcWriter.Write(CDbl(aPoint.X))
-                aCalcWriter.Write(CDbl(aPoint.Y))
+                aCalcWriter.Write(aXs(x))
+                aCalcWriter.Write(aYs(x))
             Next
 
             aBR.Close()
@@ -311,7 +317,8 @@ Partial Public Class frmRoadsTool
             For Each aListItem In ListView2.Items
                 aIndex = aListItem.Tag
                 aRow = m_DS.Tables(0).Rows(aIndex)
-                aResult += aRow("gslength")
+                ' A null gslength adds nothing to the total.
+                If Not IsDBNull(aRow("gslength")) Then aResult += aRow("gslength")
             Next
             Return aResult
         Catch ex As Exception
@@ -362,6 +369,7 @@ Partial Public Class frmRoadsTool
                 Next
             Next
         Catch ex As Exception
+            m_SegmentOrderPass = False
         End Try
     End Sub
 

@@ -440,11 +440,11 @@ Partial Public Class frmRoadsTool
             Dim table As DataTable = _dataset.Tables(0)
             Dim row As DataRow = table.Rows(0)
             ' Reversing the point order flips the segment's direction. The geometry is rewritten
-            ' as a polyline.
-            Dim _pts() As PointF = ReadGeometry(row("geometry"))
+            ' as a polyline, its coordinates kept as Doubles.
+            Dim _pts() As PNT2D = If(New clsNetwork().ReadGeometry(row("geometry")), New PNT2D() {})
             Array.Reverse(_pts)
             Dim _b As New clsToByteArray
-            row("geometry") = _b.PointstoXML(_pts, "polyline")
+            row("geometry") = _b.PointstoXML2(_pts, "polyline")
             row("lastupdated") = DateTime.Now
             row("lasteditor") = My.Computer.Name
             ' Only the cloud row changes; the geometry held in m_DS keeps the old point order.
