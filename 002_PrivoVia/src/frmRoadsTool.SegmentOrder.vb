@@ -30,8 +30,8 @@ Partial Public Class frmRoadsTool
     ''' <summary>
     ''' Returns the first checked ListView1 item not yet in ListView2 whose geometry starts less
     ''' than 0.000001 (in GetDistance's units, degrees) from argEndPnt, the tolerance
-    ''' CheckSegmentOrder takes as connected. Returns Nothing when there is no such item or
-    ''' when any row or shape fails to read.
+    ''' CheckSegmentOrder takes as connected. A segment whose shape is empty or fails to read is
+    ''' passed over. Returns Nothing when there is no such item or when any row fails to read.
     ''' </summary>
     Private Function GetNextSegment(ByVal argEndPnt As PointF) As ListViewItem
         Dim lvItem As ListViewItem
@@ -51,6 +51,7 @@ Partial Public Class frmRoadsTool
                     ' Item Tags hold the row index into m_DS.Tables(0).
                     dr = m_DS.Tables(0).Rows(ordid)
                     shapepnts = ReadGeometry(dr("geometry"))
+                    If shapepnts Is Nothing OrElse shapepnts.Length = 0 Then Continue For
                     dist = GetDistance(argEndPnt, shapepnts(0))
                     If dist < 0.000001 Then ' Found it!
                         Return lvItem
@@ -101,6 +102,7 @@ Partial Public Class frmRoadsTool
                 geoPnts = ReadGeometry(dr("geometry"))
                 ' Segments are joined end to start: this segment's last geometry point must meet
                 ' the next one's first shape point.
+                If geoPnts Is Nothing OrElse geoPnts.Length = 0 Then Exit While
                 lvItem = GetNextSegment(geoPnts(geoPnts.Length - 1)) ' Returns Nothing if we are the last segment.
                 lastItem = Nothing
                 If Not lvItem Is Nothing Then
@@ -189,7 +191,7 @@ Partial Public Class frmRoadsTool
                 ordid = CInt(lvItem.Tag)
                 dr = m_DS.Tables(0).Rows(ordid)
                 geoPnts = ReadGeometry(dr("geometry"))
-                If geoPnts.Length <> 0 Then
+                If geoPnts IsNot Nothing AndAlso geoPnts.Length <> 0 Then
                     points = New System.Collections.Generic.List(Of PointLatLng)
                     For Each pt As PointF In geoPnts
                         ' Geometry Y is latitude and X is longitude.
@@ -249,6 +251,7 @@ Partial Public Class frmRoadsTool
                 If Not IsDBNull(dr("fullname")) Then
                     If argOnScreen Then
                         geoPnts = ReadGeometry(dr("geometry"))
+                        If geoPnts Is Nothing Then geoPnts = New PointF() {}
                         ' A road counts as on screen if any of its vertices lies in the current
                         ' map view, not only an end point.
                         For Each pt As PointF In geoPnts
