@@ -412,9 +412,9 @@ Partial Public Class frmRoadsTool
                 End If
             End If
             txtLUnit.Text = ""
-            ' Unit per address step on the left. A negative span leaves the field blank.
+            ' Unit per address step on the left. A zero or negative span leaves the field blank.
             Dim dblOffset As Integer = Val(txtLT.Text) - Val(txtLF.Text)
-            If dblOffset >= 0 Then
+            If dblOffset > 0 Then
                 Dim dblLength As Double = Val(TxtLength.Text)
                 If dblLength > 0 Then
                     txtLUnit.Text = Format(dblLength / dblOffset, "0.00")
@@ -449,7 +449,7 @@ Partial Public Class frmRoadsTool
             End If
             txtRUnit.Text = ""
             Dim dblOffset As Integer = Val(txtRT.Text) - Val(txtRF.Text)
-            If dblOffset >= 0 Then
+            If dblOffset > 0 Then
                 Dim dblLength As Double = Val(TxtLength.Text)
                 If dblLength > 0 Then
                     txtRUnit.Text = Format(dblLength / dblOffset, "0.00")
