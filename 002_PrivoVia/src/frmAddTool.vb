@@ -1136,7 +1136,7 @@ Public Class frmAddTool
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

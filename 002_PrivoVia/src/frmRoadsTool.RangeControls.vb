@@ -70,10 +70,10 @@ Partial Public Class frmRoadsTool
         ' Val reads only the leading number and gives 0 for text without one. CInt rounds halves
         ' to even.
         total = CInt(Val(txtLT.Text) - Val(txtLF.Text))
-        If total >= 0 Then
+        If total > 0 Then
             Dim len As Double = Val(TxtLength.Text)
             If len > 0 Then
-                ' With length 500 and range 100 to 150, 500 / 50 shows 10.00. A negative range or
+                ' With length 500 and range 100 to 150, 500 / 50 shows 10.00. A zero or negative range or
                 ' a length of zero or less leaves this blank.
                 txtLUnit.Text = Format(len / total, "0.00")
             End If
@@ -84,7 +84,7 @@ Partial Public Class frmRoadsTool
         Dim total As Integer
         txtRUnit.Text = ""
         total = CInt(Val(txtRT.Text) - Val(txtRF.Text))
-        If total >= 0 Then
+        If total > 0 Then
             Dim len As Double = Val(TxtLength.Text)
             If len > 0 Then
                 txtRUnit.Text = Format(len / total, "0.00")
@@ -95,12 +95,12 @@ Partial Public Class frmRoadsTool
     Private Sub tlStripUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlStripUpdate.Click
         Try
             If ListView1.SelectedItems.Count > 0 Then
-                ' Any exception from the Tag conversion or the update is caught and discarded
-                ' without a message.
+                ' Any exception from the Tag conversion or the update is caught and shown
+                ' in a message.
                 UpdateAttributes(CInt(ListView1.SelectedItems(0).Tag))
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
