@@ -334,11 +334,14 @@ Public Class frmAddTool
                     ' Column 0 holds the field name as PopulateAttributes wrote it, and column 1
                     ' holds the edited value.
                     sField = .GetControlFromPosition(0, iRow).Text
-                    If Not FieldNameisProtected(sField) Then
+                    If Not FieldNameisProtected(sField) AndAlso rDR.Table.Columns(sField).DataType IsNot GetType(Object) Then
                         ' A value that cannot convert to the column's type throws here, and the
-                        ' message is shown before any write reaches the database.
-                        rDR1.Item(sField) = .GetControlFromPosition(1, iRow).Text
-                        rDR.Item(sField) = .GetControlFromPosition(1, iRow).Text
+                        ' message is shown before any write reaches the database. An empty box
+                        ' of a non-text column is stored as null.
+                        Dim sValue As Object = .GetControlFromPosition(1, iRow).Text
+                        If CStr(sValue) = "" AndAlso rDT.Columns(sField).DataType IsNot GetType(String) Then sValue = DBNull.Value
+                        rDR1.Item(sField) = sValue
+                        rDR.Item(sField) = sValue
                     End If
                 Next
             End With
@@ -352,10 +355,15 @@ Public Class frmAddTool
             rDR.Item("lasteditor") = My.Computer.Name
             rDR.Item("flag_2") = "UPDATEATTR"
 
-            ' Only rDS is written. The cached row is marked unchanged and only mirrors the edit.
+            ' Only rDS is written. The cached row is marked unchanged and only mirrors the edit;
+            ' it is put back when the write fails.
+            Try
+                rDA.Update(rDS, "xgstructures")
+            Catch
+                rDR.RejectChanges()
+                Throw
+            End Try
             rDR.AcceptChanges()
-
-            rDA.Update(rDS, "xgstructures")
 
             rDS.Dispose()
             rDS = Nothing

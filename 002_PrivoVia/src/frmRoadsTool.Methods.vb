@@ -41,9 +41,11 @@ Partial Public Class frmRoadsTool
                 fieldname = tLayoutEdit.GetControlFromPosition(0, i).Text
                 ' This must use the same FieldNameisProtected test that made the control read-only
                 ' in PopulateAttributes, or a protected value would be written back.
-                If FieldNameisProtected(fieldname) = False Then
-                    row(fieldname) = tLayoutEdit.GetControlFromPosition(1, i).Text
-                    dr(fieldname) = tLayoutEdit.GetControlFromPosition(1, i).Text
+                If FieldNameisProtected(fieldname) = False AndAlso dr.Table.Columns(fieldname).DataType IsNot GetType(Object) Then
+                    Dim newValue As Object = tLayoutEdit.GetControlFromPosition(1, i).Text
+                    If CStr(newValue) = "" AndAlso table.Columns(fieldname).DataType IsNot GetType(String) Then newValue = DBNull.Value
+                    row(fieldname) = newValue
+                    dr(fieldname) = newValue
                 End If
 
             Next
@@ -57,8 +59,13 @@ Partial Public Class frmRoadsTool
 
             ' The cached row is marked unchanged because the cloud adapter, not m_DS, does the
             ' saving.
+            Try
+                da.Update(_dataset, "roadslayer")
+            Catch
+                dr.RejectChanges()
+                Throw
+            End Try
             dr.AcceptChanges()
-            da.Update(_dataset, "roadslayer")
 
             _dataset.Dispose()
             _dataset = Nothing
@@ -545,8 +552,8 @@ Partial Public Class frmRoadsTool
             t = "RF:" & row("rfrom").ToString.PadLeft(5, "0"c) & "-"
             t = t & "RT:" & row("rto").ToString.PadLeft(5, "0"c)
             argItem.SubItems(1).Text = t
-            ' A DBNull fullname throws here, after both databases have already been written.
-            t = row("fullname")
+            ' A DBNull fullname shows as empty.
+            t = row("fullname").ToString
             argItem.SubItems(2).Text = t
             Dim found() As ListViewItem = ListView2.Items.Find(argItem.Name, False)
             If found.Length > 0 Then
@@ -556,7 +563,7 @@ Partial Public Class frmRoadsTool
                 t = "RF:" & row("rfrom").ToString.PadLeft(5, "0"c) & "-"
                 t = t & "RT:" & row("rto").ToString.PadLeft(5, "0"c)
                 found(0).SubItems(1).Text = t
-                t = row("fullname")
+                t = row("fullname").ToString
                 found(0).SubItems(2).Text = t
             End If
             ' The list item's Tag holds the row index into m_DS.Tables(0), and its Name holds

@@ -140,7 +140,7 @@ Partial Public Class frmRoadsTool
                 strDescript &= "RT:" & objRow("rto").ToString.PadLeft(5, "0")
                 itemDel.SubItems(1).Text = strDescript
 
-                strDescript = objRow("fullname")
+                strDescript = objRow("fullname").ToString
                 itemDel.SubItems(2).Text = strDescript
 
                 'update text in listview 1
@@ -155,7 +155,7 @@ Partial Public Class frmRoadsTool
                     strDescript &= "RT:" & objRow("rto").ToString.PadLeft(5, "0")
                     Foundit(0).SubItems(1).Text = strDescript
 
-                    strDescript = objRow("fullname")
+                    strDescript = objRow("fullname").ToString
                     Foundit(0).SubItems(2).Text = strDescript
 
                 End If
