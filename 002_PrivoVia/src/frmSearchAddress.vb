@@ -412,6 +412,8 @@ Public Class frmSearchAddress
 
 
         Catch ex As Exception
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
         ShowWorkingGo(False, "")
     End Sub
@@ -486,9 +488,9 @@ Public Class frmSearchAddress
             CurPos = itemslice.ToUpper.IndexOf(sloc, CurPos) + 1
             str4 = Mid(itemslice, CurPos)
             strsplit = str4.Split(",")
-            ' Only the first eight comma-separated fields after the marker are checked. A field
-            ' further on is not read, and fewer than eight fields throws.
-            For intc0 = 0 To 7
+            ' Comma-separated fields after the marker are checked up to the one that closes the
+            ' block with "}".
+            For intc0 = 0 To strsplit.Length - 1
                 Dim sNum As String = """NUMBER"":"
                 Dim sSuffix As String = """SUFFIX"":"
                 Dim sPostDir As String = """POSTDIRECTIONAL"":"
@@ -525,6 +527,7 @@ Public Class frmSearchAddress
                     Dim as1() As String = strsplit(intc0).Split(":")
                     m_Position.Zip = as1(as1.Length - 1).TrimEnd("}").Replace("""", "")
                 End If
+                If strsplit(intc0).Contains("}") Then Exit For
 
 
             Next
