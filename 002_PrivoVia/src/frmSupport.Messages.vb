@@ -89,6 +89,8 @@ Partial Public Class frmSupport
             Me.GetMessages()
         Catch ex As Exception
             ' not an open map or maybe not a Go ?
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.GetMessages()
         End Try
 
     End Sub
