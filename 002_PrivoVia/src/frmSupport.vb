@@ -52,8 +52,8 @@ Partial Public Class frmSupport
             Dim argExt As String = ""
             For Each argFile In arrFiles
                 GetFileName(argFile, argFName, argExt)
-                node = node.Nodes.Add(argFName)
-                node.Name = argFName
+                Dim child As TreeNode = node.Nodes.Add(argFName)
+                child.Name = argFName
             Next
         Catch ex As Exception
         End Try
@@ -156,7 +156,7 @@ Partial Public Class frmSupport
         tlCopytoLocal.Enabled = True
 
 
-        Dim arrFiles() As String = System.IO.Directory.GetFiles(m_LocalFolder)
+        Dim arrFiles() As String = If(m_LocalFolder = "", New String() {}, System.IO.Directory.GetFiles(m_LocalFolder))
         Dim argFName As String = Nothing
         Dim argExt As String = Nothing
         For Each argFile In arrFiles
@@ -242,9 +242,9 @@ Partial Public Class frmSupport
     Private Sub DisplayMessage()
         labProcessComplete.Visible = True
         Application.DoEvents()
-        ' RunWorkerAsync throws while the worker is still busy, so a second call within the 2000
-        ' ms window raises an exception in the caller.
-        m_msgWorker.RunWorkerAsync(2000)
+        ' While the worker is still busy, a second call within the 2000 ms window leaves the
+        ' current wait to hide the notice.
+        If Not m_msgWorker.IsBusy Then m_msgWorker.RunWorkerAsync(2000)
 
     End Sub
 
@@ -375,7 +375,9 @@ Partial Public Class frmSupport
             End If
 
         Catch ex As Exception
-
+            ShowWaitCursor(False)
+            ShowWorkingGo(False, "")
+            MessageBox.Show(ex.Message, "GeoSync Go", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
