@@ -30,6 +30,8 @@ Public Class frmTileBuilder
         NumericUpDown1.Value = CInt(txtLevel1.Text)
         m_TileBuilder.OverwriteTiles = CheckBox1.Checked
         m_TileBuilder.StartWork(txtFolderName.Text, g_MapForm.MainMap.MapProvider, NumericUpDown1.Value, g_MapForm.MainMap.SelectedArea, CheckBox2.Checked, m_SPackage)
+        ' Off while the levels run; ProcessComplete turns it on again.
+        Button4.Enabled = False
 
     End Sub
 
@@ -41,6 +43,8 @@ Public Class frmTileBuilder
 
     Private Sub m_TileBuilder_ProcessComplete(ByVal argZoom As Integer) Handles m_TileBuilder.ProcessComplete
         Dim lEX As Exception
+        ' On again for every way out of here; the next level's start turns it off.
+        Button4.Enabled = True
         lEX = m_TileBuilder.GetLastError(False)
 
         ListBox1.Items.Add("TileCount " & m_TileBuilder.GetTileCount.ToString)
@@ -52,7 +56,6 @@ Public Class frmTileBuilder
         ' An error stops the remaining levels and ends the worker.
         If lEX Is Nothing = False Then
             ListBox1.Items.Add("Process Complete - Error: " & lEX.Message)
-            Button4.Enabled = True
             CloseTileBuilder()
             Exit Sub
         End If
@@ -64,11 +67,11 @@ Public Class frmTileBuilder
         If argZoom <= CInt(txtLevel2.Text) Then
             NumericUpDown1.Value = argZoom
             m_TileBuilder.StartWork(txtFolderName.Text, g_MapForm.MainMap.MapProvider, NumericUpDown1.Value, g_MapForm.MainMap.SelectedArea, CheckBox2.Checked, m_SPackage)
+            Button4.Enabled = False
             Exit Sub
         End If
 
         ListBox1.Items.Add("Tile Process Complete")
-        Button4.Enabled = True
         CloseTileBuilder()
     End Sub
 
