@@ -215,6 +215,7 @@ Public Class frmViewMessages
 
             ' A manager fetches posts by user GoUID, and a field user by g_DeviceID.
             Dim xPostList As List(Of GeoSyncGo.GoPostEntity) = g_Blob.QueryGoPosts(xDeviceID)
+            Dim xDeleteList As New List(Of GeoSyncGo.GoPostEntity)
             For Each xPost As GeoSyncGo.GoPostEntity In xPostList
                 ' Posts are matched against stored rows by MessageID, ignoring case, so a post
                 ' fetched again is not added twice. Each check scans the whole table.
@@ -248,14 +249,17 @@ Public Class frmViewMessages
                     End With
                 End If
                 ' Outside manager mode every fetched post goes to DeleteGoPost, including posts
-                ' already stored locally. The Messages.go.xml written below is then the only copy
-                ' this form keeps of them.
-                If g_IsManager = False Then g_Blob.DeleteGoPost(xPost)
+                ' already stored locally, once Messages.go.xml has been written below. That file is
+                ' then the only copy this form keeps of them.
+                If g_IsManager = False Then xDeleteList.Add(xPost)
             Next
             d.AcceptChanges()
             ' WriteXml writes no schema here. On the next ReadXml the DataSet infers every column
             ' as a string, so later reads of timestamp and deleted rely on late-bound conversion.
             d.WriteXml(m_MsgFolder & "\Messages.go.xml")
+            For Each xPost As GeoSyncGo.GoPostEntity In xDeleteList
+                g_Blob.DeleteGoPost(xPost)
+            Next
             m_DS = d
         Catch ex As Exception
             Debug.WriteLine(ex.Message)
@@ -267,8 +271,11 @@ Public Class frmViewMessages
             SplitContainer1.Orientation = Orientation.Vertical
             TreeView1.Nodes.Clear()
 
+            ' No stored file (no open project) or a file without posts is an empty inbox, not an error.
+            If Not IO.File.Exists(m_MsgFolder & "\Messages.go.xml") Then Exit Sub
             Dim d As New DataSet
             d.ReadXml(m_MsgFolder & "\Messages.go.xml")
+            If d.Tables.Count = 0 Then Exit Sub
             ' The rows are sorted newest first, so each project's children are listed newest
             ' first.
             Dim s As IOrderedEnumerable(Of Object) = From row In d.Tables(0).Rows Order By row("timestamp") Descending
@@ -278,7 +285,8 @@ Public Class frmViewMessages
                     ' Project nodes are found by Name = projectid. The first post of a project
                     ' creates the node, and later posts reuse it. Because rows come newest first,
                     ' the node text is the description from that project's newest post.
-                    Dim xNode() As TreeNode = TreeView1.Nodes.Find(x("projectid"), False)
+                    Dim xKey As String = x("projectid").ToString
+                    Dim xNode() As TreeNode = If(xKey = "", TreeView1.Nodes.Cast(Of TreeNode)().Where(Function(n) n.Name = "").ToArray, TreeView1.Nodes.Find(xKey, False))
                     If xNode IsNot Nothing Then
                         If xNode.Length > 0 Then
                             xParent = xNode(0)
@@ -289,7 +297,7 @@ Public Class frmViewMessages
                         xParent = TreeView1.Nodes.Add(x("projectdesc"))
                     End If
 
-                    xParent.Name = x("projectid")
+                    xParent.Name = xKey
                     Dim xDate As DateTime = x("timestamp")
                     xDate = xDate.ToLocalTime
                     Dim xChildMsg As TreeNode = xParent.Nodes.Add(xDate.ToShortTimeString)
@@ -302,7 +310,7 @@ Public Class frmViewMessages
             Next
             TreeView1.ExpandAll()
         Catch ex As Exception
-
+            g_Form.ShowMessage2(False, "Unable to display messages.  " & ex.Message)
         End Try
     End Sub
 
@@ -535,7 +543,7 @@ Public Class frmViewMessages
             ' removed.
             m_DS.WriteXml(m_MsgFolder & "\Messages.go.xml")
         Catch ex As Exception
-
+            g_Form.ShowMessage2(False, "Unable to delete the selected messages.  " & ex.Message)
         End Try
     End Sub
 
