@@ -160,6 +160,8 @@ Partial Module modGeoSyncGo
                         Conn.Dispose()
                     Catch ex As Exception
                         Debug.WriteLine(ex.Message)
+                    Finally
+                        Conn.Dispose()
                     End Try
 
                 Else
@@ -513,6 +515,7 @@ Partial Module modGeoSyncGo
                         .Organization = "IXTAVIK"
                         If g_Form Is Nothing Then
                             Dim fd = New frmSetDefaultProject
+                            Try
                             fd.TextBox1.Text = "Default Project - " & g_Blob.GoUser.LastName
                             fd.ShowDialog(g_Form2)
                             .Description = "Default Project - " & g_Blob.GoUser.LastName
@@ -545,8 +548,10 @@ Partial Module modGeoSyncGo
                                 g_ServerName = "GeoSyncGoCloud"
                             End If
 
+                            Finally
                             fd.Dispose()
                             fd = Nothing
+                            End Try
 
                         End If
                         .IsActive = 1
