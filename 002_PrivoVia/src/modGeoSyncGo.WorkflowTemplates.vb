@@ -209,9 +209,9 @@ Partial Module modGeoSyncGo
                 Lines = System.IO.File.ReadAllLines(str)
                 For Each l As String In Lines
                     ' Each line is Name|DSN|UID|PWD|Desc, with the middle three encrypted with
-                    ' g_EncKey. A line with fewer than five parts throws and ends the load, so
-                    ' later lines and the default cloud entry are not added.
+                    ' g_EncKey. A line with fewer than five parts is skipped.
                     tv = l.Split(Chr(124))
+                    If tv.Length < 5 Then Continue For
                     ODBC.Name = tv(0)
                     ODBC.DSN = Decrypt(tv(1), g_EncKey)
                     ' Only an entry matching both this name and this DSN, ignoring case, stops the
@@ -267,42 +267,42 @@ Partial Module modGeoSyncGo
             ' .GSE, .AVA and .DBF sources go through OLE DB, and any other name goes through ODBC.
             ' The extension test ignores case.
             If Database.ToUpper.EndsWith(".GSE") Then
-                Dim cn As OleDb.OleDbConnection
-                cn = New OleDbConnection(ConnStr)
-                cn.Open()
-                If getViews = True Then
-                    tDT = cn.GetSchema("Views")
-                Else
-                    tDT = cn.GetSchema("Tables")
-                End If
+                Using cn As OleDb.OleDbConnection = New OleDbConnection(ConnStr)
+                    cn.Open()
+                    If getViews = True Then
+                        tDT = cn.GetSchema("Views")
+                    Else
+                        tDT = cn.GetSchema("Tables")
+                    End If
+                End Using
 
             ElseIf Database.ToUpper.EndsWith(".AVA") Then
-                Dim cn As OleDb.OleDbConnection
-                cn = New OleDbConnection(ConnStr)
-                cn.Open()
-                If getViews = True Then
-                    tDT = cn.GetSchema("Views")
-                Else
-                    tDT = cn.GetSchema("Tables")
-                End If
+                Using cn As OleDb.OleDbConnection = New OleDbConnection(ConnStr)
+                    cn.Open()
+                    If getViews = True Then
+                        tDT = cn.GetSchema("Views")
+                    Else
+                        tDT = cn.GetSchema("Tables")
+                    End If
+                End Using
             ElseIf Database.ToUpper.EndsWith(".DBF") Then
-                Dim cn As OleDb.OleDbConnection
-                cn = New OleDbConnection(ConnStr)
-                cn.Open()
-                If getViews = True Then
-                    tDT = cn.GetSchema("Views")
-                Else
-                    tDT = cn.GetSchema("Tables")
-                End If
+                Using cn As OleDb.OleDbConnection = New OleDbConnection(ConnStr)
+                    cn.Open()
+                    If getViews = True Then
+                        tDT = cn.GetSchema("Views")
+                    Else
+                        tDT = cn.GetSchema("Tables")
+                    End If
+                End Using
             Else
-                Dim cn As Odbc.OdbcConnection
-                cn = New Odbc.OdbcConnection(ConnStr)
-                cn.Open()
-                If getViews = True Then
-                    tDT = cn.GetSchema("Views")
-                Else
-                    tDT = cn.GetSchema("Tables")
-                End If
+                Using cn As Odbc.OdbcConnection = New Odbc.OdbcConnection(ConnStr)
+                    cn.Open()
+                    If getViews = True Then
+                        tDT = cn.GetSchema("Views")
+                    Else
+                        tDT = cn.GetSchema("Tables")
+                    End If
+                End Using
 
             End If
 
@@ -351,6 +351,7 @@ Partial Module modGeoSyncGo
                     Dim tLine() As String = l.Split(Chr(44)) 'field, type, size
 
                     wf.AddField(GetConnectionString("dsn=gsgocmcloud"), wfName, tLine(0), tLine(1), tLine(2))
+                    wf.AddField(GetConnectionString("dsn=gsgocmcloud"), wfName & "Inspection", tLine(0), tLine(1), tLine(2))
 
                     ' fm ends with a trailing comma, for example "a,b,c,". It is trimmed before
                     ' being split for WriteODBCtoXML.
@@ -391,13 +392,15 @@ Partial Module modGeoSyncGo
                 End Try
 
 
-                xmlpath = xroot & g_GoProject.GoProjectID & "\GeoSearchLayers\" & wfName & ".gse.xml"
-                WriteODBCtoXML(fm.TrimEnd(Chr(44)).Split(Chr(44)), "dsn=gsgocmcloud", "lyr" & wfName, 1, "MUID_G", xmlpath, keyfields, descriptivefields, stmp, fe, "", wfName, maxdrawfeature)
+                Try
+                    xmlpath = xroot & g_GoProject.GoProjectID & "\GeoSearchLayers\" & wfName & ".gse.xml"
+                    WriteODBCtoXML(fm.TrimEnd(Chr(44)).Split(Chr(44)), "dsn=gsgocmcloud", "lyr" & wfName, 1, "MUID_G", xmlpath, keyfields, descriptivefields, stmp, fe, "", wfName, maxdrawfeature)
 
-                ' The previous edit flags are put back only when the steps above finish. An
-                ' exception before this point leaves the template's values in the globals.
-                g_AllowXMLEdit = oldadedit
-                g_AllowODBCEdit = oldodbcedit
+                    ' The previous edit flags are put back whether or not the steps above finish.
+                Finally
+                    g_AllowXMLEdit = oldadedit
+                    g_AllowODBCEdit = oldodbcedit
+                End Try
 
                 'update go project with the forms
                 Dim formlist As List(Of GoPFormEntity) = g_Blob.QueryGoPForms(g_GoProject.GoProjectID)
@@ -420,6 +423,7 @@ Partial Module modGeoSyncGo
                         End If
                         Dim tf As Boolean = g_Blob.AddGoForm(g_Blob.GoUser.WebID, f.ID)
                         If tf = True Then
+                            form = g_Blob.QueryGoForm(g_Blob.GoUser.WebID, f.ID)
 
                             If Not form Is Nothing Then
                                 form.FormName = f.Name
@@ -477,7 +481,7 @@ Partial Module modGeoSyncGo
             wfd.ReadXml(argPath, XmlReadMode.ReadSchema)
 
             ' Table 0, row 0 holds the workflow row. A missing table or row, or a DBNull name or
-            ' description, throws, and the outer Catch ends the import with nothing done.
+            ' description, throws, and the outer Catch hands the error to the caller.
             Dim wfName As String = wfd.Tables(0).Rows(0).Item("wfname")
             Dim wfDesc As String = wfd.Tables(0).Rows(0).Item("wfdescription")
             'Workflow settings
@@ -562,6 +566,7 @@ Partial Module modGeoSyncGo
                 End Try
 
 
+                Try
                 xmlpath = xroot & g_GoProject.GoProjectID & "\GeoSearchLayers\" & wfName & ".gse.xml"
                 WriteODBCtoXML(fm.TrimEnd(Chr(44)).Split(Chr(44)), "dsn=gsgocmcloud", "lyr" & wfName, 1, "MUID_G", xmlpath, keyfields, descriptivefields, stmp, fe, "", wfName, maxdrawfeature)
 
@@ -590,8 +595,10 @@ Partial Module modGeoSyncGo
                     Next
 
                 End If
+                Finally
                 g_AllowXMLEdit = oldadedit
                 g_AllowODBCEdit = oldodbcedit
+                End Try
 
                 'update go project with the forms
                 Dim formlist As List(Of GoPFormEntity) = g_Blob.QueryGoPForms(g_GoProject.GoProjectID)
@@ -653,7 +660,7 @@ Partial Module modGeoSyncGo
             wf = Nothing
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 End Module

@@ -111,23 +111,22 @@ Friend Class clsCN
 			Dim ConnString As String = ""
 			mvarPassword = argPWD
 			ConnString = GetConnectionString(Database)
-			Dim myConnection As OleDbConnection
-			Dim myConnection1 As OdbcConnection
 			Dim schemaRestrictions(3) As String
 			Dim dt As DataTable
 
 			If Database.ToUpper.EndsWith(".GSE") Then
-				myConnection = New OleDbConnection(ConnString)
+				Using myConnection As New OleDbConnection(ConnString)
 				myConnection.Open()
 				If getViews = True Then
 					dt = myConnection.GetSchema("Views")
 				Else
 					dt = myConnection.GetSchema("Tables")
 				End If
+				End Using
 
 
 			ElseIf Database.ToUpper.EndsWith(".AVA") Then
-				myConnection = New OleDbConnection(ConnString)
+				Using myConnection As New OleDbConnection(ConnString)
 				myConnection.Open()
 
 				If getViews = True Then
@@ -135,9 +134,10 @@ Friend Class clsCN
 				Else
 					dt = myConnection.GetSchema("Tables")
 				End If
+				End Using
 
 			ElseIf Database.ToUpper.EndsWith(".DBF") Then
-				myConnection = New OleDbConnection(ConnString)
+				Using myConnection As New OleDbConnection(ConnString)
 				myConnection.Open()
 
 				If getViews = True Then
@@ -145,15 +145,17 @@ Friend Class clsCN
 				Else
 					dt = myConnection.GetSchema("Tables")
 				End If
+				End Using
 
 			Else
-				myConnection1 = New OdbcConnection(ConnString)
+				Using myConnection1 As New OdbcConnection(ConnString)
 				myConnection1.Open()
 				If getViews = True Then
 					dt = myConnection1.GetSchema("Views")
 				Else
 					dt = myConnection1.GetSchema("Tables")
 				End If
+				End Using
 
 			End If
 
