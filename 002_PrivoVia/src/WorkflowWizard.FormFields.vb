@@ -614,12 +614,16 @@ Partial Public Class WorkflowWizard
                 XMLFileName = frm.TreeView1.SelectedNode.Name.ToLower.Replace(".xml", "")
                 ' A WFVERSION of "2" selects the version 2 loader; anything else, including no
                 ' entry, uses the version 1 loader.
+                Try
                 If ReadINI(XMLFileName, "[WFVERSION]") = "2" Then
                     AddWorkflowTemplateXML2(frm.TreeView1.SelectedNode.Name)
                 Else
                     'This is the OLD V1 Format 
                     AddWorkflowTemplateXML(frm.TreeView1.SelectedNode.Name)
                 End If
+                Catch ex As Exception
+                    ShowMessageGo(False, "Template import failed: " & ex.Message)
+                End Try
                 FillWorkflows()
 
             End If

@@ -136,7 +136,14 @@ Public Class frmPostMessage
             End With
             Cursor = Cursors.WaitCursor
 
-            PostMessage(NewPost)
+            Try
+                PostMessage(NewPost)
+            Catch ex As Exception
+                ' The form stays open, so the post can be sent again or cancelled.
+                Cursor = Cursors.Default
+                ShowMessageGo(False, "Error occurred. " & ex.Message)
+                Exit Sub
+            End Try
             m_Cancel = False
 
             Cursor = Cursors.Default

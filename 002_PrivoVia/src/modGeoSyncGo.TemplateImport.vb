@@ -105,6 +105,7 @@ Partial Module modGeoSyncGo
                 g_AllowXMLEdit = True
                 g_AllowODBCEdit = True
                 Try
+                Try
                     ' Each assignment converts a settings string part to Boolean or Integer. A
                     ' missing part or a bad value stops at that index, and the later values keep
                     ' the defaults set above. For example, a string with only six parts still sets
@@ -146,8 +147,10 @@ Partial Module modGeoSyncGo
                     Next
                 End If
 
+                Finally
                 g_AllowXMLEdit = swapEdit
                 g_AllowODBCEdit = swapEdit2
+                End Try
 
                 ' Forms are imported only when the project form query returns a list, even an
                 ' empty one.
@@ -210,7 +213,7 @@ Partial Module modGeoSyncGo
             End If
             clsWF = Nothing
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
     Friend Sub DeployLocalDB()
@@ -259,9 +262,9 @@ Partial Module modGeoSyncGo
     ''' </summary>
     Friend Sub SendEmail(ByVal argSubject As String, ByVal argTo As String, ByVal argFrom As String, ByVal argBody As String)
         ' Instantiate a new instance of the SmtpClient class
-        Dim client As New SmtpClient("smtp.gmail.com", 587)
+        Using client As New SmtpClient("smtp.gmail.com", 587)
 
-        Dim Msg As New MailMessage()
+        Using Msg As New MailMessage()
 
 
         With Msg
@@ -284,6 +287,8 @@ Partial Module modGeoSyncGo
 
         ' Send the message
         client.Send(Msg)
+        End Using
+        End Using
     End Sub
     Friend Function GetColMaxLength(ByVal argColName As String, ByVal argDsSchema As DataSet) As Integer
         Try
@@ -467,7 +472,7 @@ Partial Module modGeoSyncGo
             End With
             g_Blob.UpdateGoPost(swapPost)
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
     Friend Sub ClearFolder(ByVal argFolder As String)
