@@ -586,14 +586,16 @@ Partial Module modGeoSyncGo
                         cNode.Tag = obj8
 
 
-                        cNode = pNode.Nodes.Add("MCM/BMP Summary Report")
-                        cNode.ImageIndex = 1
-                        cNode.SelectedImageIndex = 2
-                        cNode.Name = "ms4activity"
+                        If pNode.Nodes.ContainsKey("ms4activity") = False Then
+                            cNode = pNode.Nodes.Add("MCM/BMP Summary Report")
+                            cNode.ImageIndex = 1
+                            cNode.SelectedImageIndex = 2
+                            cNode.Name = "ms4activity"
 
-                        Dim obj78 As New clsScreen1
-                        obj78.Type = "ms4activity"
-                        cNode.Tag = obj78
+                            Dim obj78 As New clsScreen1
+                            obj78.Type = "ms4activity"
+                            cNode.Tag = obj78
+                        End If
 
 
                         cNode = pNode.Nodes.Add("Manage Reports and Media")
@@ -663,7 +665,7 @@ Partial Module modGeoSyncGo
             Dim dir As String = ""
             GetFileName(argFile, fname, dir)
             dir = dir.TrimEnd("\"c)
-            fz.CreateZip(fname & ".zip", dir, False, "*.mdb")
+            fz.CreateZip(fname & ".zip", dir, False, "\.mdb$")
 
         Catch ex As Exception
             MsgBox("Error creating zip. " & ex.Message)
@@ -707,24 +709,24 @@ Partial Module modGeoSyncGo
     ''' </summary>
     Friend Function ShowImage(argFile As String) As Bitmap
         Try
-            Dim imageToThumb As System.Drawing.Image = System.Drawing.Image.FromFile(argFile)
+            Using imageToThumb As System.Drawing.Image = System.Drawing.Image.FromFile(argFile)
             Dim thumb As New System.Drawing.Bitmap(imageToThumb.Width, imageToThumb.Height)
 
-            Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(thumb)
+            Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(thumb)
             ' Same-size copy with no scaling, so the faster settings cost no quality.
             g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.None
             g.InterpolationMode =
               System.Drawing.Drawing2D.InterpolationMode.NearestNeighbor
             g.PixelOffsetMode = System.Drawing.Drawing2D.PixelOffsetMode.HighSpeed
             g.DrawImage(imageToThumb, 0, 0, imageToThumb.Width, imageToThumb.Height)
+            End Using
 
 
             thumb.SelectActiveFrame(
              System.Drawing.Imaging.FrameDimension.Page, 0)
 
-            g.Dispose()
-            imageToThumb.Dispose()
             Return thumb
+            End Using
 
         Catch ex As Exception
             Return Nothing
