@@ -122,7 +122,7 @@ Public Class frmLinkMedia
             If sTarget.ToLower = sFile.ToLower Then Continue For
             If cboOption.SelectedIndex = 1 Then
                 DeleteFile2(sTarget)
-                MoveFile(sFile, sTarget)
+                IO.File.Move(sFile, sTarget)
             Else
                 IO.File.Copy(sFile, sTarget, True)
             End If

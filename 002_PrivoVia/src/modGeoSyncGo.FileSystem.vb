@@ -111,6 +111,7 @@ Partial Module modGeoSyncGo
             End If
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -238,6 +239,8 @@ Partial Module modGeoSyncGo
     End Function
 
     Friend Sub MoveFile(ByVal source As String, ByVal dest As String)
+        ' A failed move is skipped on purpose: media sync (clsSyncMedia, frmMap.MapMedia) moves each
+        ' downloaded file with this and goes on with the next one.
         Try
             IO.File.Move(source, dest)
         Catch ex As Exception
@@ -424,6 +427,8 @@ Partial Module modGeoSyncGo
                 CreateFolder(strPath & "\GeoSync Go\GsGo\" & g_GoProject.GoUID & "\LM")
                 CreateFolder(strPath & "\GeoSync Go\GsGo\" & g_GoProject.GoUID & "\LM\Map")
                 CreateFolder(strPath & "\GeoSync Go\GsGo\" & g_GoProject.GoUID & "\LM\Report")
+                CreateFolder(strPath & "\GeoSync Go\GsGo\" & g_GoProject.GoUID & "\LR")
+                CreateFolder(strPath & "\GeoSync Go\GsGo\" & g_GoProject.GoUID & "\LRM")
                 g_RootMediaMapFolder = strPath & "\GeoSync Go\GsGo\" & g_GoProject.GoUID & "\LM"
                 g_RootMediaRepFolder = strPath & "\GeoSync Go\GsGo\" & g_GoProject.GoUID & "\LR"
                 g_RootMediaRepMFolder = strPath & "\GeoSync Go\GsGo\" & g_GoProject.GoUID & "\LRM"
