@@ -215,7 +215,7 @@ Partial Module modGeoSyncGo
             Dim encoding As System.Text.Encoding = System.Text.Encoding.UTF8
             Return encoding.GetString(ms.ToArray)
         Catch e As Exception
-            Return e.Message
+            Return ""
         End Try
 
     End Function
@@ -482,7 +482,7 @@ Partial Module modGeoSyncGo
                 ret = item
                 If ret.Trim.ToLower.StartsWith(argKey.ToLower) Then
                     Dim ar() As String = item.Split("=")
-                    If ar.Length > 0 Then
+                    If ar.Length > 1 Then
                         Return Val(ar(1).Trim)
                     End If
                 End If
