@@ -301,6 +301,7 @@ Partial Public Class Form1
             Application.DoEvents()
             lsvGPS.Enabled = False
 
+            Try
             pFileInfo = lsvGPS.SelectedItems(0).Tag
 
             g_GPSFileInfo = pFileInfo
@@ -377,8 +378,20 @@ Partial Public Class Form1
             DataGridView1.DataSource = dsXML.Tables(0)
             ' The lookup grid is built only once GIS data has been loaded.
             If m_DsGIS Is Nothing = False Then CreateLookupGrid()
+            Catch ex As Exception
+                ' The previous source stays loaded; a rethrow would leave this event handler
+                ' unhandled and end the program.
+                If oldtag IsNot Nothing Then
+                    oldtag.ImageIndex = 1
+                    oldtag.BackColor = Color.LightGreen
+                    lsvGPS.Tag = oldtag
+                    g_GPSFileInfo = oldtag.Tag
+                End If
+                ShowMessage2(False, ex.Message)
+            Finally
             lsvGPS.Enabled = True
             Me.Cursor = Cursors.Default
+            End Try
 
         End If
 

@@ -243,6 +243,7 @@ Partial Public Class Form1
             ' The list stays disabled while the layer loads, so a second selection cannot start
             ' another load before this one ends.
             Me.lsvGIS.Enabled = False
+            Try
             Dim GISfileinfo As clsFileInfoShp = Me.lsvGIS.SelectedItems.Item(0).Tag
             g_GISFileinfo = GISfileinfo
             Dim dsOutput As DataSet = Nothing
@@ -317,6 +318,12 @@ Partial Public Class Form1
             Me.DataGridView4.AllowUserToOrderColumns = False
             Me.DataGridView4.DataSource = m_DsOUT.Tables(0)
             Me.Cursor = Cursors.Default
+            Catch ex As Exception
+                ' A rethrow would leave this event handler unhandled and end the program.
+                ShowMessage2(False, ex.Message)
+                lsvGIS.Enabled = True
+                Me.Cursor = Cursors.Default
+            End Try
         End If
     End Sub
     ''' <summary>
