@@ -186,7 +186,7 @@ Partial Public Class Form1
             CurrentRow = 1
         End If
 
-
+        m_FTools.FilterMUIDG = cboDupMUIDG.SelectedIndex
         m_DsOUT = m_FTools.AppendDatasets(m_DsOUT, m_DsGPS, CopyFields, g_GISFileinfo)
 
         DataGridView4.DataSource = Nothing
@@ -411,6 +411,7 @@ Partial Public Class Form1
             End If
 
         Catch ex
+            ShowMessage2(False, ex.Message)
         End Try
         Me.Cursor = Cursors.Default
         pBarMain.Visible = False
@@ -467,7 +468,7 @@ Partial Public Class Form1
             GISField = ""
             ' The file holds two lines per mapping row: "[source field]", then the target field. A
             ' constant is stored as "c:value" and "None" as an empty line. The file is written as
-            ' ASCII, so non-ASCII characters become "?".
+            ' UTF-8, so non-ASCII characters are kept.
             For Each row In DataGridView3.Rows
                 ErrorLog = ErrorLog & "[" & row.cells(0).value & "]" & vbNewLine
 
@@ -484,7 +485,7 @@ Partial Public Class Form1
                 ErrorLog = ErrorLog & GISField & vbNewLine
 
             Next
-            System.IO.File.WriteAllText(frmGet.SelectedFile, ErrorLog, System.Text.Encoding.ASCII)
+            System.IO.File.WriteAllText(frmGet.SelectedFile, ErrorLog, System.Text.Encoding.UTF8)
         End If
         frmGet.Dispose()
         frmGet = Nothing
@@ -580,7 +581,7 @@ Partial Public Class Form1
                 ShowMessage2(False, "Tool is not available for this source")
             End If
         Catch ex As Exception
-
+            ShowMessage2(False, ex.Message)
         End Try
         Me.Cursor = Cursors.Default
         pBarMain.Visible = False
