@@ -24,7 +24,7 @@ Partial Public Class Form1
             End Select
 
         Catch ex As Exception
-
+            ShowMessage2(False, ex.Message)
         End Try
 
         ' Placed after the Try block, so the cursor and progress bar are reset even when the reset
