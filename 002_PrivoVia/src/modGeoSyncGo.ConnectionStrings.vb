@@ -112,7 +112,12 @@ Partial Module modGeoSyncGo
                 cmd.Dispose()
                 cmd = Nothing
             Catch ex2 As Exception
-
+                ' The file was deleted above: without it the export has no attribute table.
+                If Not System.IO.File.Exists(DBFPath) Then
+                    cn2.Close()
+                    cn2.Dispose()
+                    Return False
+                End If
             End Try
 
             cn2.Close()

@@ -161,13 +161,18 @@ Module Module1
 
             ' create the table with the structure
             Dim _command As New OleDb.OleDbCommand(sql, _connection)
-            ' A failed create table is swallowed, and the function still returns True.
+            ' A failed create table is swallowed only when the file already exists.
             Try
                 _command.ExecuteNonQuery()
                 _command.Dispose()
                 _command = Nothing
             Catch Ex As Exception
                 ' possibly the table already exists - dont do anything
+                If Not System.IO.File.Exists(strDBFile) Then
+                    _connection.Close()
+                    _connection.Dispose()
+                    Return False
+                End If
             End Try
 
             ' release file lock
