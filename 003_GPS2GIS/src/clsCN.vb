@@ -74,10 +74,10 @@ Public Class clsCN
         End Try
     End Function
     Public Function modGetOdbcCNSchema(Database As String, argPWD As String, Optional getViews As Boolean = False) As DataTable
+        Dim oleCn As System.Data.OleDb.OleDbConnection = Nothing
+        Dim cn As System.Data.Odbc.OdbcConnection = Nothing
         Try
             ' Connect to the Database
-            Dim oleCn As System.Data.OleDb.OleDbConnection
-            Dim cn As System.Data.Odbc.OdbcConnection
             Dim odbcCNStr As String
             odbcCNStr = ""
             mvarPassword = argPWD
@@ -114,6 +114,14 @@ Public Class clsCN
                 Else
                     table = oleCn.GetSchema("Tables")
                 End If
+            ElseIf Database.ToUpper().EndsWith(".CSV") Then
+                oleCn = New System.Data.OleDb.OleDbConnection(odbcCNStr)
+                oleCn.Open()
+                If getViews Then
+                    table = oleCn.GetSchema("Views")
+                Else
+                    table = oleCn.GetSchema("Tables")
+                End If
             Else
                 cn = New System.Data.Odbc.OdbcConnection(odbcCNStr)
                 cn.Open()
@@ -135,6 +143,9 @@ Public Class clsCN
                 g_LastErrorMsg = g_LastErrorMsg + "--->" + ex.InnerException.Message
             End If
             Return Nothing
+        Finally
+            If oleCn IsNot Nothing Then oleCn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
     End Function
     Public Function modGetOdbcDataSetSchema(Database As String, argSQL As String, argTablename As String, argPWD As String) As DataSet
@@ -160,6 +171,10 @@ Public Class clsCN
                 db.SelectCommand = New System.Data.OleDb.OleDbCommand(argSQL, New System.Data.OleDb.OleDbConnection(odbcCNStr))
                 db.FillSchema(ds, SchemaType.Source, "Schema")
             ElseIf Database.ToUpper().EndsWith(".DBF") Then
+                db = New System.Data.OleDb.OleDbDataAdapter()
+                db.SelectCommand = New System.Data.OleDb.OleDbCommand(argSQL, New System.Data.OleDb.OleDbConnection(odbcCNStr))
+                db.FillSchema(ds, SchemaType.Source, "Schema")
+            ElseIf Database.ToUpper().EndsWith(".CSV") Then
                 db = New System.Data.OleDb.OleDbDataAdapter()
                 db.SelectCommand = New System.Data.OleDb.OleDbCommand(argSQL, New System.Data.OleDb.OleDbConnection(odbcCNStr))
                 db.FillSchema(ds, SchemaType.Source, "Schema")
