@@ -272,13 +272,17 @@ Public Class clsFileInfoShp
     Friend Function GetShapeType(ByVal argShpFile As String) As String
         Try
             Dim reader = New System.IO.BinaryReader(System.IO.File.OpenRead(argShpFile))
-            'just read it, we don't need it, our interested portion begins after 32 bytes
-            reader.ReadBytes(32)
+            Dim shp As Integer
+            Try
+                'just read it, we don't need it, our interested portion begins after 32 bytes
+                reader.ReadBytes(32)
 
 
-            'next 4 bytes is the shape type
-            Dim shp As Integer = reader.ReadInt32()
-            reader.Close()
+                'next 4 bytes is the shape type
+                shp = reader.ReadInt32()
+            Finally
+                reader.Close()
+            End Try
             reader = Nothing
 
             ' Reset first so a 3D flag from an earlier file does not carry over to a 2D one.
