@@ -48,7 +48,12 @@ Partial Public Class Form1
             CurrentRow = 1
         End If
         m_FTools.FilterMUIDG = cboDupMUIDG.SelectedIndex
-        m_DsOUT = m_FTools.AppendDatasets(m_DsOUT, m_DsGPS, CopyFields, g_GISFileinfo)
+        Try
+            m_DsOUT = m_FTools.AppendDatasets(m_DsOUT, m_DsGPS, CopyFields, g_GISFileinfo)
+        Catch ex As Exception
+            ShowMessage2(False, ex.Message)
+            Exit Sub
+        End Try
 
         ' Clearing the source first makes the grid rebind and rebuild its columns for the new
         ' table.
@@ -187,7 +192,12 @@ Partial Public Class Form1
         End If
 
         m_FTools.FilterMUIDG = cboDupMUIDG.SelectedIndex
-        m_DsOUT = m_FTools.AppendDatasets(m_DsOUT, m_DsGPS, CopyFields, g_GISFileinfo)
+        Try
+            m_DsOUT = m_FTools.AppendDatasets(m_DsOUT, m_DsGPS, CopyFields, g_GISFileinfo)
+        Catch ex As Exception
+            ShowMessage2(False, ex.Message)
+            Exit Sub
+        End Try
 
         DataGridView4.DataSource = Nothing
         DataGridView4.DataSource = m_DsOUT.Tables(0)

@@ -166,10 +166,11 @@ Public Class clsFileTools
     ''' <summary>
     ''' Appends every source row to the first table of argTarget and returns that same DataSet.
     ''' argLookup is indexed by target column: "none" skips the column, a "c:" prefix gives a
-    ''' constant, and anything else names a source column. Any exception returns the target as it
-    ''' stands, with rows added so far.
+    ''' constant, and anything else names a source column. Any exception removes the row being
+    ''' filled, hides the progress bar and is rethrown; rows completed before it stay.
     ''' </summary>
     Friend Function AppendDatasets(ByVal argTarget As DataSet, ByVal argsource As DataSet, ByVal argLookup() As String, ByVal argShpInfo As clsFileInfoShp) As DataSet
+        Dim rowi As DataRow = Nothing
         Try
             ' This is the target's row count, not a field count. It numbers m_fid from there, so a
             ' target with 5 rows gives 5, 6, 7 to the appended rows.
@@ -193,8 +194,8 @@ Public Class clsFileTools
             Dim iRecord As Integer = 0
             For Each rowx As DataRow In argsource.Tables(0).Rows
                 ' The row joins the target before its values are set, so an exception part way
-                ' leaves it partly filled.
-                Dim rowi As DataRow = argTarget.Tables(0).Rows.Add
+                ' has the catch remove it.
+                rowi = argTarget.Tables(0).Rows.Add
 
                 ' There is no +1 here, so the last row reports 100. Empty sources never enter the
                 ' loop, so there is no division by zero.
@@ -270,7 +271,7 @@ Public Class clsFileTools
                     End If
                 Next
                 ' The source must have m_arc, m_x and m_y. The target must have m_arc, m_arctype,
-                ' m_fid, m_x, m_y and m_append, or the catch returns early.
+                ' m_fid, m_x, m_y and m_append, or the catch removes the row and rethrows.
                 rowi("m_arc") = rowx("m_arc")
                 rowi("m_arctype") = g_GISFileinfo.ShapeType
                 rowi("m_fid") = lngTargetFieldCount
@@ -309,11 +310,14 @@ Public Class clsFileTools
                 End If
 
                 lngTargetFieldCount += 1
+                rowi = Nothing
             Next
             RaiseEvent ProgressPCT(0, False)
             Return argTarget
         Catch ex As Exception
-            Return argTarget
+            If rowi IsNot Nothing Then argTarget.Tables(0).Rows.Remove(rowi)
+            RaiseEvent ProgressPCT(0, False)
+            Throw
         End Try
     End Function
 End Class
