@@ -223,6 +223,7 @@ Public Class clsShptoGseXML
             Dim pnt As Point3d
             Dim xLoc As Integer = 0
             Dim yLoc As Integer = 0
+            Dim srcNames As New List(Of String)
             ' If every column is skipped, Flds(0) stays Nothing and the whole call returns
             ' Nothing.
             ReDim Flds(0)
@@ -239,6 +240,7 @@ Public Class clsShptoGseXML
                         fld = a.Split(".")(a.Split(".").Length - 1) & "^" & rs.GetDataTypeName(i) & "^-1"
                         ReDim Preserve Flds(yLoc - 1)
                         Flds(yLoc - 1) = fld
+                        srcNames.Add(a)
                 End Select
             Next
 
@@ -259,7 +261,7 @@ Public Class clsShptoGseXML
                         Case "m_arc", "m_arctype"
                         Case "m_x", "m_y", "m_append", "m_fid"
                         Case Else
-                            rec(c.Caption) = rs(c.Caption)
+                            rec(c.Caption) = rs(srcNames(c.Ordinal))
                     End Select
                 Next
 
@@ -453,10 +455,10 @@ Public Class clsShptoGseXML
     ''' must all be in g_DocsTemp under argDBFName.
     ''' </summary>
     Friend Function CreateXMLfromSHP2(ByVal argDBFName As String) As DataSet
+        Dim shx As BinaryReader = Nothing
+        Dim shp As BinaryReader = Nothing
         Try
             ' FILE_LENGTH record for a shx is for the entire shx file
-            Dim shx As BinaryReader
-            Dim shp As BinaryReader
             Dim shx_file_len As Integer
             ' These files start with the header immediately, no padding
             Dim shx_pad As Integer
@@ -569,6 +571,8 @@ Public Class clsShptoGseXML
 
             Return ds
         Catch ex As Exception
+            If Not shx Is Nothing Then shx.Close()
+            If Not shp Is Nothing Then shp.Close()
             Return Nothing
         End Try
     End Function
@@ -578,6 +582,7 @@ Public Class clsShptoGseXML
     ''' </summary>
     Friend Function CreateXMLfromSHP(ByVal argDBFName As String) As DataSet
         Dim strProcName As String = "WriteShapetoXML"
+        Dim br As BinaryReader = Nothing
         Try
             Dim fields() As String
             Dim X1, Y1, z As Double
@@ -587,7 +592,6 @@ Public Class clsShptoGseXML
             Dim readpnt As Boolean = True
             Dim p3d As Point3d
             Dim i As Integer
-            Dim br As BinaryReader = Nothing
 
             br = New BinaryReader(System.IO.File.OpenRead(CheckforSlash(g_DocsTemp) & argDBFName & ".shp"))
             ' The shape type is the little-endian int at byte 32. With the 64 bytes after it, the
@@ -624,18 +628,21 @@ Public Class clsShptoGseXML
                 While rs.Read()
                     X1 = 0
                     Y1 = 0
-                    Point_3d_Arc = Nothing
+                    Point_3d_Arc = New List(Of Point3d)
                     If readpnt = True Then
                         If ShapeType = 1 Or ShapeType = 11 Then
-                            ' The record header is discarded. The per-record type in j is ignored,
+                            ' The record number is discarded. The per-record type in j is ignored,
                             ' and the file-level ShapeType decides the layout.
-                            recnum = br.ReadDouble  'record header
+                            recnum = br.ReadInt32   'record number
+                            Dim recLen As Integer = BigtoLittle(br.ReadBytes(4)) 'content length in 16-bit words
                             j = br.ReadInt32        'shape type
                             X1 = br.ReadDouble
                             Y1 = br.ReadDouble
                             z = 0
                             If ShapeType = 11 Then
                                 z = br.ReadDouble
+                                ' M is optional: a PointZ record of 18 words carries it, one of 14 does not.
+                                If recLen >= 18 Then br.ReadDouble() 'm value
                             End If
                             Point_3d_Arc = New List(Of Point3d)
                             p3d = New Point3d(X1, Y1, z)
@@ -695,6 +702,7 @@ Public Class clsShptoGseXML
         Catch ex As Exception
             ' The message is kept so the caller can report why Nothing came back.
             g_LastErrorMsg = ex.Message
+            If Not br Is Nothing Then br.Close()
             Return Nothing
         End Try
 
