@@ -24,8 +24,8 @@ Public Class clsMSBMP5
         With cbo.Items
             .Add(ciNum & "1 " & l1)
             .Add(ciNum & "2 " & l2)
-            .Add(ciNum & "c " & l3)
-            .Add(ciNum & "d " & l4)
+            .Add(ciNum & "3 " & l3)
+            .Add(ciNum & "4 " & l4)
         End With
     End Sub
     ''' <summary>
@@ -226,7 +226,6 @@ Public Class clsMSBMP5
 
         header = "Yr1 [ ]" & vbTab & "Yr2 [x]" & vbTab & "Yr3 [ ]" & vbTab & "Yr4 [ ]" & vbTab & "Yr5 [ ]" & vbTab
         s = s & rtf.RTF_BD(header & l1, False, False)
-        s = s & header
         header = "Yr1 [ ]" & vbTab & "Yr2 [x]" & vbTab & "Yr3 [ ]" & vbTab & "Yr4 [ ]" & vbTab & "Yr5 [ ]" & vbTab
         s = s & rtf.RTF_BD(header & l2, False, False)
         header = "Yr1 [ ]" & vbTab & "Yr2 [x]" & vbTab & "Yr3 [x]" & vbTab & "Yr4 [x]" & vbTab & "Yr5 [x]" & vbTab
