@@ -18,7 +18,7 @@ Public Class clsMSBMP6
         With cbo.Items
             .Add(ciNum & "1 " & l1)
             .Add(ciNum & "2 " & l2)
-            .Add(ciNum & "c " & l3)
+            .Add(ciNum & "3 " & l3)
         End With
     End Sub
     ''' <summary>
