@@ -19,10 +19,10 @@ Public Class clsMSBMP8
         With cbo.Items
             .Add(ciNum & "1 " & l1)
             .Add(ciNum & "2 " & l2)
-            .Add(ciNum & "c " & l3)
-            .Add(ciNum & "d " & l4)
-            .Add(ciNum & "e " & l5)
-            .Add(ciNum & "f " & l6)
+            .Add(ciNum & "3 " & l3)
+            .Add(ciNum & "4 " & l4)
+            .Add(ciNum & "5 " & l5)
+            .Add(ciNum & "6 " & l6)
         End With
     End Sub
     ''' <summary>
