@@ -33,7 +33,7 @@ Public Class frmSummary
             For j = 1 To 12
                 ' -1 marks a BMP slot with no practice, and no node is made for it.
                 If arrMCMBMP(i, j) <> -1 Then
-                    nodeBMP = nodeMCM.Nodes.Add(arrMCMBMP2(i, j))
+                    nodeBMP = nodeMCM.Nodes.Add(j.ToString, arrMCMBMP2(i, j))
                     nodeBMP.Text = "BMP Summary: " & nodeBMP.Text
                     nodeBMP.Tag = 0 'object to store # of activities
                 End If
@@ -84,8 +84,8 @@ Public Class frmSummary
                             'create datareader object
                             adoDR2 = adoDT.CreateDataReader
                             ' Assumes the MCMBMPS table holds at least 8 rows of 12 columns. A
-                            ' shorter table throws, and the empty Catch leaves the tree partly
-                            ' updated.
+                            ' shorter table throws, and the Catch reports it; the tree is left
+                            ' partly updated.
                             For i = 1 To 8 'MCMs
                                 adoDR2.Read()
 
@@ -94,17 +94,18 @@ Public Class frmSummary
                                     ' count as no activity.
                                     MCMBMPActivities(i, j) = Val(adoDR2.Item(j - 1))
                                     'determine if activities for this MCM/BMP intersection
-                                    If Val(adoDR2.Item(j - 1)) > 0 Then
+                                    ' A cell of a slot that FillTree made no BMP node for is
+                                    ' skipped, so the rest of the record is still read.
+                                    If Val(adoDR2.Item(j - 1)) > 0 AndAlso TreeView1.Nodes(i.ToString).Nodes.ContainsKey(j.ToString) Then
                                         'create node
                                         nodeBMP = TreeView1.Nodes(i.ToString)
                                         ' The MCM node is found by the key FillTree gave it (i as
                                         ' text). Its Tag counts BMP cells with activity, not the
                                         ' activities under them.
                                         nodeBMP.Tag += 1 'increment # of activities
-                                        ' BMP children are read by position, so index j-1 matches
-                                        ' BMP j only while FillTree added every earlier BMP of
-                                        ' this MCM, that is, no -1 entry before j.
-                                        nodeBMP = nodeBMP.Nodes(j - 1)
+                                        ' BMP children are found by the key FillTree gave them
+                                        ' (j as text), so skipped -1 slots do not shift them.
+                                        nodeBMP = nodeBMP.Nodes(j.ToString)
                                         ' Keep this "template; report ID; template; value" layout
                                         ' in step with CreateRTF, which takes field 1 as the
                                         ' report file name and field 0 as the report form.
@@ -124,7 +125,7 @@ Public Class frmSummary
             End If 'if not adods is nothing
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -259,7 +260,7 @@ Public Class frmSummary
             fMCMBMP = Nothing
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Function
@@ -293,12 +294,12 @@ Public Class frmSummary
     End Function
     Friend Sub WriteTextFile(ByVal path As String, ByVal value As String)
         Try
-            ' StreamWriter replaces an existing file, and write errors are swallowed.
+            ' StreamWriter replaces an existing file, and write errors are shown to the user.
             Dim writer As StreamWriter = New StreamWriter(path)
             writer.Write(value)
             writer.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
