@@ -67,7 +67,16 @@ Public Class frmPickAddress
         iDegrees = Int(dAngle)
         dMinutes = (dAngle - iDegrees) * 60
         dSeconds = (dMinutes - Int(dMinutes)) * 60
+        ' Rounding carry, as in modGeometry.DegtoDMS: 84.1 gives seconds that format as 60.000.
+        If Format(dSeconds, "0.000") = "60.000" Then
+            dSeconds = 0
+            dMinutes = dMinutes + 1
+        End If
         dMinutes = Int(dMinutes)
+        If dMinutes = 60 Then
+            dMinutes = 0
+            iDegrees = iDegrees + 1
+        End If
         If bNegative Then iDegrees = -1 * iDegrees
         DegtoDMS = If(bNegative AndAlso iDegrees = 0, "-", "") & CInt(iDegrees).ToString & Chr(176)
         DegtoDMS &= (Format(CInt(dMinutes), "00")) & "'"

@@ -17,7 +17,7 @@ Module modGeometry
         Dim long2 As Double
         Dim arc As Double
         Dim Factor As Long
-        If ValuesAsDecimalDegrees = True Then Factor = 1 Else Factor = 24
+        If ValuesAsDecimalDegrees = True Then Factor = 1 Else Factor = 15
 
         lat1 = Latitude1 * Factor
         long1 = Longitude1 * Factor
@@ -51,6 +51,7 @@ Module modGeometry
         Dim Y As Double = 0
         Dim second_factor As Double = 0
         Dim i As Integer
+        Dim signed_area As Double = 0
         ' The loop stops at the last pair and never wraps. The closing edge only counts if points
         ' ends with a copy of the first vertex. GetArea2 does wrap, so both stay consistent for
         ' closed input.
@@ -59,6 +60,7 @@ Module modGeometry
                 points(i + 1).X * points(i).Y
             X += (points(i).X + points(i + 1).X) * second_factor
             Y += (points(i).Y + points(i + 1).Y) * second_factor
+            signed_area += second_factor
         Next i
 
 
@@ -67,9 +69,9 @@ Module modGeometry
         X /= 6 * polygon_area
         Y /= 6 * polygon_area
 
-        ' If the values are negative, the polygon is
-        ' oriented counterclockwise so reverse the signs.
-        If X < 0 Then
+        ' If the signed area is negative, the polygon is
+        ' oriented the other way so reverse the signs.
+        If signed_area < 0 Then
             X = -X
             Y = -Y
         End If
@@ -991,10 +993,10 @@ Module modGeometry
             Dim mP As Double
             Dim bA As Double
             Dim bP As Double
-            ' Segments within 0.01 coordinate units of vertical take LinePt1.X for the foot, which
-            ' avoids a huge or infinite slope. The result is a foot on the infinite line; callers
+            ' Segments within 0.0000001 degrees (about 1 cm) of vertical take LinePt1.X for the foot,
+            ' which avoids a huge or infinite slope. The result is a foot on the infinite line; callers
             ' check PointisBetween for the segment itself.
-            If Math.Abs(LinePt1.X - LinePt2.X) < 0.01 Then
+            If Math.Abs(LinePt1.X - LinePt2.X) < 0.0000001 Then
                 RetX = LinePt1.X
                 RetY = PickPt.Y
                 Return True
@@ -1078,7 +1080,7 @@ Module modGeometry
         nHours = Int(dHours)
         nMin = (dHours - nHours) * 60
         nSec = ((nMin - Int(nMin)) * 60)
-        If Format(nSec, "0.000") = "60.000" Then
+        If Format(nSec, "00") = "60" Then
             nSec = 0
             nMin = nMin + 1
         End If
