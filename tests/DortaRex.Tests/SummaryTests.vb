@@ -145,4 +145,30 @@ Public Class SummaryTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Summarize_ActivityInASlotWithNoBmp_KeepsTheRestOfTheReport()
+        Using f As New frmSummary
+            f.FillTree()
+            ' MCM 7 has no BMP node; the 8.A activity read after it must still be listed.
+            f.ProcessRecord(MakeReport("2024-05-01", "", Cells(7, 1, "1", 8, 1, "1")), "Funding", "R4")
+            Assert.Equal(1, Tree(f).Nodes("8").Nodes(0).Nodes.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveReport_IntoAMissingFolder_TellsTheUser()
+        Using f As New frmSummary, tm As New System.Windows.Forms.Timer With {.Interval = 50}
+            Dim shown As Boolean = False
+            AddHandler tm.Tick, Sub(s, e)
+                                    Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm")
+                                    If box Is Nothing Then Exit Sub
+                                    shown = True
+                                    box.Close()
+                                End Sub
+            tm.Start()
+            f.SaveTextFile(m_Folder & "missing" & Path.DirectorySeparatorChar & "MS4ActivityReport.rtf")
+            Assert.True(shown)
+        End Using
+    End Sub
+
 End Class

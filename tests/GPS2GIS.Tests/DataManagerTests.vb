@@ -109,6 +109,15 @@ Public Class DataManagerTests
     End Sub
 
     <Fact>
+    Public Sub AppendOfMissingSourceColumnFailsWithoutHalfRow()
+        ' A field map naming a column the source lacks: the append must fail, not hand back a half row.
+        Dim target As DataSet = m_Form.GetSourceDS(True).Copy
+        Dim n As Integer = target.Tables(0).Rows.Count
+        Assert.ThrowsAny(Of Exception)(Function() New clsFileTools().AppendDatasets(target, m_Form.GetSourceDS(False), {"nosuch"}, g_GISFileinfo))
+        Assert.Equal(n, target.Tables(0).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub UpdateSourceMuidGFillsOnlyEmptyAndNullRows()
         Run("INSERT INTO " & m_Src & " (muid_g, name) VALUES (?, ?)", "keep-me", "kept")
         Run("INSERT INTO " & m_Src & " (muid_g, name) VALUES (NULL, ?)", "null")
@@ -157,6 +166,75 @@ Public Class DataManagerTests
             Assert.Equal("None", MapRow("flagreview").Cells(1).Value)
             Assert.Equal("None", MapRow("notes").Cells(1).Value)
             Assert.Equal("from GPS", MapRow("notes").Cells(2).Value)
+        Finally
+            File.Delete(mapFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ShapefileWithoutDbfLeavesPreviousSourceLoaded()
+        ' A point .shp header alone: its .dbf and .shx are missing.
+        Dim dir As String = Path.Combine(Path.GetTempPath, m_Src)
+        Directory.CreateDirectory(dir)
+        Dim hdr(99) As Byte
+        hdr(32) = 1
+        File.WriteAllBytes(Path.Combine(dir, "pts.shp"), hdr)
+        Try
+            m_Form.AddtoComboBox(dir, m_Form.GetCboSource)
+            m_Form.GetCboSource.SelectedItem = dir
+            Answer(Of frmMessage)(Sub(d) d.Button2.PerformClick())
+            Pick(m_Form.lsvGPS, "pts")
+
+            Assert.True(m_Form.lsvGPS.Enabled)
+            Assert.Equal(m_Src, DirectCast(m_Form.lsvGPS.Tag, ListViewItem).Text)
+            Assert.Equal(m_Src, g_GPSFileInfo.TableName)
+        Finally
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TargetShapefileWithoutDbfLeavesListUsable()
+        Dim dir As String = Path.Combine(Path.GetTempPath, m_Tgt)
+        Directory.CreateDirectory(dir)
+        Dim hdr(99) As Byte
+        hdr(32) = 1
+        File.WriteAllBytes(Path.Combine(dir, "pts.shp"), hdr)
+        Try
+            m_Form.ComboBox2.SelectedIndex = 0
+            m_Form.AddtoComboBox(dir, m_Form.GetCboTarget)
+            m_Form.GetCboTarget.SelectedItem = dir
+            Answer(Of frmMessage)(Sub(d) d.Button2.PerformClick())
+            Pick(m_Form.lsvGIS, "pts")
+
+            Assert.True(m_Form.lsvGIS.Enabled)
+        Finally
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FieldMapKeepsNonAsciiConstant()
+        MapFields()
+        Dim name As String = "Stra" & ChrW(&HDF) & "e"
+        MapRow("notes").Cells(1).Value = "None"
+        MapRow("notes").Cells(2).Value = name
+        Dim mapName As String = "test_" & m_Tgt
+        Dim mapFile As String = CheckforSlash(g_Docs) & "FieldMap\" & mapName
+        Try
+            Answer(Of frmPickFile)(Sub(d)
+                                       d.txtFileName.Text = mapName
+                                       d.butOK.PerformClick()
+                                   End Sub)
+            m_Form.butSaveLookup.PerformClick()
+            MapRow("notes").Cells(2).Value = ""
+            Answer(Of frmPickFile)(Sub(d)
+                                       d.ListBox1.SelectedItem = mapName
+                                       d.butOK.PerformClick()
+                                   End Sub)
+            m_Form.butOpenLookup.PerformClick()
+
+            Assert.Equal(name, MapRow("notes").Cells(2).Value)
         Finally
             File.Delete(mapFile)
         End Try

@@ -86,6 +86,17 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub GseXmlLayerWithQualifiedColumnNamesLoads()
+        ' A layer exported from a joined table: its column "parcels.OWNER" loads as OWNER.
+        Dim f As String = Path.Combine(m_Folder, "parcels.gse.xml")
+        File.WriteAllText(f, "<NewDataSet><GsLayer><parcels.OWNER>Smith</parcels.OWNER><x1>-75.2</x1><y1>40.1</y1></GsLayer></NewDataSet>")
+        Dim ds As DataSet = New clsShptoGseXML().CreateXMLfromGseXML(f)
+        Assert.NotNull(ds)
+        Assert.Equal("Smith", ds.Tables(0).Rows(0)("OWNER"))
+        Assert.Equal(-75.2, CDbl(ds.Tables(0).Rows(0)("m_x")), 6)
+    End Sub
+
+    <Fact>
     Public Sub ExportCSVWritesQuotedRowsAndRenamesCoordinateColumns()
         Dim shp As New clsExportShapeFile
         shp.ExportCSV(m_Folder, "points", Layer(-75.2, 40.1, -75.25, 40.15), False)

@@ -253,6 +253,34 @@ Public Class AdminShareMediaTests
     End Sub
 
     <Fact>
+    Public Sub Posts_OneOfARemovedProject_TheFieldLosesNoPost()
+        ' The device is still linked to p-4502, whose project is gone: its post cannot be stored.
+        Dim blob As GsGoBlobService = SignInWithProject("cy@example.org", "p-4501")
+        modGeoSyncGo.g_DeviceID = "dev-4501"
+        For Each project As String In {"p-4501", "p-4502"}
+            Assert.True(blob.AddGoDevice("dev-4501", project))
+            modGeoSyncGo.PostMessage(New GoPostEntity(project, Guid.NewGuid.ToString) With {.GoUID = blob.GoUID, .SenderID = "office", .Message = "To " & project})
+        Next
+        Using viewer As New frmViewMessages
+            viewer.LoadPosts()
+        End Using
+        ' Nothing was written to Messages.go.xml, so both posts stay in the cloud.
+        Assert.Equal(2, blob.QueryGoPosts("dev-4501").Count)
+    End Sub
+
+    <Fact>
+    Public Sub Posts_EmptyInbox_IsAnEmptyTreeWithoutError()
+        SignInWithProject("dee@example.org", "p-4503")
+        modGeoSyncGo.g_IsManager = True
+        modGeoSyncGo.g_Form = Nothing   ' no Form1: an error message (g_Form.ShowMessage2) would throw
+        Using viewer As New frmViewMessages
+            viewer.LoadPosts()
+            viewer.FillTreePost()
+            Assert.Empty(viewer.TreeView1.Nodes)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GeoMessage_DayFirstCulture_ThisMonthIsTheWholeMonth()
         ' A machine that writes dates day first (en-GB) opens the date range and picks This Month.
         Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture

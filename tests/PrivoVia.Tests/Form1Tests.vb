@@ -364,6 +364,16 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Support_LocalFolders_AreListedSideBySide()
+        Dim local As String = Path.Combine(modGeoSyncGo.g_RootData, "toIxtaVik")
+        Directory.CreateDirectory(Path.Combine(local, "maps"))
+        Directory.CreateDirectory(Path.Combine(local, "photos"))
+        Dim panel As Panel = StartSupport("pro911", AddAccount("sup45@example.org"))
+        Dim folders As TreeNode = CType(panel.Controls.Find("TreeView2", True).Single, TreeView).Nodes(0)
+        Assert.Equal({"maps", "photos"}, folders.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).OrderBy(Function(t) t).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub Support_Pro911Field_ListsLocalFiles_TheOnesInTheOfficeCloud_AndTheOfficeFiles()
         Dim upload As String = Path.Combine(m_Folder, "pro911")
         Directory.CreateDirectory(upload)

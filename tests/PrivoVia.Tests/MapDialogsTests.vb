@@ -268,6 +268,13 @@ Public Class MapDialogsTests
     End Sub
 
     <Fact>
+    Public Sub PickAddress_DMS_CarriesSecondsThatRoundTo60()
+        Using f As New frmPickAddress
+            Assert.Equal("-84" & Chr(176) & "06'0.000""", f.DegtoDMS(-84.1))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GsGoSearch_DefinitionSaved_IsReadBack_AndTheBuiltFileFindsTheValue()
         WriteLayer("Hydrants.gse.xml", "HYD_ID", New Object() {"H-100", -85.7, 38.2}, New Object() {"H-200", -85.6, 38.3})
         Dim f As New frmGsGoSearch
@@ -316,6 +323,16 @@ Public Class MapDialogsTests
         Assert.Equal(44.9429, m_Map.MainMap.Position.Lat, 6)
         Assert.Equal(-123.0351, m_Map.MainMap.Position.Lng, 6)
         f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub AddressSearch_GeocodioStreetAnswer_ReadsStateAndZip()
+        ' A street-level answer lists formatted_street and county before state and zip.
+        Dim sAnswer As String = "{""input"":{},""results"":[{""address_components"":{""number"":""5"",""predirectional"":""N"",""street"":""Vernon Ave"",""suffix"":"""",""postdirectional"":"""",""formatted_street"":""North Vernon Ave"",""city"":""Portland"",""county"":""Multnomah County"",""state"":""OR"",""zip"":""97227"",""country"":""US""},""formatted_address"":""5 N Vernon Ave, Portland, OR 97227"",""location"":{""lat"":45.51722,""lng"":-122.666885},""accuracy"":1}]}"
+        Using f As New frmSearchAddress
+            Dim g As GeoADD = Assert.Single(f.GetResultsGeocodio(sAnswer))
+            Assert.Equal("Portland OR 97227", String.Join(" ", g.City, g.State, g.Zip))
+        End Using
     End Sub
 
     <Fact>

@@ -397,6 +397,28 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub SyncMapMedia_AMoveThatFails_SkipsOnlyThatFile()
+        ' A cloud file without a folder tag whose plain name is already here cannot be moved onto
+        ' it; the sync still fetches the other file and writes its list.
+        Dim folder As String = Path.Combine(m_Folder, "lm", "muid-202")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "a.txt"), "local")
+        Dim up As String = Path.Combine(m_Folder, "up")
+        Directory.CreateDirectory(up)
+        For Each n As String In {"[00000000-0000-0000-0000-000000000000]a.txt", "[ffffffff-ffff-ffff-ffff-ffffffffffff]b.txt"}
+            File.WriteAllText(Path.Combine(up, n), n)
+            modGeoSyncGo.g_Blob.UploadTo("lm/map/muid-202", Path.Combine(up, n), If(n.EndsWith("b.txt"), "root", ""))
+        Next
+        Dim sync As New clsSyncMedia
+        sync.SyncOption = 1
+
+        sync.SyncMapMedia("muid-202", modGeoSyncGo.g_RootMediaMapFolder)
+
+        Assert.True(File.Exists(Path.Combine(folder, "b.txt")))
+        Assert.True(File.Exists(Path.Combine(folder, "gssync.go.txt")))
+    End Sub
+
+    <Fact>
     Public Sub SyncDataset_UploadsANewLocalFile()
         Dim folder As String = Path.Combine(m_Folder, "lm", "muid-201")
         Directory.CreateDirectory(folder)

@@ -80,6 +80,20 @@ Public Class ModGeoSyncGoTests
         Assert.Single(modGeoSyncGo.g_ODBCList)
         Assert.Equal("mine", modGeoSyncGo.g_ODBCList(0).Desc)
     End Sub
+
+    <Fact>
+    Public Sub ReadODBCConnections_BlankLineDoesNotEndTheLoad()
+        modGeoSyncGo.g_RootData = NewFolder()
+        WriteConnections(modGeoSyncGo.g_RootData, {"Roads", "gsgofpcloud", "u1", "p1", "road layer"}, {"Local", "GsGo", "", "", "local db"})
+        ' A blank line between the two (the file edited by hand).
+        Dim lFile As String = Path.Combine(modGeoSyncGo.g_RootData, "common", "Preferences", "ODBCConnections.txt")
+        Dim lLines As String() = File.ReadAllLines(lFile)
+        File.WriteAllLines(lFile, {lLines(0), "", lLines(1)})
+
+        modGeoSyncGo.ReadODBCConnections()
+
+        Assert.Equal({"Roads", "Local", "GsGO Cloud Connection"}, modGeoSyncGo.g_ODBCList.Select(Function(o) o.Name))
+    End Sub
 #End Region
 
 #Region "Map settings"
@@ -268,6 +282,13 @@ Public Class ModGeoSyncGoTests
         Dim cl As modGeoSyncGo.PNT2D = modGeometry.FindCentroid2(lL)
         Assert.Equal(1.0, cl.X)
         Assert.Equal(1.0, cl.Y)
+    End Sub
+
+    <Fact>
+    Public Sub Geometry_DistanceToAShortDiagonalSegment_IsToItsFoot()
+        ' A 0.005-degree diagonal street; the foot from this pick is the segment's middle.
+        Dim d As Double = modGeometry.DistancetoPLineLL({P(-84.5, 38.0), P(-84.495, 38.005)}, -84.5, 38.005)
+        Assert.Equal(modGeometry.GreatCircleDistance(38.005, -84.5, 38.0025, -84.4975, True, True) * 5280, d, 0.5)
     End Sub
 
     <Fact>

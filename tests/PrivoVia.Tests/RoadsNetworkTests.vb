@@ -233,6 +233,39 @@ Public Class RoadsNetworkTests
         Assert.Equal("201-299", rng("b"))
         rt.Close()
     End Sub
+
+    <Fact>
+    Public Sub RoadTool_Reverse_KeepsEveryDigitOfTheCoordinates()
+        MakeRoads(New Object() {"m1", "MAIN ST", Pts(-85.0F, 37.0F, -85.001F, 37.0F)})
+        Exec("UPDATE roadslayer SET geometry = '<Polyline><X>-85.123456789</X><Y>37.987654321</Y><X>-85.124456789</X><Y>37.988654321</Y></Polyline>'")
+        MakeMap()
+        m_Map.OpenRoadTool()
+        Dim rt As frmRoadsTool = Tool(Of frmRoadsTool)()
+        rt.ComboBox1.SelectedIndex = 0
+        rt.ListView1.Items(0).Selected = True
+        Assert.Equal({"Process Complete - Reload Segments"}, Answering(Sub() rt.ReverseSelectedToolStripMenuItem.PerformClick()))
+        Dim p() As PNT2D = New clsNetwork().ReadGeometry(CStr(Query("select geometry from roadslayer").Rows(0)(0)))
+        Assert.Equal({-85.124456789, 37.988654321, -85.123456789, 37.987654321}, {p(0).X, p(0).Y, p(1).X, p(1).Y})
+        rt.Close()
+    End Sub
+
+    <Fact>
+    Public Sub RoadTool_ASegmentWithNoLength_IsListedMeasuredAndEdited()
+        MakeRoads(New Object() {"m1", "MAIN ST", Pts(-85.0F, 37.0F, -85.001F, 37.0F)},
+                  New Object() {"m2", "MAIN ST", Pts(-85.001F, 37.0F, -85.002F, 37.0F)})
+        Exec("UPDATE roadslayer SET gslength = NULL WHERE muid_g = 'm1'")
+        MakeMap()
+        m_Map.OpenRoadTool()
+        Dim rt As frmRoadsTool = Tool(Of frmRoadsTool)()
+        rt.ComboBox1.SelectedIndex = 0
+        Assert.Equal(2, rt.ListView1.Items.Count)
+        Assert.Equal("L:500", rt.tlRangeLength.Text)
+        ' Attributes tab: the segment's empty length box is saved as it is.
+        rt.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Name = "m1").Selected = True
+        Assert.Equal({"Attributes Updated."}, Answering(Sub() rt.tlStripUpdate.PerformClick()))
+        Assert.Equal("UPDATEATTR", Query("select flag_2 from roadslayer where muid_g = 'm1'").Rows(0)(0))
+        rt.Close()
+    End Sub
 #End Region
 
 #Region "Address tool (frmAddTool)"
@@ -270,6 +303,20 @@ Public Class RoadsNetworkTests
         Dim at As frmAddTool = Tool(Of frmAddTool)()
         at.ComboBox1.SelectedIndex = 0
         Assert.Equal({"00010", "00012"}, at.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(s) s))
+        at.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AddressTool_UpdatesTheAttributes_OfAPointWithNoDeleteFlag()
+        Exec("CREATE TABLE xgstructures (gsid INTEGER PRIMARY KEY AUTOINCREMENT, muid_g NVARCHAR(50), stnum INT, street NVARCHAR(250), unit NVARCHAR(250), addtype NVARCHAR(250), addcompliant NVARCHAR(250), addvisible NVARCHAR(250), fulladdress NVARCHAR(250), fulladdressr NVARCHAR(250), flagdelete INT DEFAULT 0, placename NVARCHAR(250), strdir NVARCHAR(250), strname NVARCHAR(250), strtype NVARCHAR(250), suffix NVARCHAR(250), esn NVARCHAR(250), community NVARCHAR(250), xlong FLOAT, ylat FLOAT, lastupdated DATETIME, lasteditor NVARCHAR(250), flag_1 NVARCHAR(250), flag_2 NVARCHAR(250))")
+        Exec("INSERT INTO xgstructures (muid_g, stnum, street, unit, flagdelete, xlong, ylat) VALUES ('a1', 10, 'MAIN ST', '', NULL, -85.0, 37.0)")
+        MakeMap()
+        m_Map.OpenAddressTool()
+        Dim at As frmAddTool = Tool(Of frmAddTool)()
+        at.ComboBox1.SelectedIndex = 0
+        at.ListView1.Items(0).Selected = True
+        Assert.Equal({"Attributes Updated."}, Answering(Sub() at.tlStripUpdate.PerformClick()))
+        Assert.Equal("UPDATEATTR", Query("select flag_2 from xgstructures").Rows(0)(0))
         at.Close()
     End Sub
 #End Region

@@ -446,4 +446,15 @@ Public Class WorkflowsTests
         Assert.Equal(1, CInt(row("processactive")))
     End Sub
 
+    ''' <summary>
+    ''' A template whose file was cut short is not imported, and the import says so to its caller
+    ''' (butAddWF, which shows the message).
+    ''' </summary>
+    <Fact>
+    Public Sub BrokenTemplateImportIsReported()
+        Dim template As String = Path.Combine(m_Folder, "pump.ini.xml")
+        File.WriteAllText(template, "<?xml version=""1.0"" standalone=""yes""?>" & vbCrLf & "<NewDataSet><WF><wfname>Pump")
+        Assert.ThrowsAny(Of Exception)(Sub() AddWorkflowTemplateXML2(template))
+    End Sub
+
 End Class
