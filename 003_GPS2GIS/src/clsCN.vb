@@ -106,15 +106,7 @@ Public Class clsCN
                 Else
                     table = oleCn.GetSchema("Tables")
                 End If
-            ElseIf Database.ToUpper().EndsWith(".DBF") Then
-                oleCn = New System.Data.OleDb.OleDbConnection(odbcCNStr)
-                oleCn.Open()
-                If getViews Then
-                    table = oleCn.GetSchema("Views")
-                Else
-                    table = oleCn.GetSchema("Tables")
-                End If
-            ElseIf Database.ToUpper().EndsWith(".CSV") Then
+            ElseIf Database.ToUpper().EndsWith(".DBF") OrElse Database.ToUpper().EndsWith(".CSV") Then
                 oleCn = New System.Data.OleDb.OleDbConnection(odbcCNStr)
                 oleCn.Open()
                 If getViews Then
@@ -170,11 +162,7 @@ Public Class clsCN
                 db = New System.Data.OleDb.OleDbDataAdapter()
                 db.SelectCommand = New System.Data.OleDb.OleDbCommand(argSQL, New System.Data.OleDb.OleDbConnection(odbcCNStr))
                 db.FillSchema(ds, SchemaType.Source, "Schema")
-            ElseIf Database.ToUpper().EndsWith(".DBF") Then
-                db = New System.Data.OleDb.OleDbDataAdapter()
-                db.SelectCommand = New System.Data.OleDb.OleDbCommand(argSQL, New System.Data.OleDb.OleDbConnection(odbcCNStr))
-                db.FillSchema(ds, SchemaType.Source, "Schema")
-            ElseIf Database.ToUpper().EndsWith(".CSV") Then
+            ElseIf Database.ToUpper().EndsWith(".DBF") OrElse Database.ToUpper().EndsWith(".CSV") Then
                 db = New System.Data.OleDb.OleDbDataAdapter()
                 db.SelectCommand = New System.Data.OleDb.OleDbCommand(argSQL, New System.Data.OleDb.OleDbConnection(odbcCNStr))
                 db.FillSchema(ds, SchemaType.Source, "Schema")
