@@ -139,7 +139,7 @@ Public Class DataManagerTests
     Public Sub FieldMapSavedIsOpenedAgain()
         MapFields()
         MapRow("notes").Cells(1).Value = "None"
-        MapRow("notes").Cells(2).Value = "from GPS"
+        MapRow("notes").Cells(2).Value = "from GPS Stra" & ChrW(&HDF) & "e"
         Dim mapName As String = "test_" & m_Tgt
         Dim mapFile As String = CheckforSlash(g_Docs) & "FieldMap\" & mapName
         Try
@@ -165,20 +165,25 @@ Public Class DataManagerTests
             Assert.Equal("lat", MapRow("y").Cells(1).Value)
             Assert.Equal("None", MapRow("flagreview").Cells(1).Value)
             Assert.Equal("None", MapRow("notes").Cells(1).Value)
-            Assert.Equal("from GPS", MapRow("notes").Cells(2).Value)
+            Assert.Equal("from GPS Stra" & ChrW(&HDF) & "e", MapRow("notes").Cells(2).Value)
         Finally
             File.Delete(mapFile)
         End Try
     End Sub
 
-    <Fact>
-    Public Sub ShapefileWithoutDbfLeavesPreviousSourceLoaded()
-        ' A point .shp header alone: its .dbf and .shx are missing.
-        Dim dir As String = Path.Combine(Path.GetTempPath, m_Src)
+    ''' <summary>A folder holding a point .shp header alone: its .dbf and .shx are missing.</summary>
+    Private Shared Function HeaderOnlyShapefile(ByVal argName As String) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath, argName)
         Directory.CreateDirectory(dir)
         Dim hdr(99) As Byte
         hdr(32) = 1
         File.WriteAllBytes(Path.Combine(dir, "pts.shp"), hdr)
+        Return dir
+    End Function
+
+    <Fact>
+    Public Sub ShapefileWithoutDbfLeavesPreviousSourceLoaded()
+        Dim dir As String = HeaderOnlyShapefile(m_Src)
         Try
             m_Form.AddtoComboBox(dir, m_Form.GetCboSource)
             m_Form.GetCboSource.SelectedItem = dir
@@ -195,11 +200,7 @@ Public Class DataManagerTests
 
     <Fact>
     Public Sub TargetShapefileWithoutDbfLeavesListUsable()
-        Dim dir As String = Path.Combine(Path.GetTempPath, m_Tgt)
-        Directory.CreateDirectory(dir)
-        Dim hdr(99) As Byte
-        hdr(32) = 1
-        File.WriteAllBytes(Path.Combine(dir, "pts.shp"), hdr)
+        Dim dir As String = HeaderOnlyShapefile(m_Tgt)
         Try
             m_Form.ComboBox2.SelectedIndex = 0
             m_Form.AddtoComboBox(dir, m_Form.GetCboTarget)
@@ -210,33 +211,6 @@ Public Class DataManagerTests
             Assert.True(m_Form.lsvGIS.Enabled)
         Finally
             Directory.Delete(dir, True)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub FieldMapKeepsNonAsciiConstant()
-        MapFields()
-        Dim name As String = "Stra" & ChrW(&HDF) & "e"
-        MapRow("notes").Cells(1).Value = "None"
-        MapRow("notes").Cells(2).Value = name
-        Dim mapName As String = "test_" & m_Tgt
-        Dim mapFile As String = CheckforSlash(g_Docs) & "FieldMap\" & mapName
-        Try
-            Answer(Of frmPickFile)(Sub(d)
-                                       d.txtFileName.Text = mapName
-                                       d.butOK.PerformClick()
-                                   End Sub)
-            m_Form.butSaveLookup.PerformClick()
-            MapRow("notes").Cells(2).Value = ""
-            Answer(Of frmPickFile)(Sub(d)
-                                       d.ListBox1.SelectedItem = mapName
-                                       d.butOK.PerformClick()
-                                   End Sub)
-            m_Form.butOpenLookup.PerformClick()
-
-            Assert.Equal(name, MapRow("notes").Cells(2).Value)
-        Finally
-            File.Delete(mapFile)
         End Try
     End Sub
 
