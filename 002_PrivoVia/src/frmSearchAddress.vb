@@ -52,7 +52,7 @@ Public Class frmSearchAddress
             'get the items
             Dim sLat As String = ""
             Dim sLon As String = ""
-            Dim sNumber As String = ""
+            Dim sEntry As String = ""
             Dim sStreet As String = ""
             Dim sweb As String = ""
 
@@ -83,17 +83,17 @@ Public Class frmSearchAddress
                 If c = "}" Then
                     If intc2 = sItem.Length - 1 Then
                         'end
-                        sNumber = sItem.Substring(intc1, intc2 - intc1)
+                        sEntry = sItem.Substring(intc1, intc2 - intc1)
                         ReDim Preserve strRet(isIn)
-                        strRet(isIn) = sNumber
+                        strRet(isIn) = sEntry
                     Else
                         ' An item ends at a "}" directly followed by ",{", and the next item
                         ' starts at that "{".
                         If sItem(intc2 + 1) = "," Then
                             If sItem(intc2 + 2) = "{" Then
-                                sNumber = sItem.Substring(intc1, intc2 - intc1)
+                                sEntry = sItem.Substring(intc1, intc2 - intc1)
                                 ReDim Preserve strRet(isIn)
-                                strRet(isIn) = sNumber
+                                strRet(isIn) = sEntry
                                 isIn = isIn + 1
                                 intc1 = intc2 + 2
 
@@ -346,11 +346,11 @@ Public Class frmSearchAddress
     End Sub
 
     Private Sub frmSearchAddress_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Dim s1 As String = My.Resources.stabbr
-        Dim s1a As String = s1
+        Dim sStateAbbrs As String = My.Resources.stabbr
+        Dim s1a As String = sStateAbbrs
         ' The CrLf string is converted to a single Char, its CR, so only CR splits the text. Trim
         ' removes the LF left at the start of each line. A final line break adds one empty entry.
-        Dim as1() As String = s1.Split(ControlChars.CrLf)
+        Dim as1() As String = sStateAbbrs.Split(ControlChars.CrLf)
         Dim as2 As String
         For Each as2 In as1
             cboState.Items.Add(as2.Trim)
@@ -436,7 +436,7 @@ Public Class frmSearchAddress
         Dim sloc As String = ""
         Dim itemslice As String = ""
         Dim strsplit() As String
-        Dim str4 As String
+        Dim sFromMarker As String
 
         sloc = """LOCATION"":"
         ' Only the text between the first and second "[" is searched. A response with no "["
@@ -450,11 +450,11 @@ Public Class frmSearchAddress
         Do Until CurPos <= 0
             ' Positions come from the upper-cased copy but are used on the original text, which
             ' relies on ToUpper keeping the length.
-            str4 = Mid(itemslice, CurPos)
+            sFromMarker = Mid(itemslice, CurPos)
             ' Splitting at commas puts "lat" in field 0 and "lng" in field 1, so lat must come
             ' first. The text "location":{"lat":45.51722 yields 45.51722, and "lng":-122.666885}
             ' yields -122.666885 once the brace is trimmed.
-            strsplit = str4.Split(",")
+            strsplit = sFromMarker.Split(",")
             For intc0 = 0 To 1
                 Dim as1() As String = strsplit(intc0).Split(":")
                 Select Case intc0
@@ -486,8 +486,8 @@ Public Class frmSearchAddress
             ' The entry is read, filled and written back at the same index.
             m_Position = m_Results.Item(line)
             CurPos = itemslice.ToUpper.IndexOf(sloc, CurPos) + 1
-            str4 = Mid(itemslice, CurPos)
-            strsplit = str4.Split(",")
+            sFromMarker = Mid(itemslice, CurPos)
+            strsplit = sFromMarker.Split(",")
             ' Comma-separated fields after the marker are checked up to the one that closes the
             ' block with "}".
             For intc0 = 0 To strsplit.Length - 1
