@@ -19,7 +19,7 @@ Partial Public Class frmSupport
         Dim dt As DataTable = ds.Tables.Add("msg")
         Dim r As DataRow
         Dim lstPost As List(Of GoPostEntity)
-        Dim bln As Boolean
+        Dim bIsOffice As Boolean
 
         Me.DataGridView1.DataSource = Nothing
 
@@ -33,8 +33,8 @@ Partial Public Class frmSupport
         Try
             If Not g_BlobSupport Is Nothing Then
                 ' The type is compared in lower case, so "Office" and "OFFICE" both list posts.
-                bln = g_SupportObj.Type.ToLower = "office"
-                If bln Then
+                bIsOffice = g_SupportObj.Type.ToLower = "office"
+                If bIsOffice Then
                     lstPost = g_BlobSupport.QueryGoPosts(g_SupportObj.GoUID)
 
 
@@ -68,7 +68,7 @@ Partial Public Class frmSupport
     Private Sub butClearMessages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butClearMessages.Click
         Dim dt As DataTable
         Dim r As DataRow
-        Dim dr As System.Collections.IEnumerator
+        Dim rowEnum As System.Collections.IEnumerator
         Dim m As GeoSyncGo.GoMessageEntity
         Try
             ' This expects the DataTable that GetMessages bound to the grid.
@@ -77,9 +77,9 @@ Partial Public Class frmSupport
 
             If Not g_BlobSupport Is Nothing Then
                 ' loop thru datatable
-                dr = dt.Rows.GetEnumerator
-                Do While dr.MoveNext
-                    r = dr.Current
+                rowEnum = dt.Rows.GetEnumerator
+                Do While rowEnum.MoveNext
+                    r = rowEnum.Current
                     m = g_BlobSupport.QueryGoMessage(g_SupportObj.GoUID, CStr(r(4)))
                     g_BlobSupport.DeleteGoMessage(m)
                 Loop

@@ -49,9 +49,9 @@ Partial Public Class frmSupport
             listView1.Items.Clear()
             Dim node As TreeNode = TreeView2.Nodes.Add("Folders")
             Dim argFName As String = ""
-            Dim argExt As String = ""
+            Dim sPath As String = ""
             For Each argFile In arrFiles
-                GetFileName(argFile, argFName, argExt)
+                GetFileName(argFile, argFName, sPath)
                 Dim child As TreeNode = node.Nodes.Add(argFName)
                 child.Name = argFName
             Next
@@ -73,9 +73,9 @@ Partial Public Class frmSupport
         If System.IO.Directory.Exists(txtPro911Folder.Text) Then
             Dim arrFiles2() As String = System.IO.Directory.GetFiles(txtPro911Folder.Text)
             Dim argFName As String = Nothing
-            Dim argExt As String = Nothing
+            Dim sPath As String = Nothing
             For Each argFile In arrFiles2
-                GetFileName(argFile, argFName, argExt)
+                GetFileName(argFile, argFName, sPath)
                 If argFName.ToLower.EndsWith(".bak") Then Continue For
                 Dim dtInfo As New System.IO.FileInfo(argFile)
 
@@ -110,9 +110,9 @@ Partial Public Class frmSupport
         If System.IO.Directory.Exists(txtGeoSearchFolder.Text) Then
             Dim arrFiles3() As String = System.IO.Directory.GetFiles(txtGeoSearchFolder.Text)
             Dim argFName As String = Nothing
-            Dim argExt As String = Nothing
+            Dim sPath As String = Nothing
             For Each argFile In arrFiles3
-                GetFileName(argFile, argFName, argExt)
+                GetFileName(argFile, argFName, sPath)
                 If argFName.ToLower.EndsWith(".bak") Then Continue For
                 Dim dtInfo As New System.IO.FileInfo(argFile)
 
@@ -158,9 +158,9 @@ Partial Public Class frmSupport
 
         Dim arrFiles() As String = If(m_LocalFolder = "", New String() {}, System.IO.Directory.GetFiles(m_LocalFolder))
         Dim argFName As String = Nothing
-        Dim argExt As String = Nothing
+        Dim sPath As String = Nothing
         For Each argFile In arrFiles
-            GetFileName(argFile, argFName, argExt)
+            GetFileName(argFile, argFName, sPath)
 
             Dim dtInfo As New System.IO.FileInfo(argFile)
             Dim listItem As System.Windows.Forms.ListViewItem = listView1.Items.Add(argFName)
@@ -411,10 +411,10 @@ Partial Public Class frmSupport
             If Not (openFile1.ShowDialog() = DialogResult.Cancel) Then
                 Dim file1 As String = Nothing
                 Dim fName As String = Nothing
-                Dim argExt As String = Nothing
+                Dim sPath As String = Nothing
 
                 For Each file1 In openFile1.FileNames
-                    GetFileName(file1, fName, argExt)
+                    GetFileName(file1, fName, sPath)
                     ' Overwrite is True, so a file of the same name in the local folder is
                     ' replaced without asking.
                     System.IO.File.Copy(file1, CheckforSlash(m_LocalFolder) & fName, True)
