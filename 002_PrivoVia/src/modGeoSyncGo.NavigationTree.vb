@@ -100,9 +100,9 @@ Partial Module modGeoSyncGo
             pNode = g_Tree.Nodes.Item(0)
 
             If pNode.Tag Is Nothing Then
-                Dim obj1 As New clsScreen1
-                obj1.Type = "logon"
-                pNode.Tag = obj1
+                Dim objLogon As New clsScreen1
+                objLogon.Type = "logon"
+                pNode.Tag = objLogon
             End If
             ' Storage is dropped up front and rebuilt further down only for admin managers. A
             ' non-admin therefore never keeps a Storage node left over from an earlier build.
@@ -259,9 +259,9 @@ Partial Module modGeoSyncGo
                 cNode.ImageIndex = 1
                 cNode.SelectedImageIndex = 2
                 cNode.Name = "viewmap"
-                Dim obj7 As New clsScreen1
-                obj7.Type = "viewmap"
-                cNode.Tag = obj7
+                Dim objViewMap As New clsScreen1
+                objViewMap.Type = "viewmap"
+                cNode.Tag = objViewMap
                 pNode.Expand()
                 ' In this branch the dashboard checks are exact, case-sensitive matches. Each type
                 ' adds one "dash" node; "gsms4" labels it MS4 Dashboard.
@@ -467,9 +467,9 @@ Partial Module modGeoSyncGo
                 cNode.ImageIndex = 1
                 cNode.SelectedImageIndex = 2
                 cNode.Name = "viewmap"
-                Dim obj7 As New clsScreen1
-                obj7.Type = "viewmap"
-                cNode.Tag = obj7
+                Dim objViewMap As New clsScreen1
+                objViewMap.Type = "viewmap"
+                cNode.Tag = objViewMap
                 pNode.Expand()
 
                 ' Non-manager checks lowercase g_GoIxtaVikType first, so "CW" and "cw" both add
@@ -592,9 +592,9 @@ Partial Module modGeoSyncGo
                             cNode.SelectedImageIndex = 2
                             cNode.Name = "ms4activity"
 
-                            Dim obj78 As New clsScreen1
-                            obj78.Type = "ms4activity"
-                            cNode.Tag = obj78
+                            Dim objMS4Activity As New clsScreen1
+                            objMS4Activity.Type = "ms4activity"
+                            cNode.Tag = objMS4Activity
                         End If
 
 
