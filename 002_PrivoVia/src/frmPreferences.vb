@@ -331,7 +331,7 @@ Public Class frmPreferences
         txtUserMediaFolder.Text = GetSetting("GeoSyncGo", "Preferences", "RootMediaPathUser", "")
         txtDropBoxPath.Text = GetSetting("GeoSyncGo", "Preferences", "LocalCloudSharePath", "")
 
-        If GetSetting("GeoSyncGo", "Preferences", "UseProjectCache", "").ToString.ToLower = "true" Then
+        If GetSetting("GeoSyncGo", "Preferences", "UseProjectCache", "").ToLower = "true" Then
             CheckBox1.Checked = True
         End If
 

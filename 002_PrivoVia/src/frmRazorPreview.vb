@@ -178,7 +178,7 @@ Friend Class frmRazorPreview
         ' Content is passed to the template as HTML that was already built and encoded above.
         Dim str As String = razor.Execute(htmlContent,
                                           New With {.Name = sCommand,
-                                          .Content = vPrinting.ToString,
+                                          .Content = vPrinting,
                                             .Logo = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\GeoSync Go\Manager\common\Printing\logos\genericlogo.png"}).ToString()
 
         WebBrowser1.DocumentText = str

@@ -298,7 +298,7 @@ Public Class frmSearchAddress
             For intc3 = 0 To inttot
                 ' Titles, latitudes and longitudes are paired by index. Fewer lat or lon matches
                 ' than titles throws inside the Try.
-                sItem = itTitle(intc3) & ",[" & itLat(intc3).ToString & "," & itLon(intc3).ToString & "],"
+                sItem = itTitle(intc3) & ",[" & itLat(intc3) & "," & itLon(intc3) & "],"
                 ListBox1.Items.Add(sItem)
             Next
 
@@ -347,7 +347,6 @@ Public Class frmSearchAddress
 
     Private Sub frmSearchAddress_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Dim sStateAbbrs As String = My.Resources.stabbr
-        Dim s1a As String = sStateAbbrs
         ' The CrLf string is converted to a single Char, its CR, so only CR splits the text. Trim
         ' removes the LF left at the start of each line. A final line break adds one empty entry.
         Dim as1() As String = sStateAbbrs.Split(ControlChars.CrLf)
