@@ -29,7 +29,7 @@ Partial Module modGeoSyncGo
     'This builds the workflow table
     Friend Sub AddWorkflowTemplateXML2(argPath As String)
         Try
-            Dim swapPath, swapName As String
+            Dim swapName, swapPath As String
             Dim dsWFTmp As New System.Data.DataSet
             dsWFTmp.ReadXml(argPath, XmlReadMode.ReadSchema)
 
@@ -44,7 +44,7 @@ Partial Module modGeoSyncGo
                 ' string is kept as it is.
                 wfSettings = "2,19,500,,True,True,,1"
             End If
-            GetFileName(argPath, swapPath, swapName)
+            GetFileName(argPath, swapName, swapPath)
             Dim clsWF As New clsWorkFlows
             ' All of the import happens only when the workflow is new. Importing a template whose
             ' workflow name already exists changes nothing.
@@ -415,15 +415,15 @@ Partial Module modGeoSyncGo
             g_Form.DataGridView2.Rows.Clear()
             g_Form.DataGridView2.Columns.Clear()
             g_Form.AddressSearchType.Items.Clear()
-            Dim swapFile, swapPath, swapName As String
+            Dim swapFile, swapName, swapPath As String
             Dim xmlFiles() As String = IO.Directory.GetFiles(g_RootWebIDPath & "\GeoSearchLayers")
 
             For Each swapFile In xmlFiles
                 ' Only names ending in .GSE match, compared case-insensitively, so the .gse.xml
                 ' layer files written by the import are not listed.
                 If swapFile.ToUpper.EndsWith(".GSE") Then
-                    GetFileName(swapFile, swapPath, swapName)
-                    If swapPath.ToUpper.StartsWith("ADDRESSGEOSEARCH") Then g_Form.AddressSearchType.Items.Add(swapPath)
+                    GetFileName(swapFile, swapName, swapPath)
+                    If swapName.ToUpper.StartsWith("ADDRESSGEOSEARCH") Then g_Form.AddressSearchType.Items.Add(swapName)
                 End If
             Next
             ' MapQuest is always added last, so the list is never empty and index 0 is valid.
