@@ -814,8 +814,8 @@ Module modGeometry
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
-        Dim flag As Boolean = False
-        Dim flag2 As Boolean = False
+        Dim bGotNegative As Boolean = False
+        Dim bGotPositive As Boolean = False
         Dim cross_product_length As Single
         Dim num_points As Integer = points.Length - 1
 
@@ -833,13 +833,13 @@ Module modGeometry
 
             ' Keep track of the cross product's sign.
             If (cross_product_length < 0) Then
-                flag = True
+                bGotNegative = True
             ElseIf (cross_product_length > 0) Then
-                flag2 = True
+                bGotPositive = True
             End If
 
             ' If the signs are different, we have a concave angle.
-            If flag And flag2 Then Return False
+            If bGotNegative And bGotPositive Then Return False
         Next i
 
         ' If we get this far, the polygon must be convex.
