@@ -91,8 +91,8 @@ Module modWebGS
 
         Dim tmpSlope As Double
         Dim tmpInverseSlope As Double
-        Dim tmpInverseBNum As Double
-        Dim tmpInverseBDenom As Double
+        Dim tmpTrackB As Double
+        Dim tmpInverseB As Double
 
         Try
 
@@ -108,12 +108,10 @@ Module modWebGS
             Else
                 tmpSlope = (LinePt1.Y - LinePt2.Y) / (LinePt1.X - LinePt2.X)
                 tmpInverseSlope = (-1 / tmpSlope)
-                ' Despite the names, tmpInverseBNum is the track line's intercept and
-                ' tmpInverseBDenom is the perpendicular's intercept.
-                tmpInverseBNum = LinePt1.Y - tmpSlope * LinePt1.X
-                tmpInverseBDenom = PickPt.Y - tmpInverseSlope * PickPt.X
-                RetX = (tmpInverseBNum - tmpInverseBDenom) / (tmpInverseSlope - tmpSlope)
-                RetY = tmpSlope * RetX + tmpInverseBNum
+                tmpTrackB = LinePt1.Y - tmpSlope * LinePt1.X
+                tmpInverseB = PickPt.Y - tmpInverseSlope * PickPt.X
+                RetX = (tmpTrackB - tmpInverseB) / (tmpInverseSlope - tmpSlope)
+                RetY = tmpSlope * RetX + tmpTrackB
             End If
 
             Return True
