@@ -365,7 +365,7 @@ Partial Public Class frmRoadsTool
     Private Function GetCheckedListSQL(Optional ByVal argSelectedOnly As Boolean = False) As String
         Try
             Dim sql As String = m_SQL & " where "
-            Dim _wCount As Boolean = False
+            Dim _anyGsid As Boolean = False
             For Each lstItem As ListViewItem In ListView1.Items
                 If argSelectedOnly = True Then
                     ' In selected-only mode an item counts when its image index is 1, regardless
@@ -374,14 +374,14 @@ Partial Public Class frmRoadsTool
                         Dim dr As DataRow = m_DS.Tables(0).Rows(lstItem.Tag)
                         ' gsid is concatenated unquoted, so it must be numeric.
                         sql += "gsid = " & dr("gsid") & " or "
-                        _wCount = True
+                        _anyGsid = True
 
                     End If
                 Else
                     If lstItem.Checked = True Then
                         Dim dr As DataRow = m_DS.Tables(0).Rows(lstItem.Tag)
                         sql += "gsid = " & dr("gsid") & " or "
-                        _wCount = True
+                        _anyGsid = True
                     End If
                 End If
 
@@ -390,7 +390,7 @@ Partial Public Class frmRoadsTool
             ' which is why the result is reset to "" below. Example: gsids 12 and 40 give "<m_SQL>
             ' where gsid = 12 or gsid = 40".
             sql = sql.Remove(sql.Length - 4)
-            If _wCount = False Then
+            If _anyGsid = False Then
                 sql = ""
 
             End If
@@ -407,14 +407,14 @@ Partial Public Class frmRoadsTool
     Private Function GetOrderedListSQL() As String
         Try
             Dim sql As String = m_SQL & " where "
-            Dim _wCount As Boolean = False
+            Dim _anyGsid As Boolean = False
             For Each lstItem As ListViewItem In ListView1.Items
                 Dim dr As DataRow = m_DS.Tables(0).Rows(lstItem.Tag)
                 sql += "gsid = " & dr("gsid") & " or "
-                _wCount = True
+                _anyGsid = True
             Next
             sql = sql.Remove(sql.Length - 4)
-            If _wCount = False Then
+            If _anyGsid = False Then
                 sql = ""
 
             End If
