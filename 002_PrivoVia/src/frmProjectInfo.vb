@@ -547,10 +547,10 @@ Public Class frmProjectInfo
 #Region "Devices"
     '-- Add Device
     Private Sub AddPDevicetoGrid(ByVal argPDevice As GoPDeviceEntity)
-        Dim ver As Integer
+        Dim iEditMedia As Integer
         Dim row As DataGridViewRow
         Try
-            ver = 0
+            iEditMedia = 0
             With DataGridView1
                 row = .Rows(.Rows.Add())
                 row.Cells(0).Value = argPDevice.DeviceID & "- >" & argPDevice.DeviceDesc
@@ -558,7 +558,7 @@ Public Class frmProjectInfo
 
                 '-- Get permission values
                 If IsDBNull(argPDevice.Permissions) Then
-                    ver = 0
+                    iEditMedia = 0
                 Else
                     Dim perms() As String
                     Dim perm As String
@@ -569,13 +569,13 @@ Public Class frmProjectInfo
                         If perm.Trim.ToLower.StartsWith("editmedia") Then
                             vs = perm.Split("="c)
                             If vs.Length > 0 Then
-                                ver = CInt(Val(vs(1).Trim))
+                                iEditMedia = CInt(Val(vs(1).Trim))
                             End If
                         End If
                     Next
                 End If
 
-                If ver = 0 Then
+                If iEditMedia = 0 Then
                     row.Cells(1).Value = False
                 Else
                     row.Cells(1).Value = True
@@ -649,11 +649,11 @@ Public Class frmProjectInfo
         Dim cnt As Integer
         Try
 
-            Dim list1 As List(Of GoProjectEntity) = m_Blob.QueryGoProjectsAll()
+            Dim lstProjects As List(Of GoProjectEntity) = m_Blob.QueryGoProjectsAll()
             Dim devices As List(Of String) = New List(Of String)
             Dim cellrow As DataGridViewRow
             Dim tc As Integer
-            Dim pdevice As GoProjectEntity
+            Dim proj As GoProjectEntity
             Dim log As GoDeviceLog
             Dim dl As List(Of GoDeviceLog)
             Dim days As Integer
@@ -664,23 +664,23 @@ Public Class frmProjectInfo
 
             If ComboBox2.SelectedIndex = 0 Then
             Else
-                list1.Clear()
-                list1.Add(m_PList(ComboBox2.SelectedIndex - 1))
+                lstProjects.Clear()
+                lstProjects.Add(m_PList(ComboBox2.SelectedIndex - 1))
             End If
 
-            For Each pdevice In list1
-                dl = m_Blob.QueryGoDeviceLogs(pdevice.GoProjectID)
+            For Each proj In lstProjects
+                dl = m_Blob.QueryGoDeviceLogs(proj.GoProjectID)
                 For Each log In dl
 
                     If log.IsActive Then
                         If log.ActivateDate >= dtFrom.Value Then
                             If log.ActivateDate < dtTo.Value.Date.AddDays(1) Then
                                 cellrow = DataGridView2.Rows(DataGridView2.Rows.Add())
-                                cellrow.Cells("project").Value = pdevice.GoProjectID & "->" & pdevice.Description
+                                cellrow.Cells("project").Value = proj.GoProjectID & "->" & proj.Description
                                 cellrow.Cells("deviceid").Value = log.DeviceID & "->" & log.DeviceDesc
                                 cellrow.Cells("activedate").Value = log.ActivateDate.ToLocalTime
                                 cellrow.Cells("isactive").Value = "Yes"
-                                devices.Add(pdevice.GoProjectID & "-" & log.DeviceID)
+                                devices.Add(proj.GoProjectID & "-" & log.DeviceID)
                             End If
                         End If
                     Else
@@ -745,7 +745,7 @@ Public Class frmProjectInfo
         Dim x As Single
         Dim y As Single
         Dim row As DataGridViewRow
-        Dim th2 As Single
+        Dim rowHeight As Single
         Dim cell As DataGridViewCell
         Dim ary As RectangleF
 
@@ -757,7 +757,7 @@ Public Class frmProjectInfo
         While mRow < dgv.RowCount
             row = dgv.Rows(mRow)
             x = e.MarginBounds.Left
-            th2 = 0.0F
+            rowHeight = 0.0F
             For Each cell In row.Cells
                 ary = New RectangleF(x, y, cell.Size.Width, cell.Size.Height)
                 e.Graphics.DrawRectangle(Pens.Black, ary.Left, ary.Top, ary.Width, ary.Height)
@@ -769,9 +769,9 @@ Public Class frmProjectInfo
                 End If
 
                 x += ary.Width
-                th2 = System.Math.Max(th2, ary.Height)
+                rowHeight = System.Math.Max(rowHeight, ary.Height)
             Next
-            y += th2
+            y += rowHeight
 
             If newPage Then
                 newPage = False
@@ -779,7 +779,7 @@ Public Class frmProjectInfo
                 mRow += 1
             End If
 
-            If (y + th2) > e.MarginBounds.Bottom Then
+            If (y + rowHeight) > e.MarginBounds.Bottom Then
                 e.HasMorePages = True
                 newPage = True
                 Return
