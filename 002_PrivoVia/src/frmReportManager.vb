@@ -428,8 +428,8 @@ Public Class frmReportManager
 
             gps2gisform.ClearODBCList()
 
-            For Each abdlist As ODBCConnection In g_ODBCList
-                gps2gisform.ODBCListAdd(abdlist.Name, abdlist.DSN, abdlist.UID, abdlist.PWD, abdlist.Desc, abdlist.CS)
+            For Each conn As ODBCConnection In g_ODBCList
+                gps2gisform.ODBCListAdd(conn.Name, conn.DSN, conn.UID, conn.PWD, conn.Desc, conn.CS)
             Next
 
             gps2gisform.SetPromptXY(False, False)
