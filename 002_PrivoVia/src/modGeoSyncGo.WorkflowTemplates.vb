@@ -30,13 +30,13 @@ Partial Module modGeoSyncGo
             binReader.ReadBytes(32)
             Dim i As Integer
             Dim io As Integer
-            Dim busy As Integer = binReader.ReadInt32
+            Dim numParts As Integer = binReader.ReadInt32
             Dim numPts As Integer = binReader.ReadInt32
 
             ' The part-offset integers are read only to move the reader past them, because the
             ' point pairs start right after them. For one part and three points the record spans
             ' 4+32+4+4+4+3*16 = 96 bytes.
-            For i = 0 To busy - 1
+            For i = 0 To numParts - 1
                 io = binReader.ReadInt32
             Next
             ' A point count of zero gives an empty array. A negative or too-large count, or a
