@@ -66,11 +66,11 @@ Partial Public Class frmRoadsTool
             iCRight = iSetR
             Dim dblRunning As Double
             dblRunning = 0 'running total
-            Dim itemDel As ListViewItem
-            For Each itemDel In ListView2.Items
+            Dim itemSeg As ListViewItem
+            For Each itemSeg In ListView2.Items
                 ' Tag holds the row index into m_DS.Tables(0). The gsid of that row locates the
                 ' matching row in the freshly queried table.
-                Dim drv As DataRow = m_DS.Tables(0).Rows(CInt(itemDel.Tag))
+                Dim drv As DataRow = m_DS.Tables(0).Rows(CInt(itemSeg.Tag))
                 objRow = objTable.Rows.Find(drv("gsid"))
                 ' The running total includes this segment's own length, so the computed 'to' falls
                 ' at the segment's far end.
@@ -134,18 +134,18 @@ Partial Public Class frmRoadsTool
                 ' Ranges are padded to five digits for display, so 101 shows as "00101".
                 strDescript = "LF:" & objRow("lfrom").ToString.PadLeft(5, "0") & "-"
                 strDescript &= "LT:" & objRow("lto").ToString.PadLeft(5, "0")
-                itemDel.Text = strDescript
+                itemSeg.Text = strDescript
 
                 strDescript = "RF:" & objRow("rfrom").ToString.PadLeft(5, "0") & "-"
                 strDescript &= "RT:" & objRow("rto").ToString.PadLeft(5, "0")
-                itemDel.SubItems(1).Text = strDescript
+                itemSeg.SubItems(1).Text = strDescript
 
                 strDescript = objRow("fullname").ToString
-                itemDel.SubItems(2).Text = strDescript
+                itemSeg.SubItems(2).Text = strDescript
 
                 'update text in listview 1
                 Dim Foundit() As ListViewItem
-                Foundit = ListView1.Items.Find(itemDel.Name, False)
+                Foundit = ListView1.Items.Find(itemSeg.Name, False)
                 If Foundit.Length > 0 Then
                     strDescript = "LF:" & objRow("lfrom").ToString.PadLeft(5, "0") & "-"
                     strDescript &= "LT:" & objRow("lto").ToString.PadLeft(5, "0")
@@ -165,7 +165,7 @@ Partial Public Class frmRoadsTool
                 ' segment starts at 141.
                 iSetL = iLtoL + 2
                 iSetR = iRtoR + 2
-            Next itemDel
+            Next itemSeg
             'update datatable
             objAdapter.Update(objDataSet, "roadslayer")
             MsgBox("Range Updated Successfully")
@@ -314,10 +314,10 @@ Partial Public Class frmRoadsTool
 
     Private Sub ListView2_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ListView2.SelectedIndexChanged
         If ListView2.SelectedItems.Count > 0 Then
-            Dim itemDel As ListViewItem = ListView2.SelectedItems(0)
+            Dim itemSeg As ListViewItem = ListView2.SelectedItems(0)
             ' Items in the two lists share the same Name, which links a segment in ListView2 to
             ' its entry in ListView1.
-            Dim FoundIt() As ListViewItem = ListView1.Items.Find(itemDel.Name, True)
+            Dim FoundIt() As ListViewItem = ListView1.Items.Find(itemSeg.Name, True)
             If FoundIt.Length > 0 Then
                 ListView1.SelectedItems.Clear()
                 FoundIt(0).Selected = True
@@ -550,8 +550,8 @@ Partial Public Class frmRoadsTool
                 mymsg = "You are about to update address ranges on the selected segment. This operation cannot be undone."
                 mymsg &= vbCrLf & "Do you want to apply the update?"
                 If (MsgBox(mymsg, MsgBoxStyle.YesNo, "Update Ranges")) = MsgBoxResult.Yes Then
-                    Dim itemDel As ListViewItem = ListView1.SelectedItems(0)
-                    UpdateRangeSingle(itemDel)
+                    Dim itemSeg As ListViewItem = ListView1.SelectedItems(0)
+                    UpdateRangeSingle(itemSeg)
                 End If
             Else
                 MsgBox("Selected segment not found.")
