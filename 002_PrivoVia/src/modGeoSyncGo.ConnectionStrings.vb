@@ -454,7 +454,7 @@ Partial Module modGeoSyncGo
             retShapeType = 0
 
             Do While dr.Read
-                If CStr(dr("tablename").ToString.ToUpper) = argTable.ToUpper Then
+                If dr("tablename").ToString.ToUpper = argTable.ToUpper Then
                     retSRID = CInt(dr("srid"))
                     retShapeType = CInt(dr("shapetype"))
                 End If
