@@ -67,13 +67,13 @@ Public Class frmWorkflows
 
         Dim x As Integer = Me.Left + butAddWF.Left + 100
         Dim y As Integer = Me.Top + butAddWF.Top + 50
-        Dim t As String = InputBox("Enter Workflow Name:", "GeoSync Go Workflows", "", x, y)
+        Dim wfName As String = InputBox("Enter Workflow Name:", "GeoSync Go Workflows", "", x, y)
         ' A cancelled InputBox returns an empty string, so nothing is created.
-        If t <> "" Then
+        If wfName <> "" Then
             Dim CWF As New clsWorkFlows
             ' The typed name is used both as the workflow name and as the table name.
-            CWF.UpdateWFTable(GetConnectionString(m_ODBC.CS), t, "", t, "", "lyrPoint", False)
-            CWF.CreateWorkFlow(GetConnectionString(m_ODBC.CS), t, "lyrpoint")
+            CWF.UpdateWFTable(GetConnectionString(m_ODBC.CS), wfName, "", wfName, "", "lyrPoint", False)
+            CWF.CreateWorkFlow(GetConnectionString(m_ODBC.CS), wfName, "lyrpoint")
             CWF = Nothing
             FillWorkflows()
         End If
@@ -129,14 +129,14 @@ Public Class frmWorkflows
             End Try
         End If
         If Me.ListView1.SelectedItems.Count <> 0 Then
-            Dim wfName As DataRow
-            wfName = ListView1.SelectedItems.Item(0).Tag
+            Dim wfRow As DataRow
+            wfRow = ListView1.SelectedItems.Item(0).Tag
             ' Assigning a DBNull field to Text raises, and this handler has no Try.
-            txtWFDesc.Text = wfName("wfdescription")
-            txtWFName.Text = wfName("wfname")
-            txtWFTable.Text = wfName("wftable")
-            txtWFTable.Tag = wfName("gsid")
-            cboWfType.Text = wfName("wffeature")
+            txtWFDesc.Text = wfRow("wfdescription")
+            txtWFName.Text = wfRow("wfname")
+            txtWFTable.Text = wfRow("wftable")
+            txtWFTable.Tag = wfRow("gsid")
+            cboWfType.Text = wfRow("wffeature")
             Me.ListView1.Tag = Me.ListView1.SelectedItems.Item(0)
             Me.ListView1.SelectedItems.Item(0).ImageIndex = 1
             cboWfType.Enabled = True
