@@ -41,8 +41,8 @@ Partial Public Class frmMap
 
                     Dim my_marker As GMapMarker = m_PickPnt
                     ' Longitude goes to the x field and latitude to the y field.
-                    Dim ff As Double = my_marker.Position.Lng
-                    Dim ss As Double = my_marker.Position.Lat
+                    Dim lng As Double = my_marker.Position.Lng
+                    Dim lat As Double = my_marker.Position.Lat
                     my_marker = Nothing
 
                     ' Row 0 of Tables(1) holds the layer's source settings: the encrypted
@@ -122,10 +122,10 @@ Partial Public Class frmMap
                         End If
                     End If
                     If modGeoSyncGo.DataTableColumnExists(myEditTable, tollSourceField) = True Then
-                        newEditRow(tollSourceField) = ff
+                        newEditRow(tollSourceField) = lng
                     End If
                     If modGeoSyncGo.DataTableColumnExists(myEditTable, tolySourceField) = True Then
-                        newEditRow(tolySourceField) = ss
+                        newEditRow(tolySourceField) = lat
                     End If
                     If g_GoProject.IxtaVikType = "em" Then
                     End If
@@ -144,19 +144,19 @@ Partial Public Class frmMap
                         End If
                         If modGeoSyncGo.DataTableColumnExists(myEditTable, "resource_type") = True Then
                             Dim myFrm As New frmPickTable
-                            Dim kk As String
+                            Dim sEntry As String
                             myFrm.Text = "Pick Resource Type"
-                            Dim ff1 As Boolean = False
-                            Dim ff2 As Boolean = False
+                            Dim dsFound As Boolean = False
+                            Dim fldFound As Boolean = False
                             ' The option list is comma-separated entries, and only the part before
                             ' the first ';' is shown. For example, "Shelter;1,Depot;2" lists
                             ' Shelter and Depot. An empty result falls back to three fixed types.
-                            Dim resultList As String = GetODBCFieldOption(tolConnection, "resource_type", ff1, ff2)
+                            Dim resultList As String = GetODBCFieldOption(tolConnection, "resource_type", dsFound, fldFound)
                             If resultList <> "" Then
                                 Dim aList() As String = resultList.Split(","c)
                                 Dim bList() As String
-                                For Each kk In aList
-                                    bList = kk.Split(";"c)
+                                For Each sEntry In aList
+                                    bList = sEntry.Split(";"c)
                                     myFrm.ListBox1.Items.Add(bList(0))
                                 Next
                             Else
@@ -331,14 +331,14 @@ Partial Public Class frmMap
                     Dim dr As DataRow = m_ActiveDS.Tables(0).Rows.Add()
                     dr("fid") = m_ActiveDS.Tables(0).Rows.Count
                     dr("muid_g") = newGuid
-                    dr("x1") = ff
-                    dr("y1") = ss
+                    dr("x1") = lng
+                    dr("y1") = lat
                     ' A point's bounding box collapses to the point itself: minx = maxx = x and
                     ' miny = maxy = y.
-                    dr("minx") = ff
-                    dr("maxx") = ff
-                    dr("miny") = ss
-                    dr("maxy") = ss
+                    dr("minx") = lng
+                    dr("maxx") = lng
+                    dr("miny") = lat
+                    dr("maxy") = lat
                     dr("geometrytype") = "point"
                     ' Marks the last database row handled as Unchanged, so no pending edits on it
                     ' are sent again.
@@ -377,8 +377,8 @@ Partial Public Class frmMap
                 If m_MovePnt.IsVisible Then
 
                     Dim my_marker As GMapMarker = m_MovePnt
-                    Dim ff As Double = my_marker.Position.Lng
-                    Dim ss As Double = my_marker.Position.Lat
+                    Dim lng As Double = my_marker.Position.Lng
+                    Dim lat As Double = my_marker.Position.Lat
                     my_marker = Nothing
 
                     Dim tolConnection As String = m_ActiveDS.Tables(1).Rows(0).Item("connectionstring")
@@ -416,10 +416,10 @@ Partial Public Class frmMap
                         newEditRow("flagactive") = 1
                     End If
                     If modGeoSyncGo.DataTableColumnExists(myEditTable, tollSourceField) = True Then
-                        newEditRow(tollSourceField) = ff
+                        newEditRow(tollSourceField) = lng
                     End If
                     If modGeoSyncGo.DataTableColumnExists(myEditTable, tolySourceField) = True Then
-                        newEditRow(tolySourceField) = ss
+                        newEditRow(tolySourceField) = lat
                     End If
 
                     OdbcDA.Update(dsEdit, tolTable)
