@@ -258,7 +258,7 @@ Partial Public Class frmMap
             Dim yfld As String
             Dim MaxDrawFeatures As String = ""
             Dim workflowId As String = ""
-            Dim Select1 As String
+            Dim sFieldList As String
             Dim relates As String
             MaxDrawFeatures = ""
             workflowId = ""
@@ -343,7 +343,7 @@ Partial Public Class frmMap
                         e.Result = mainds
                     Case 1
                         '   Set feature fieldnames and types - required 
-                        Select1 = ""
+                        sFieldList = ""
                         'build select statement
                         dt = ds.Tables(0)
                         'build fields
@@ -351,19 +351,19 @@ Partial Public Class frmMap
                             If Not dCol.Caption.ToLower = "muid_g" Then
                                 Dim sType As String = dCol.DataType.Name.ToLower
                                 If sType = "double" OrElse sType = "integer" OrElse sType = "int32" Then
-                                    Select1 = Select1 & dCol.Caption & "^(number),"
+                                    sFieldList = sFieldList & dCol.Caption & "^(number),"
                                 ElseIf sType = "date" OrElse sType = "datetime" Then
-                                    Select1 = Select1 & dCol.Caption & "^(date),"
+                                    sFieldList = sFieldList & dCol.Caption & "^(date),"
                                 Else
-                                    Select1 = Select1 & dCol.Caption & "^(string),"
+                                    sFieldList = sFieldList & dCol.Caption & "^(string),"
                                 End If
                             Else
                                 Exit For
                             End If
                         Next
                         'strip ',' from end of string
-                        Select1 = Select1.TrimEnd(",")
-                        Dim cols() As String = Select1.Split(",")
+                        sFieldList = sFieldList.TrimEnd(",")
+                        Dim cols() As String = sFieldList.Split(",")
                         Dim myFields(1) As String
                         myFields(0) = xfld
                         myFields(1) = yfld

@@ -363,12 +363,12 @@ Partial Public Class frmMap
                         If Not strTracks(0) = "" Then
                             Dim s As String = strTracks(0)
                             Dim ss() As String = s.Split(",")
-                            Dim lat1 As Double = Val(ss(0))
-                            Dim lon1 As Double = Val(ss(1))
+                            Dim lng1 As Double = Val(ss(0))
+                            Dim lat1 As Double = Val(ss(1))
                             ' PointLatLng takes latitude first, so the second field of the track
                             ' entry is used as latitude. This matches AddtoTracks, which is given
                             ' longitude before latitude.
-                            Dim relPoint2 As GPoint = MainMap.FromLatLngToLocal(New PointLatLng(lon1, lat1))
+                            Dim relPoint2 As GPoint = MainMap.FromLatLngToLocal(New PointLatLng(lat1, lng1))
                             Dim dblDist As Double = GetDistance(New PointF(relPoint.X, relPoint.Y), New PointF(relPoint2.X, relPoint2.Y))
                             ' A new track point is only added when the position has moved more
                             ' than 20 pixels from the first stored track entry. This stops the

@@ -61,12 +61,12 @@ Partial Public Class frmMap
                                 If varReader.Name = "X" Then
                                     tok = varReader.ReadString
                                 ElseIf varReader.Name = "Y" Then
-                                    Dim lldata As String = varReader.ReadString
+                                    Dim lat As String = varReader.ReadString
                                     ' The strings convert implicitly to Double. Y is the latitude
                                     ' and X the longitude.
-                                    list.Add(New PointLatLng(lldata, tok))
+                                    list.Add(New PointLatLng(lat, tok))
                                     tok = 0
-                                    lldata = 0
+                                    lat = 0
                                 End If
                             End While
                             varReader = Nothing

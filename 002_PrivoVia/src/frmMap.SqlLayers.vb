@@ -464,9 +464,9 @@ Partial Public Class frmMap
             ' The Tag must convert to an Integer equal to some "fid" in m_ActiveDS.Tables(0). If
             ' nothing matches, qRows(0) throws, the catch ends the identify, and no grid or
             ' highlight changes.
-            Dim lavl = CType(argItem.Tag, Integer)
+            Dim fid = CType(argItem.Tag, Integer)
 
-            Dim qRows As IEnumerable(Of Object) = From row In m_ActiveDS.Tables(0).Rows Where CType(row, DataRow)("fid") = lavl
+            Dim qRows As IEnumerable(Of Object) = From row In m_ActiveDS.Tables(0).Rows Where CType(row, DataRow)("fid") = fid
 
             Dim x As DataSet
             Dim CaptionID As String
