@@ -907,7 +907,7 @@ Friend Class frmManageContainers
         Me.m_LogTimer.Enabled = False
         ' Seconds are converted to milliseconds. For example, a run finishing at 15:30:00
         ' schedules 8 PM, which is 16200 s, giving an interval of 16,200,000 ms.
-        Me.m_LogTimer.Interval = CType(m_CountDown, Integer) * 1000
+        Me.m_LogTimer.Interval = m_CountDown * 1000
         Me.m_LogTimer.Enabled = True
 
         Me.ListBox1.Items.Insert(0, "Idle: " & Date.Now.ToString)

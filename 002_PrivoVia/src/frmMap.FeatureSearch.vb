@@ -272,7 +272,7 @@ Partial Public Class frmMap
             ' m_RefLayer is set only once the new layer's data is in place.
             If argRefName Is Nothing = False Then
                 Dim t_ds As New DataSet
-                If argRefName.ToString.ToUpper = "NONE" Then
+                If argRefName.ToUpper = "NONE" Then
                     m_RefOverlay.Markers.Clear()
                     m_RefOverlay.Routes.Clear()
                     m_RefOverlay.Polygons.Clear()

@@ -24,7 +24,7 @@ Partial Public Class frmMap
             Dim i As Image
             vW = g_BitMap.Width
             vH = g_BitMap.Height
-            w = CInt(argW)
+            w = argW
             h = CInt((w * vH) / vW)
             i = g_BitMap.GetThumbnailImage(w, h, Nothing, 0)
             Using i
