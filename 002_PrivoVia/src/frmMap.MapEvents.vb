@@ -99,8 +99,7 @@ Partial Public Class frmMap
                         If m_GsLayer.ToUpper.StartsWith("MYPOINTS_") = True Then
 
                         End If
-                        Dim test As String = m_GsLayer.ToString
-                        sItem = test.ToUpper
+                        sItem = m_GsLayer.ToUpper
 
                         ' For MS4 projects the active layer name prefix selects the MS4 feature. A
                         ' name matching none of the three prefixes leaves the previous
