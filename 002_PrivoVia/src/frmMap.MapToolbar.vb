@@ -361,8 +361,7 @@ Partial Public Class frmMap
                     Dim strTracks() As String = g_LinkObject.CurrentGPS.GetTracks()
                     If Not strTracks(0) Is Nothing Then
                         If Not strTracks(0) = "" Then
-                            Dim s As String = strTracks(0)
-                            Dim ss() As String = s.Split(",")
+                            Dim ss() As String = strTracks(0).Split(",")
                             Dim lng1 As Double = Val(ss(0))
                             Dim lat1 As Double = Val(ss(1))
                             ' PointLatLng takes latitude first, so the second field of the track

@@ -294,9 +294,8 @@ Partial Public Class frmMapSettings
 
             ' Every table after the first is dropped, and tables 1 to 3 are rebuilt in a fixed
             ' order: Managersettings, Providers, Geosearch. LoadManagerPreferences reads index 1
-            ' as Managersettings. With only one table, xx - 1 is 0 and the loop does not run.
-            Dim xx As Integer = m_DS.Tables.Count
-            For I = 1 To xx - 1
+            ' as Managersettings. With only one table, the loop does not run.
+            For I = 1 To m_DS.Tables.Count - 1
                 m_DS.Tables.RemoveAt(1)
             Next
 
