@@ -541,7 +541,7 @@ Partial Public Class frmLogon
         End Try
     End Function
 
-    Private Sub SyncProjectPC(ByVal argProject As String, ByVal argGoIUD As String)
+    Private Sub SyncProjectPC(ByVal argProject As String, ByVal argGoUID As String)
         Dim objProject As GoProjectEntity
         Dim strFullPath As String
         Dim strData As String
@@ -551,7 +551,7 @@ Partial Public Class frmLogon
             ' DoEvents lets the status label paint before the blocking downloads start.
             Application.DoEvents()
             ShowWaitCursor(True)
-            objProject = g_Blob.QueryGoProject(argProject.ToLower, argGoIUD.ToLower)
+            objProject = g_Blob.QueryGoProject(argProject.ToLower, argGoUID.ToLower)
             If objProject IsNot Nothing Then
 
                 ' Get the account information for that project

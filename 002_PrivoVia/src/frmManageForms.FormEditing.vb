@@ -38,8 +38,8 @@ Partial Public Class frmManageForms
                 ' lsvForms.Tag holds the previously checked row, so its icon can be reset before
                 ' the new row is marked.
                 If lsvForms.Tag Is Nothing = False Then
-                    Dim argItemB As ListViewItem = lsvForms.Tag
-                    argItemB.ImageKey = "bluearrow"
+                    Dim prevItem As ListViewItem = lsvForms.Tag
+                    prevItem.ImageKey = "bluearrow"
                     lsvForms.Tag = Nothing
                     m_ActiveItem = Nothing
                 End If
@@ -227,7 +227,7 @@ Partial Public Class frmManageForms
         Try
             Dim argFormItem As New frmEditField
             Dim argGroupItem As DataGridViewRow = UserDef.Rows(argRow)
-            Dim argTItem As GeoSyncGo.GoFormEntity = m_ActiveItem.Tag
+            Dim formEntity As GeoSyncGo.GoFormEntity = m_ActiveItem.Tag
 
             argFormItem.cboType.Text = "Text"
             If argGroupItem.Cells(2).Value Is Nothing = False Then
@@ -261,7 +261,7 @@ Partial Public Class frmManageForms
             End If
 
             ' On a form in use, the field name is locked. Date fields also lock their type.
-            If argTItem.InUse = GeoSyncGo.InUseTypes.InUse Then
+            If formEntity.InUse = GeoSyncGo.InUseTypes.InUse Then
                 If argFormItem.cboType.Text.ToLower = "date" Then
 
                     argFormItem.txtName.Enabled = False
@@ -335,7 +335,7 @@ Partial Public Class frmManageForms
     End Sub
     Friend Sub GetProjects()
         Try
-            Dim argWrkFLst As List(Of GeoSyncGo.GoProjectEntity) = g_Blob.QueryGoProjects(True)
+            Dim projectList As List(Of GeoSyncGo.GoProjectEntity) = g_Blob.QueryGoProjects(True)
             Dim argItem As ListViewItem
             ' Each project row's Tag holds a Project that collects that project's form copies,
             ' which butUpdate updates later.
@@ -343,7 +343,7 @@ Partial Public Class frmManageForms
             ListView2.Items.Clear()
             m_UpdateFlg = False
             tlUpdateFormAssignments.Enabled = False
-            For Each item As GeoSyncGo.GoProjectEntity In argWrkFLst
+            For Each item As GeoSyncGo.GoProjectEntity In projectList
                 ' Open and shared projects are skipped, ignoring case, so their forms never mark a
                 ' form as in use.
                 If item.ProjectType.ToLower = "open" Or item.ProjectType.ToLower = "shared" Then
