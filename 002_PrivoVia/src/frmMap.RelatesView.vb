@@ -489,11 +489,11 @@ Partial Public Class frmMap
         Dim rootselect As String
         Dim filepath As String
         Dim tok As String
-        Dim option1 As String
+        Dim sAddOption As String
         Dim strNum As String
-        option1 = GetSetting("GeoSyncGo", "Linked Media", "AddOption", "Copy Files")
+        sAddOption = GetSetting("GeoSyncGo", "Linked Media", "AddOption", "Copy Files")
         ' Only "move files", in any case, selects index 1. Anything else falls back to copy.
-        Select Case option1.ToLower
+        Select Case sAddOption.ToLower
             Case Is = "move files"
                 cboOption.SelectedIndex = 1
             Case Else
@@ -513,8 +513,8 @@ Partial Public Class frmMap
             Try
                 ' Format is "layer|lng|lat", longitude first. For example, "Hydrants|-122.6|45.5".
                 ' A failed write is ignored.
-                Dim XP As String = m_GsLayer & "|" & m_PickPnt.Position.Lng.ToString & "|" & m_PickPnt.Position.Lat.ToString
-                System.IO.File.WriteAllText(root & argMUIDG & "\" & "MediaXY" & ".del", XP)
+                Dim sMediaXY As String = m_GsLayer & "|" & m_PickPnt.Position.Lng.ToString & "|" & m_PickPnt.Position.Lat.ToString
+                System.IO.File.WriteAllText(root & argMUIDG & "\" & "MediaXY" & ".del", sMediaXY)
             Catch ex As Exception
 
             End Try
