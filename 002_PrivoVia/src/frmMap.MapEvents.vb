@@ -575,7 +575,7 @@ Partial Public Class frmMap
                         If AR.Count > 1 Then
                             ' Only "false", ignoring case, hides a layer. Any other value or a
                             ' missing part leaves it visible.
-                            If AR(1).ToLower.ToLower = "false" Then
+                            If AR(1).ToLower = "false" Then
                                 oItem.Visible = False
                             End If
                         End If
