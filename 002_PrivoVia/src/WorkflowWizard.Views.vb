@@ -136,7 +136,7 @@ Partial Public Class WorkflowWizard
 
         For Each listItem As String In strList
             If listItem <> "" Then
-                f.ListBox1.Items.Add(CStr(listItem))
+                f.ListBox1.Items.Add(listItem)
             End If
         Next
         f.ListBox1.SelectionMode = SelectionMode.MultiSimple
@@ -146,31 +146,31 @@ Partial Public Class WorkflowWizard
             For Each selItem As String In f.ListBox1.SelectedItems
                 ' Fields already present in UserDef are skipped, so picking the same field twice
                 ' adds one row.
-                If Not CheckUserFieldExists(CStr(selItem)) Then
+                If Not CheckUserFieldExists(selItem) Then
                     rw = UserDef.Rows(UserDef.Rows.Add)
                     rw.Cells(0).Style.BackColor = Color.White
                     rw.Cells(1).Style.BackColor = Color.White
                     rw.Cells(2).Style.BackColor = Color.White
                     rw.Cells(3).Style.BackColor = Color.White
-                    strOut = GetODBCFieldOption(strConn, CStr(selItem), False, False)
+                    strOut = GetODBCFieldOption(strConn, selItem, False, False)
                     ' The field option decides the row type. A value not starting with "<" becomes
                     ' a List and keeps the value as its options. "<comment>" in any case becomes a
                     ' Comment. Any other "<...>" value, or an empty one, becomes Text.
                     If strOut.Length > 0 Then
                         If Not strOut.StartsWith("<") Then
-                            rw.Cells(0).Value = CStr(selItem)
-                            rw.Cells(1).Value = CStr(selItem)
+                            rw.Cells(0).Value = selItem
+                            rw.Cells(1).Value = selItem
                             rw.Cells(2).Value = "List"
                             rw.Cells(3).Value = strOut
                         Else
                             If strOut.ToLower = "<comment>" Then
-                                rw.Cells(0).Value = CStr(selItem)
-                                rw.Cells(1).Value = CStr(selItem)
+                                rw.Cells(0).Value = selItem
+                                rw.Cells(1).Value = selItem
                                 rw.Cells(2).Value = "Comment"
                                 rw.Cells(3).Value = ""
                             Else
-                                rw.Cells(0).Value = CStr(selItem)
-                                rw.Cells(1).Value = CStr(selItem)
+                                rw.Cells(0).Value = selItem
+                                rw.Cells(1).Value = selItem
                                 rw.Cells(2).Value = "Text"
                                 rw.Cells(3).Value = ""
 
@@ -179,8 +179,8 @@ Partial Public Class WorkflowWizard
 
                     Else
 
-                        rw.Cells(0).Value = CStr(selItem)
-                        rw.Cells(1).Value = CStr(selItem)
+                        rw.Cells(0).Value = selItem
+                        rw.Cells(1).Value = selItem
                         rw.Cells(2).Value = "Text"
                         rw.Cells(3).Value = ""
 
