@@ -412,7 +412,7 @@ Partial Public Class WorkflowWizard
         'Add the item
         For iCounter = 0 To Me.lsvInsp.SelectedItems.Count - 1
             Dim lsiTemp As ListViewItem
-            lsiTemp = CType(lsiArray(iCounter), ListViewItem)
+            lsiTemp = lsiArray(iCounter)
 
             Dim iTempPos As Integer = iPos
             ' Dropping an item onto its own position ends the whole drop, and the items moved so
@@ -646,7 +646,7 @@ Partial Public Class WorkflowWizard
         'Add the item
         For iCounter = 0 To Me.ListView3.SelectedItems.Count - 1
             Dim lsiTemp As ListViewItem
-            lsiTemp = CType(lsiArray(iCounter), ListViewItem)
+            lsiTemp = lsiArray(iCounter)
 
             Dim iTempPos As Integer = iPos
             If lsiTemp.Index = iPos Then
