@@ -156,7 +156,7 @@ Public Class GMapMarker_AVA
                 ' the text.
                 path.Transform(matrix)
                 OutlinePath.Transform(matrix)
-                rBounds = CType(path.GetBounds(), RectangleF)
+                rBounds = path.GetBounds()
 
                 Dim bDraw As Boolean
                 Dim bDrawTransparent As Boolean
@@ -180,7 +180,7 @@ Public Class GMapMarker_AVA
                             End If
                         End If
                         If .LabelFilterOverlaps = True Then
-                            If CBool(rBounds.IntersectsWith(rRender)) = True Then
+                            If rBounds.IntersectsWith(rRender) = True Then
                                 ' An overlap at the identical origin is this label already
                                 ' recorded, so it is drawn without being added to the lists again.
                                 If rRender.X = rBounds.X And rRender.Y = rBounds.Y Then
