@@ -54,7 +54,7 @@ Public Class GMapMarker_Centroid
         Dim PenSym As New Pen(Color.Black)
         Dim BrushBKG As Brush = New SolidBrush(Color.White)
         Dim BrushSym As Brush = New SolidBrush(Color.Cyan)
-        Dim hindKochi As New Font(FontFamily.GenericSansSerif, 11, FontStyle.Regular, GraphicsUnit.Pixel, 2)
+        Dim sansFont As New Font(FontFamily.GenericSansSerif, 11, FontStyle.Regular, GraphicsUnit.Pixel, 2)
         Dim archGraph As Graphics = g
         archGraph.SmoothingMode = SmoothingMode.HighQuality
         '-----------------------------------------------------------------------------------------
@@ -78,7 +78,7 @@ Public Class GMapMarker_Centroid
         PenSym.Dispose()
         BrushBKG.Dispose()
         BrushSym.Dispose()
-        hindKochi.Dispose()
+        sansFont.Dispose()
         '----------------------------------------------------------------------------------------------------------
     End Sub
 

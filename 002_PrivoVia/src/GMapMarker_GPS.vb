@@ -29,7 +29,7 @@ Public Class GMapMarker_GPS
         Dim PenSym As New Pen(Color.Black)
         Dim BrushBKG As Brush = New SolidBrush(Color.White)
         Dim BrushSym As Brush = New SolidBrush(Color.Black)
-        Dim hindKochi As New Font(FontFamily.GenericSansSerif, 11, FontStyle.Regular, GraphicsUnit.Pixel, 2)
+        Dim sansFont As New Font(FontFamily.GenericSansSerif, 11, FontStyle.Regular, GraphicsUnit.Pixel, 2)
         Dim archGraph As Graphics = g
         archGraph.SmoothingMode = SmoothingMode.HighQuality
         '-----------------------------------------------------------------------------------------
@@ -102,7 +102,7 @@ Public Class GMapMarker_GPS
         PenSym.Dispose()
         BrushBKG.Dispose()
         BrushSym.Dispose()
-        hindKochi.Dispose()
+        sansFont.Dispose()
     End Sub
 
 End Class

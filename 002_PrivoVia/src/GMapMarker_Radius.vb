@@ -120,7 +120,7 @@ Public Class GMapMarker_Radius
         Dim PenSym As New Pen(Color.Black)
         Dim BrushBKG As Brush = New SolidBrush(Color.White)
         Dim BrushSym As Brush = New SolidBrush(Color.LightCyan)
-        Dim hindKochi As New Font(FontFamily.GenericSansSerif, 11, FontStyle.Regular, GraphicsUnit.Pixel, 2)
+        Dim sansFont As New Font(FontFamily.GenericSansSerif, 11, FontStyle.Regular, GraphicsUnit.Pixel, 2)
         Dim archGraph As Graphics = g
         archGraph.SmoothingMode = SmoothingMode.HighQuality
 
@@ -131,7 +131,7 @@ Public Class GMapMarker_Radius
         PenSym.Dispose()
         BrushBKG.Dispose()
         BrushSym.Dispose()
-        hindKochi.Dispose()
+        sansFont.Dispose()
 
     End Sub
 
