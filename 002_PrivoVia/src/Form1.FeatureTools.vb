@@ -393,9 +393,9 @@ Partial Public Class Form1
                     Dim strFileNames() As String = System.IO.Directory.GetFiles(strReportFolder, "*.goprint.exe")
                     Dim s1 As String
                     Dim strTable As String
-                    Dim stdPlus As String
+                    Dim strFolder As String
                     For Each s1 In strFileNames
-                        GetFileName(s1, strTable, stdPlus)
+                        GetFileName(s1, strTable, strFolder)
                         f_pick.ListBox1.Items.Add(strTable)
                         f_pick.Button2.Enabled = True
                     Next
