@@ -122,10 +122,10 @@ Partial Public Class Form1
                     Me.MenuPreferences.Enabled = True
                     g_IsManager = False
                     Dim tmp As String = ""
-                    Dim a1 As String
-                    Dim b1 As String
-                    GetFileName(Application.LocalUserAppDataPath, a1, b1)
-                    tmp = b1
+                    Dim sFolderName As String
+                    Dim sParentPath As String
+                    GetFileName(Application.LocalUserAppDataPath, sFolderName, sParentPath)
+                    tmp = sParentPath
                     ' This is a non-recursive delete, so it only succeeds on an empty folder. Any
                     ' failure here lands in the Catch and ends startup.
                     If tmp.TrimEnd("\"c, "/"c).ToLower.EndsWith("geosyncgodesktop") = False Then
@@ -134,9 +134,9 @@ Partial Public Class Form1
 
                     Me.Icon = My.Resources.Blue_Cog
                     g_GoAppType = "GoAppPC"
-                    ' b1 is concatenated directly, so it must already end with a path separator.
+                    ' sParentPath is concatenated directly, so it must already end with a path separator.
                     ' In this method only pc mode assigns g_RootData.
-                    g_RootData = b1 & "GeoSyncGO"
+                    g_RootData = sParentPath & "GeoSyncGO"
                     Me.Text = "GeoSync GO .NET"
                     TreeView1.Nodes.Item(0).Text = "Select Project and Sync"
                     TreeView1.Nodes.RemoveByKey("layers")
