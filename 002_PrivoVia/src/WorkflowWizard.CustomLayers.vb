@@ -381,14 +381,14 @@ Partial Public Class WorkflowWizard
 
         ''''Lets save them
         Dim aList As String = ""
-        Dim quWFC As New clsWorkFlows
-        quWFC.DeleteWFRelates(GetConnectionString(m_ODBC.CS), txtWFTable.Text)
+        Dim cWF As New clsWorkFlows
+        cWF.DeleteWFRelates(GetConnectionString(m_ODBC.CS), txtWFTable.Text)
         For Each item As ListViewItem In RelateFrm.ListView1.Items
             aList = aList & item.Text & ":" & item.SubItems(1).Text & ":" & item.SubItems(2).Text & ":" & item.SubItems(3).Text & ","
 
-            quWFC.UpdateWFRelates(GetConnectionString(m_ODBC.CS), txtWFTable.Text, item.Text, item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(3).Text)
+            cWF.UpdateWFRelates(GetConnectionString(m_ODBC.CS), txtWFTable.Text, item.Text, item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(3).Text)
         Next
-        quWFC = Nothing
+        cWF = Nothing
         aList = aList.TrimEnd(",")
         txtRelates.Text = aList
 
