@@ -94,7 +94,7 @@ Partial Public Class WorkflowWizard
                 dtDef.AcceptChanges()
 
                 Dim aDef As String = dsDef.GetXml()
-                aDef = aDef.Replace(vbTab, "").Replace(vbLf, "").Replace(Chr(13), "")
+                aDef = aDef.Replace(vbTab, "").Replace(vbLf, "").Replace(vbCr, "")
 
                 Dim argFormItem As GoFormEntity = m_ActiveItem.Tag
                 argFormItem.WorkflowID = cboWFID.Text
