@@ -42,7 +42,7 @@ Public Class SyncShareList
         Try
             'Loop through directory to find all files and copy from share
             Dim fName As String, iPct As Integer
-            Dim argTargetFolder As String = g_RootMediaMapFolder
+            Dim sMediaFolder As String = g_RootMediaMapFolder
             Dim fileName As String 'file name
             Dim path As String  'path of the file only
             iPct = 0
@@ -56,22 +56,22 @@ Public Class SyncShareList
                 ' never enters the loop, so it never divides by zero.
                 RaiseEvent ProgressPCT(iPct / m_FList.Count * 100, True)
 
-                CreateFolder(CheckforSlash(argTargetFolder) & folder)
+                CreateFolder(CheckforSlash(sMediaFolder) & folder)
                 'now loop through all files and copy from share
                 If Directory.Exists(CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name) Then
 
                     For Each fName In Directory.GetFiles(CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name)
                         GetFileName(fName, fileName, path)
-                        If File.Exists(CheckforSlash(argTargetFolder) & folder & "\" & fileName) Then
+                        If File.Exists(CheckforSlash(sMediaFolder) & folder & "\" & fileName) Then
                             'now check if file in output folder is newer than file in input folder
-                            If NewerFile(fName, CheckforSlash(argTargetFolder) & folder & "\" & fileName) Then
+                            If NewerFile(fName, CheckforSlash(sMediaFolder) & folder & "\" & fileName) Then
                                 ' Overwrite must be True here because the target already exists.
                                 ' File.Copy throws if it is False.
-                                File.Copy(fName, CheckforSlash(argTargetFolder) & folder & "\" & fileName, True)
+                                File.Copy(fName, CheckforSlash(sMediaFolder) & folder & "\" & fileName, True)
                             End If
                         Else
                             'file does not exist copy
-                            File.Copy(fName, CheckforSlash(argTargetFolder) & folder & "\" & fileName, True)
+                            File.Copy(fName, CheckforSlash(sMediaFolder) & folder & "\" & fileName, True)
                         End If
                     Next 'file name
                 End If 'directory.exists
@@ -89,7 +89,7 @@ Public Class SyncShareList
         Try
             'Loop through directory to find all files and copy to share
             Dim fName As String, iPct As Integer
-            Dim argTargetFolder As String = g_RootMediaMapFolder
+            Dim sMediaFolder As String = g_RootMediaMapFolder
             Dim fileName As String 'file name
             Dim path As String  'path of the file only
             iPct = 0
@@ -100,9 +100,9 @@ Public Class SyncShareList
                 ' CreateFolder runs on the share path before any existence check.
                 CreateFolder(CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name)
                 'now loop through all files and copy to share
-                If Directory.Exists(CheckforSlash(argTargetFolder) & folder) Then
+                If Directory.Exists(CheckforSlash(sMediaFolder) & folder) Then
 
-                    For Each fName In Directory.GetFiles(CheckforSlash(argTargetFolder) & folder)
+                    For Each fName In Directory.GetFiles(CheckforSlash(sMediaFolder) & folder)
                         Try
                             GetFileName(fName, fileName, path)
                             If File.Exists(CheckforSlash(m_ShareFolder) & m_NList(iPct - 1).Name & "\" & fileName) Then
