@@ -106,15 +106,15 @@ Partial Public Class WorkflowWizard
                                                 .Cells(1).Style.BackColor = Color.White
                                                 .Cells(2).Style.BackColor = Color.White
                                                 .Cells(3).Style.BackColor = Color.White
-                                                Dim _Flag1 As Boolean
-                                                Dim _Flag2 As Boolean
+                                                Dim _dsFound As Boolean
+                                                Dim _fldFound As Boolean
                                                 ' The option text fixes the field type. Non-empty
                                                 ' text not starting with "<" becomes a List with
                                                 ' those options, and "<comment>" in any case becomes
                                                 ' a Comment. Any other "<" marker, or no options,
                                                 ' gives a Text field. Name and prompt both start as
                                                 ' the column name.
-                                                Dim _options As String = GetODBCFieldOption(_cs, objItm, _Flag1, _Flag2)
+                                                Dim _options As String = GetODBCFieldOption(_cs, objItm, _dsFound, _fldFound)
                                                 If _options.Length > 0 Then
                                                     If _options.StartsWith("<") = False Then
                                                         .Cells(0).Value = objItm
@@ -240,12 +240,12 @@ Partial Public Class WorkflowWizard
                     v.PWD = .TextBox2.Text
                     v.CS = "DSN=" & v.DSN & ";UID=" & v.UID & ";PWD=" & v.PWD & ";"
                     _cs = v.CS
-                    Dim _Flag1 As Boolean
-                    Dim _Flag2 As Boolean
+                    Dim _dsFound As Boolean
+                    Dim _fldFound As Boolean
                     For Each _dgv As DataGridViewRow In Me.UserDef.Rows
                         If _dgv.Cells(1).Value.ToString.ToUpper = "GROUP" = False Then
                             If _dgv.Cells(2).Value.ToString.ToUpper = "LIST" Then
-                                Dim _options As String = GetODBCFieldOption(_cs, _dgv.Cells(0).Value.ToString, _Flag1, _Flag2)
+                                Dim _options As String = GetODBCFieldOption(_cs, _dgv.Cells(0).Value.ToString, _dsFound, _fldFound)
                                 ' Only List rows are refreshed. An empty result or a "<" marker
                                 ' leaves the options already in the row as they are.
                                 If _options.Length > 0 Then
