@@ -81,12 +81,12 @@ Partial Public Class Form1
             ' Media can be collected only for the currently linked feature, identified by its
             ' MUIDG.
             If g_LinkObject Is Nothing Then Exit Sub
-            Dim m_LinkMedia As New frmLinkMedia
-            m_LinkMedia.GetMediaFiles(g_LinkObject.MUIDG)
-            m_LinkMedia.StartPosition = FormStartPosition.CenterParent
-            m_LinkMedia.ShowDialog(g_Form)
-            m_LinkMedia.Dispose()
-            m_LinkMedia = Nothing
+            Dim fLinkMedia As New frmLinkMedia
+            fLinkMedia.GetMediaFiles(g_LinkObject.MUIDG)
+            fLinkMedia.StartPosition = FormStartPosition.CenterParent
+            fLinkMedia.ShowDialog(g_Form)
+            fLinkMedia.Dispose()
+            fLinkMedia = Nothing
         Catch ex As Exception
 
         End Try
@@ -467,8 +467,8 @@ Partial Public Class Form1
     ''' folder.
     ''' </summary>
     Private Sub m_WorkerGetMedia_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles m_WorkerGetMedia.DoWork
-        Dim blnAutoSync As String = GetSetting("GeoSyncGo", "Preferences", "AutoSyncCloudMedia", "True")
-        If blnAutoSync.ToLower <> "true" Then Exit Sub
+        Dim sAutoSync As String = GetSetting("GeoSyncGo", "Preferences", "AutoSyncCloudMedia", "True")
+        If sAutoSync.ToLower <> "true" Then Exit Sub
         If Not g_Blob.IsConnected Then Exit Sub
         Try
             Dim stRoot As String = CheckforSlash(g_RootMediaMapFolder)
