@@ -268,8 +268,8 @@ Partial Public Class WorkflowWizard
     Private Sub butMoveDown_Click(sender As System.Object, e As System.EventArgs) Handles butMoveDown.Click
         Try
             If UserDef.SelectedRows.Count > 0 Then
-                Dim _rowIdx As DataGridViewRow = UserDef.SelectedRows(0)
-                Dim _Idx As Integer = _rowIdx.Index
+                Dim _selRow As DataGridViewRow = UserDef.SelectedRows(0)
+                Dim _Idx As Integer = _selRow.Index
                 ' The last row has no row below it to pass. Row 0 never moves, and delete refuses
                 ' it too, so the first row stays fixed.
                 If _Idx = UserDef.Rows.Count - 1 Then Exit Sub
@@ -279,15 +279,15 @@ Partial Public Class WorkflowWizard
                 ' example, with row 3 selected the copy goes in at 5, and after row 3 is removed
                 ' it sits at 4.
                 UserDef.Rows.Insert(_Idx + 2, 1)
-                With _rowIdx
-                    UserDef.Rows(_Idx + 2).Cells(0).Value = _rowIdx.Cells(0).Value
-                    UserDef.Rows(_Idx + 2).Cells(1).Value = _rowIdx.Cells(1).Value
-                    UserDef.Rows(_Idx + 2).Cells(2).Value = _rowIdx.Cells(2).Value
-                    UserDef.Rows(_Idx + 2).Cells(3).Value = _rowIdx.Cells(3).Value
+                With _selRow
+                    UserDef.Rows(_Idx + 2).Cells(0).Value = _selRow.Cells(0).Value
+                    UserDef.Rows(_Idx + 2).Cells(1).Value = _selRow.Cells(1).Value
+                    UserDef.Rows(_Idx + 2).Cells(2).Value = _selRow.Cells(2).Value
+                    UserDef.Rows(_Idx + 2).Cells(3).Value = _selRow.Cells(3).Value
                     ' The key, default and required columns move with the field as well.
-                    UserDef.Rows(_Idx + 2).Cells(4).Value = _rowIdx.Cells(4).Value
-                    UserDef.Rows(_Idx + 2).Cells(5).Value = _rowIdx.Cells(5).Value
-                    UserDef.Rows(_Idx + 2).Cells(6).Value = _rowIdx.Cells(6).Value
+                    UserDef.Rows(_Idx + 2).Cells(4).Value = _selRow.Cells(4).Value
+                    UserDef.Rows(_Idx + 2).Cells(5).Value = _selRow.Cells(5).Value
+                    UserDef.Rows(_Idx + 2).Cells(6).Value = _selRow.Cells(6).Value
                     UserDef.Rows(_Idx + 2).Cells(0).Style.BackColor = Color.White
                     UserDef.Rows(_Idx + 2).Cells(1).Style.BackColor = Color.White
                     UserDef.Rows(_Idx + 2).Cells(2).Style.BackColor = Color.White
@@ -323,7 +323,7 @@ Partial Public Class WorkflowWizard
         Try
             dlg = New frmEditField
             Dim _row As DataGridViewRow = UserDef.Rows(argRow)
-            Dim m_Form As GeoSyncGo.GoFormEntity = m_ActiveItem.Tag
+            Dim goForm As GeoSyncGo.GoFormEntity = m_ActiveItem.Tag
             dlg.cboType.Text = "Text"
             If _row.Cells(2).Value Is Nothing = False Then dlg.cboType.Text = _row.Cells(2).Value
             If _row.Cells(0).Value Is Nothing = False Then dlg.txtName.Text = _row.Cells(0).Value
@@ -377,7 +377,7 @@ Partial Public Class WorkflowWizard
 
             ' Once the form is in use, the field name can no longer be changed. A Date field also
             ' keeps its type.
-            If m_Form.InUse = GeoSyncGo.InUseTypes.InUse Then
+            If goForm.InUse = GeoSyncGo.InUseTypes.InUse Then
                 If dlg.cboType.Text.ToLower = "date" Then
                     dlg.txtName.Enabled = False
                     dlg.cboType.Enabled = False
