@@ -33,7 +33,7 @@ Public Class CustomGMapPolygon
 
         Dim oLayer As clsLayer
         Dim angle As Single
-        Dim newPen As System.Drawing.SolidBrush
+        Dim newBrush As System.Drawing.SolidBrush
         Dim c1, c2 As PointLatLng
         Dim i As Integer
 
@@ -70,11 +70,11 @@ Public Class CustomGMapPolygon
         Me.Stroke.Width = _layer.LayerWidth
         Me.Stroke.Color = System.Drawing.Color.FromName(_layer.LayerColor)
 
-        newPen = New System.Drawing.SolidBrush(System.Drawing.Color.FromName(oLayer.LayerFillColor))
+        newBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromName(oLayer.LayerFillColor))
 
         If Not _fill Is Nothing Then _fill.Dispose()
-        _fill = newPen
-        Me.Fill = newPen
+        _fill = newBrush
+        Me.Fill = newBrush
 
         'Load render width
         If Not oLayer.GoRenderer Is Nothing Then
@@ -95,7 +95,7 @@ Public Class CustomGMapPolygon
                 ' Alpha 100 of 255 gives a fill of about 39% opacity.
                 Me.Fill = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(100, System.Drawing.Color.FromName(renderColor)))
             End If
-            newPen.Dispose()
+            newBrush.Dispose()
             _fill = Me.Fill
         End If
         MyBase.OnRender(g)
@@ -141,7 +141,7 @@ Public Class CustomGMapRoute
         Dim angle As Single
         Dim angle1, angle2 As Double
 
-        Dim newPen As System.Drawing.SolidBrush
+        Dim newBrush As System.Drawing.SolidBrush
         Dim c1, c2 As PointLatLng
         Dim i As Integer
 
@@ -243,7 +243,7 @@ Public Class CustomGMapRoute
         Dim sf As System.Drawing.StringFormat
 
 
-        newPen = New System.Drawing.SolidBrush(System.Drawing.Color.FromName(oLayer.LabelColor))
+        newBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromName(oLayer.LabelColor))
 
 
         ' distance * 5280 turns the total into feet, matching the existing comment. For example,
@@ -307,7 +307,7 @@ Public Class CustomGMapRoute
                 sm.Dispose()
                 gOutLine.Dispose()
                 gp.Dispose()
-                newPen.Dispose()
+                newBrush.Dispose()
                 Exit Sub
             End If
 
@@ -391,14 +391,14 @@ Public Class CustomGMapRoute
 
                 ' This smoothing mode stays set on g after the method returns.
                 g.SmoothingMode = SmoothingMode.HighQuality
-                g.FillPath(newPen, gOutLine)
+                g.FillPath(newBrush, gOutLine)
             End If
         End If
 
         sm.Dispose()
         gOutLine.Dispose()
         gp.Dispose()
-        newPen.Dispose()
+        newBrush.Dispose()
 
     End Sub
 
