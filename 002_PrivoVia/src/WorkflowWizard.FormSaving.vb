@@ -175,9 +175,9 @@ Partial Public Class WorkflowWizard
     Friend Sub GetProjects()
         Try
             ListView2.Items.Clear()
-            If m_ActiveItem Is Nothing Or m_P Is Nothing Then Exit Sub
+            If m_ActiveItem Is Nothing Or m_Projects Is Nothing Then Exit Sub
             Dim gform As GoFormEntity = m_ActiveItem.Tag
-            For Each p As GoProjectEntity In m_P
+            For Each p As GoProjectEntity In m_Projects
                 Dim sType As String = ("" & p.ProjectType).ToLower
                 If sType = "open" Or sType = "shared" Then Continue For
                 Dim li As ListViewItem = ListView2.Items.Add(p.GoProjectID & "- >" & p.Description)

@@ -47,7 +47,7 @@ Partial Public Class WorkflowWizard
         ' This call is required by the designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
-        m_P = g_Blob.QueryGoProjects(True)
+        m_Projects = g_Blob.QueryGoProjects(True)
 
         llExportTemplate.Visible = True
 

@@ -96,6 +96,6 @@ Partial Public Class WorkflowWizard
     ''' The list is not created by this declaration. It stays Nothing until a new List is assigned,
     ''' so calling Add or Count on it first throws a NullReferenceException.
     ''' </summary>
-    Dim m_P As List(Of GoProjectEntity)
+    Dim m_Projects As List(Of GoProjectEntity)
 #End Region
 End Class
