@@ -279,8 +279,8 @@ Partial Public Class Form1
                     groups(cnt) = title
 
                     Dim ftitle As String
-                    Dim fext As String
-                    GetFileName(file, ftitle, fext)
+                    Dim fFolder As String
+                    GetFileName(file, ftitle, fFolder)
                     ' gfound starts True and means "no node yet, add one". Finding a matching node
                     ' clears it. An ungrouped file matches a top-level node; a grouped file
                     ' matches a child of the node whose text equals its group.
@@ -346,8 +346,8 @@ Partial Public Class Form1
                                 For Each file As String In sfiles
                                     title = groups(cnt)
                                     Dim ftitle As String
-                                    Dim fext As String
-                                    GetFileName(file, ftitle, fext)
+                                    Dim fFolder As String
+                                    GetFileName(file, ftitle, fFolder)
                                     If CChildNode.Text.ToLower = ftitle.ToLower Then
                                         If title.ToLower = ChildNode.Name.ToLower Then
                                             gfound = True
@@ -365,8 +365,8 @@ Partial Public Class Form1
                             For Each file As String In sfiles
                                 title = groups(cnt)
                                 Dim ftitle As String
-                                Dim fext As String
-                                GetFileName(file, ftitle, fext)
+                                Dim fFolder As String
+                                GetFileName(file, ftitle, fFolder)
                                 If ChildNode.Text.ToLower = ftitle.ToLower Then
                                     If title = "" Then
                                         gfound = True
