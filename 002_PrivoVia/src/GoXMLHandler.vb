@@ -12,9 +12,9 @@ Public Class GoXMLHandler
     ''' </summary>
     Friend Function GetXMLValue2(ByVal argTable As DataTable, ByVal argItemName As String) As String
         Try
-            Dim tmp = From row In argTable.Rows Where row(0).ToString.ToLower = argItemName.ToLower
-            If tmp(0)("value") IsNot Nothing Then
-                Return tmp(0)("value").ToString
+            Dim matches = From row In argTable.Rows Where row(0).ToString.ToLower = argItemName.ToLower
+            If matches(0)("value") IsNot Nothing Then
+                Return matches(0)("value").ToString
             Else
                 Return ""
             End If
@@ -28,8 +28,8 @@ Public Class GoXMLHandler
     ''' </summary>
     Friend Function FieldExists(ByVal argTable As DataTable, ByVal argItemName As String) As Boolean
         Try
-            Dim tmp = From row In argTable.Rows Where row(0).ToString.ToLower = argItemName.ToLower
-            If tmp.Count = 0 Then
+            Dim matches = From row In argTable.Rows Where row(0).ToString.ToLower = argItemName.ToLower
+            If matches.Count = 0 Then
                 Return False
             Else
                 Return True
