@@ -103,8 +103,8 @@ Partial Public Class WorkflowWizard
         ' without saving adds nothing.
         If IO.File.Exists(sPrint) Then
             Dim sFName As String
-            Dim sExt As String
-            GetFileName(sPrint, sFName, sExt)
+            Dim sFolder As String
+            GetFileName(sPrint, sFName, sFolder)
             ListBox1.Items.Add(sFName)
         End If
         myPrint.Dispose()
@@ -198,14 +198,14 @@ Partial Public Class WorkflowWizard
         ElseIf RadioButton5.Checked = True Then
             sPath = sPath & "\" & "Inspection"
         End If
-        Dim s_ As String()
+        Dim sFiles As String()
         ' Directory.GetFiles throws if the Feature or Inspection folder does not exist.
-        s_ = System.IO.Directory.GetFiles(sPath, "*.wfprint.xml")
+        sFiles = System.IO.Directory.GetFiles(sPath, "*.wfprint.xml")
         ListBox1.Tag = sPath
-        For Each str As String In s_
+        For Each str As String In sFiles
             Dim sFName As String
-            Dim sExt As String
-            GetFileName(str, sFName, sExt)
+            Dim sFolder As String
+            GetFileName(str, sFName, sFolder)
             ListBox1.Items.Add(sFName)
         Next
     End Sub
@@ -222,13 +222,13 @@ Partial Public Class WorkflowWizard
         ElseIf RadioButton5.Checked = True Then
             sPath = sPath & "\" & "Inspection"
         End If
-        Dim s_ As String()
-        s_ = System.IO.Directory.GetFiles(sPath, "*.wfprint.xml")
+        Dim sFiles As String()
+        sFiles = System.IO.Directory.GetFiles(sPath, "*.wfprint.xml")
         ListBox1.Tag = sPath
-        For Each str As String In s_
+        For Each str As String In sFiles
             Dim sFName As String
-            Dim sExt As String
-            GetFileName(str, sFName, sExt)
+            Dim sFolder As String
+            GetFileName(str, sFName, sFolder)
             ListBox1.Items.Add(sFName)
         Next
     End Sub
