@@ -236,11 +236,11 @@ Partial Public Class WorkflowWizard
             Try
             For Each item As ListViewItem In Me.ListView4.Items
                 If item.Checked = True Then
-                    Dim obj As GoProjectEntity = item.Tag
+                    Dim goProject As GoProjectEntity = item.Tag
                     ' One layer file is written per checked project, e.g.
                     ' <g_RootData>\GsGo\<GoUID>\<ProjectID>\GeoSearchLayers\HydrantInspection.gse.xml.
                     ' The Tag must be a GoProjectEntity.
-                    szFile = szFolder & obj.GoProjectID & "\GeoSearchLayers\" & txtWFName.Text & "Inspection.gse.xml"
+                    szFile = szFolder & goProject.GoProjectID & "\GeoSearchLayers\" & txtWFName.Text & "Inspection.gse.xml"
                     Call WriteODBCtoXML(aList, m_ODBC.CS, "lyr" & txtWFTable.Text & "Inspection", 1, "MUID_G", szFile, szKeyFields, szDateFields, szDefault, txtRelates.Text, "", txtWFTable.Text & "Inspection", lAutoPublish)
                 End If
             Next
