@@ -8,7 +8,7 @@ Imports System.Runtime.InteropServices
 Public Class Form1
 	Private m_ReportPath As String = ""
 	Dim m_DS As DataSet = Nothing
-	Dim checkPrint As Integer
+	Dim m_PrintPos As Integer
 	Dim m_PageCnt As Integer = 0
 	Dim m_Col As Integer = 0
 	Dim m_ColCnt As Integer = 0
@@ -29,17 +29,17 @@ Public Class Form1
 	Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
 		' Preview and print both raise BeginPrint, so each run starts again from the first
 		' character.
-		checkPrint = 0
+		m_PrintPos = 0
 
 		'Initialize the page count to 1
 		m_PageCnt = 1
 	End Sub
 
 	Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-		' Print returns the position where this page stopped. It is kept in checkPrint so the next
+		' Print returns the position where this page stopped. It is kept in m_PrintPos so the next
 		' page resumes there, and it is compared with TextLength below to decide whether another
 		' page follows.
-		checkPrint = rtfCntrl.Print(checkPrint, rtfCntrl.TextLength, e)
+		m_PrintPos = rtfCntrl.Print(m_PrintPos, rtfCntrl.TextLength, e)
 
 		' Print logo
 		If System.IO.File.Exists(m_ReportPath & "\genericlogo.png") Then
@@ -59,7 +59,7 @@ Public Class Form1
 		e.Graphics.DrawString("Page " & m_PageCnt.ToString & " - " & Date.Now.ToString, New Font("Arial", 9), Brushes.Black, New Point(100, e.PageBounds.Height - 50))
 
 		' Check if more pages are required
-		If checkPrint < rtfCntrl.TextLength Then
+		If m_PrintPos < rtfCntrl.TextLength Then
 			e.HasMorePages = True
 			m_PageCnt = m_PageCnt + 1
 		Else
@@ -320,17 +320,17 @@ Public Class Form1
 		Dim xcol As Integer
 		Dim rtf As clsRTF
 		Dim xc As Integer
-		Dim b As Boolean = False
-		Dim xsize As Integer = 200
+		Dim imageChecked As Boolean = False
+		Dim fieldWidth As Integer = 200
 		Try
 			rtf = New clsRTF
 
 			' TrackBar values 0, 1 and 2 give field widths of 200, 300 and 400.
 			If TrackBar1.Value = 1 Then
-				xsize = 300
+				fieldWidth = 300
 			End If
 			If TrackBar1.Value = 2 Then
-				xsize = 400
+				fieldWidth = 400
 			End If
 			With rtf
 				Dim xir As Integer
@@ -347,10 +347,10 @@ Public Class Form1
 						Dim txtv As TextBox = TableLayoutPanel1.GetControlFromPosition(2, xir)
 						' Values longer than 50 characters get a line break after the field.
 						If txtv.Text.Length > 50 Then
-							.AddText(.RTF_FLD(tname.Text, txtv.Text, xsize))
+							.AddText(.RTF_FLD(tname.Text, txtv.Text, fieldWidth))
 							.AddText(.RTF_br)
 						Else
-							.AddText(.RTF_FLD(tname.Text, txtv.Text, xsize))
+							.AddText(.RTF_FLD(tname.Text, txtv.Text, fieldWidth))
 						End If
 					End If
 				Next
@@ -358,11 +358,11 @@ Public Class Form1
 				Dim img As Image
 				Dim xImages() As Image = Nothing
 				For xcol = 0 To 3
-					' b is set only when a PictureBox exists in that column. When the column is
+					' imageChecked is set only when a PictureBox exists in that column. When the column is
 					' empty, img is Nothing and the image is skipped.
-					img = GetImagefromTable(xcol, b)
+					img = GetImagefromTable(xcol, imageChecked)
 					If Not img Is Nothing Then
-						If b Then
+						If imageChecked Then
 							ReDim xImages(0)
 							xImages(0) = img
 							If Not xImages Is Nothing Then
@@ -402,7 +402,7 @@ Public Class Form1
 		Dim ximg As Integer
 		Dim rtf As clsRTF
 		Dim xc As Integer
-		Dim b As Boolean = False
+		Dim imageChecked As Boolean = False
 
 		Try
 			rtf = New clsRTF
@@ -446,9 +446,9 @@ Public Class Form1
 					Dim xImages() As Image = Nothing
 
 					For ximg = 0 To 3 'Only need to print only first 4 images
-						img = GetImagefromTable(ximg, b)
+						img = GetImagefromTable(ximg, imageChecked)
 						If Not img Is Nothing Then
-							If b Then
+							If imageChecked Then
 								ReDim xImages(0)
 								xImages(0) = img
 								If Not xImages Is Nothing Then
