@@ -181,8 +181,7 @@ Public Class Form1
 				m_ColCnt = dt.Columns.Count
 
 				For Each row As DataRow In dt.Rows
-					Dim c As String = row.Item(0).ToString.ToLower
-					Select Case c
+					Select Case row.Item(0).ToString.ToLower
 						' These fields are dropped from the data panel.
 						Case "fid", "minx", "miny", "maxx", "maxy", "m_arc", "m_arctype", "geometry", "geometrytype"
 						Case "gsarea", "gslength"
