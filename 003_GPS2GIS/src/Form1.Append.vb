@@ -122,7 +122,7 @@ Partial Public Class Form1
 
     Private Sub butAutoMatch_Click(sender As System.Object, e As System.EventArgs) Handles butAutoMatch.Click
         ' This cast requires column 1 to be a combo box column.
-        Dim ww As DataGridViewComboBoxColumn = DataGridView3.Columns(1)
+        Dim mapColumn As DataGridViewComboBoxColumn = DataGridView3.Columns(1)
         Dim DGrow As DataGridViewRow
         Dim gpsField As String
         Dim item As Object
@@ -134,7 +134,7 @@ Partial Public Class Form1
                 DGrow.Cells(1).Value = "None"
                 ' Matching is case-insensitive, and the first match wins. If the source name is
                 ' null, the exception is caught and the row stays "None".
-                For Each item In ww.Items
+                For Each item In mapColumn.Items
                     If item.ToString.ToLower = gpsField.ToLower Then
                         DGrow.Cells(1).Value = item
                         Exit For

@@ -433,11 +433,11 @@ Partial Public Class Form1
             Me.DataGridView3.RowHeadersVisible = False
 
             ' automatic column sizing
-            Dim Remainder As Single = 0
-            Remainder = Me.DataGridView3.Columns(0).Width
-            Remainder = Remainder + Me.DataGridView3.Columns(1).Width + Me.DataGridView3.Columns(2).Width + Me.DataGridView3.Columns(3).Width + Me.DataGridView3.Columns(4).Width + Me.DataGridView3.Columns(5).Width
-            Dim Holder As Single = Me.DataGridView3.Width - Remainder
-            Me.DataGridView3.Columns(5).Width = Me.DataGridView3.Columns(5).Width + Holder - 50
+            Dim columnsWidth As Single = 0
+            columnsWidth = Me.DataGridView3.Columns(0).Width
+            columnsWidth = columnsWidth + Me.DataGridView3.Columns(1).Width + Me.DataGridView3.Columns(2).Width + Me.DataGridView3.Columns(3).Width + Me.DataGridView3.Columns(4).Width + Me.DataGridView3.Columns(5).Width
+            Dim spareWidth As Single = Me.DataGridView3.Width - columnsWidth
+            Me.DataGridView3.Columns(5).Width = Me.DataGridView3.Columns(5).Width + spareWidth - 50
             Me.butSaveLookup.Enabled = True
             Me.butOpenLookup.Enabled = True
         Catch ex As Exception

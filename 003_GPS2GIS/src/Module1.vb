@@ -65,11 +65,11 @@ Module Module1
         Try
 
             'get all the statement from the event script file
-            Dim SS As String() = System.IO.File.ReadAllLines(argFile)
+            Dim iniLines As String() = System.IO.File.ReadAllLines(argFile)
 
             ' find the script key
             Dim ndx As Integer = 0
-            For Each s As String In SS
+            For Each s As String In iniLines
                 ndx += 1
                 ' The match is a case-insensitive prefix test on the trimmed line, so key "Path"
                 ' also matches a line "PathList".
@@ -77,7 +77,7 @@ Module Module1
                     ' ndx is already one past the matching line, so this returns the line after
                     ' the key, not the key line itself. A key on the last line indexes past the
                     ' end and falls to the catch, returning "".
-                    Return SS(ndx)
+                    Return iniLines(ndx)
                 End If
             Next
 

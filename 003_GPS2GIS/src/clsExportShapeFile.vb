@@ -616,8 +616,8 @@ Public Class clsExportShapeFile
 
       Dim reader As DataTableReader = m_DT.CreateDataReader
       Dim maxnum As Integer = m_DT.Rows.Count
-      Dim latS As String
-      Dim lonS As String
+      Dim xText As String
+      Dim yText As String
       m_Max.x = -999999999999.0
       m_Max.y = -999999999999.0
       m_Min.x = 9999999999999.0
@@ -659,16 +659,16 @@ Public Class clsExportShapeFile
          Dim xmlRead As New XmlTextReader(New MemoryStream(StrToByteArray(reader("geometry"))))
          ' PointF holds Single values, so coordinates keep only about 7 significant digits.
          Dim lst As List(Of PointF) = New List(Of PointF)
-         latS = ""
-         lonS = ""
+         xText = ""
+         yText = ""
          While xmlRead.Read
             If xmlRead.Name = "X" Then
-               latS = xmlRead.ReadString
+               xText = xmlRead.ReadString
             ElseIf xmlRead.Name = "Y" Then
-               lonS = xmlRead.ReadString
-               lst.Add(New PointF(CDbl(latS), CDbl(lonS)))
-               latS = 0
-               lonS = 0
+               yText = xmlRead.ReadString
+               lst.Add(New PointF(CDbl(xText), CDbl(yText)))
+               xText = 0
+               yText = 0
             End If
          End While
          xmlRead = Nothing

@@ -18,8 +18,8 @@ Public Class clsFileTools
                 ' Dividing by Count + 1 keeps the bar below 100 during the loop: 3 rows give 25,
                 ' 50, 75.
                 lngCount += 1 : RaiseEvent ProgressPCT(CInt(lngCount / CDbl(argDT.Rows.Count + 1) * 100), True)
-                Dim objLL As New clsFileInfoShp
-                With objLL
+                Dim layerInfo As New clsFileInfoShp
+                With layerInfo
                     .TableName = rowx("table_name")
                     .ShapeType = "point"
                     .Ext = "odbc"
@@ -37,7 +37,7 @@ Public Class clsFileTools
                     ITM.SubItems.Add(.Projection)
                     ITM.SubItems.Add(.Features.ToString)
                     ITM.ImageIndex = 0
-                    ITM.Tag = objLL
+                    ITM.Tag = layerInfo
                 End With
             Next
         Catch ex As Exception
@@ -57,8 +57,8 @@ Public Class clsFileTools
                 ' The comparison ignores case. A null schema becomes "" and is listed.
                 If rowx("table_schem").ToString.ToLower <> "sys" Then
                     If rowx("table_schem").ToString.ToLower <> "information_schema" Then
-                        Dim objLL As New clsFileInfoShp
-                        With objLL
+                        Dim layerInfo As New clsFileInfoShp
+                        With layerInfo
                             .TableName = rowx("table_name")
                             .ShapeType = "point"
                             .Ext = "odbc"
@@ -74,7 +74,7 @@ Public Class clsFileTools
                             ITM.SubItems.Add(.Projection)
                             ITM.SubItems.Add(.Features.ToString)
                             ITM.ImageIndex = 0
-                            ITM.Tag = objLL
+                            ITM.Tag = layerInfo
                         End With
                     End If
                 End If
@@ -95,12 +95,12 @@ Public Class clsFileTools
             aFiles = Directory.GetFiles(argFolder, "*.shp")
             For Each file As String In aFiles
                 lngCount += 1 : RaiseEvent ProgressPCT(CInt(lngCount / CDbl(aFiles.Length + 1) * 100), True)
-                Dim objLL As New clsFileInfoShp
-                strShpType = objLL.GetShapeType(file)
+                Dim layerInfo As New clsFileInfoShp
+                strShpType = layerInfo.GetShapeType(file)
                 Select Case strShpType
                     Case "point", "point3d"
-                        objLL.GetProperties(file)
-                        With objLL
+                        layerInfo.GetProperties(file)
+                        With layerInfo
                             Dim ITM As ListViewItem = LSV.Items.Add(.Name)
                             ITM.SubItems.Add(.FileDate.ToString)
                             ITM.SubItems.Add(.ShapeType)
@@ -108,7 +108,7 @@ Public Class clsFileTools
                             ITM.SubItems.Add(.Projection)
                             ITM.SubItems.Add(.Features.ToString)
                             ITM.ImageIndex = 0
-                            ITM.Tag = objLL
+                            ITM.Tag = layerInfo
                         End With
                 End Select
             Next
@@ -117,12 +117,12 @@ Public Class clsFileTools
             aFiles = Directory.GetFiles(argFolder, "*.gse.xml")
             For Each file As String In aFiles
                 lngCount += 1 : RaiseEvent ProgressPCT(CInt(lngCount / CDbl(aFiles.Length + 1) * 100), True)
-                Dim objLL As New clsFileInfoShp
-                strShpType = objLL.GetShapeTypeXML(file)
+                Dim layerInfo As New clsFileInfoShp
+                strShpType = layerInfo.GetShapeTypeXML(file)
                 Select Case strShpType
                     Case "point", "point3d"
-                        objLL.GetProperties(file)
-                        With objLL
+                        layerInfo.GetProperties(file)
+                        With layerInfo
                             Dim ITM As ListViewItem = LSV.Items.Add(.Name)
                             ITM.SubItems.Add(.FileDate.ToString)
                             ITM.SubItems.Add(.ShapeType)
@@ -130,7 +130,7 @@ Public Class clsFileTools
                             ITM.SubItems.Add(.Projection)
                             ITM.SubItems.Add(.Features.ToString)
                             ITM.ImageIndex = 2
-                            ITM.Tag = objLL
+                            ITM.Tag = layerInfo
                         End With
                 End Select
             Next
@@ -138,13 +138,13 @@ Public Class clsFileTools
             aFiles = Directory.GetFiles(argFolder, "*.csv")
             For Each file As String In aFiles
                 lngCount += 1 : RaiseEvent ProgressPCT(CInt(lngCount / CDbl(aFiles.Length + 1) * 100), True)
-                Dim objLL As New clsFileInfoShp
+                Dim layerInfo As New clsFileInfoShp
                 ' CSV properties must be read first, because the shape type comes from them.
-                objLL.GetProperties(file)
-                strShpType = objLL.ShapeType
+                layerInfo.GetProperties(file)
+                strShpType = layerInfo.ShapeType
                 Select Case strShpType
                     Case "point", "point3d"
-                        With objLL
+                        With layerInfo
                             Dim ITM As ListViewItem = LSV.Items.Add(.Name)
                             ITM.SubItems.Add(.FileDate.ToString)
                             ITM.SubItems.Add(.ShapeType)
@@ -152,7 +152,7 @@ Public Class clsFileTools
                             ITM.SubItems.Add(.Projection)
                             ITM.SubItems.Add(.Features.ToString)
                             ITM.ImageIndex = 3
-                            ITM.Tag = objLL
+                            ITM.Tag = layerInfo
                         End With
                 End Select
 
@@ -205,64 +205,64 @@ Public Class clsFileTools
                     ' Target columns beyond the end of argLookup are left unset.
                     If iCol < argLookup.Length Then
                         If argLookup(iCol).ToLower <> "none" Then
-                            Dim aframV As String = argLookup(iCol)
+                            Dim mapValue As String = argLookup(iCol)
                             ' A constant drops its first two characters: "c:ABC" gives "ABC".
                             ' Numeric columns go through Val, so "c:12x" gives 12 and non-numeric
                             ' text gives 0.
-                            If aframV.ToLower.StartsWith("c:") Then
+                            If mapValue.ToLower.StartsWith("c:") Then
                                 Dim strTargetColDataType As String = rowi.Table.Columns(iCol).DataType.Name.ToLower
                                 If strTargetColDataType = "string" Then
-                                    rowi(iCol) = Mid(aframV, 3)
+                                    rowi(iCol) = Mid(mapValue, 3)
                                 ElseIf strTargetColDataType = "double" OrElse strTargetColDataType = "int32" OrElse strTargetColDataType = "int16" Then
-                                    rowi(iCol) = Val(Mid(aframV, 3))
+                                    rowi(iCol) = Val(Mid(mapValue, 3))
                                 Else
                                     'DATETIME column - give up
                                 End If
 
-                            ElseIf Not IsDBNull(rowx(aframV)) Then
+                            ElseIf Not IsDBNull(rowx(mapValue)) Then
                                 Dim strTargetColDataType As String = rowi.Table.Columns(iCol).DataType.Name.ToLower
                                 If strTargetColDataType = "string" Then
-                                    If rowx.Table.Columns(aframV).DataType.Name.ToLower = "string" Then
+                                    If rowx.Table.Columns(mapValue).DataType.Name.ToLower = "string" Then
                                         ' A MaxLength of -1 means no limit. Otherwise longer text
                                         ' is cut to the target length: a 14-character value into a
                                         ' 10-character column keeps the first 10.
                                         If rowi.Table.Columns(iCol).MaxLength = -1 Then 'text field do not specify a max length
-                                            rowi(iCol) = rowx.Item(aframV)
-                                        ElseIf rowx.Table.Columns(aframV).MaxLength > rowi.Table.Columns(iCol).MaxLength Then
-                                            If rowx.Item(aframV).ToString.Length > rowi.Table.Columns(iCol).MaxLength Then
-                                                rowi(iCol) = Microsoft.VisualBasic.Left(rowx.Item(aframV), rowi.Table.Columns(iCol).MaxLength)
+                                            rowi(iCol) = rowx.Item(mapValue)
+                                        ElseIf rowx.Table.Columns(mapValue).MaxLength > rowi.Table.Columns(iCol).MaxLength Then
+                                            If rowx.Item(mapValue).ToString.Length > rowi.Table.Columns(iCol).MaxLength Then
+                                                rowi(iCol) = Microsoft.VisualBasic.Left(rowx.Item(mapValue), rowi.Table.Columns(iCol).MaxLength)
                                             Else
-                                                rowi(iCol) = rowx.Item(aframV)
+                                                rowi(iCol) = rowx.Item(mapValue)
                                             End If
                                         Else
-                                            rowi(iCol) = rowx.Item(aframV)
+                                            rowi(iCol) = rowx.Item(mapValue)
                                         End If
                                     Else
-                                        Dim aSourceV As String = rowx.Item(aframV).ToString
+                                        Dim sourceText As String = rowx.Item(mapValue).ToString
                                         If rowi.Table.Columns(iCol).MaxLength = -1 Then 'text field do not specify a max length
-                                            rowi(iCol) = rowx.Item(aframV).ToString
-                                        ElseIf aSourceV.Length > rowi.Table.Columns(iCol).MaxLength Then
-                                            rowi(iCol) = Microsoft.VisualBasic.Left(rowx.Item(aframV), rowi.Table.Columns(iCol).MaxLength)
+                                            rowi(iCol) = rowx.Item(mapValue).ToString
+                                        ElseIf sourceText.Length > rowi.Table.Columns(iCol).MaxLength Then
+                                            rowi(iCol) = Microsoft.VisualBasic.Left(rowx.Item(mapValue), rowi.Table.Columns(iCol).MaxLength)
                                         Else
-                                            rowi(iCol) = rowx.Item(aframV).ToString
+                                            rowi(iCol) = rowx.Item(mapValue).ToString
                                         End If
                                     End If
                                 ElseIf strTargetColDataType = "double" OrElse strTargetColDataType = "int32" OrElse strTargetColDataType = "int16" Then
                                     ' Other source types go through Val, which reads only leading
                                     ' digits: "12.5kg" gives 12.5, "abc" gives 0.
-                                    If rowx.Table.Columns(aframV).DataType.Name.ToLower = "number" Then 'odbc number
-                                        rowi(iCol) = rowx.Item(aframV)
+                                    If rowx.Table.Columns(mapValue).DataType.Name.ToLower = "number" Then 'odbc number
+                                        rowi(iCol) = rowx.Item(mapValue)
                                     Else
-                                        rowi(iCol) = Val(rowx.Item(aframV))
+                                        rowi(iCol) = Val(rowx.Item(mapValue))
                                     End If
                                 ElseIf strTargetColDataType = "datetime" Then
                                     ' A datetime source is copied only when IsDate accepts it. Any
                                     ' other source type is assigned directly, leaving conversion
                                     ' to the DataRow.
-                                    If rowx.Table.Columns(aframV).DataType.Name.ToLower = "datetime" Then
-                                        If IsDate(rowx.Item(aframV)) Then rowi(iCol) = rowx.Item(aframV)
+                                    If rowx.Table.Columns(mapValue).DataType.Name.ToLower = "datetime" Then
+                                        If IsDate(rowx.Item(mapValue)) Then rowi(iCol) = rowx.Item(mapValue)
                                     Else
-                                        rowi(iCol) = rowx.Item(aframV)
+                                        rowi(iCol) = rowx.Item(mapValue)
                                     End If
                                 End If
                             End If

@@ -47,9 +47,9 @@ Public Class clsShptoGseXML
                 .ComboBox2.Items.Add("None")
                 Dim dc As DataColumn
                 For Each dc In argDs.Tables(0).Columns
-                    Dim a As String = dc.DataType.Name.ToLower
+                    Dim typeName As String = dc.DataType.Name.ToLower
                     ' Object and DateTime columns are never offered as X/Y choices.
-                    If a = "object" Or a = "datetime" Then
+                    If typeName = "object" Or typeName = "datetime" Then
                     Else
                         .ComboBox1.Items.Add(dc.Caption)
                         .ComboBox2.Items.Add(dc.Caption)
@@ -229,18 +229,18 @@ Public Class clsShptoGseXML
             ReDim Flds(0)
 
             For i As Integer = 0 To rs.FieldCount - 1
-                Dim a As String = rs.GetName(i)
-                Select Case a.ToLower
+                Dim colName As String = rs.GetName(i)
+                Select Case colName.ToLower
                     Case "geometry", "geometrytype", "m_arc", "m_arctype"
                     Case "x1", "y1", "minx", "miny", "maxx", "maxy", "fid", "gslength", "gsarea"
                     Case Else
                         yLoc += 1
                         ' Only the part after the last dot is kept, for example "parcels.OWNER"
                         ' becomes "OWNER". A length of -1 leaves string columns unlimited.
-                        fld = a.Split(".")(a.Split(".").Length - 1) & "^" & rs.GetDataTypeName(i) & "^-1"
+                        fld = colName.Split(".")(colName.Split(".").Length - 1) & "^" & rs.GetDataTypeName(i) & "^-1"
                         ReDim Preserve Flds(yLoc - 1)
                         Flds(yLoc - 1) = fld
-                        srcNames.Add(a)
+                        srcNames.Add(colName)
                 End Select
             Next
 
