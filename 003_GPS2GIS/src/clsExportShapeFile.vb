@@ -147,8 +147,7 @@ Public Class clsExportShapeFile
          Dim smallPath As String = outPth & "\GPS2GIS_Backup"
          CreateFolder(smallPath & "\" & guid)
          smallPath = smallPath & "\" & guid
-         Dim a() As String = Directory.GetFiles(outPth)
-         For Each file As String In a
+         For Each file As String In Directory.GetFiles(outPth)
             GetFileName(file, fN, fExt)
             ' The trailing dot keeps "roads" from matching "roads2.shp". The test ignores case.
             If fN.ToLower.StartsWith(outNM.ToLower & ".") Then

@@ -306,9 +306,7 @@ Public Class clsFileInfoShp
         Try
             ' If the call leaves shp at 0, the result is "unknown".
             Dim shp As Integer = 0
-            Dim prj As String = GetProjectionMDBTable(argMDBFile, argTable, shp)
-
-            m_Projection = prj
+            m_Projection = GetProjectionMDBTable(argMDBFile, argTable, shp)
 
             m_Is3d = False
             Select Case shp

@@ -375,8 +375,7 @@ Public Class clsShptoGseXML
             Dim pad As Integer = 0
 
             For i As Integer = 0 To rs.FieldCount - 1
-                Dim a As String = rs.GetName(i)
-                fields = a.Split(".")
+                fields = rs.GetName(i).Split(".")
                 ' The schema column is taken by index, so both queries must return columns in the
                 ' same order.
                 fld = fields(fields.Length - 1) & "^" & rs.GetDataTypeName(i) & "^" & GdbDs.Tables(0).Columns(i).MaxLength
@@ -482,8 +481,7 @@ Public Class clsShptoGseXML
             Dim fld As String
             Dim dt As DataTable
             For i As Integer = 0 To rs.FieldCount - 1
-                Dim a As String = rs.GetName(i)
-                Dim fields() As String = a.Split(".")
+                Dim fields() As String = rs.GetName(i).Split(".")
                 fld = fields(fields.Length - 1) & "^" & rs.GetDataTypeName(i) & "^" & ShpDs.Tables(0).Columns(i).MaxLength
                 Flds(i) = fld
             Next
@@ -614,8 +612,7 @@ Public Class clsShptoGseXML
             Dim fld As String
 
             For i = 0 To rs.FieldCount - 1
-                Dim a As String = rs.GetName(i)
-                fields = a.Split(".")
+                fields = rs.GetName(i).Split(".")
                 fld = fields(fields.Length - 1) & "^" & rs.GetDataTypeName(i) & "^" & ShpDs.Tables(0).Columns(i).MaxLength
                 Flds(i) = fld
             Next
