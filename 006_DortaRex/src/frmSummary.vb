@@ -171,7 +171,7 @@ Public Class frmSummary
         Dim fMCMBMP As frmMCMBMP
         Dim arrFilter As String()
         Dim adoDR As DataTableReader
-        Dim strRP As String
+        Dim reportPath As String
 
         Try
             rtfMain = New clsRTF
@@ -201,17 +201,17 @@ Public Class frmSummary
                             arrFilter = oNode3.Text.Split(";")
                             ' The folder is joined without a separator, so argReportFolder must
                             ' end with one.
-                            strRP = argReportFolder & arrFilter(1).Trim & ".goreport.xml"
+                            reportPath = argReportFolder & arrFilter(1).Trim & ".goreport.xml"
 
                             adoDS = New DataSet
-                            adoDS.ReadXml(strRP)
+                            adoDS.ReadXml(reportPath)
                             If Not adoDS Is Nothing Then
                                 adoDT = adoDS.Tables(0)
                                 'add date and responsible party summary
                                 'only line that gets a line underneath it
-                                Dim strRT As String
-                                strRT = GetXMLValue2(adoDT, "responsible party")
-                                If strRT <> "" Then
+                                Dim responsibleParty As String
+                                responsibleParty = GetXMLValue2(adoDT, "responsible party")
+                                If responsibleParty <> "" Then
                                     .AddText(.RTF_BD("Date: " & GetXMLValue2(adoDT, "date") & "   Responsible Party: " & GetXMLValue2(adoDT, "responsible party"), False, True))
                                 Else
                                     .AddText(.RTF_BD("Date: " & GetXMLValue2(adoDT, "date"), False, True))
