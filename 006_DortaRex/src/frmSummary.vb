@@ -278,13 +278,12 @@ Public Class frmSummary
     Friend Function GetXMLValue2(ByVal argTable As DataTable, _
                            ByVal argItemName As String) As String
 
-        Dim strFilter As String = argItemName
         Dim adoRows As IEnumerable(Of Object)
         Try
 
             ' Matches column 0 case-insensitively and returns the first match. No match makes
             ' adoRows(0) throw, which returns "".
-            adoRows = argTable.Rows.Cast(Of Object)().Where(Function(m) m.Item(0).ToString.ToLower = strFilter.ToLower)
+            adoRows = argTable.Rows.Cast(Of Object)().Where(Function(m) m.Item(0).ToString.ToLower = argItemName.ToLower)
 
             Return adoRows(0).Item("value").ToString 'value
 
