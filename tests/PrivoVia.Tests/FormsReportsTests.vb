@@ -200,7 +200,7 @@ Public Class FormsReportsTests
         frm.tlUpdateFormAssignments.PerformClick()
 
         Dim saved As GoFormEntity = modGeoSyncGo.g_Blob.QueryGoForms(modGeoSyncGo.g_Blob.GoUser.WebID).Single()
-        Assert.Equal(CInt(InUseTypes.InUse), CInt(saved.InUse))
+        Assert.Equal(CInt(InUseTypes.InUse), saved.InUse)
         Assert.Equal("Yes", frm.lsvForms.Items(0).SubItems(1).Text)
     End Sub
 
