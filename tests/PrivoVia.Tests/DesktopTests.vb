@@ -231,19 +231,19 @@ Public Class DesktopTests
     <Fact>
     Public Sub PickTable_OK_GivesTheChosenEntry_CancelGivesNone()
         ' As the print button fills it (butPrintReport_Click).
-        Dim drd As New frmPickTable
-        drd.Text = "Pick Feature Report..."
-        drd.ListBox1.Items.Add("Generic Report")
-        drd.ListBox1.Items.Add("Hydrant.goprint.exe")
-        drd.ListBox1.SelectedIndex = 0
+        Dim picker As New frmPickTable
+        picker.Text = "Pick Feature Report..."
+        picker.ListBox1.Items.Add("Generic Report")
+        picker.ListBox1.Items.Add("Hydrant.goprint.exe")
+        picker.ListBox1.SelectedIndex = 0
         Answer(Of frmPickTable)(Sub(d)
                                     d.ListBox1.SelectedIndex = 1
                                     d.Button2.PerformClick()
                                 End Sub)
-        drd.ShowDialog()
-        Assert.False(drd.Cancel)
-        Assert.Equal("Hydrant.goprint.exe", drd.ListBox1.SelectedItem)
-        drd.Dispose()
+        picker.ShowDialog()
+        Assert.False(picker.Cancel)
+        Assert.Equal("Hydrant.goprint.exe", picker.ListBox1.SelectedItem)
+        picker.Dispose()
 
         ' Several columns at once (SelectionMode MultiSimple), then Cancel.
         Dim cols As New frmPickTable

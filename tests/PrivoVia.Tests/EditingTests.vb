@@ -396,11 +396,11 @@ Public Class EditingTests
 
         Dim html As String
         Using prev As New frmRazorPreview
-            Dim gods As New DataSet
-            gods.ReadXml(sTemplate, XmlReadMode.ReadSchema)
-            gods = prev.GetPrintValues(gods.Copy)
-            Assert.Equal("H-102", gods.Tables("Fields").Rows(0)("Value"))
-            prev.RazorPreview(gods)
+            Dim printValues As New DataSet
+            printValues.ReadXml(sTemplate, XmlReadMode.ReadSchema)
+            printValues = prev.GetPrintValues(printValues.Copy)
+            Assert.Equal("H-102", printValues.Tables("Fields").Rows(0)("Value"))
+            prev.RazorPreview(printValues)
         End Using
         ' Mono's WebBrowser keeps no DocumentText: the page is read from the form's own copy.
         html = File.ReadAllText(Path.Combine(m_Folder, "c:", "temp", "test.html"))
