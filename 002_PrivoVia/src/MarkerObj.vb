@@ -72,10 +72,7 @@ Friend Class MarkerObj
             m_Loc = value
         End Set
     End Property
-    ''' <summary>
-    ''' The property name MuigG differs from its backing field m_MuidG; both hold the same value.
-    ''' </summary>
-    Friend Property MuigG() As String
+    Friend Property MuidG() As String
         Get
             Return m_MuidG
         End Get

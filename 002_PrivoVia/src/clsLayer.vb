@@ -383,7 +383,7 @@ Public Class clsLayer
             ReDim Preserve m_AddDelList(nDim)
         End If
         Dim lObj As New MarkerObj
-        lObj.MuigG = argMuidg
+        lObj.MuidG = argMuidg
         lObj.Active = argActive
         m_AddDelList(nDim) = lObj
         AddtoAddDelList = lObj
@@ -402,7 +402,7 @@ Public Class clsLayer
             ReDim Preserve m_MarkerList(nDim)
         End If
         Dim lObj As New MarkerObj
-        lObj.MuigG = argMuidg
+        lObj.MuidG = argMuidg
         lObj.Active = True
         lObj.ImageIndex = argImageIndex
         m_MarkerList(nDim) = lObj
@@ -422,7 +422,7 @@ Public Class clsLayer
     Friend Function GetMarkerObjbyMUIDG(ByVal argMuidG As String) As MarkerObj
         Try
             For Each gMarker As MarkerObj In m_MarkerList
-                If gMarker.MuigG.ToUpper = argMuidG.ToUpper Then
+                If gMarker.MuidG.ToUpper = argMuidG.ToUpper Then
                     Return gMarker
                 End If
             Next gMarker
@@ -438,7 +438,7 @@ Public Class clsLayer
     ''' </summary>
     Friend Sub SetMarkerObjActive(ByVal argMuidg As String, ByVal argActive As Boolean)
         For Each gMarker As MarkerObj In m_MarkerList
-            If gMarker.MuigG.ToUpper = argMuidg.ToUpper Then
+            If gMarker.MuidG.ToUpper = argMuidg.ToUpper Then
                 gMarker.Active = argActive
                 Exit Sub
             End If
