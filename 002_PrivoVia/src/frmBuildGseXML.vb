@@ -701,7 +701,7 @@ Public Class frmBuildGseXML
                         Next
                         ' Saved fields fill rows in order, starting at row 1 (SearchField). Rows 1
                         ' to 50 exist, so at most 50 names fit; more end in the Catch.
-                        For i As Integer = 0 To CInt(s.Length) - 1
+                        For i As Integer = 0 To s.Length - 1
                             DataGridView1.Rows(i + 1).Cells(1).Value = s(i)
                         Next
                     End If
@@ -773,7 +773,7 @@ Public Class frmBuildGseXML
                         For i As Integer = 1 To DataGridView1.Rows.Count - 1
                             DataGridView1.Rows(i).Cells(1).Value = "None"
                         Next
-                        For i As Integer = 0 To CInt(s.Length) - 1
+                        For i As Integer = 0 To s.Length - 1
                             DataGridView1.Rows(i + 1).Cells(1).Value = s(i)
                         Next
                     End If
@@ -967,7 +967,7 @@ Public Class frmBuildGseXML
             ' sCols starts with None and AutoGenerate, so prefill starts at the first user column
             ' and runs to the last. Example: user columns A,B,C give SearchField = A, INFO1 = B,
             ' INFO2 = C; all later rows stay None.
-            If y < CInt(sCols.Length) Then
+            If y < sCols.Length Then
                 row.Cells(1).Value = sCols(y)
                 y += 1
             End If
@@ -978,7 +978,7 @@ Public Class frmBuildGseXML
                 row = DataGridView1.Rows(i)
                 row.Cells(0).Value = "INFO" & x.ToString
                 row.Cells(1).Value = "None"
-                If y < CInt(sCols.Length) Then
+                If y < sCols.Length Then
                     If sCols(y) <> "" Then row.Cells(1).Value = sCols(y)
                 End If
                 y += 1

@@ -55,7 +55,7 @@ Public Class frmCheckforUpdate
                             strTempversion = System.IO.File.ReadAllText(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
                             DeleteFile2(CheckforSlash(g_RootData) & "_Temp\" & blob1.Name)
                             strAr = strTempversion.Split("|")
-                            strCurrent = Application.ProductVersion.ToString.Replace("2.0.", "")
+                            strCurrent = Application.ProductVersion.Replace("2.0.", "")
                             strNew = strAr(0).Replace("2.0.", "")
                             If New Version(strAr(0).Trim()) > New Version(Application.ProductVersion.Split("+"c)(0)) Then
                                 Return True

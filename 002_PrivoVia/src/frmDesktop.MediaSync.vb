@@ -303,7 +303,7 @@ Partial Public Class frmDesktop
             Catch ex As Exception
             End Try
 
-            Me.Text = "GeoSync Go Desktop " & Application.ProductVersion.ToString()
+            Me.Text = "GeoSync Go Desktop " & Application.ProductVersion
             Try
                 ' Entries are saved as "report|feature," in the folder part of g_RootWebIDPath,
                 ' with a trailing comma. For example, two entries give "r1|f1,r2|f2,". Nothing is

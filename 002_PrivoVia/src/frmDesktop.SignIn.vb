@@ -337,7 +337,7 @@ Partial Public Class frmDesktop
                     LabelPublishing.Visible = False
                 End If
 
-                Me.Text = "GeoSync Go Desktop " & Windows.Forms.Application.ProductVersion.ToString
+                Me.Text = "GeoSync Go Desktop " & Windows.Forms.Application.ProductVersion
 
                 If Not g_ProjectLogin Then
                     Me.Text = Me.Text & " (" & g_Blob.GoUser.WebID & ")"

@@ -185,7 +185,7 @@ Public Class frmExportLayerr
         ' only the shape file choice enables it again.
         chkGsImage.Checked = False
         If rb.Checked = True Then
-            Select Case rb.Name.ToString.ToLower
+            Select Case rb.Name.ToLower
                 Case "radiobutton1"
                     m_Option = 0
                     chkGsImage.Enabled = True

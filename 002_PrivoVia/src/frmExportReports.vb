@@ -97,7 +97,7 @@ Public Class frmExportReports
         Dim RadioButton As RadioButton = CType(sender, RadioButton)
         Dim myChar As String
         If RadioButton.Checked = True Then
-            myChar = RadioButton.Name.ToString.ToLower
+            myChar = RadioButton.Name.ToLower
 
             If myChar = "radiobutton1" Then
                 ' m_Option values 0, 1 and 2 must stay in step with the Select Case in

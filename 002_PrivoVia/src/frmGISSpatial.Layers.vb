@@ -501,7 +501,7 @@ Partial Public Class frmGISSpatial
                     ' Item text is "name,type,length", for example "NAME,String,40" becomes [NAME]
                     ' [nvarchar](40). Too few parts throw, and no table is created.
                     arrFields = sField.Split(",")
-                    strType = arrFields(1).ToString.ToLower
+                    strType = arrFields(1).ToLower
                     Select Case strType
                         Case "string"
                             ' A length under 1 or a non-numeric length falls back to 250.

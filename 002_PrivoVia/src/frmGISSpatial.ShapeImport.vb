@@ -331,10 +331,10 @@ Partial Public Class frmGISSpatial
                                 If shapeType = 5 Or shapeType = 15 Then
                                     '== Original Data Export
 
-                                    geo2 = converter.PointstoXML2(dbLine2, "polygon").ToString
+                                    geo2 = converter.PointstoXML2(dbLine2, "polygon")
                                     geolist2 = converter.PointstoList2(dbLine2, "polygon")
                                 ElseIf shapeType = 3 Or shapeType = 13 Then
-                                    geo2 = converter.PointstoXML2(dbLine2, "polyline").ToString
+                                    geo2 = converter.PointstoXML2(dbLine2, "polyline")
                                     geolist2 = converter.PointstoList2(dbLine2, "polyline")
                                 End If
                                 row("geometry") = geo2

@@ -173,7 +173,7 @@ Partial Public Class frmLogon
                             Dim tDataSet As DataSet
                             ' Single quotes in the WebID are doubled so the value stays inside the
                             ' SQL string literal.
-                            tDataSet = modGetOdbcDataSet("dsn=gsgocmcloud", "select * from gsgofieldoptions where webid = '" & CStr(g_Blob.GoUser.WebID).Replace("'", "''") & "'", "gsgo", "")
+                            tDataSet = modGetOdbcDataSet("dsn=gsgocmcloud", "select * from gsgofieldoptions where webid = '" & g_Blob.GoUser.WebID.Replace("'", "''") & "'", "gsgo", "")
                             If tDataSet Is Nothing = False Then
                                 ' Field options are copied from the "template" rows only when this
                                 ' user has none yet. An existing set is never touched.
