@@ -62,7 +62,7 @@ Partial Public Class frmDesktop
     End Sub
 
     Private Sub FindWebAddress()
-        Dim melouCity As String
+        Dim sStreetAddress As String
         Try
             Dim responder As System.IO.StreamReader
             Dim request As System.Net.HttpWebRequest
@@ -82,7 +82,7 @@ Partial Public Class frmDesktop
             responder = New System.IO.StreamReader(response.GetResponseStream())
 
             Dim mString As String
-            Dim mlou() As String
+            Dim aPieces() As String
             Dim sparts() As String
             Dim argLat As String = "0"
             Dim argLng As String = "0"
@@ -96,8 +96,8 @@ Partial Public Class frmDesktop
             ' Quotes are removed, then the text is split on commas and colons. Only the piece
             ' between the first and second colon is kept, so a value that contains a comma or
             ' colon is cut short.
-            mlou = mString.Split(",")
-            For Each sLine As String In mlou
+            aPieces = mString.Split(",")
+            For Each sLine As String In aPieces
                 If sLine.Contains("latitude") Then
                     sparts = sLine.Split(":")
                     argLat = sparts(1)
@@ -108,7 +108,7 @@ Partial Public Class frmDesktop
                 End If
                 If sLine.Contains("street_address") Then
                     sparts = sLine.Split(":")
-                    melouCity = sparts(1)
+                    sStreetAddress = sparts(1)
                 End If
             Next
 
@@ -124,7 +124,7 @@ Partial Public Class frmDesktop
                 ds.Tables(0).Columns.Add("FID")
                 Dim mrw As DataRow
                 mrw = ds.Tables(0).Rows.Add()
-                mrw(0) = melouCity
+                mrw(0) = sStreetAddress
                 mrw(1) = argLat
                 mrw(2) = argLng
                 mrw(3) = 0

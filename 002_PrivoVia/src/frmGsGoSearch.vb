@@ -133,11 +133,11 @@ Friend Class frmGsGoSearch
                                         Next
                                         fieldlist = fieldlist.TrimEnd(",")
                                         Dim flds() As String = fieldlist.Split(",")
-                                        Dim oairoFields(1) As String
-                                        oairoFields(0) = xfield
-                                        oairoFields(1) = yfield
-                                        Dim oairoMore As New List(Of String)
-                                        modGeoSyncGo.WriteODBCtoXML(flds, connODBC, tblName, CStr(1), "MUID_G", strPath, oairoFields, oairoMore, rng, relatJ, filterODBC, "", 0)
+                                        Dim xyFields(1) As String
+                                        xyFields(0) = xfield
+                                        xyFields(1) = yfield
+                                        Dim excludeList As New List(Of String)
+                                        modGeoSyncGo.WriteODBCtoXML(flds, connODBC, tblName, CStr(1), "MUID_G", strPath, xyFields, excludeList, rng, relatJ, filterODBC, "", 0)
                                 End Select
                             End If
                         End If
