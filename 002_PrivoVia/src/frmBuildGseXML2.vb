@@ -231,18 +231,18 @@ Public Class frmBuildGseXML2
         Dim isPoint As Boolean = False
         m_ExcludeList = Nothing
             Dim m_Attr As String
-            Dim IsNull As Integer
-            Dim pft As Integer
+            Dim idx As Integer
+            Dim fileShapeType As Integer
             Dim LocY As Double
             Dim LocX As Double
-            Dim DataLen As Integer
+            Dim recShapeType As Integer
             Dim pType As String
             Dim doubletemp As Double
-            Dim lL As Integer
+            Dim iFeature As Integer
             Dim numpts As Integer
             Dim numparts As Integer
             Dim aPart As Integer
-            Dim intempty As Integer
+            Dim firstPartCount As Integer
             Dim aTran As clsEPSG9802 = Nothing
             Dim aCords() As PointF
 
@@ -285,8 +285,8 @@ Public Class frmBuildGseXML2
 
             m_Shpreader = New System.IO.BinaryReader(System.IO.File.OpenRead(m_Path))
             m_Shpreader.ReadBytes(32)
-            pft = m_Shpreader.ReadInt32
-            Select Case pft
+            fileShapeType = m_Shpreader.ReadInt32
+            Select Case fileShapeType
                 Case 1, 11
                     AddtoLog("FeatureType", "Point", "info")
                 Case 5
@@ -296,13 +296,13 @@ Public Class frmBuildGseXML2
             End Select
 
             m_Shpreader.ReadBytes(64)
-            For lL = 0 To FeatureCnt - 1
-                If pft = 1 Or pft = 11 Then 'Point
+            For iFeature = 0 To FeatureCnt - 1
+                If fileShapeType = 1 Or fileShapeType = 11 Then 'Point
                     ' Each record starts with an 8-byte header (record number and content length),
-                    ' consumed here as one double. The Int32 read next into DataLen is the
-                    ' record's own shape type, not a length.
+                    ' consumed here as one double. The Int32 read next into recShapeType is the
+                    ' record's own shape type.
                     doubletemp = m_Shpreader.ReadDouble
-                    DataLen = m_Shpreader.ReadInt32
+                    recShapeType = m_Shpreader.ReadInt32
                     LocX = m_Shpreader.ReadDouble
                     LocY = m_Shpreader.ReadDouble
                     If aTran Is Nothing = False Then
@@ -313,7 +313,7 @@ Public Class frmBuildGseXML2
                     End If
                     ' Type 11 records carry Z and M after X and Y. Both are read and dropped so
                     ' the next record starts in the right place.
-                    If pft = 11 Then
+                    If fileShapeType = 11 Then
                         doubletemp = m_Shpreader.ReadDouble
                         doubletemp = m_Shpreader.ReadDouble
                     End If
@@ -325,23 +325,23 @@ Public Class frmBuildGseXML2
                     If LocY < -90 Or LocY > 90 Then
                         m_Latlng = True
                     End If
-                ElseIf pft = 5 Or pft = 3 Then
+                ElseIf fileShapeType = 5 Or fileShapeType = 3 Then
                     ' This is the same 8-byte record header and shape type as for points. Next
                     ' come 32 bytes of record bounding box, then the part count and the point
                     ' count.
                     pType = m_Shpreader.ReadDouble
-                    DataLen = m_Shpreader.ReadInt32
+                    recShapeType = m_Shpreader.ReadInt32
                     m_Shpreader.ReadBytes(32)
                     numparts = m_Shpreader.ReadInt32
                     numpts = m_Shpreader.ReadInt32
-                    intempty = numpts
-                    ' Every part start index must be read to reach the points. intempty ends as
+                    firstPartCount = numpts
+                    ' Every part start index must be read to reach the points. firstPartCount ends as
                     ' the start of part 1, which is the vertex count of the first part; with one
                     ' part it stays numpts. Example: two parts starting at 0 and 120 with numpts
-                    ' 200 give intempty 120.
-                    For IsNull = 0 To numparts - 1
+                    ' 200 give firstPartCount 120.
+                    For idx = 0 To numparts - 1
                         aPart = m_Shpreader.ReadInt32
-                        If IsNull = 1 Then intempty = aPart
+                        If idx = 1 Then firstPartCount = aPart
                     Next
 
 
@@ -351,18 +351,18 @@ Public Class frmBuildGseXML2
                     ' The vertex test counts only the first part. Entries are "index,reason" with
                     ' a 0-based feature index, for example "12,734 Vertices". The reason must hold
                     ' no comma, because the exclude tab splits on it.
-                    If intempty > m_FilterLimit Or numpts < 2 Then
+                    If firstPartCount > m_FilterLimit Or numpts < 2 Then
                         If m_ExcludeList Is Nothing Then m_ExcludeList = New List(Of String)
-                        m_ExcludeList.Add(lL.ToString & "," & intempty.ToString & " Vertices")
+                        m_ExcludeList.Add(iFeature.ToString & "," & firstPartCount.ToString & " Vertices")
                     End If
 
                     ' Every point is read so the stream stays aligned for the next record, but
                     ' only the first part's vertices are reprojected and checked.
-                    For IsNull = 0 To numpts - 1
+                    For idx = 0 To numpts - 1
                         LocX = m_Shpreader.ReadDouble
                         LocY = m_Shpreader.ReadDouble
 
-                        If IsNull < intempty Then
+                        If idx < firstPartCount Then
                             If aTran Is Nothing = False Then
                                 aTran.X = LocX : aTran.Y = LocY
                                 aTran.Reverse()
@@ -379,7 +379,7 @@ Public Class frmBuildGseXML2
 
                             If LocX = 0 Or LocY = 0 Then
                                 If m_ExcludeList Is Nothing Then m_ExcludeList = New List(Of String)
-                                m_ExcludeList.Add(lL.ToString & ",XY = 0")
+                                m_ExcludeList.Add(iFeature.ToString & ",XY = 0")
                             End If
                         End If
 
