@@ -234,7 +234,7 @@ Public Class frmBuildGseXML
             Dim lat As Double
             Dim lng As Double
             Dim Pass = False
-            Dim iVer As Integer
+            Dim fileShapeType As Integer
             m_ExcludeList = Nothing
             Dim iCount As Integer = 0
             Dim bMultiParts As Boolean = False
@@ -276,8 +276,8 @@ Public Class frmBuildGseXML
                 ' five unused words, the file length and the version. The header is 100 bytes in
                 ' all.
                 br.ReadBytes(32)
-                iVer = br.ReadInt32
-                Select Case iVer
+                fileShapeType = br.ReadInt32
+                Select Case fileShapeType
                     Case 1, 11
                         AddtoLog("FeatureType", "Point", "info")
                     Case 5
@@ -292,12 +292,12 @@ Public Class frmBuildGseXML
                 ' number of records. A short .shp ends in an EndOfStreamException, and the Catch
                 ' closes the reader and returns False.
                 For i As Integer = 0 To FeatureCnt - 1
-                    If iVer = 1 Or iVer = 11 Then
+                    If fileShapeType = 1 Or fileShapeType = 11 Then
                         ' The 8-byte record header (record number and content length) is read as
                         ' one double only to move past it. The Int32 after it is the record's own
                         ' shape type.
                         Dim pnt As Double = br.ReadDouble
-                        Dim unk As Int32 = br.ReadInt32
+                        Dim recShapeType As Int32 = br.ReadInt32
                         lng = br.ReadDouble
                         lat = br.ReadDouble
                         ' With a .prj loaded, the range test runs on the Lng/Lat that Reverse
@@ -311,7 +311,7 @@ Public Class frmBuildGseXML
                         End If
                         ' PointZ records (type 11) carry Z and M after X/Y. Both are read only to
                         ' keep the stream aligned with the next record.
-                        If iVer = 11 Then
+                        If fileShapeType = 11 Then
                             pnt = br.ReadDouble
                             pnt = br.ReadDouble
                         End If
@@ -322,11 +322,11 @@ Public Class frmBuildGseXML
                         If lat < -90 Or lat > 90 Then
                             bLatLngErr = True
                         End If
-                    ElseIf iVer = 5 Or iVer = 3 Then
+                    ElseIf fileShapeType = 5 Or fileShapeType = 3 Then
                         ' Skips the same 8-byte record header as for points, then the shape type,
                         ' then a 32-byte bounding box before the part and point counts.
                         Dim pnt As String = br.ReadDouble
-                        Dim slen As Integer = br.ReadInt32
+                        Dim recShapeType As Integer = br.ReadInt32
                         br.ReadBytes(32)
                         Dim numparts As Int32 = br.ReadInt32
                         Dim numpoints As Int32 = br.ReadInt32
