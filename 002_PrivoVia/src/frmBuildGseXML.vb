@@ -1137,12 +1137,12 @@ Public Class frmBuildGseXML
             dt.Tables(1).AcceptChanges()
             dt.WriteXml(sTempGseXMLFile, XmlWriteMode.WriteSchema)
             If System.IO.File.Exists(sTempGseXMLFile) = True Then
-                Dim sPath As String
+                Dim sFileName As String
                 Dim sName As String
                 Dim sExt As String
-                GetFileName(sTempGseXMLFile, sPath, sExt)
+                GetFileName(sTempGseXMLFile, sFileName, sExt)
                 ' The published copy overwrites any earlier one in the web folder.
-                System.IO.File.Copy(sTempGseXMLFile, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & sPath, True)
+                System.IO.File.Copy(sTempGseXMLFile, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & sFileName, True)
             End If
             ' Build stays disabled after a run, so Connect must be pressed again.
             butBuild.Enabled = False

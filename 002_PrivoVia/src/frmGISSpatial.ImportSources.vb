@@ -365,12 +365,12 @@ Partial Public Class frmGISSpatial
                 .Multiselect = False
             End With
 
-            Dim path As String
+            Dim fileName As String
             Dim file As String = ""
             Dim ID As String = ""
             Dim dt As DataTable
             Dim ds As DataSet
-            Dim dbName As String
+            Dim folder As String
 
             If dlg.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
                 file = dlg.FileName
@@ -378,11 +378,11 @@ Partial Public Class frmGISSpatial
                 TextBox1.Text &= vbCrLf & "Opening " & file
 
                 'shp
-                GetFileName(file, path, dbName)
+                GetFileName(file, fileName, folder)
                 ' The copy gets the fixed name temp99 so the ODBC query below can use "temp99" as
                 ' its table name. Overwrite is on so a copy left from an earlier open is replaced.
-                System.IO.File.Copy(file, dbName & "temp99.shp", True)
-                file = dbName & "temp99.shp"
+                System.IO.File.Copy(file, folder & "temp99.shp", True)
+                file = folder & "temp99.shp"
                 tmpShp = file
 
                 file = txtShp.Text
@@ -391,9 +391,9 @@ Partial Public Class frmGISSpatial
                 file = file.ToLower.Replace(".shp", ".dbf")
 
                 'dbf
-                GetFileName(file, path, dbName)
-                System.IO.File.Copy(file, dbName & "temp99.dbf", True)
-                file = dbName & "temp99.dbf"
+                GetFileName(file, fileName, folder)
+                System.IO.File.Copy(file, folder & "temp99.dbf", True)
+                file = folder & "temp99.dbf"
                 ID = "temp99"
                 tmpDBF = file
 

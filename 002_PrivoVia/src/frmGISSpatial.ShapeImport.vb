@@ -632,14 +632,14 @@ Partial Public Class frmGISSpatial
         If txtINI.Tag Is Nothing Then Return
 
         Dim inifile As String = CType(txtINI.Tag, String)
-        Dim targetPath As String = ""
+        Dim iniName As String = ""
         Dim tmpPath As String = ""
         ' This write is not caught here, but failures in the copies below are ignored.
         IO.File.WriteAllText(inifile, txtINI.Text)
 
         Try
-            Call GetFileName(inifile, targetPath, tmpPath)
-            tmpPath = CheckforSlash(g_RootWebIDPath) & "SQLLayers\" & targetPath
+            Call GetFileName(inifile, iniName, tmpPath)
+            tmpPath = CheckforSlash(g_RootWebIDPath) & "SQLLayers\" & iniName
 
             IO.File.WriteAllText(tmpPath, txtINI.Text)
 
@@ -649,7 +649,7 @@ Partial Public Class frmGISSpatial
             tmpPath = CheckforSlash(g_RootWebIDPath) & "SQLLayers\Baselayers.lyr.ini"
 
             If IO.File.Exists(tmpPath) = False Then
-                Dim sini As String = "[baselayer1]" & vbCrLf & targetPath & vbCrLf & "[baselayer2]" & vbCrLf
+                Dim sini As String = "[baselayer1]" & vbCrLf & iniName & vbCrLf & "[baselayer2]" & vbCrLf
                 IO.File.WriteAllText(tmpPath, sini)
             End If
         Catch ex As Exception

@@ -21,8 +21,8 @@ Friend Class frmGsGoSearch
         End If
     End Sub
     Private Sub UpdateGSGOLayers()
-        Dim root As String
-        Dim filename As String
+        Dim sName As String
+        Dim sFolder As String
         Try
             Dim gseXML As Boolean = modGeoSyncGo.g_AllowXMLEdit
             Dim gseODBC As Boolean = modGeoSyncGo.g_AllowODBCEdit
@@ -39,11 +39,11 @@ Friend Class frmGsGoSearch
 
                 strPath = modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\" & lvi.Text
 
-                modGeoSyncGo.GetFileName(strPath, root, filename)
+                modGeoSyncGo.GetFileName(strPath, sName, sFolder)
 
                 ' The address search file and search.xml files are not refreshed. Every other
                 ' layer is rewritten from its ODBC source when its settings allow it.
-                If root.ToLower.EndsWith("addressgeosearch.gse") = False And root.ToLower.EndsWith("search.xml") = False Then
+                If sName.ToLower.EndsWith("addressgeosearch.gse") = False And sName.ToLower.EndsWith("search.xml") = False Then
 
                     Dim ds As New DataSet
                     ds.ReadXml(strPath)
@@ -398,11 +398,11 @@ Friend Class frmGsGoSearch
         For Each file As String In files
             ' The match is case-sensitive, so only names ending exactly in ".gse.xml" are offered.
             If file.EndsWith(".gse.xml") = True Then
-                Dim root As String
-                Dim filename As String
+                Dim sName As String
+                Dim sFolder As String
 
-                modGeoSyncGo.GetFileName(file, root, filename)
-                cboLayer.Items.Add(root)
+                modGeoSyncGo.GetFileName(file, sName, sFolder)
+                cboLayer.Items.Add(sName)
             End If
         Next
         DataGridView1.DataSource = m_DS.Tables(0)
