@@ -183,8 +183,8 @@ Public Class frmBuildGseXML
         DataGridView3.DataSource = Nothing
         If ofd.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
             Dim sName As String
-            Dim sExt As String
-            GetFileName(ofd.FileName, sName, sExt)
+            Dim sFolder As String
+            GetFileName(ofd.FileName, sName, sFolder)
             If m_Type = "MDB" Then
                 Dim dt As DataTable = GetListofMDBTables(ofd.FileName)
                 Dim frmPickTable As New frmPickTable
@@ -688,8 +688,8 @@ Public Class frmBuildGseXML
                         ' field; group. Index 5 (group) may be absent.
                         Dim s() As String = sTempText.Split(";")
                         Dim sName As String
-                        Dim sExt As String
-                        GetFileName(s(1), sName, sExt)
+                        Dim sFolder As String
+                        GetFileName(s(1), sName, sFolder)
                         txtTarget.Text = sName
                         If s.Length > 5 Then txtGroup.Text = s(5) Else txtGroup.Text = ""
                         DataGridView1.Rows(0).Cells(1).Value = s(2)
@@ -764,8 +764,8 @@ Public Class frmBuildGseXML
                         sR = Nothing
                         Dim s() As String = sTempText.Split(";")
                         Dim sName As String
-                        Dim sExt As String
-                        GetFileName(s(1), sName, sExt)
+                        Dim sFolder As String
+                        GetFileName(s(1), sName, sFolder)
                         txtTarget.Text = sName
                         If s.Length > 5 Then txtGroup.Text = s(5) Else txtGroup.Text = ""
                         DataGridView1.Rows(0).Cells(1).Value = s(2)
@@ -840,8 +840,8 @@ Public Class frmBuildGseXML
                     For Each line As String In st
                         Dim sODBCLine() As String = line.Split(";")
                         Dim sLineName As String
-                        Dim sLineExt As String
-                        GetFileName(sODBCLine(1), sLineName, sLineExt)
+                        Dim sLineFolder As String
+                        GetFileName(sODBCLine(1), sLineName, sLineFolder)
                         If sODBCLine.Length > 5 Then
                             Dim li As ListViewItem = ofrmODBC.ListView1.Items.Add(sLineName)
                             li.SubItems.Add(sODBCLine(5))
@@ -887,8 +887,8 @@ Public Class frmBuildGseXML
                 End If
                 m_MDBSettings(3) = ofrmODBC.ListView1.Items(m_ODBCIndex).SubItems(1).Text
                 Dim sName As String
-                Dim sExt As String
-                GetFileName(s(1), sName, sExt)
+                Dim sFolder As String
+                GetFileName(s(1), sName, sFolder)
                 txtTarget.Text = sName
                 txtFilter.Text = m_MDBSettings(3)
                 If s.Length > 6 Then txtGroup.Text = s(6)
@@ -1139,8 +1139,8 @@ Public Class frmBuildGseXML
             If System.IO.File.Exists(sTempGseXMLFile) = True Then
                 Dim sFileName As String
                 Dim sName As String
-                Dim sExt As String
-                GetFileName(sTempGseXMLFile, sFileName, sExt)
+                Dim sFolder As String
+                GetFileName(sTempGseXMLFile, sFileName, sFolder)
                 ' The published copy overwrites any earlier one in the web folder.
                 System.IO.File.Copy(sTempGseXMLFile, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & sFileName, True)
             End If

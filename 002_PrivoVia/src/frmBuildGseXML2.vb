@@ -48,7 +48,7 @@ Public Class frmBuildGseXML2
 
     Private Sub butBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butBrowse.Click
         Dim aOpen As New OpenFileDialog
-        Dim aODBC As New frmODBC : Dim aName As String : Dim aExt As String
+        Dim aODBC As New frmODBC : Dim aName As String : Dim aFolder As String
 
         txtFilter.Text = ""
         ' X and Y picks are forgotten whenever a new source is chosen.
@@ -174,7 +174,7 @@ Public Class frmBuildGseXML2
         DataGridView3.DataSource = Nothing
 
         If Not aOpen.ShowDialog = DialogResult.Cancel Then
-            GetFileName(aOpen.FileName, aName, aExt)
+            GetFileName(aOpen.FileName, aName, aFolder)
 
             If m_Type = "MDB" Then
                 Dim aList As DataTable = GetListofMDBTables(aOpen.FileName)
@@ -737,8 +737,8 @@ Public Class frmBuildGseXML2
                         Dim m_Str As String = r.ReadToEnd
                         r.Close() : r.Dispose() : r = Nothing
                         Dim aStr2() As String = m_Str.Split(";")
-                        Dim aName As String : Dim aExt As String
-                        GetFileName(aStr2(1), aName, aExt)
+                        Dim aName As String : Dim aFolder As String
+                        GetFileName(aStr2(1), aName, aFolder)
                         txtTarget.Text = aName
                         If aStr2.Length > 5 Then
                             txtGroup.Text = aStr2(5)
@@ -821,8 +821,8 @@ Public Class frmBuildGseXML2
                             Dim m_Str As String = r.ReadToEnd
                             r.Close() : r.Dispose() : r = Nothing
                             Dim aStr2() As String = m_Str.Split(";")
-                            Dim aName As String : Dim aExt As String
-                            GetFileName(aStr2(1), aName, aExt)
+                            Dim aName As String : Dim aFolder As String
+                            GetFileName(aStr2(1), aName, aFolder)
                             txtTarget.Text = aName
                             If aStr2.Length > 5 Then txtGroup.Text = aStr2(5) Else txtGroup.Text = ""
                             DataGridView1.Rows(0).Cells(1).Value = aStr2(2)
@@ -861,7 +861,7 @@ Public Class frmBuildGseXML2
             Dim pArr() As String = txtSourceFile.Text.Split("|")
 
             Dim aItem As ODBCConnection = txtSourceFile.Tag
-            Dim aName As String = "" : Dim aExt As String = ""
+            Dim aName As String = "" : Dim aFolder As String = ""
             ' Example: "ODBC:ROADS|DSN=gis" gives mTable "ROADS".
             mTable = Mid(pArr(0), 6)
             ' ODBC sources are always analysed as points (type 1), using the X and Y columns
@@ -908,7 +908,7 @@ Public Class frmBuildGseXML2
 
                     For Each afile2 In fileList
                         Dim aList() As String = afile2.Split(";")
-                        GetFileName(aList(1), aName, aExt)
+                        GetFileName(aList(1), aName, aFolder)
 
                         If aList.Length > 5 Then
                             aItem2 = aOdbc.ListView1.Items.Add(aName)
@@ -953,7 +953,7 @@ Public Class frmBuildGseXML2
                     m_ODBCIndex = aOdbc.ListView1.SelectedItems(0).Index
                 End If
                 m_MDBSettings(3) = aOdbc.ListView1.Items(m_ODBCIndex).SubItems(1).Text
-                GetFileName(aArr3(1), aName, aExt)
+                GetFileName(aArr3(1), aName, aFolder)
                 txtTarget.Text = aName
                 txtFilter.Text = m_MDBSettings(3)
                 If aArr3.Length > 6 Then txtGroup.Text = aArr3(6)
@@ -1222,8 +1222,8 @@ Public Class frmBuildGseXML2
 
         aImg.WriteXml(aOutput, XmlWriteMode.WriteSchema)
         If File.Exists(aOutput) Then
-            Dim aName As String : Dim aExt As String
-            GetFileName(aOutput, aName, aExt)
+            Dim aName As String : Dim aFolder As String
+            GetFileName(aOutput, aName, aFolder)
             ' The web copy keeps the layer's file name and overwrites any earlier copy.
             File.Copy(aOutput, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & aName, True)
         End If

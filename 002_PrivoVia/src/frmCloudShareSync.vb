@@ -13,9 +13,9 @@ Public Class frmCloudShareSync
 
     Friend Sub ReadPreferences()
         Dim strName As String
-        Dim strExt As String
+        Dim strFolder As String
         m_ShareFolder = labelPath.Text
-        GetFileName(m_ShareFolder, strName, strExt)
+        GetFileName(m_ShareFolder, strName, strFolder)
 
 
         Dim strPath As String = CheckforSlash(g_RootWebIDPath) & "Preferences"
@@ -77,9 +77,9 @@ Public Class frmCloudShareSync
 
     Private Sub butSyncShare_Click(sender As Object, e As EventArgs) Handles butSyncShare.Click
         Dim strName As String
-        Dim strExt As String
+        Dim strFolder As String
         m_ShareFolder = labelPath.Text
-        GetFileName(m_ShareFolder, strName, strExt)
+        GetFileName(m_ShareFolder, strName, strFolder)
 
 
         Dim strPath As String = CheckforSlash(g_RootWebIDPath) & "\Preferences"
@@ -335,9 +335,9 @@ Public Class frmCloudShareSync
 
     Private Sub butImport_Click(sender As Object, e As EventArgs) Handles butImport.Click
         Dim strName As String
-        Dim strExt As String
+        Dim strFolder As String
         m_ShareFolder = labelPath.Text
-        GetFileName(m_ShareFolder, strName, strExt)
+        GetFileName(m_ShareFolder, strName, strFolder)
 
 
         Dim strPath As String = CheckforSlash(g_RootWebIDPath) & "\Preferences"

@@ -12,7 +12,7 @@ Public Class frmExportImportMap
         Dim arrFileNames() As String
         Dim strFileName As String
         Dim strShortName As String
-        Dim strNoExtName As String
+        Dim strFolder As String
 
         If argIsExport = True Then
             m_Type = "export"
@@ -30,7 +30,7 @@ Public Class frmExportImportMap
                     ' searched.
                     arrFileNames = IO.Directory.GetFiles(CheckforSlash(strDatabasePath) & "GISDatabases", "*.mdf")
                     For Each strFileName In arrFileNames
-                        GetFileName(strFileName, strShortName, strNoExtName)
+                        GetFileName(strFileName, strShortName, strFolder)
                         CheckedListBox1.Items.Add(strShortName)
                     Next
                 Catch ex As Exception
@@ -47,7 +47,7 @@ Public Class frmExportImportMap
                 Try
                     arrFileNames = IO.Directory.GetFiles(CheckforSlash(strDatabasePath) & "GISDatabases", "*.mdf")
                     For Each strFileName In arrFileNames
-                        GetFileName(strFileName, strShortName, strNoExtName)
+                        GetFileName(strFileName, strShortName, strFolder)
                         CheckedListBox1.Items.Add(strShortName)
                     Next
                 Catch ex As Exception
