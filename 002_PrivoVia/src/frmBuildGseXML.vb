@@ -1162,9 +1162,9 @@ Public Class frmBuildGseXML
     ''' fixed point to the debug output.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim ileo As New clsEPSG9802
+        Dim transformer As New clsEPSG9802
 
-        With ileo
+        With transformer
             .SetParameters(0.48578331, -1.72787596, 0.49538262, 0.52854388, 0, 2000000, "foot_us")
             .SetEllipsoid("Clarke_1866")
 

@@ -1169,20 +1169,20 @@ Public Class frmBuildGseXML2
         aCmd = aCmd.TrimEnd("|")
         aList = aCmd.Split("|")
         Dim mOutput2 As String
-        Dim aReader As StreamWriter
+        Dim aWriter As StreamWriter
 
         If m_Type.ToLower = "mdb" Then
             mOutput2 = m_MDBSettings(0) & "." & m_MDBSettings(1) & ".gse.go"
-            aReader = New StreamWriter(mOutput2)
+            aWriter = New StreamWriter(mOutput2)
             ' This uses the same ";" layout that ConnectShp and ConnectMdb read back, with the
             ' field list first.
-            aReader.Write(aCmd & ";" & "" & aOutput & ";" & DataGridView1.Rows(0).Cells(1).Value & ";" & m_XYFields(0) & ";" & m_XYFields(1) & ";" & txtGroup.Text)
-            aReader.Close() : aReader.Dispose() : aReader = Nothing
+            aWriter.Write(aCmd & ";" & "" & aOutput & ";" & DataGridView1.Rows(0).Cells(1).Value & ";" & m_XYFields(0) & ";" & m_XYFields(1) & ";" & txtGroup.Text)
+            aWriter.Close() : aWriter.Dispose() : aWriter = Nothing
         ElseIf m_Type.ToLower = "shp" Then
             mOutput2 = txtSourceFile.Text & ".gse.go"
-            aReader = New StreamWriter(mOutput2)
-            aReader.Write(aCmd & ";" & "" & aOutput & ";" & DataGridView1.Rows(0).Cells(1).Value & ";" & m_XYFields(0) & ";" & m_XYFields(1) & ";" & txtGroup.Text)
-            aReader.Close() : aReader.Dispose() : aReader = Nothing
+            aWriter = New StreamWriter(mOutput2)
+            aWriter.Write(aCmd & ";" & "" & aOutput & ";" & DataGridView1.Rows(0).Cells(1).Value & ";" & m_XYFields(0) & ";" & m_XYFields(1) & ";" & txtGroup.Text)
+            aWriter.Close() : aWriter.Dispose() : aWriter = Nothing
         ElseIf m_Type.ToLower = "odbc" Then
             mOutput2 = CheckforSlash(g_RootData) & "common\odbclookup"
             CreateFolder(mOutput2)

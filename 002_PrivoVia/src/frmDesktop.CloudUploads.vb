@@ -171,7 +171,7 @@ Partial Public Class frmDesktop
 
             Dim xName As String
             Dim xRelative As String
-            Dim xterr As Integer
+            Dim xFileCount As Integer
 
             Dim xRepWasSent As Boolean = False
             ' insp_sent must exist before a sent report is copied into it.
@@ -182,7 +182,7 @@ Partial Public Class frmDesktop
               Try
 
                 GetFileName(xinspfile, xName, xRelative)
-                xterr += 1
+                xFileCount += 1
 
                 'read xml to get the formID need to validate report exists, also need to pass deviceID
                 Dim xDS As New DataSet

@@ -245,8 +245,8 @@ Partial Public Class frmDesktop
         Dim fEdit As Boolean = False
         Dim fRequired As Boolean = False
         Dim FieldAlias As String = ""
-        Dim rty As String = ""
-        rty = modGeoSyncGo.GetODBCFieldOption2(CS, argRow.Cells(0).Value, fEdit, fRequired, FieldAlias)
+        Dim sFieldOption As String = ""
+        sFieldOption = modGeoSyncGo.GetODBCFieldOption2(CS, argRow.Cells(0).Value, fEdit, fRequired, FieldAlias)
         ' Only fields reported as editable open the dialog.
         If Not fEdit Then
             Exit Sub
@@ -256,7 +256,7 @@ Partial Public Class frmDesktop
 
         ' The stored option is matched in lower case. Any text that is not one of these tokens is
         ' treated as a user list (option 6) and shown as is.
-        Select Case rty.ToLower
+        Select Case sFieldOption.ToLower
             Case ""
                 frm.fOption = 0
                 frm.RadioButton7.Checked = True
@@ -287,7 +287,7 @@ Partial Public Class frmDesktop
             Case Else
                 frm.fOption = 6
                 frm.RadioButton6.Checked = True
-                frm.txtList.Text = rty
+                frm.txtList.Text = sFieldOption
         End Select
 
 
@@ -296,32 +296,32 @@ Partial Public Class frmDesktop
         ' On cancel nothing is written.
         If frm.Cancel = False Then
             ' The tokens here must match the ones read above, or a saved option will not load back
-            ' as the same choice. An option number not listed leaves rty as it was read, so only
+            ' as the same choice. An option number not listed leaves sFieldOption as it was read, so only
             ' the alias changes.
             Select Case frm.fOption
                 Case 0
-                    rty = ""
+                    sFieldOption = ""
                 Case 1
-                    rty = "<pickfile>"
+                    sFieldOption = "<pickfile>"
                 Case 2
-                    rty = "<pickfolder>"
+                    sFieldOption = "<pickfolder>"
                 Case 3
-                    rty = "<pickstreet>"
+                    sFieldOption = "<pickstreet>"
                 Case 4
-                    rty = "<pickintersection>"
+                    sFieldOption = "<pickintersection>"
                 Case 5
-                    rty = "<pickaddress>"
+                    sFieldOption = "<pickaddress>"
                 Case 7
-                    rty = "<getlocation>"
+                    sFieldOption = "<getlocation>"
                 Case 6
-                    rty = frm.txtList.Text
+                    sFieldOption = frm.txtList.Text
                 Case 8
-                    rty = "<comment>"
+                    sFieldOption = "<comment>"
                 Case 9
-                    rty = "<pickdate>"
+                    sFieldOption = "<pickdate>"
             End Select
             FieldAlias = frm.txtAlias.Text
-            modGeoSyncGo.UpdateODBCFieldOption2(CS, argRow.Cells(0).Value, rty, FieldAlias)
+            modGeoSyncGo.UpdateODBCFieldOption2(CS, argRow.Cells(0).Value, sFieldOption, FieldAlias)
         End If
         frm.Dispose()
         frm = Nothing
