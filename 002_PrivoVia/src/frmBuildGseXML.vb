@@ -1097,8 +1097,7 @@ Public Class frmBuildGseXML
             ElseIf m_Type.ToLower = "odbc" Then
                 Dim sODBCFolder As String = CheckforSlash(g_RootData) & "common\odbclookup"
                 CreateFolder(sODBCFolder)
-                Dim ts1 As String = m_MDBSettings(0)
-                Dim sarr1() As String = ts1.Split(";")
+                Dim sarr1() As String = m_MDBSettings(0).Split(";")
 
                 ' Must match the path ConnectODBC wrote. ReadAllLines throws if the file is
                 ' missing, and only the line at m_ODBCIndex is replaced.

@@ -96,8 +96,7 @@ Partial Public Class frmGISSpatial
             Try
                 If Not geo Is Nothing Then
                     ' Each entry is converted with the type of its own row, kept in ggList.
-                    Dim t As String = GetGeomList(ggList(c - 1).ToLower, geo)
-                    m_sList(c - 1) = t
+                    m_sList(c - 1) = GetGeomList(ggList(c - 1).ToLower, geo)
                 Else
                     m_sList(c - 1) = Nothing
                 End If
