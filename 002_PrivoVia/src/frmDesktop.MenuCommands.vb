@@ -258,34 +258,34 @@ Partial Public Class frmDesktop
         ' treated as a user list (option 6) and shown as is.
         Select Case sFieldOption.ToLower
             Case ""
-                frm.fOption = 0
+                frm.fOption = enuFieldOpts.none
                 frm.RadioButton7.Checked = True
             Case "<pickfile>"
-                frm.fOption = 1
+                frm.fOption = enuFieldOpts.pickfile
                 frm.RadioButton7.Checked = True
             Case "<pickfolder>"
-                frm.fOption = 2
+                frm.fOption = enuFieldOpts.pickfolder
                 frm.RadioButton2.Checked = True
             Case "<pickstreet>"
-                frm.fOption = 3
+                frm.fOption = enuFieldOpts.pickstreet
                 frm.RadioButton3.Checked = True
             Case "<pickintersection>"
-                frm.fOption = 4
+                frm.fOption = enuFieldOpts.pickintersection
                 frm.RadioButton4.Checked = True
             Case "<pickaddress>"
-                frm.fOption = 5
+                frm.fOption = enuFieldOpts.pickaddress
                 frm.RadioButton5.Checked = True
             Case "<getlocation>"
-                frm.fOption = 7
+                frm.fOption = enuFieldOpts.getlocation
                 frm.RadioButton8.Checked = True
             Case "<pickdate>"
-                frm.fOption = 9
+                frm.fOption = enuFieldOpts.pickdate
                 frm.RadioButton10.Checked = True
             Case "<comment>"
-                frm.fOption = 8
+                frm.fOption = enuFieldOpts.comment
                 frm.RadioButton9.Checked = True
             Case Else
-                frm.fOption = 6
+                frm.fOption = enuFieldOpts.list
                 frm.RadioButton6.Checked = True
                 frm.txtList.Text = sFieldOption
         End Select
@@ -299,25 +299,25 @@ Partial Public Class frmDesktop
             ' as the same choice. An option number not listed leaves sFieldOption as it was read, so only
             ' the alias changes.
             Select Case frm.fOption
-                Case 0
+                Case enuFieldOpts.none
                     sFieldOption = ""
-                Case 1
+                Case enuFieldOpts.pickfile
                     sFieldOption = "<pickfile>"
-                Case 2
+                Case enuFieldOpts.pickfolder
                     sFieldOption = "<pickfolder>"
-                Case 3
+                Case enuFieldOpts.pickstreet
                     sFieldOption = "<pickstreet>"
-                Case 4
+                Case enuFieldOpts.pickintersection
                     sFieldOption = "<pickintersection>"
-                Case 5
+                Case enuFieldOpts.pickaddress
                     sFieldOption = "<pickaddress>"
-                Case 7
+                Case enuFieldOpts.getlocation
                     sFieldOption = "<getlocation>"
-                Case 6
+                Case enuFieldOpts.list
                     sFieldOption = frm.txtList.Text
-                Case 8
+                Case enuFieldOpts.comment
                     sFieldOption = "<comment>"
-                Case 9
+                Case enuFieldOpts.pickdate
                     sFieldOption = "<pickdate>"
             End Select
             FieldAlias = frm.txtAlias.Text

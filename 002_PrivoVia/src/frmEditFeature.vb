@@ -119,37 +119,37 @@ Public Class frmEditFeature
             ff.SetColumn(sender.parent.text, "list", sender.parent.text)
             ff.txtAlias.Text = [Alias]
             ' Option tokens map to fOption codes here and back again below. Both Select blocks
-            ' must list the same pairs; 6 means a free comma list kept in txtList.
+            ' must list the same pairs; list means a free comma list kept in txtList.
             Select Case FieldOption.ToLower
                 Case ""
-                    ff.fOption = 0
+                    ff.fOption = enuFieldOpts.none
                     ff.RadioButton7.Checked = True
                 Case "<pickfile>"
-                    ff.fOption = 1
+                    ff.fOption = enuFieldOpts.pickfile
                     ff.RadioButton7.Checked = True
                 Case "<pickfolder>"
-                    ff.fOption = 2
+                    ff.fOption = enuFieldOpts.pickfolder
                     ff.RadioButton2.Checked = True
                 Case "<pickstreet>"
-                    ff.fOption = 3
+                    ff.fOption = enuFieldOpts.pickstreet
                     ff.RadioButton3.Checked = True
                 Case "<pickintersection>"
-                    ff.fOption = 4
+                    ff.fOption = enuFieldOpts.pickintersection
                     ff.RadioButton4.Checked = True
                 Case "<pickaddress>"
-                    ff.fOption = 5
+                    ff.fOption = enuFieldOpts.pickaddress
                     ff.RadioButton5.Checked = True
                 Case "<getlocation>"
-                    ff.fOption = 7
+                    ff.fOption = enuFieldOpts.getlocation
                     ff.RadioButton8.Checked = True
                 Case "<pickdate>"
-                    ff.fOption = 9
+                    ff.fOption = enuFieldOpts.pickdate
                     ff.RadioButton10.Checked = True
                 Case "<comment>"
-                    ff.fOption = 8
+                    ff.fOption = enuFieldOpts.comment
                     ff.RadioButton9.Checked = True
                 Case Else
-                    ff.fOption = 6
+                    ff.fOption = enuFieldOpts.list
                     ff.RadioButton6.Checked = True
                     ff.txtList.Text = FieldOption
             End Select
@@ -157,25 +157,25 @@ Public Class frmEditFeature
             If Not ff.Cancel Then
                 Select Case ff.fOption
                     'field option
-                    Case 0
+                    Case enuFieldOpts.none
                         FieldOption = ""
-                    Case 1
+                    Case enuFieldOpts.pickfile
                         FieldOption = "<pickfile>"
-                    Case 2
+                    Case enuFieldOpts.pickfolder
                         FieldOption = "<pickfolder>"
-                    Case 3
+                    Case enuFieldOpts.pickstreet
                         FieldOption = "<pickstreet>"
-                    Case 4
+                    Case enuFieldOpts.pickintersection
                         FieldOption = "<pickintersection>"
-                    Case 5
+                    Case enuFieldOpts.pickaddress
                         FieldOption = "<pickaddress>"
-                    Case 7
+                    Case enuFieldOpts.getlocation
                         FieldOption = "<getlocation>"
-                    Case 6
+                    Case enuFieldOpts.list
                         FieldOption = ff.txtList.Text
-                    Case 8
+                    Case enuFieldOpts.comment
                         FieldOption = "<comment>"
-                    Case 9
+                    Case enuFieldOpts.pickdate
                         FieldOption = "<pickdate>"
                 End Select
                 [Alias] = ff.txtAlias.Text
