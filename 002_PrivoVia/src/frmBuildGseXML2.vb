@@ -886,25 +886,24 @@ Public Class frmBuildGseXML2
                 AddtoLog("Passed", "", "pass")
                 CreateLookupGrid(ColList)
                 butBuild.Enabled = True
-                Dim aArr2 As String = m_MDBSettings(0)
-                Dim aSource() As String = aArr2.Split(";")
-                Dim aName7 As String = ""
-                aName7 = CheckforSlash(g_RootData) & "common\odbclookup\"
+                Dim aSource() As String = m_MDBSettings(0).Split(";")
+                Dim aLookupFile As String = ""
+                aLookupFile = CheckforSlash(g_RootData) & "common\odbclookup\"
                 CreateFolder(CheckforSlash(g_RootData) & "common\odbclookup")
 
                 ' aSource(0) is "DSN=name" because the connection string is built with DSN first.
                 ' DSN "gis" and table ROADS give "gis.ROADS.gse.go". Both this line and butBuild
                 ' depend on that order.
-                aName7 = aName7 & Mid(aSource(0), 5) & "." & m_MDBSettings(1) & ".gse.go"
+                aLookupFile = aLookupFile & Mid(aSource(0), 5) & "." & m_MDBSettings(1) & ".gse.go"
 
                 Dim aOdbc As New frmBuildODBC
                 Dim aItem2 As ListViewItem
-                If File.Exists(aName7) = False Then
+                If File.Exists(aLookupFile) = False Then
                     aItem2 = aOdbc.ListView1.Items.Add(m_MDBSettings(1) & ".gse.xml")
                     aItem2.SubItems.Add("")
                     aItem2.SubItems.Add("")
                 Else
-                    Dim fileList() As String = File.ReadAllLines(aName7)
+                    Dim fileList() As String = File.ReadAllLines(aLookupFile)
 
                     For Each afile2 In fileList
                         Dim aList() As String = afile2.Split(";")
@@ -943,7 +942,7 @@ Public Class frmBuildGseXML2
                         aStr(i) = .Items(i).SubItems(2).Text & ";" & CheckforSlash(g_RootData) & "_GeoSearchLayers\" & .Items(i).Text & ";" & aLink & ";" & m_XYFields(0) & ";" & m_XYFields(1) & ";" & .Items(i).SubItems(1).Text & aGroup
                     End With
                 Next
-                File.WriteAllLines(aName7, aStr)
+                File.WriteAllLines(aLookupFile, aStr)
 
                 Dim aArr3() As String = aStr(0).Split(";")
                 m_ODBCIndex = 0
@@ -1186,8 +1185,7 @@ Public Class frmBuildGseXML2
         ElseIf m_Type.ToLower = "odbc" Then
             mOutput2 = CheckforSlash(g_RootData) & "common\odbclookup"
             CreateFolder(mOutput2)
-            Dim aArr2 As String = m_MDBSettings(0)
-            Dim aSource() As String = aArr2.Split(";")
+            Dim aSource() As String = m_MDBSettings(0).Split(";")
             mOutput2 = mOutput2 & "\" & Mid(aSource(0), 5) & "." & m_MDBSettings(1) & ".gse.go"
             ' The lookup file written by ConnectODBC is read here, and only the line at
             ' m_ODBCIndex is replaced. For ODBC the filter comes before the group.
