@@ -567,7 +567,7 @@ Partial Public Class frmDesktop
             LoadManagerPreferences99()
             LoadProjectSettings()
 
-            Dim lProjection As String
+            Dim lActive As String
             txtAddressSearch.Tag = Nothing
             Try
                 ' From the first geosearch row, "source" is copied unless it starts with "<",
@@ -578,7 +578,7 @@ Partial Public Class frmDesktop
                 If Not lFile.StartsWith("<") Then
                     File.Copy(lFile, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\AddressGeoSearch.gse", True)
                 End If
-                lProjection = CStr(lTable.Rows(0).Item("active"))
+                lActive = CStr(lTable.Rows(0).Item("active"))
                 txtAddressSearch.Tag = lTable.Rows(0).Item("projection")
             Catch ex As Exception
 
@@ -595,7 +595,7 @@ Partial Public Class frmDesktop
                 End If
 
             Else
-                If lProjection.ToLower = "true" Then
+                If lActive.ToLower = "true" Then
                     panGs.Visible = True
                 Else
                     panGs.Visible = False
