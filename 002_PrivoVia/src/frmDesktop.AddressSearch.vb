@@ -372,21 +372,21 @@ Partial Public Class frmDesktop
         If IO.File.Exists(g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.rdsearch.xml") Then
             'We only want the street minus the number
             Dim iWord As Integer
-            Dim argStreet As String = ""
-            Dim argNumber As Integer
+            Dim sStreet As String = ""
+            Dim houseNumber As Integer
             ' The first word must parse as an Integer to count as the house number. "120 Main St"
             ' gives number 120 and street "Main St"; "Main St" gives number 0 and the whole text.
             Dim sPhrase() As String = txtAddressSearch.Text.Split(" ")
             Try
-                argNumber = CType(sPhrase(0), Integer)
+                houseNumber = CType(sPhrase(0), Integer)
                 For iWord = 1 To sPhrase.Length - 1
-                    argStreet &= " " & sPhrase(iWord)
+                    sStreet &= " " & sPhrase(iWord)
                 Next
-                argStreet = argStreet.Trim
+                sStreet = sStreet.Trim
             Catch ex As Exception
-                argNumber = 0
-                argStreet = txtAddressSearch.Text
-                argStreet = argStreet.Trim
+                houseNumber = 0
+                sStreet = txtAddressSearch.Text
+                sStreet = sStreet.Trim
             End Try
 
             Dim ds As New DataSet
@@ -395,7 +395,7 @@ Partial Public Class frmDesktop
             ' Case-insensitive prefix match on rdfid. The query is lazy, so it is evaluated again
             ' by each loop below.
             Dim mSearch4 = From mR In ds.Tables("fids").Rows _
-                  Where ((TestSearch(mR("rdfid"), FixNames(argStreet))))
+                  Where ((TestSearch(mR("rdfid"), FixNames(sStreet))))
 
             Dim dtTable As DataTable
             If DataGridView2.DataSource Is Nothing Then
@@ -420,14 +420,14 @@ Partial Public Class frmDesktop
             ' sets.
             Dim iRoads As Integer = dtTable.Rows.Count
             ' With no number, only the whole-road ranges below are listed.
-            If argNumber <> 0 Then
+            If houseNumber <> 0 Then
                 For Each drRDS As DataRow In mSearch4
-                    If ValidRDFID(drRDS, argNumber) Then
+                    If ValidRDFID(drRDS, houseNumber) Then
                         Dim iMatches As Integer
                         iMatches += 1
-                        Dim argRDFID As String = drRDS("rdfid")
+                        Dim sRDFID As String = drRDS("rdfid")
                         Dim mSearch1 = From mR In ds.Tables("points").Rows _
-                           Where (mR("rdfid").ToString = argRDFID)
+                           Where (mR("rdfid").ToString = sRDFID)
 
                         'Look for a gsnum range that includes our number to find and give it to us
                         Dim iRW As Integer = 0
@@ -442,10 +442,10 @@ Partial Public Class frmDesktop
                         ' or above the number, so the points for one rdfid must be listed in
                         ' ascending gsnum order.
                         For Each drRW As DataRow In mSearch1
-                            If argNumber <= drRW("gsnum") Then
+                            If houseNumber <= drRW("gsnum") Then
                                 'We know count,xlong,ylat exist because we created the data
                                 iHigh = drRW("gsnum")
-                                drD("result") = argNumber.ToString & " " & drRW("gsstreet")
+                                drD("result") = houseNumber.ToString & " " & drRW("gsstreet")
                                 drD("lat") = drRW("ylat")
                                 drD("lng") = drRW("xlong")
                                 drD("fid") = iRoads
@@ -458,8 +458,8 @@ Partial Public Class frmDesktop
                                 ' ylat) and this one. "/" gives a fractional ratio, not integer
                                 ' division. Example: previous gsnum 100 at x=-85.10, this gsnum
                                 ' 200 at x=-85.20, number 150 gives ratio 0.5 and x=-85.15.
-                                drD("lng") = xlong + (((argNumber - iLow) / numSteps) * (drRW("xlong") - xlong))
-                                drD("lat") = ylat + (((argNumber - iLow) / numSteps) * (drRW("ylat") - ylat))
+                                drD("lng") = xlong + (((houseNumber - iLow) / numSteps) * (drRW("xlong") - xlong))
+                                drD("lat") = ylat + (((houseNumber - iLow) / numSteps) * (drRW("ylat") - ylat))
                                 End If
                                 dtTable.Rows.Add(drD)
                                 Exit For

@@ -200,38 +200,38 @@ Partial Public Class frmGISSpatial
         If System.IO.File.Exists(sRoot & "\Templates\_GISTemplate.lyr.ini") = True Then
             ' Found Template
             Dim lyrini As String = Me.m_DBAlias & "." & Me.txtName.Text & ".lyr.ini"
-            Dim s2 As String
-            s2 = System.IO.File.ReadAllText(sRoot & "\Templates\_GISTemplate.lyr.ini")
-            s2 = s2.Replace("<LAYERNAME>", Me.txtName.Text)
-            s2 = s2.Replace("<LAYERNAME>", Me.txtName.Text)
+            Dim sIni As String
+            sIni = System.IO.File.ReadAllText(sRoot & "\Templates\_GISTemplate.lyr.ini")
+            sIni = sIni.Replace("<LAYERNAME>", Me.txtName.Text)
+            sIni = sIni.Replace("<LAYERNAME>", Me.txtName.Text)
             Select Case Me.m_DBAlias.ToLower
                 Case "gsdb"
-                    s2 = s2.Replace("<CONNECTION>", "GEOSYNCGOCLOUD")
+                    sIni = sIni.Replace("<CONNECTION>", "GEOSYNCGOCLOUD")
                 Case "gisspatial"
-                    s2 = s2.Replace("<CONNECTION>", "GISSPATIAL")
+                    sIni = sIni.Replace("<CONNECTION>", "GISSPATIAL")
                 Case Else
-                    s2 = s2.Replace("<CONNECTION>", Me.cboLocalDB.Text)
+                    sIni = sIni.Replace("<CONNECTION>", Me.cboLocalDB.Text)
             End Select
-            s2 = s2.Replace("<LAYERTABLE>", Me.txtID.Text)
+            sIni = sIni.Replace("<LAYERTABLE>", Me.txtID.Text)
 
             ' Any other type leaves the <LAYERTYPE> placeholder in the text.
             Select Case cboWfType.Text.ToUpper
                 Case "LYRPOLYLINE"
-                    s2 = s2.Replace("<LAYERTYPE>", "POLYLINE")
+                    sIni = sIni.Replace("<LAYERTYPE>", "POLYLINE")
                 Case "LYRPOLYGON"
-                    s2 = s2.Replace("<LAYERTYPE>", "POLYGON")
+                    sIni = sIni.Replace("<LAYERTYPE>", "POLYGON")
                 Case "LYRPOINT"
-                    s2 = s2.Replace("<LAYERTYPE>", "POINT")
+                    sIni = sIni.Replace("<LAYERTYPE>", "POINT")
             End Select
             ' An existing layer file wins. The filled template is discarded and the file is
             ' rewritten with its own content.
             If System.IO.File.Exists(sRoot & "\" & lyrini) = True Then
-                s2 = System.IO.File.ReadAllText(sRoot & "\" & lyrini)
+                sIni = System.IO.File.ReadAllText(sRoot & "\" & lyrini)
             End If
-            System.IO.File.WriteAllText(sRoot & "\" & lyrini, s2)
+            System.IO.File.WriteAllText(sRoot & "\" & lyrini, sIni)
             ' Tag keeps the full file path for later use.
             Me.txtINI.Tag = sRoot & "\" & lyrini
-            Me.txtINI.Text = s2
+            Me.txtINI.Text = sIni
         End If
     End Sub
 
