@@ -1,6 +1,5 @@
 ''' <summary>
 ''' The kinds of pick option a column can carry in the field-options table (GsGoFieldOptions).
-''' The numbers are the ones frmEditFeature and frmDesktop assign to fOption directly.
 ''' </summary>
 Friend Enum enuFieldOpts
     none = 0

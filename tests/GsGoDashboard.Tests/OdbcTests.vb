@@ -33,7 +33,7 @@ Public Class OdbcTests
         Run("INSERT INTO GsGoFieldOptions (GsFieldName, GsFieldOption, WebID) VALUES (?, ?, ?)", "roof", "NA;NA,Hip;Hip", "template")
         Run("INSERT INTO GsGoFieldOptions (GsFieldName, GsFieldOption, WebID) VALUES (?, ?, ?)", "wall", "NA;NA", "web1")
 
-        ' The template options, as frmLogon reads them (002 frmLogon.OpenProject.vb:181).
+        ' The template options, as frmLogon reads them (002 frmLogon.Logon).
         Dim cn As New clsCN
         Dim ds As DataSet = cn.modGetOdbcDataSet(CS, "select * from gsgofieldoptions where webid = 'template'", "gsgo", "")
 
@@ -68,7 +68,7 @@ Public Class OdbcTests
         lNew("description") = "flood"
         da.Update(ds, "event")
 
-        ' Read back as SetEMEventID reads it (002 modGeoSyncGo.vb:325): active compares with True.
+        ' Read back as SetEMEventID reads it (002 modGeoSyncGo.SetEMEventID): active compares with True.
         Dim lActive As New List(Of String)
         For Each dr As DataRow In cn.modGetOdbcDataSet(CS, "select * from tblevent_id", "tblevent_id", "").Tables(0).Rows
             If dr("active") = True Then lActive.Add(dr("event_id"))

@@ -39,7 +39,7 @@ public class clsEPSG9802Tests
     [Fact]
     public void EpsgExample_ForwardAndReverse_AsTheHiddenButtonSetsItUp()
     {
-        // The parameters as frmBuildGseXML.vb:1153-1154 passes them (radians, rounded to 1e-8).
+        // The parameters as frmBuildGseXML's Button1_Click passes them (radians, rounded to 1e-8).
         var tran = new clsEPSG9802();
         tran.SetParameters(0.48578331, -1.72787596, 0.49538262, 0.52854388, 0, 2000000, "foot_us");
         tran.SetEllipsoid("Clarke_1866");

@@ -368,10 +368,10 @@ Public Class EditingTests
 #Region "frmRazorPreview"
     <Fact>
     Public Sub RazorPreview_RendersThePrintTemplateWithTheFeaturesValues()
-        ' The program reads Templates\Custom.cshtml from its working folder (frmRazorPreview.vb:173).
+        ' The program reads Templates\Custom.cshtml from its working folder (frmRazorPreview.RazorPreview).
         Directory.CreateDirectory(Path.Combine(m_Folder, "Templates"))
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "Custom.cshtml"), Path.Combine(m_Folder, "Templates", "Custom.cshtml"))
-        ' Its page also goes to c:\temp\test.html (frmRazorPreview.vb:186): under MONO_IOMAP=all the
+        ' Its page also goes to c:\temp\test.html (frmRazorPreview.RazorPreview): under MONO_IOMAP=all the
         ' folder "c:/temp" of the working folder, which must exist.
         Directory.CreateDirectory(Path.Combine(m_Folder, "c:", "temp"))
         ' A template as frmBuildTemplate saves it: one section, one column, two fields.
