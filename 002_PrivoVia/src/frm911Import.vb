@@ -56,21 +56,21 @@ Partial Public Class frm911Import
         ShowWorkingGo(True, "Checking Connection")
         Application.DoEvents()
         Try
-            Dim mfnd As Boolean = False
+            Dim odbcFound As Boolean = False
             m_Transformer = Nothing
             Button2.Enabled = False
             With ListBox1
                 .Items.Clear()
                 .Items.Add("Start Connect Test...")
-                mfnd = False
+                odbcFound = False
                 ' If several entries match, the last one wins. The DSN match ignores case.
                 For Each mOdbc As ODBCConnection In g_ODBCList
                     If (mOdbc.DSN.ToLower = "gsgocmcloud") Then
-                        mfnd = True
+                        odbcFound = True
                         m_ODBC = mOdbc
                     End If
                 Next
-                If mfnd Then
+                If odbcFound Then
                     .Items.Add("ODBC information found...")
                 Else
                     .Items.Add("Could not find ODBC information...")
@@ -499,33 +499,33 @@ Partial Public Class frm911Import
     End Sub
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Try
-            Dim mfnc As String = m_Root & "\_tools\rds.dbf"
-            If File.Exists(mfnc) Then
-                File.Copy(mfnc, mfnc & ".bak", True)
+            Dim dbfPath As String = m_Root & "\_tools\rds.dbf"
+            If File.Exists(dbfPath) Then
+                File.Copy(dbfPath, dbfPath & ".bak", True)
             End If
-            CreateDBF(mfnc, "rds.dbf", DataGridView1)
+            CreateDBF(dbfPath, "rds.dbf", DataGridView1)
             ' Saved with its schema so that FindColumnMatch can reload these mappings the next
             ' time Connect is pressed.
-            m_RdsDS.WriteXml(mfnc & ".xml", XmlWriteMode.WriteSchema)
-            Dim mini As String = ""
+            m_RdsDS.WriteXml(dbfPath & ".xml", XmlWriteMode.WriteSchema)
+            Dim iniText As String = ""
             For Each mDr As DataRow In m_RdsDS.Tables(0).Rows
                 If Not IsDBNull(mDr(3)) Then
                     If mDr(3) <> "" Then
                         ' Each mapped field becomes a section naming its source, e.g. export
                         ' "STNAME" from "FullName" gives "[STNAME]", then "FullName" on the next
                         ' line.
-                        mini = mini & "[" & mDr(3) & "]" & vbCrLf & mDr(0) & vbCrLf
+                        iniText = iniText & "[" & mDr(3) & "]" & vbCrLf & mDr(0) & vbCrLf
                     End If
                 End If
             Next
             modGeoSyncGo.DeleteFile2(m_Root & "\_tools\rds.ini")
-            File.WriteAllText(m_Root & "\_tools\rds.ini", mini)
+            File.WriteAllText(m_Root & "\_tools\rds.ini", iniText)
             ' The shared tools ini is backed up and replaced by a single command section. The
             ' external tool, started with the project root as its argument, reads that section.
             File.Copy(m_Root & "\_tools\GSPro911Tools.ini", m_Root & "\_tools\GSPro911Tools.ini.bak", True)
-            mini = "[ROADS-UPDATE]" & vbCrLf
-            mini = mini & "CAD Export (Road)"
-            File.WriteAllText(m_Root & "\_tools\GSPro911Tools.ini", mini)
+            iniText = "[ROADS-UPDATE]" & vbCrLf
+            iniText = iniText & "CAD Export (Road)"
+            File.WriteAllText(m_Root & "\_tools\GSPro911Tools.ini", iniText)
             Dim myPInfo As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo
             myPInfo.FileName = m_GsProgram
             myPInfo.Arguments = m_Root
@@ -600,28 +600,28 @@ Partial Public Class frm911Import
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Try
-            Dim mfnc As String = m_Root & "\_tools\adr.dbf"
-            If File.Exists(mfnc) Then
-                File.Copy(mfnc, mfnc & ".bak", True)
+            Dim dbfPath As String = m_Root & "\_tools\adr.dbf"
+            If File.Exists(dbfPath) Then
+                File.Copy(dbfPath, dbfPath & ".bak", True)
             End If
-            CreateDBF(mfnc, "adr.dbf", DataGridView2)
+            CreateDBF(dbfPath, "adr.dbf", DataGridView2)
 
-            m_AdrDS.WriteXml(mfnc & ".xml", XmlWriteMode.WriteSchema)
-            Dim mini As String = ""
+            m_AdrDS.WriteXml(dbfPath & ".xml", XmlWriteMode.WriteSchema)
+            Dim iniText As String = ""
             For Each mDr As DataRow In m_AdrDS.Tables(0).Rows
                 If Not IsDBNull(mDr(3)) Then
                     If mDr(3) <> "" Then
-                        mini = mini & "[" & mDr(3) & "]" & vbCrLf & mDr(0) & vbCrLf
+                        iniText = iniText & "[" & mDr(3) & "]" & vbCrLf & mDr(0) & vbCrLf
                     End If
                 End If
             Next
             modGeoSyncGo.DeleteFile2(m_Root & "\_tools\adr.ini")
-            File.WriteAllText(m_Root & "\_tools\adr.ini", mini)
+            File.WriteAllText(m_Root & "\_tools\adr.ini", iniText)
             File.Copy(m_Root & "\_tools\GSPro911Tools.ini", m_Root & "\_tools\GSPro911Tools.ini.bak", True)
             ' Same sequence as the roads export, with the address command section instead.
-            mini = "[ADDRESS-UPDATE]" & vbCrLf
-            mini = mini & "Export CAD (Address)"
-            File.WriteAllText(m_Root & "\_tools\GSPro911Tools.ini", mini)
+            iniText = "[ADDRESS-UPDATE]" & vbCrLf
+            iniText = iniText & "Export CAD (Address)"
+            File.WriteAllText(m_Root & "\_tools\GSPro911Tools.ini", iniText)
             Dim myPInfo As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo
             myPInfo.FileName = m_GsProgram
             myPInfo.Arguments = m_Root

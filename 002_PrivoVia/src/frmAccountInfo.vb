@@ -163,20 +163,20 @@ Public Class frmAccountInfo
     ''' two checked messages, the first two rows are filled and the third stays as it was.
     ''' </summary>
     Private Sub GetCheckMessagesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetCheckMessagesToolStripMenuItem.Click
-        Dim fBla As Boolean = False
+        Dim isFree As Boolean = False
         For Each r As DataGridViewRow In DataGridView1.Rows
-            fBla = False
+            isFree = False
             If r.Cells(1).Value Is Nothing Then
-                fBla = True
+                isFree = True
             Else
                 If r.Cells(1).Value.ToString.Contains("*") Then
-                    fBla = True
+                    isFree = True
                 End If
                 If r.Cells(1).Value.ToString = "" Then
-                    fBla = True
+                    isFree = True
                 End If
             End If
-            If fBla = True Then
+            If isFree = True Then
                 For Each li As ListViewItem In ListView1.Items
                     If li.Checked Then
                         r.Cells(1).Value = li.Text
