@@ -604,33 +604,33 @@ Public Class clsExportShapeFile
     ''' </summary>
     Private Sub WriteShapeFileMainHeader()
 
-        Dim temp1 As New VB6.FixedLengthString(1)
-        temp1.Value = vbNullChar
+        Dim nullByte As New VB6.FixedLengthString(1)
+        nullByte.Value = vbNullChar
         For I As Integer = 1 To 100
-            FilePut(1, temp1.Value, I)
-            FilePut(2, temp1.Value, I)
+            FilePut(1, nullByte.Value, I)
+            FilePut(2, nullByte.Value, I)
         Next I
 
-        Dim I4 As Integer
-        Dim I8 As Integer
-        I8 = 9994
-        I4 = m_TotalFileSize + 50
+        Dim fileLength As Integer
+        Dim fileCode As Integer
+        fileCode = 9994
+        fileLength = m_TotalFileSize + 50
         m_BytePosition = 1
-        FilePut(1, I8, m_BytePosition)
+        FilePut(1, fileCode, m_BytePosition)
         FileGet(1, m_BigInteger.Value, m_BytePosition)
         LittleToBigSHP(m_BytePosition, m_BigInteger.Value)
-        FilePut(2, I8, m_BytePosition)
+        FilePut(2, fileCode, m_BytePosition)
         FileGet(2, m_BigInteger.Value, m_BytePosition)
         LittleToBigSHX(m_BytePosition, m_BigInteger.Value)
         m_BytePosition = 25
-        FilePut(1, I4, m_BytePosition)
+        FilePut(1, fileLength, m_BytePosition)
         FileGet(1, m_BigInteger.Value, m_BytePosition)
         LittleToBigSHP(m_BytePosition, m_BigInteger.Value)
 
         ' Each .shx record takes 4 words, so 10 records give 90 words, or 180 bytes including the
         ' header.
-        I4 = (m_RecNum * 4) + 50
-        FilePut(2, I4, m_BytePosition)
+        fileLength = (m_RecNum * 4) + 50
+        FilePut(2, fileLength, m_BytePosition)
         FileGet(2, m_BigInteger.Value, m_BytePosition)
         LittleToBigSHX(m_BytePosition, m_BigInteger.Value)
 
