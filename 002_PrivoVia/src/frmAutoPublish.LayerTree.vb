@@ -18,7 +18,7 @@ Partial Public Class frmAutoPublish
         End Try
     End Sub
 
-    Private Sub m_PubWorker_RunWrkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_PubWorker.RunWorkerCompleted
+    Private Sub m_PubWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_PubWorker.RunWorkerCompleted
         ' After a run-once publish, this calls Button4_Click while the button is Flat, which takes
         ' the stop branch and returns the form to the stopped state.
         If m_PublishRunOnce = True Then
@@ -256,8 +256,8 @@ Partial Public Class frmAutoPublish
         ListView2.Items.Clear()
 
         Try
-            Dim lgob As List(Of GeoSyncGo.GoCloudBlob) = g_Blob.QueryBlobs(argProjectID)
-            For Each bl In lgob
+            Dim blobs As List(Of GeoSyncGo.GoCloudBlob) = g_Blob.QueryBlobs(argProjectID)
+            For Each bl In blobs
                 Dim it As ListViewItem
                 ' Only these four suffixes are listed, and other blobs are skipped. The columns
                 ' are name, last-modified UTC, type and length.
@@ -393,17 +393,17 @@ Partial Public Class frmAutoPublish
                 ' button is enabled; any exception is swallowed.
                 Dim pj As GoProjectEntity = TreeView1.SelectedNode.Parent.Tag
                 Dim lName As String = TreeView1.SelectedNode.Name
-                Dim lp1 As New List(Of String)
-                Dim lp2 As New List(Of String)
+                Dim workflowLayers As New List(Of String)
+                Dim basicLayers As New List(Of String)
                 If TreeView1.SelectedNode.Parent.Parent.Index = 0 Then
-                    lp2.Add(pj.GoProjectID & "|" & lName)
+                    basicLayers.Add(pj.GoProjectID & "|" & lName)
                 Else
-                    lp1.Add(pj.GoProjectID & "|" & lName)
+                    workflowLayers.Add(pj.GoProjectID & "|" & lName)
                 End If
                 ShowWorkingGo(True, "Publishing...")
                 Me.Cursor = Cursors.WaitCursor
                 Application.DoEvents()
-                PublishLayer(lp1, lp2)
+                PublishLayer(workflowLayers, basicLayers)
                 FillLSV(pj.GoProjectID)
             Catch ex As Exception
             End Try
