@@ -183,7 +183,7 @@ Public Class clsAutoProcess
             Dim xTimestampExist As Boolean = False
             Dim xXYExist As Boolean = False
 
-            Dim xXY1 As String = ""
+            Dim xGPSInfo As String = ""
 
             Dim xData As New DataSet
             ' All report values below are read from Tables(0), the first table ReadXml builds from
@@ -300,7 +300,7 @@ Public Class clsAutoProcess
             ' Coordinate rule, where the last writer wins: the report's longitude/latitude fields
             ' are written first, then the gpsinfo values when XYGPS is on and they are nonzero,
             ' then userXLong/userYLat when both are nonzero.
-            xXY1 = xHandler.GetXMLValue2(xData.Tables(0), "gpsinfo")
+            xGPSInfo = xHandler.GetXMLValue2(xData.Tables(0), "gpsinfo")
 
             Dim xLat As Double = 0
             Dim xLng As Double = 0
@@ -311,7 +311,7 @@ Public Class clsAutoProcess
                 ' Val returns 0 for missing or non-numeric text, so a zero here means "keep the
                 ' value from the report field".
                 If m_XYGPS Then
-                    xLng = GetGPSLng(xXY1)
+                    xLng = GetGPSLng(xGPSInfo)
                     If xLng <> 0 Then
                         xRow(xXLong) = xLng
                     End If
@@ -321,7 +321,7 @@ Public Class clsAutoProcess
                 xRow(xYLat) = Val(xHandler.GetXMLValue2(xData.Tables(0), "latitude"))
 
                 If m_XYGPS Then
-                    xLat = GetGPSLat(xXY1)
+                    xLat = GetGPSLat(xGPSInfo)
                     If xLat <> 0 Then
                         xRow(xYLat) = xLat
                     End If
@@ -475,7 +475,7 @@ Public Class clsAutoProcess
             If xIxtaVikType.ToLower = "ws" Or xIxtaVikType.ToLower = "fp" Or xIxtaVikType.ToLower = "cw" Or xIxtaVikType = "ad" Then
                 ' Each range below sets a colour, so BLACK remains only when the 20 psi flow is
                 ' NaN and every comparison is false.
-                Dim xNewWhite As String = "BLACK" 'hydrant default
+                Dim xRating As String = "BLACK" 'hydrant default
                 'special hydrant calculation
                 Select Case m_FormName.ToLower
                     ' Copies callresolved and servicedate from this report's row onto the citizen
@@ -501,18 +501,18 @@ Public Class clsAutoProcess
                             ' including 1000 is Orange, 1000 up to but not including 1500 is
                             ' Green, and 1500 or more is Blue. For example, 1200 is Green.
                             If xFlow20psi < 500 Then
-                                xNewWhite = "Red"
+                                xRating = "Red"
                             End If
                             If xFlow20psi >= 500 And xFlow20psi < 1000 Then
-                                xNewWhite = "Orange"
+                                xRating = "Orange"
                             End If
                             If xFlow20psi >= 1000 And xFlow20psi < 1500 Then
-                                xNewWhite = "Green"
+                                xRating = "Green"
                             End If
                             If xFlow20psi >= 1500 Then
-                                xNewWhite = "Blue"
+                                xRating = "Blue"
                             End If
-                            xRow("fhrating") = xNewWhite
+                            xRow("fhrating") = xRating
                         End With
                     Case Else
 
@@ -532,16 +532,16 @@ Public Class clsAutoProcess
                                 Dim xFlow20psi As Double = xHydrant.CalculateHydrantFlow_20PSI(xStaticPressure, xResPPressure, xFlowGPM)
                                 xRow("flow20psi") = xFlow20psi
                                 If xFlow20psi < 500 Then
-                                    xNewWhite = "Red"
+                                    xRating = "Red"
                                 End If
-                                If xFlow20psi >= 500 And xFlow20psi < 1000 Then xNewWhite = "Orange"
+                                If xFlow20psi >= 500 And xFlow20psi < 1000 Then xRating = "Orange"
                                 If xFlow20psi >= 1000 And xFlow20psi < 1500 Then
-                                    xNewWhite = "Green"
+                                    xRating = "Green"
                                 End If
                                 If xFlow20psi >= 1500 Then
-                                    xNewWhite = "Blue"
+                                    xRating = "Blue"
                                 End If
-                                xRow("fhrating") = xNewWhite
+                                xRow("fhrating") = xRating
                             End With
                         End If
 
