@@ -109,22 +109,18 @@ Public Class clsNetwork
             m_GValveList = New List(Of GValve)
 
             Dim tb As DataTable = ds.Tables(0)
-            Dim oo As Object
             For Each row As Object In tb.Rows
                 Dim v As GValve
-                oo = row
                 ' Valves with no value in argField get "UNK". Positions come from the x1 and y1
                 ' columns.
-                If Not IsDBNull(oo(argField)) Then
-                    v.ID = oo(argField)
+                If Not IsDBNull(row(argField)) Then
+                    v.ID = row(argField)
                 Else
                     v.ID = "UNK"
                 End If
 
-                oo = row
-                v.X = oo("x1")
-                oo = row
-                v.y = oo("y1")
+                v.X = row("x1")
+                v.y = row("y1")
 
                 v.Type = ""
 
@@ -447,8 +443,6 @@ Public Class clsNetwork
                 GC.Collect()
             End If
 
-            Dim tml As DateTime = Now
-            Dim mbrId As String = tml.ToString
 
             Return argDsXML
         Catch ex As Exception
