@@ -1029,7 +1029,7 @@ Public Function FindShortestPath(ByRef retPath As String(), ByVal fromNode As In
             xd = m_Dist(thisNode)
             lowDist = 999999999
             lowNode = 0
-            Dim tt As Boolean = False
+            Dim bufferPointSet As Boolean = False
 
             For x = 1 To 5
                 If m_LineArray(thisNode, x) = Nothing Then Exit For
@@ -1057,8 +1057,8 @@ Public Function FindShortestPath(ByRef retPath As String(), ByVal fromNode As In
                                     m_PBuffer(thisNode).Y = m_Nodes(thisNode).Y + dy * (argDist - xd) / m_LineDist(thisNode, x)
 
                                     m_PBufferDist(thisNode) = xd
-                                    tt = True
-                                ElseIf tt = False Then
+                                    bufferPointSet = True
+                                ElseIf bufferPointSet = False Then
                                     m_PBuffer(thisNode) = Nothing
                                     m_PBufferDist(thisNode) = False
                                 End If
