@@ -246,8 +246,7 @@ Public Class frmAddTool
 
 
     ''' <summary>
-    ''' Puts one yellow marker per listed address, checked or not, on the selection overlay. The
-    ''' local m_Layer hides the class field of the same name.
+    ''' Puts one yellow marker per listed address, checked or not, on the selection overlay.
     ''' </summary>
     Private Sub AddSegmentstoSelection()
         Try
@@ -259,13 +258,13 @@ Public Class frmAddTool
 
             Dim sM As GMapMarker = Nothing
 
-            Dim m_Layer As clsLayer
-            m_Layer = New clsLayer
+            Dim selectionLayer As clsLayer
+            selectionLayer = New clsLayer
 
-            m_Layer.LayerColor = "yellow"
-            m_Layer.LayerWidth = 8
-            m_Layer.LayerMarker = "square"
-            m_Layer.LayerFillColor = "yellow"
+            selectionLayer.LayerColor = "yellow"
+            selectionLayer.LayerWidth = 8
+            selectionLayer.LayerMarker = "square"
+            selectionLayer.LayerFillColor = "yellow"
 
             For Each li As ListViewItem In ListView1.Items
 
@@ -274,7 +273,7 @@ Public Class frmAddTool
                 Dim ptF As PointF = New PointF(rDR.Item("xlong"), rDR.Item("ylat"))
 
                 Dim iGS As New clsFeatureAttr
-                iGS.Layer = m_Layer
+                iGS.Layer = selectionLayer
                 iGS.Tooltip = rDR.Item("stnum").ToString
 
                 Dim eP As PointLatLng
@@ -282,7 +281,7 @@ Public Class frmAddTool
                 Dim eSP As PointLatLng
                 eSP = New PointLatLng(ptF.Y, ptF.X)
 
-                sM = New GMapMarker_AVA(eSP, m_Layer, CType(rDR.Item("stnum").ToString, String), "", -1)
+                sM = New GMapMarker_AVA(eSP, selectionLayer, CType(rDR.Item("stnum").ToString, String), "", -1)
 
                 sM.ToolTipText = rDR.Item("stnum").ToString
                 sM.ToolTipMode = MarkerTooltipMode.OnMouseOver
@@ -488,29 +487,29 @@ Public Class frmAddTool
 
                         Case Else
 
-                            Dim m_TextBox_Box As TextBox
-                            m_TextBox_Box = New TextBox
-                            m_TextBox_Box.CharacterCasing = CharacterCasing.Upper
+                            Dim valueBox As TextBox
+                            valueBox = New TextBox
+                            valueBox.CharacterCasing = CharacterCasing.Upper
 
                             If Not IsDBNull(rDR.Item(i)) Then
                                 If Not rDR.Item(i) Is Nothing Then
                                     Select Case dataType
                                         Case Is = "text", Is = "number", Is = "date"
-                                            m_TextBox_Box.Text = rDR.Item(i).ToString
+                                            valueBox.Text = rDR.Item(i).ToString
                                         Case Else
-                                            m_TextBox_Box.Text = "object"
+                                            valueBox.Text = "object"
                                     End Select
                                 End If
                             End If
-                            m_TextBox_Box.Dock = DockStyle.Top
-                            m_TextBox_Box.Visible = True
+                            valueBox.Dock = DockStyle.Top
+                            valueBox.Visible = True
 
                             If FieldNameisProtected(sText) Then
-                                m_TextBox_Box.ReadOnly = True
-                                m_TextBox_Box.BackColor = System.Drawing.Color.DarkGray
+                                valueBox.ReadOnly = True
+                                valueBox.BackColor = System.Drawing.Color.DarkGray
                             End If
 
-                            .Controls.Add(m_TextBox_Box, 1, (.RowCount - 1))
+                            .Controls.Add(valueBox, 1, (.RowCount - 1))
 
                     End Select
 
@@ -830,13 +829,13 @@ Public Class frmAddTool
 
             Dim mySelection As GMapRoute = Nothing
 
-            Dim m_Layer As clsLayer
-            m_Layer = New clsLayer
+            Dim highlightLayer As clsLayer
+            highlightLayer = New clsLayer
 
-            m_Layer.LayerColor = "green"
-            m_Layer.LayerWidth = 8
-            m_Layer.LayerMarker = "square"
-            m_Layer.LayerFillColor = "green"
+            highlightLayer.LayerColor = "green"
+            highlightLayer.LayerWidth = 8
+            highlightLayer.LayerMarker = "square"
+            highlightLayer.LayerFillColor = "green"
 
             Dim m As GMapMarker
 
@@ -849,19 +848,19 @@ Public Class frmAddTool
                 End If
             Next
 
-            Dim m_sm As GMapMarker = Nothing
+            Dim highlightMarker As GMapMarker = Nothing
 
             For Each m In m_SelOverlay.Markers
 
                 If Not m.Tag Is Nothing Then
                     If m.Tag.ToString.ToUpper = argMUIDG.ToUpper Then
-                        Dim m_Attr As New clsFeatureAttr
-                        m_Attr.Layer = m_Layer
+                        Dim featureAttr As New clsFeatureAttr
+                        featureAttr.Layer = highlightLayer
                         ' No Tag is set, which is how the next call finds and removes it.
-                        m_sm = New GMapMarker_AVA(New PointLatLng(m.Position.Lat, m.Position.Lng), m_Layer, "", "", -1)
+                        highlightMarker = New GMapMarker_AVA(New PointLatLng(m.Position.Lat, m.Position.Lng), highlightLayer, "", "", -1)
 
 
-                        m_SelOverlay.Markers.Add(m_sm)
+                        m_SelOverlay.Markers.Add(highlightMarker)
 
                         ' Adding to the collection invalidates the loop, so it must end here.
                         Exit For
@@ -872,14 +871,14 @@ Public Class frmAddTool
 
             Dim isVisible As Boolean = False
 
-            If Not m_sm Is Nothing Then
+            If Not highlightMarker Is Nothing Then
 
 
                 Dim extent As RectLatLng = g_MapForm.MainMap.CurrentViewArea
-                If extent.Contains(m_sm.Position) Then isVisible = True
+                If extent.Contains(highlightMarker.Position) Then isVisible = True
                 ' Pans only when the point is off screen; otherwise it just redraws.
                 If isVisible = False Then
-                    g_MapForm.MainMap.Position = m_sm.Position
+                    g_MapForm.MainMap.Position = highlightMarker.Position
                 Else
                     g_MapForm.MainMap.Refresh()
                 End If
