@@ -281,7 +281,7 @@ Public Class frmAddTool
                 Dim eSP As PointLatLng
                 eSP = New PointLatLng(ptF.Y, ptF.X)
 
-                sM = New GMapMarker_AVA(eSP, selectionLayer, CType(rDR.Item("stnum").ToString, String), "", -1)
+                sM = New GMapMarker_AVA(eSP, selectionLayer, rDR.Item("stnum").ToString, "", -1)
 
                 sM.ToolTipText = rDR.Item("stnum").ToString
                 sM.ToolTipMode = MarkerTooltipMode.OnMouseOver
