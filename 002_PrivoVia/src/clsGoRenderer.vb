@@ -68,15 +68,15 @@ Public Class clsGoRenderer
         m_Active = False
         Dim ini As String = ""
         Try
-            Dim sLayerName As String = CheckforSlash(g_RootData) & "common\Renderer\" & m_LayerName & ".ini"
-            If IO.File.Exists(sLayerName) Then
-                m_GoRenderField = ReadINI(sLayerName, "[RENDERFIELD]")
-                m_Default = ReadINI(sLayerName, "[DEFAULT]")
+            Dim sIniFile As String = CheckforSlash(g_RootData) & "common\Renderer\" & m_LayerName & ".ini"
+            If IO.File.Exists(sIniFile) Then
+                m_GoRenderField = ReadINI(sIniFile, "[RENDERFIELD]")
+                m_Default = ReadINI(sIniFile, "[DEFAULT]")
                 Dim sVal As Integer = 0
                 ' RENDERVALUE1 to RENDERVALUE9 are read in order, and the first empty entry ends
                 ' the scan, so a gap hides every later rule.
                 For sVal = 1 To 9
-                    ini = ReadINI(sLayerName, "[RENDERVALUE" & sVal.ToString & "]")
+                    ini = ReadINI(sIniFile, "[RENDERVALUE" & sVal.ToString & "]")
                     If ini <> "" Then
                         m_RenderList.Add(ini)
                     Else
@@ -101,13 +101,13 @@ Public Class clsGoRenderer
         m_Active = False
         Dim ini As String = ""
         Try
-            Dim sLayerName As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & m_LayerName & ".ini"
-            If IO.File.Exists(sLayerName) Then
-                m_GoRenderField = ReadINI(sLayerName, "[RENDERFIELD]")
-                m_Default = ReadINI(sLayerName, "[DEFAULT]")
+            Dim sIniFile As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & m_LayerName & ".ini"
+            If IO.File.Exists(sIniFile) Then
+                m_GoRenderField = ReadINI(sIniFile, "[RENDERFIELD]")
+                m_Default = ReadINI(sIniFile, "[DEFAULT]")
                 Dim sVal As Integer = 0
                 For sVal = 1 To 9
-                    ini = ReadINI(sLayerName, "[RENDERVALUE" & sVal.ToString & "]")
+                    ini = ReadINI(sIniFile, "[RENDERVALUE" & sVal.ToString & "]")
                     If ini <> "" Then
                         m_RenderList.Add(ini)
                     Else
@@ -132,13 +132,13 @@ Public Class clsGoRenderer
         m_Active = False
         Dim ini As String = ""
         Try
-            Dim sLayerName As String = argINI
-            If IO.File.Exists(sLayerName) Then
-                m_GoRenderField = ReadINI(sLayerName, "[RENDERFIELD]")
-                m_Default = ReadINI(sLayerName, "[DEFAULT]")
+            Dim sIniFile As String = argINI
+            If IO.File.Exists(sIniFile) Then
+                m_GoRenderField = ReadINI(sIniFile, "[RENDERFIELD]")
+                m_Default = ReadINI(sIniFile, "[DEFAULT]")
                 Dim sVal As Integer = 0
                 For sVal = 1 To 9
-                    ini = ReadINI(sLayerName, "[RENDERVALUE" & sVal.ToString & "]")
+                    ini = ReadINI(sIniFile, "[RENDERVALUE" & sVal.ToString & "]")
                     If ini <> "" Then
                         m_RenderList.Add(ini)
                     Else

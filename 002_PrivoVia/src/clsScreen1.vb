@@ -581,7 +581,7 @@ Public Class clsScreen1
         Dim g As GsRelate
         ' The global edit flag is forced on only while the edit dialog runs. The saved value is
         ' restored after the Try, so it comes back even when an exception occurs.
-        Dim aedit As Boolean = g_AllowODBCEdit
+        Dim savedAllowODBCEdit As Boolean = g_AllowODBCEdit
         Try
             Dim MUIDG As String = ""
             Dim table As String = ""
@@ -621,7 +621,7 @@ Public Class clsScreen1
         Catch ex As Exception
             MsgBox("Error editing row " & ex.Message)
         End Try
-        g_AllowODBCEdit = aedit
+        g_AllowODBCEdit = savedAllowODBCEdit
     End Sub
 
     Private Sub m_Dashboard_FromGsGoDashboardSettings(ByVal argFile As String) Handles m_Dashboard.FromGsGoDashboardSettings
