@@ -251,8 +251,7 @@ Public Class clsToByteArray
 
         Try
 
-            Dim lBytes As Byte() = argBytes
-            Dim lStream As New System.IO.MemoryStream(lBytes)
+            Dim lStream As New System.IO.MemoryStream(argBytes)
             Dim lReader As New System.IO.BinaryReader(lStream)
             Dim lNumPoints As Integer
 
