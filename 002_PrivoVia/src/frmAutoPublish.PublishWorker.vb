@@ -37,7 +37,7 @@ Partial Public Class frmAutoPublish
 
         Try
             Dim xFile As String
-            Dim zFile As String
+            Dim xPath As String
             Dim strLine As String
 
             Dim pDS As DataSet
@@ -75,7 +75,7 @@ Partial Public Class frmAutoPublish
                 pData = strLine.Split("|")
                 strContainer = pData(0)
                 strFile = pData(1)
-                GetFileName(strFile, xFile, zFile)
+                GetFileName(strFile, xFile, xPath)
 
                 'test if search xml & exclude it.
                 'if this looks funny.. I suppose this is to exclude search files from being published via this tool
@@ -259,7 +259,7 @@ Partial Public Class frmAutoPublish
                     pData = strLine.Split("|")
                     strContainer = pData(0)
                     strFile = pData(1)
-                    GetFileName(strFile, xFile, zFile)
+                    GetFileName(strFile, xFile, xPath)
                     If strFile.ToLower.EndsWith(".search.xml") Then
                         'load file
                         Try
@@ -272,7 +272,7 @@ Partial Public Class frmAutoPublish
                             For Each pRow As DataRow In pRDT.Rows
                                 ' strFile now names the layer file, so later uses in this
                                 ' iteration refer to the layer, not the search file.
-                                strFile = zFile & pRow("layer")
+                                strFile = xPath & pRow("layer")
                                 If File.Exists(strFile) Then
                                     pDS = New DataSet
                                     pDS.ReadXml(strFile, XmlReadMode.ReadSchema)
