@@ -852,22 +852,22 @@ Partial Friend Class clsRouting
                                                 ' search leaves along that one line.
                                                 Dim shortestDistFromLineAtoX As Double
                                                 Dim xNode As Integer = 0
-                                                Dim sX As PointF
-                                                Dim eX As PointF
+                                                Dim lineStart As PointF
+                                                Dim lineEnd As PointF
                                                 Dim perpxy As PointF
                                                 shortestDistFromLineAtoX = 9999999
                                                 For X = 1 To 5
                                                     If m_LineArray(I, X) > 0 Then
-                                                        sX.X = m_Nodes(I).X
-                                                        sX.Y = m_Nodes(I).Y
-                                                        eX.X = m_Nodes(m_LineArray(I, X)).X
-                                                        eX.Y = m_Nodes(m_LineArray(I, X)).Y
+                                                        lineStart.X = m_Nodes(I).X
+                                                        lineStart.Y = m_Nodes(I).Y
+                                                        lineEnd.X = m_Nodes(m_LineArray(I, X)).X
+                                                        lineEnd.Y = m_Nodes(m_LineArray(I, X)).Y
                                                         perpxy.X = 0
                                                         perpxy.Y = 0
-                                                        If modWebGS.GetPerp(perpxy.X, perpxy.Y, sX, _
-                                                                                     eX, _
+                                                        If modWebGS.GetPerp(perpxy.X, perpxy.Y, lineStart, _
+                                                                                     lineEnd, _
                                                                                      New PointF(m_FromX, m_FromY)) Then
-                                                            If (modGeometry.PointisBetween(sX, eX, perpxy)) Then
+                                                            If (modGeometry.PointisBetween(lineStart, lineEnd, perpxy)) Then
                                                                 If GetDistanceF(perpxy, New PointF(m_FromX, m_FromY)) < shortestDistFromLineAtoX Then
                                                                     shortestDistFromLineAtoX = GetDistanceF(perpxy, New PointF(m_FromX, m_FromY))
                                                                     xNode = X

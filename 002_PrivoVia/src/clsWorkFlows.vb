@@ -41,15 +41,15 @@ Friend Class clsWorkFlows
     End Property
 
     Friend Sub DropField(argCN As String, argTable As String, argField As String)
-        Dim argsql As String
+        Dim alterSql As String
         Dim cn As Odbc.OdbcConnection
         Dim da As New Odbc.OdbcDataAdapter
         Dim cmd As Odbc.OdbcCommand
         Try
             cn = New Odbc.OdbcConnection(argCN)
             cn.Open()
-            argsql = "ALTER TABLE " & QuoteIdentifier(argTable) & " Drop Column " & QuoteIdentifier(argField)
-            cmd = New Odbc.OdbcCommand(argsql, cn)
+            alterSql = "ALTER TABLE " & QuoteIdentifier(argTable) & " Drop Column " & QuoteIdentifier(argField)
+            cmd = New Odbc.OdbcCommand(alterSql, cn)
             cmd.ExecuteNonQuery()
         Catch ex As Exception
 
@@ -920,7 +920,7 @@ Friend Class clsWorkFlows
         Dim da As New Odbc.OdbcDataAdapter
         Dim cn As Odbc.OdbcConnection
         Dim cmd As Odbc.OdbcCommand
-        Dim argsql As String
+        Dim alterSql As String
 
         Try
 
@@ -928,7 +928,7 @@ Friend Class clsWorkFlows
             cn = New Odbc.OdbcConnection(argCN)
             cn.Open()
 
-            argsql = "ALTER TABLE " & QuoteIdentifier(argTable) & " Add " & QuoteIdentifier(argFld) & " "
+            alterSql = "ALTER TABLE " & QuoteIdentifier(argTable) & " Add " & QuoteIdentifier(argFld) & " "
 
             Select Case argFldType.ToLower
                 Case "string"
@@ -940,21 +940,21 @@ Friend Class clsWorkFlows
                         ' nothing is added.
                         argWidth = 250
                     End If
-                    argsql &= "nvarchar(" & argWidth & ")"
+                    alterSql &= "nvarchar(" & argWidth & ")"
                 Case "datetime", "date"
-                    argsql &= "datetime"
+                    alterSql &= "datetime"
                 Case "double"
-                    argsql &= "float"
+                    alterSql &= "float"
                 Case "int32", "integer"
-                    argsql &= "int"
+                    alterSql &= "int"
                 Case "geometry"
-                    argsql &= "geometry"
+                    alterSql &= "geometry"
 
             End Select
 
-            cmdText = argCN & vbCrLf & argsql
+            cmdText = argCN & vbCrLf & alterSql
 
-            cmd = New Odbc.OdbcCommand(argsql, cn)
+            cmd = New Odbc.OdbcCommand(alterSql, cn)
             cmd.ExecuteNonQuery()
 
         Catch ex As Exception
