@@ -107,8 +107,7 @@ Public Class clsExportShapeFile
                 Try
                     System.IO.Directory.Delete(outPth & "\" & outNm & "-GsImages", True)
                 Catch ex As Exception
-                    Dim eMsg As String = ex.Message
-                    MsgBox("Error in deleting image folders " & eMsg)
+                    MsgBox("Error in deleting image folders " & ex.Message)
                 End Try
 
             End If

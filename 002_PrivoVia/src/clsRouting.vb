@@ -133,8 +133,7 @@ Partial Friend Class clsRouting
             Next
             GetValvebyValveID = retPTF
         Catch ex As Exception
-            Dim p As PointF = New PointF(0, 0)
-            GetValvebyValveID = p
+            GetValvebyValveID = New PointF(0, 0)
         End Try
     End Function
     Public ReadOnly Property ValveList() As Integer()
