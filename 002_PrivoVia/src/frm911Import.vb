@@ -77,7 +77,6 @@ Partial Public Class frm911Import
                     .Items.Add("FAILED")
                     Exit Sub
                 End If
-                Dim mgo As ODBCConnection = m_ODBC
                 Dim mds As DataSet
                 mds = modGetOdbcDataSet(txtXGRoads.Text, "select * from RoadsLayer", "RoadsLayer", "")
                 Dim mtbl As DataTable
