@@ -637,17 +637,17 @@ Public Class clsScreen1
                 GetFileName(g_RootWebIDPath.TrimEnd("\"), fn, path)
                 Dim lpath As String = path
                 path = CheckforSlash(path) & "DashboardReportList.go.txt"
-                Dim sql As String = ""
+                Dim reportList As String = ""
                 If IO.File.Exists(path) = True Then
-                    sql = IO.File.ReadAllText(path)
+                    reportList = IO.File.ReadAllText(path)
                 End If
                 ' The list holds entries split by "|" and fields split by "^". For
                 ' "a^q1.sql.txt^b|c^notes.txt^d" only q1.sql.txt is downloaded. An entry with
                 ' fewer than three fields throws here, which skips every entry after it.
-                Dim froms() As String = sql.Split("|"c)
-                For Each from As String In froms
-                    If from.Trim <> "" Then
-                        Dim parts() As String = from.Split("^"c)
+                Dim entries() As String = reportList.Split("|"c)
+                For Each entry As String In entries
+                    If entry.Trim <> "" Then
+                        Dim parts() As String = entry.Split("^"c)
 
                         Dim fs As String = parts(2).ToLower
                         If parts(1).ToLower.EndsWith(".sql.txt") = True Then
