@@ -156,12 +156,12 @@ Partial Public Class frmAutoPublish
                 ' A project node is checked when at least one of its layers is checked, and a top
                 ' root is checked when any of its projects is. The AfterCheck handler applies the
                 ' same rule.
-                Dim root1 As TreeNode = TreeView1.Nodes(0)
-                Dim root2 As TreeNode = TreeView1.Nodes(1)
+                Dim basicRoot As TreeNode = TreeView1.Nodes(0)
+                Dim workflowRoot As TreeNode = TreeView1.Nodes(1)
                 Dim a As Integer = 0
-                root1.Checked = False
-                root2.Checked = False
-                For Each child As Object In root1.Nodes
+                basicRoot.Checked = False
+                workflowRoot.Checked = False
+                For Each child As Object In basicRoot.Nodes
                     a = 0
                     For Each child2 As Object In child.Nodes()
                         If child2.Checked = True Then
@@ -172,11 +172,11 @@ Partial Public Class frmAutoPublish
                         child.Checked = False
                     Else
                         child.Checked = True
-                        root1.Checked = True
+                        basicRoot.Checked = True
                     End If
                 Next
                 a = 0
-                For Each child As Object In root2.Nodes
+                For Each child As Object In workflowRoot.Nodes
                     a = 0
                     For Each child2 As Object In child.Nodes()
                         If child2.Checked = True Then
@@ -187,7 +187,7 @@ Partial Public Class frmAutoPublish
                         child.Checked = False
                     Else
                         child.Checked = True
-                        root2.Checked = True
+                        workflowRoot.Checked = True
                     End If
                 Next
             Catch ex As Exception
@@ -214,14 +214,14 @@ Partial Public Class frmAutoPublish
                 child.Checked = e.Node.Checked
             Next
             '-- Child Unchecked and Root Unchecked
-            Dim root1 As TreeNode = TreeView1.Nodes(0)
-            Dim root2 As TreeNode = TreeView1.Nodes(1)
+            Dim basicRoot As TreeNode = TreeView1.Nodes(0)
+            Dim workflowRoot As TreeNode = TreeView1.Nodes(1)
             Dim a As Integer = 0
             ' Both roots are reset first and set again only if a checked layer is found below
             ' them.
-            root1.Checked = False
-            root2.Checked = False
-            For Each child As Object In root1.Nodes
+            basicRoot.Checked = False
+            workflowRoot.Checked = False
+            For Each child As Object In basicRoot.Nodes
                 a = 0
                 For Each child2 As Object In child.Nodes()
                     If child2.Checked = True Then
@@ -232,11 +232,11 @@ Partial Public Class frmAutoPublish
                     child.Checked = False
                 Else
                     child.Checked = True
-                    root1.Checked = True
+                    basicRoot.Checked = True
                 End If
             Next
             a = 0
-            For Each child As Object In root2.Nodes
+            For Each child As Object In workflowRoot.Nodes
                 a = 0
                 For Each child2 As Object In child.Nodes()
                     If child2.Checked = True Then
@@ -247,7 +247,7 @@ Partial Public Class frmAutoPublish
                     child.Checked = False
                 Else
                     child.Checked = True
-                    root2.Checked = True
+                    workflowRoot.Checked = True
                 End If
             Next
         End If

@@ -157,15 +157,15 @@ Partial Public Class frmAutoPublish
             'check parents too
             Try
 
-                Dim c1 As TreeNode = TreeView1.Nodes(0)
-                Dim c2 As TreeNode = TreeView1.Nodes(1)
+                Dim basicRoot As TreeNode = TreeView1.Nodes(0)
+                Dim workflowRoot As TreeNode = TreeView1.Nodes(1)
                 Dim count As Integer = 0
                 ' The roots are cleared, then set again if any child project has at least one
                 ' checked layer.
-                c1.Checked = False
-                c2.Checked = False
+                basicRoot.Checked = False
+                workflowRoot.Checked = False
 
-                For Each node In c1.Nodes
+                For Each node In basicRoot.Nodes
 
                     count = 0
 
@@ -177,13 +177,13 @@ Partial Public Class frmAutoPublish
                         node.Checked = False
                     Else
                         node.Checked = True
-                        c1.Checked = True
+                        basicRoot.Checked = True
                     End If
                 Next
 
                 count = 0
 
-                For Each node In c2.Nodes
+                For Each node In workflowRoot.Nodes
 
                     count = 0
 
@@ -195,7 +195,7 @@ Partial Public Class frmAutoPublish
                         node.Checked = False
                     Else
                         node.Checked = True
-                        c2.Checked = True
+                        workflowRoot.Checked = True
                     End If
                 Next
 

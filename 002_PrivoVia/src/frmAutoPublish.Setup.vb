@@ -109,18 +109,18 @@ Partial Public Class frmAutoPublish
 			Me.TreeView1.CheckBoxes = True
 			Me.TreeView1.FullRowSelect = True
 			Me.TreeView1.HideSelection = False
-			Dim root As TreeNode = Me.TreeView1.Nodes.Add("Basic Layers")
-			Dim root1 As TreeNode = Me.TreeView1.Nodes.Add("Workflow Layers")
+			Dim basicRoot As TreeNode = Me.TreeView1.Nodes.Add("Basic Layers")
+			Dim workflowRoot As TreeNode = Me.TreeView1.Nodes.Add("Workflow Layers")
 			Dim strKey As String = ""
 			For Each pj In m_Projects
 				Dim strPath As String = CheckforSlash(g_RootData) & "GsGo\" & strWhatUID & "\" & pj.GoProjectID & "\GeoSearchLayers"
 				If System.IO.Directory.Exists(strPath) Then
 					Dim layer As TreeNode
-					layer = root1.Nodes.Add(pj.Description)
+					layer = workflowRoot.Nodes.Add(pj.Description)
 					layer.Name = strPath
 					layer.Tag = pj
 					Dim layer1 As TreeNode
-					layer1 = root.Nodes.Add(pj.Description)
+					layer1 = basicRoot.Nodes.Add(pj.Description)
 					layer1.Name = strPath
 					layer1.Tag = pj
 					For Each foo In System.IO.Directory.GetFiles(strPath)
@@ -219,9 +219,9 @@ Partial Public Class frmAutoPublish
 			' A project node is checked when any child is checked, and a root is checked when any
 			' project is. This only affects the display.
 			Dim iA As Integer = 0
-			root1.Checked = False
-			root.Checked = False
-			For Each r1 As Windows.Forms.TreeNode In root1.Nodes
+			workflowRoot.Checked = False
+			basicRoot.Checked = False
+			For Each r1 As Windows.Forms.TreeNode In workflowRoot.Nodes
 				iA = 0
 				For Each r2 As Windows.Forms.TreeNode In r1.Nodes
 					If r2.Checked Then
@@ -232,11 +232,11 @@ Partial Public Class frmAutoPublish
 					r1.Checked = False
 				Else
 					r1.Checked = True
-					root1.Checked = True
+					workflowRoot.Checked = True
 				End If
 			Next
 			iA = 0
-			For Each r1 As Windows.Forms.TreeNode In root.Nodes
+			For Each r1 As Windows.Forms.TreeNode In basicRoot.Nodes
 				iA = 0
 				For Each r2 As Windows.Forms.TreeNode In r1.Nodes
 					If r2.Checked Then
@@ -247,12 +247,12 @@ Partial Public Class frmAutoPublish
 					r1.Checked = False
 				Else
 					r1.Checked = True
-					root.Checked = True
+					basicRoot.Checked = True
 				End If
 			Next
 
-			root1.ExpandAll()
-			root.Expand()
+			workflowRoot.ExpandAll()
+			basicRoot.Expand()
 		Catch ex As Exception
 			Debug.WriteLine(ex.Message)
 		End Try
