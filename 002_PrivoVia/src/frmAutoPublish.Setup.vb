@@ -115,14 +115,14 @@ Partial Public Class frmAutoPublish
 			For Each pj In m_Projects
 				Dim strPath As String = CheckforSlash(g_RootData) & "GsGo\" & strWhatUID & "\" & pj.GoProjectID & "\GeoSearchLayers"
 				If System.IO.Directory.Exists(strPath) Then
-					Dim layer As TreeNode
-					layer = workflowRoot.Nodes.Add(pj.Description)
-					layer.Name = strPath
-					layer.Tag = pj
-					Dim layer1 As TreeNode
-					layer1 = basicRoot.Nodes.Add(pj.Description)
-					layer1.Name = strPath
-					layer1.Tag = pj
+					Dim workflowProject As TreeNode
+					workflowProject = workflowRoot.Nodes.Add(pj.Description)
+					workflowProject.Name = strPath
+					workflowProject.Tag = pj
+					Dim basicProject As TreeNode
+					basicProject = basicRoot.Nodes.Add(pj.Description)
+					basicProject.Name = strPath
+					basicProject.Tag = pj
 					For Each foo In System.IO.Directory.GetFiles(strPath)
 						Try
 						Dim f As New IO.FileInfo(foo)
@@ -143,7 +143,7 @@ Partial Public Class frmAutoPublish
 									If DataTableColumnExists(ds.Tables(1), "Workflowid") Then strUID = ds.Tables(1).Rows(0).Item("workflowid")
 									' Size uses decimal megabytes, for example 2,500,000 bytes
 									' shows as "2.50 MB".
-									tree = layer.Nodes.Add(strPrefix & "(" & strUID & ", " & Format((f.Length) / (1000 * 1000), "0.00 MB") & " )")
+									tree = workflowProject.Nodes.Add(strPrefix & "(" & strUID & ", " & Format((f.Length) / (1000 * 1000), "0.00 MB") & " )")
 									tree.Name = foo
 									strKey = pj.GoProjectID.ToLower & "|" & foo
 									' Saved entries are "projectid|path" keys matched by
@@ -175,7 +175,7 @@ Partial Public Class frmAutoPublish
 									Select Case f.Name.ToLower
 										Case "my reports.gse.xml", "geo snap.gse.xml", "geosnap.gse.xml"
 										Case Else
-											tree1 = layer1.Nodes.Add(strPrefix & "(" & Format((f.Length) / (1000 * 1000), "0.00 MB") & " )")
+											tree1 = basicProject.Nodes.Add(strPrefix & "(" & Format((f.Length) / (1000 * 1000), "0.00 MB") & " )")
 											tree1.Name = foo
 											strKey = pj.GoProjectID.ToLower & "|" & foo
 											If strSearch.ToLower.Contains(strKey.ToLower) Then
@@ -193,7 +193,7 @@ Partial Public Class frmAutoPublish
 
 						End If
 						If strPrefix.ToLower.EndsWith("addressgeosearch.gse") Then
-							tree1 = layer1.Nodes.Add(strPrefix)
+							tree1 = basicProject.Nodes.Add(strPrefix)
 							tree1.Name = foo
 							strKey = pj.GoProjectID.ToLower & "|" & foo
 							If strSearch.ToLower.Contains(strKey.ToLower) Then
@@ -201,7 +201,7 @@ Partial Public Class frmAutoPublish
 							End If
 						End If
 						If strPrefix.ToLower.EndsWith("search.xml") Then
-							tree1 = layer1.Nodes.Add(strPrefix)
+							tree1 = basicProject.Nodes.Add(strPrefix)
 							tree1.Name = foo
 							strKey = pj.GoProjectID.ToLower & "|" & foo
 							If strSearch.ToLower.Contains(strKey.ToLower) Then
