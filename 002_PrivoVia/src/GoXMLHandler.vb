@@ -39,7 +39,7 @@ Public Class GoXMLHandler
         End Try
     End Function
     ''' <summary>
-    ''' Returns the first file in the forms folder whose "formid" entry matches, ignoring case.
+    ''' Returns the first file in the forms folder whose info id matches, ignoring case.
     ''' Nothing means no match, or that the folder or a file could not be read.
     ''' </summary>
     Friend Function FindLocalFormbyID(ByVal argFormID As String) As System.Data.DataSet
@@ -51,7 +51,7 @@ Public Class GoXMLHandler
                 tmpXml = New System.Data.DataSet
                 ' ReadSchema restores the column types stored by WriteXml with WriteSchema.
                 tmpXml.ReadXml(xmlfile, XmlReadMode.ReadSchema)
-                FormID = GetXMLValue2(tmpXml.Tables(0), "formid")
+                FormID = tmpXml.Tables("info").Rows(0)("id").ToString
                 If FormID.ToLower = argFormID.ToLower Then
                     Return tmpXml
                 End If

@@ -362,6 +362,23 @@ Public Class FormsReportsTests
     End Sub
 
     <Fact>
+    Public Sub FormDownloaded_IsFoundByItsID()
+        Dim blob As GsGoBlobService = SignInWithProject("fay@example.org")
+        Assert.True(blob.AddGoForm(blob.GoUser.WebID, "form-77"))
+        Dim form As GoFormEntity = blob.QueryGoForm(blob.GoUser.WebID, "form-77")
+        form.FormName = "Hydrant"
+        form.FormDefinition = Definition()
+        Assert.True(blob.UpdateGoForm(form))
+
+        Dim gx As New GoXMLHandler
+        gx.WriteAllFormstoXML(blob.GoUser.WebID)
+        Dim found As DataSet = gx.FindLocalFormbyID("FORM-77")
+        Assert.NotNull(found)
+        Assert.Equal("Hydrant", found.Tables("info").Rows(0)("name"))
+        Assert.Null(gx.FindLocalFormbyID("form-78"))
+    End Sub
+
+    <Fact>
     Public Sub MyReports_JoinSavedAndSentFolders_AMissingFolderAddsNothing()
         Dim insp As String = Path.Combine(m_Folder, "web", "insp")
         Dim sent As String = Path.Combine(m_Folder, "web", "insp_sent")
