@@ -290,10 +290,18 @@ Public Class clsExportShapeFile
                 If tpt.Y > maxY Then maxY = tpt.Y
             Next
 
-            m_Min.X = minX
-            m_Min.Y = minY
-            m_Max.X = maxX
-            m_Max.Y = maxY
+            ' The record keeps its own box; m_Min and m_Max grow to hold every record for the
+            ' main header.
+            Dim recMin As PNT2D
+            Dim recMax As PNT2D
+            recMin.X = minX
+            recMin.Y = minY
+            recMax.X = maxX
+            recMax.Y = maxY
+            If minX < m_Min.X Then m_Min.X = minX
+            If minY < m_Min.Y Then m_Min.Y = minY
+            If maxX > m_Max.X Then m_Max.X = maxX
+            If maxY > m_Max.Y Then m_Max.Y = maxY
 
             ' Point data starts 56 bytes into the record: 8 header, 4 type, 32 box, 4 NumParts, 4
             ' NumPoints and 4 for the single part index.
@@ -346,9 +354,9 @@ Public Class clsExportShapeFile
             FilePut(1, m_ShapeType, m_BytePosition)
             m_BytePosition = m_BytePosition + 4
 
-            FilePut(1, m_Min, m_BytePosition)
+            FilePut(1, recMin, m_BytePosition)
             m_BytePosition = m_BytePosition + 16
-            FilePut(1, m_Max, m_BytePosition)
+            FilePut(1, recMax, m_BytePosition)
             m_BytePosition = m_BytePosition + 16
             FilePut(1, m_NumParts, m_BytePosition)
             m_BytePosition = m_BytePosition + 4

@@ -449,6 +449,27 @@ Public Class AdminShareMediaTests
             Assert.True(File.Exists(Path.Combine(outDir, "Hydrants.prj")))
         Next
     End Sub
+
+    <Fact>
+    Public Sub WriteShapeFile_PolylinesHeaderBoxHoldsEveryRecord()
+        Dim temp As String = Path.Combine(m_Folder, "Data", "_Temp")
+        Directory.CreateDirectory(temp)
+        File.WriteAllText(Path.Combine(temp, "temp9x.dbf"), "dbf")
+        Dim dt As DataTable = Layer()
+        dt.Rows(0)("geometry") = "<Polyline><X>-100.6</X><Y>37.8</Y><X>-100.5</X><Y>37.85</Y></Polyline>"
+        dt.Rows(1)("geometry") = "<Polyline><X>-100.2</X><Y>38.1</Y><X>-100.1</X><Y>38.2</Y></Polyline>"
+        For Each r As DataRow In dt.Rows
+            r("geometrytype") = "polyline"
+        Next
+        Answer(Function(f) f.GetType.Name = "MessageBoxForm", Sub(f) f.Close())
+        Dim shp As New clsExportShapeFile
+        shp.WriteShapeFile(dt, m_Folder, "Mains")
+
+        Dim b() As Byte = File.ReadAllBytes(Path.Combine(m_Folder, "Mains.shp"))
+        Assert.Equal({-100.6, 37.8, -100.1, 38.2}, {36, 44, 52, 60}.Select(Function(at) Math.Round(BitConverter.ToDouble(b, at), 4)).ToArray())
+        ' The second record (after the first's 88 bytes) keeps its own box.
+        Assert.Equal(-100.2, BitConverter.ToDouble(b, 188 + 12), 4)
+    End Sub
 #End Region
 
 End Class
