@@ -524,15 +524,18 @@ Partial Public Class frm911Import
             File.Copy(m_Root & "\_tools\GSPro911Tools.ini", m_Root & "\_tools\GSPro911Tools.ini.bak", True)
             iniText = "[ROADS-UPDATE]" & vbCrLf
             iniText = iniText & "CAD Export (Road)"
-            File.WriteAllText(m_Root & "\_tools\GSPro911Tools.ini", iniText)
-            Dim myPInfo As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo
-            myPInfo.FileName = m_GsProgram
-            myPInfo.Arguments = m_Root
-            Dim myProcess As Process = Process.Start(myPInfo)
-            ' Blocks the UI thread until the tool exits, so the original ini is restored only
-            ' after the tool has finished with it.
-            myProcess.WaitForExit()
-            File.Copy(m_Root & "\_tools\GSPro911Tools.ini.bak", m_Root & "\_tools\GSPro911Tools.ini", True)
+            Try
+                File.WriteAllText(m_Root & "\_tools\GSPro911Tools.ini", iniText)
+                Dim myPInfo As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo
+                myPInfo.FileName = m_GsProgram
+                myPInfo.Arguments = m_Root
+                Dim myProcess As Process = Process.Start(myPInfo)
+                ' Blocks the UI thread until the tool exits, so the original ini is restored only
+                ' after the tool has finished with it, or when the tool cannot start.
+                myProcess.WaitForExit()
+            Finally
+                File.Copy(m_Root & "\_tools\GSPro911Tools.ini.bak", m_Root & "\_tools\GSPro911Tools.ini", True)
+            End Try
 
         Catch CmEx As Exception
             MsgBox("Error: " & CmEx.Message)
@@ -620,13 +623,16 @@ Partial Public Class frm911Import
             ' Same sequence as the roads export, with the address command section instead.
             iniText = "[ADDRESS-UPDATE]" & vbCrLf
             iniText = iniText & "Export CAD (Address)"
-            File.WriteAllText(m_Root & "\_tools\GSPro911Tools.ini", iniText)
-            Dim myPInfo As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo
-            myPInfo.FileName = m_GsProgram
-            myPInfo.Arguments = m_Root
-            Dim myProcess As Process = Process.Start(myPInfo)
-            myProcess.WaitForExit()
-            File.Copy(m_Root & "\_tools\GSPro911Tools.ini.bak", m_Root & "\_tools\GSPro911Tools.ini", True)
+            Try
+                File.WriteAllText(m_Root & "\_tools\GSPro911Tools.ini", iniText)
+                Dim myPInfo As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo
+                myPInfo.FileName = m_GsProgram
+                myPInfo.Arguments = m_Root
+                Dim myProcess As Process = Process.Start(myPInfo)
+                myProcess.WaitForExit()
+            Finally
+                File.Copy(m_Root & "\_tools\GSPro911Tools.ini.bak", m_Root & "\_tools\GSPro911Tools.ini", True)
+            End Try
 
         Catch CmEx As Exception
             MsgBox("Error: " & CmEx.Message)

@@ -410,6 +410,36 @@ Public Class MapDialogsTests
     End Sub
 
     <Fact>
+    Public Sub Import911_RoadsExport_ToolThatCannotStart_LeavesTheToolsIniAsItWas()
+        ' GSGOPro911Tools.exe is not here, so Export fails to start it after writing its command
+        ' section into the shared ini. Jet is not here either: the rds.dbf error box is closed.
+        Dim root As String = Path.Combine(m_Folder, "XGAPP_PRO911")
+        Dim ini As String = Path.Combine(root, "_tools", "GSPro911Tools.ini")
+        Directory.CreateDirectory(Path.GetDirectoryName(ini))
+        File.WriteAllText(ini, "[ADDRESS-UPDATE]" & vbCrLf & "Export CAD (Address)")
+        Dim f As New frm911Import
+        f.Show()
+        ' The mapping Connect (Button3) builds from the cloud's roadslayer.
+        Dim ds As New DataSet
+        ds.Tables.Add().Columns.AddRange({New DataColumn("SourceField"), New DataColumn("DataType"), New DataColumn("MaxLength"), New DataColumn("ExportName")})
+        ds.Tables(0).Rows.Add("fullname", "String", "250", "STNAME")
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        GetType(frm911Import).GetField("m_Root", flags).SetValue(f, root)
+        GetType(frm911Import).GetField("m_RdsDS", flags).SetValue(f, ds)
+        Answer(Of GPS2GIS.frmMessage)(Sub(m) m.Close())
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e) Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm").ToList.ForEach(Sub(x) x.Close())
+        tm.Start()
+        f.Button4.Enabled = True
+        f.TabControl1.SelectedTab = f.TabPage2
+        f.Button4.PerformClick()
+        tm.Dispose()
+        f.Dispose()
+
+        Assert.Equal("[ADDRESS-UPDATE]" & vbCrLf & "Export CAD (Address)", File.ReadAllText(ini))
+    End Sub
+
+    <Fact>
     Public Sub AddPublicMap_MakesTheOpenMapInTheCloud()
         Dim f As New frmAddPublicMap
         f.SetIsPublic(True)
