@@ -270,7 +270,7 @@ Partial Public Class frmMap
                     If modGeoSyncGo.DataTableColumnExists(m_ActiveDS.Tables(0), "country") Then
                         Dim current_value As String = ""
                         Try
-                            current_value = g_LinkObject.State
+                            current_value = g_LinkObject.Country
                             OdbcDA = New OdbcDataAdapter("select * from " & tolTable & " where muid_g = '" & newGuid & "'", New Odbc.OdbcConnection(tolConnection))
                             dsEdit = New DataSet
                             OdbcDA.Fill(dsEdit, tolTable)

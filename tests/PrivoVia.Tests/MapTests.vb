@@ -319,6 +319,41 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub AddODBCFeature_FillsTheCountryColumnWithTheCountry()
+        Exec("CREATE TABLE " & HydTable & " (gsid INTEGER PRIMARY KEY, name TEXT, state TEXT, country TEXT, xlong REAL, ylat REAL, muid_g TEXT)")
+        Exec("INSERT INTO " & HydTable & " (name, state, country, xlong, ylat, muid_g) VALUES ('H-101','KY','US',-84.505,38.052,'muid-101')")
+        modGeoSyncGo.WriteODBCtoXML(New String() {"name^(string)", "state^(string)", "country^(string)"}, "DSN=GsGo;", HydTable, 1, "muid_g",
+            modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Places.gse.xml", New String() {"xlong", "ylat"}, New List(Of String),
+            "0,18,500,", "", "", "", 0)
+        Dim map As frmMap = OpenMap()
+        map.SetActiveGSLayer("Places.gse.xml")
+        Dim pick As GMapMarker = CType(GetType(frmMap).GetField("m_PickPnt", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(map), GMapMarker)
+        pick.Position = New PointLatLng(38.05, -84.5)
+        pick.IsVisible = True
+        modGeoSyncGo.g_LinkObject.State = "Ontario"
+        modGeoSyncGo.g_LinkObject.Country = "Canada"
+        ' The new feature opens in the editor; closed as the user would.
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e)
+                                Dim f As frmEditFeature = Application.OpenForms.OfType(Of frmEditFeature).FirstOrDefault(Function(x) x.Visible)
+                                If f Is Nothing Then Exit Sub
+                                tm.Stop()
+                                f.Close()
+                            End Sub
+        tm.Start()
+        Try
+            map.AddODBCFeature()
+        Finally
+            tm.Dispose()
+            modGeoSyncGo.g_LinkObject.ResetLinkObject()
+        End Try
+
+        Dim ds As DataSet = modGeoSyncGo.modGetOdbcDataSet("DSN=GsGo;", "select * from " & HydTable & " where name IS NULL", HydTable, "")
+        Assert.Equal("Ontario", CStr(ds.Tables(0).Rows(0)("state")))
+        Assert.Equal("Canada", CStr(ds.Tables(0).Rows(0)("country")))
+    End Sub
+
+    <Fact>
     Public Sub ReportLayers_ShowTheReportsOfTheSavedAndSentFolders()
         ' As frmReport keeps them: unsent reports in insp, sent ones in insp_sent.
         For Each f As String() In {New String() {"insp", "r1"}, New String() {"insp_sent", "r2"}, New String() {"insp_sent", "r3"}}
