@@ -162,7 +162,7 @@ Public Class frmMS4Manager
                 ' Managers upload under the project's "a" path and other users under its "b" path.
                 If g_IsManager Then
 
-                    g_Blob.UploadTo(g_GoProject.GoProjectID & "/" & "a", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\" & "toCloud\" & "Operations.mdb", "")
+                    g_Blob.UploadTo(g_GoProject.GoProjectID & "/" & "a", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\" & "toCloud\" & g_DeviceID & "-" & "Operations.mdb", "")
 
                 Else
                     g_Blob.UploadTo(g_GoProject.GoProjectID & "/" & "b", CheckforSlash(g_RootData) & "GsGo\" & g_GoProject.GoUID & "\" & "toCloud\" & g_DeviceID & "-" & "Operations.mdb", "")

@@ -332,6 +332,29 @@ Public Class AdminShareMediaTests
     End Sub
 
     <Fact>
+    Public Sub MS4UploadOperations_AManagersCopyReachesTheProjectsAFolder()
+        SignInWithProject("ms4@example.org", "p-2405")
+        modGeoSyncGo.g_GoProject.WebID = "ms4@example.org"
+        modGeoSyncGo.g_IsManager = True
+        modGeoSyncGo.g_DeviceID = "dev-2405"
+        ' Without ASIST here the database path can't be checked; taken as right.
+        modGeoSyncGo.g_MS4 = New clsMS4 With {.ValidPCPath = True}
+        Dim mdb As String = Path.Combine(m_Folder, "Operations.mdb")
+        File.WriteAllText(mdb, "operations")
+        Try
+            Using frm As New frmMS4Manager
+                frm.Show()
+                frm.txtOperationsMdb.Text = mdb
+                Raise(frm, "butUploadOperations_Click", EventArgs.Empty)
+            End Using
+            Assert.Contains(modGeoSyncGo.g_Blob.QueryBlobs("p-2405/a"), Function(b) b.Name = "dev-2405-Operations.mdb")
+        Finally
+            modGeoSyncGo.g_DeviceID = ""
+            modGeoSyncGo.g_MS4 = New clsMS4
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ImportFromShare_FillsALocalMediaFolderThatDoesNotExistYet()
         Dim share As String = Path.Combine(m_Folder, "Share")
         Directory.CreateDirectory(Path.Combine(share, "Hydrant[m-25]"))
