@@ -705,9 +705,8 @@ Public Class frmMS4Manager
                         yearnumber = currentyear
                     End If
                     daysinmonth = Date.DaysInMonth(yearnumber, monthnumber)
-                    ' The string is "month/day/year" and is converted to a Date when assigned.
-                    DT1.Value = monthnumber.ToString & "/" & "01" & "/" & yearnumber.ToString
-                    DT2.Value = monthnumber.ToString & "/" & daysinmonth.ToString & "/" & yearnumber.ToString
+                    DT1.Value = New Date(yearnumber, monthnumber, 1)
+                    DT2.Value = New Date(yearnumber, monthnumber, daysinmonth)
                     DT1.Enabled = False
                     DT2.Enabled = False
                 Case "this month"
@@ -715,10 +714,10 @@ Public Class frmMS4Manager
                     currentyear = Date.Now.Year
                     yearnumber = currentyear
                     daysinmonth = Date.DaysInMonth(yearnumber, monthnumber)
-                    DT1.Value = monthnumber.ToString & "/" & "01" & "/" & yearnumber.ToString
+                    DT1.Value = New Date(yearnumber, monthnumber, 1)
                     ' For "this month" the range ends at the start of the last day, so that day's
                     ' later reports fall outside it.
-                    DT2.Value = monthnumber.ToString & "/" & daysinmonth.ToString & "/" & currentyear.ToString
+                    DT2.Value = New Date(currentyear, monthnumber, daysinmonth)
                     DT1.Enabled = False
                     DT2.Enabled = False
                 Case "custom"
@@ -726,8 +725,8 @@ Public Class frmMS4Manager
                     currentyear = Date.Now.Year
                     yearnumber = currentyear
                     daysinmonth = Date.DaysInMonth(yearnumber, monthnumber)
-                    DT1.Value = monthnumber.ToString & "/" & "01" & "/" & yearnumber.ToString
-                    DT2.Value = monthnumber.ToString & "/" & daysinmonth.ToString & "/" & currentyear.ToString
+                    DT1.Value = New Date(yearnumber, monthnumber, 1)
+                    DT2.Value = New Date(currentyear, monthnumber, daysinmonth)
                     ' Custom starts from this month's range and unlocks the pickers for editing.
                     DT1.Enabled = True
                     DT2.Enabled = True

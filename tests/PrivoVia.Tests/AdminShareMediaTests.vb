@@ -355,6 +355,26 @@ Public Class AdminShareMediaTests
     End Sub
 
     <Fact>
+    Public Sub MS4Manager_DayFirstCulture_ThisMonthIsTheWholeMonth()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        modGeoSyncGo.g_GoProject = New GoProjectEntity("p-2406", "u-2406")
+        modGeoSyncGo.g_MS4 = New clsMS4 With {.ValidPCPath = True}
+        Try
+            Using frm As New frmMS4Manager
+                frm.Show()
+                Dim today As Date = Date.Today
+                frm.cboReportDates.SelectedItem = "This month"
+                Assert.Equal(New Date(today.Year, today.Month, 1), frm.DT1.Value.Date)
+                Assert.Equal(New Date(today.Year, today.Month, Date.DaysInMonth(today.Year, today.Month)), frm.DT2.Value.Date)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            modGeoSyncGo.g_MS4 = New clsMS4
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ImportFromShare_FillsALocalMediaFolderThatDoesNotExistYet()
         Dim share As String = Path.Combine(m_Folder, "Share")
         Directory.CreateDirectory(Path.Combine(share, "Hydrant[m-25]"))
