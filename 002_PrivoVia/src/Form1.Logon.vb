@@ -518,7 +518,7 @@ Partial Public Class Form1
                     ' filtered. Move, edit and media collection are off.
                     If g_LinkObject.LinkSource.ToLower = "location" Then
                         butAddMapFeature.Enabled = g_AllowXMLEdit
-                        butAddMapFeature.Enabled = Not g_MapForm.GsLayerisFiltered.Checked
+                        If butAddMapFeature.Enabled = True Then butAddMapFeature.Enabled = Not g_MapForm.GsLayerisFiltered.Checked
                         butMoveMapFeature.Enabled = False
                         butCollectMedia.Enabled = False
                         butEditMapFeature.Enabled = False

@@ -298,6 +298,33 @@ Public Class Form1Tests
         m_Form.StopMediaDownload()
     End Sub
 
+    <Fact>
+    Public Sub LocationLink_SecondTab_OffersAddOnlyWithEditRights()
+        modGeoSyncGo.g_Blob = AddAccount("add9@example.org")
+        m_Form = New Form1
+        ShowForm1()
+        modGeoSyncGo.g_MapForm = New frmMap
+        modGeoSyncGo.g_MapForm.GsLayerisFiltered = New CheckBox   ' as frmMap's Load makes it: not filtered
+        modGeoSyncGo.g_LinkObject.LinkSource = "location"
+        m_Form.TabControl1.SelectedTab = m_Form.TabPage2   ' the page that holds TabControl2
+        Try
+            ' No edit rights, layer not filtered: Add stays off.
+            modGeoSyncGo.g_AllowXMLEdit = False
+            m_Form.TabControl2.SelectedIndex = 1
+            Assert.False(m_Form.butAddMapFeature.Enabled)
+            ' With edit rights it is offered.
+            modGeoSyncGo.g_AllowXMLEdit = True
+            m_Form.TabControl2.SelectedIndex = 2
+            m_Form.TabControl2.SelectedIndex = 1
+            Assert.True(m_Form.butAddMapFeature.Enabled)
+        Finally
+            modGeoSyncGo.g_AllowXMLEdit = False
+            modGeoSyncGo.g_LinkObject.ResetLinkObject()
+            modGeoSyncGo.g_MapForm.Dispose()
+            modGeoSyncGo.g_MapForm = Nothing
+        End Try
+    End Sub
+
 #Region "frmSupport"
     ''' <summary>The support start (Form1's cloud worker): the support screen of argBlob's account.</summary>
     Private Function StartSupport(ByVal argType As String, ByVal argBlob As GsGoBlobService) As Panel
