@@ -1490,7 +1490,6 @@ Public Class frmEditFeature
                 r = argGseXML.Tables(0).Rows(argRow)
             End If
 
-            r = argGseXML.Tables(0).Rows(argRow)
             Dim ft As String
             For Each col As DataColumn In r.Table.Columns
                 ft = col.DataType.Name

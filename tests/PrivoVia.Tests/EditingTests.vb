@@ -218,6 +218,32 @@ Public Class EditingTests
 
         Assert.Equal(Date.Today.AddMonths(3), CDate(Row("hydrants", "h-2")("next_insp")))
     End Sub
+
+    <Fact>
+    Public Sub EditFeature_CachedView_OfAFilteredLayer_ShowsTheFeatureOfTheFid()
+        ' The active layer numbers its features by FID; a filter keeps H-102 (fid 1) and H-103 (fid 2).
+        Dim ds As DataSet = HydrantLayer()
+        ds.Tables(0).Columns.Add("FID", GetType(Integer))
+        For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
+            ds.Tables(0).Rows(i)("fid") = i
+        Next
+        Dim filtered As DataSet = ds.Clone
+        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(1))
+        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(2))
+        For t As Integer = 1 To ds.Tables.Count - 1
+            For Each r As DataRow In ds.Tables(t).Rows
+                filtered.Tables(t).ImportRow(r)
+            Next
+        Next
+        OpenMap()
+        g_MapForm.GsLayerisFiltered.Checked = True
+
+        Using f As New frmEditFeature
+            f.LoadFeature(filtered, 1, False)
+            f.Show()
+            Assert.Equal("H-102", FieldBox(f, "name").Text)
+        End Using
+    End Sub
 #End Region
 
 #Region "frmInspectionUpdate"
