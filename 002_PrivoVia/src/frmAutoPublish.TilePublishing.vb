@@ -464,7 +464,7 @@ Partial Public Class frmAutoPublish
             For Each item In CheckedListBox2.CheckedItems
                 strDirs = g_Blob.QueryBlobsFoldersPub(strRoot & "/" & item.trimstart("0"))
                 For Each strDir In strDirs
-                    lstBlobs = g_Blob.QueryBlobsPub(strRoot & "/" & item & "/" & strDir)
+                    lstBlobs = g_Blob.QueryBlobsPub(strRoot & "/" & item.trimstart("0") & "/" & strDir)
                     For Each oBlob In lstBlobs
                         intCount += 1
                         dblSize += oBlob.Blob.Properties.Length

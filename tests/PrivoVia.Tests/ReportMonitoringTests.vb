@@ -387,6 +387,54 @@ Public Class ReportMonitoringTests
     End Sub
 
     <Fact>
+    Public Sub CloudTiles_PropertiesOfALevelShownWithALeadingZero_CountItsTiles()
+        Dim blob As GsGoBlobService = SignIn("tileprop@example.org")
+        Dim map As String = "Tst23Prop" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim root As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\GeoSync Go\Cache\" & map
+        ' The working and message boxes show over the main window.
+        modGeoSyncGo.g_Form2 = New frmDesktop
+        Try
+            Dim tiles As New clsCacheTiles
+            Dim built As Boolean = False
+            AddHandler tiles.ProcessComplete, Sub(z) built = True
+            tiles.StartWork(map, GMap.NET.MapProviders.EmptyProvider.Instance, 5, New GMap.NET.RectLatLng(38.3, -85.9, 0.1, 0.1), False, "")
+            WaitFor(Function() built)
+            Dim done As Boolean = False
+            AddHandler tiles.PubProcessComplete, Sub(c) done = True
+            Assert.True(blob.CreatePubContainer())
+            tiles.PublishTiles(root, New List(Of String) From {"05"})
+            WaitFor(Function() done)
+
+            Using f As New frmAutoPublish
+                f.LoadTable()
+                f.Show()
+                ' The cloud map picked, its level 5 listed as "05" and ticked, then Properties.
+                f.cboCloudMaps.Items.Add(map.ToLower)
+                f.cboCloudMaps.SelectedIndex = 0
+                Assert.Equal({"05"}, f.CheckedListBox2.Items.Cast(Of String).ToArray())
+                f.CheckedListBox2.SetItemChecked(0, True)
+                Dim shown As String = ""
+                Dim tm As New Timer With {.Interval = 50}
+                AddHandler tm.Tick, Sub(s, e)
+                                        Dim m As GPS2GIS.frmMessage = Application.OpenForms.OfType(Of GPS2GIS.frmMessage).FirstOrDefault(Function(x) x.Visible)
+                                        If m Is Nothing Then Exit Sub
+                                        tm.Stop()
+                                        shown = m.label1.Text
+                                        m.Close()
+                                    End Sub
+                tm.Start()
+                ClickOn(f.butProperties2)
+                tm.Dispose()
+                Assert.StartsWith("Count = " & tiles.GetWriteCnt & vbCrLf, shown)
+            End Using
+        Finally
+            modGeoSyncGo.g_Form2.Dispose()
+            modGeoSyncGo.g_Form2 = Nothing
+            Directory.Delete(root.Replace("\", "/"), True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub GridWithFilterPolygon_ListsOnlyTheTilesThePolygonTouches()
         Dim map As String = "Tst23Grid" & Guid.NewGuid.ToString("N").Substring(0, 6)
         Dim root As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\GeoSync Go\Cache\" & map
