@@ -22,7 +22,7 @@ Partial Public Class frmAutoPublish
         ' After a run-once publish, this calls Button4_Click while the button is Flat, which takes
         ' the stop branch and returns the form to the stopped state.
         If m_PublishRunOnce = True Then
-            Button4_Click(Button4, New EventArgs)
+            If Button4.FlatStyle = Windows.Forms.FlatStyle.Flat Then Button4_Click(Button4, New EventArgs)
             labDateTime.Text = Date.Now.ToLongTimeString()
         Else
             ' A cancelled run comes from pressing stop, so the timer stays off and no further

@@ -331,6 +331,40 @@ Public Class ReportMonitoringTests
     End Sub
 
     <Fact>
+    Public Sub PublishButton_PressedAgainToStop_StaysStopped_WhenTheRunEnds()
+        Dim blob As GsGoBlobService = SignIn("pubstop@example.org")
+        AddProject(blob, "p-7", "ServiceCall", "")
+        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
+        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-7\GeoSearchLayers"
+        Directory.CreateDirectory(layers.Replace("\", "/"))
+        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
+                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+
+        ' As in the program, the worker's end comes back on the window's thread.
+        Dim oldContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+        Try
+            Using f As New frmAutoPublish
+                f.LoadTable()
+                f.Show()
+                Dim node As TreeNode = (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
+                                        Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
+                node.Checked = True
+                Dim shown As New List(Of String)
+                AddHandler f.txtAutoPublish.TextChanged, Sub() shown.Add(f.txtAutoPublish.Text)
+                ' Publish, then Publish again to stop it before the run has ended.
+                ClickOn(f.Button4)
+                ClickOn(f.Button4)
+                ' The run's end writes its time; no new run was started by it.
+                WaitFor(Function() f.labDateTime.Text <> "...")
+                Assert.Equal({"Running... Publishing", "Stopped"}, shown.ToArray())
+            End Using
+        Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(oldContext)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PublishLayer_ALayerFileWithOneTable_DoesNotStopTheLayersAfterIt()
         Dim blob As GsGoBlobService = SignIn("pub1@example.org")
         AddProject(blob, "p-6", "ServiceCall", "")
