@@ -26,8 +26,8 @@ Partial Public Class frmAutoPublish
             labDateTime.Text = Date.Now.ToLongTimeString()
         Else
             ' A cancelled run comes from pressing stop, so the timer stays off and no further
-            ' publishing is scheduled.
-            If e.Cancelled = False Then
+            ' publishing is scheduled; so too when stop was pressed after the last layer.
+            If e.Cancelled = False AndAlso m_PubRunning Then
                 m_PubTimer.Enabled = True
                 txtAutoPublish.Text = "Running... Waiting"
             End If

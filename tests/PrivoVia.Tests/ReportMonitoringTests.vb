@@ -365,6 +365,42 @@ Public Class ReportMonitoringTests
     End Sub
 
     <Fact>
+    Public Sub StartStop_StoppedWhenTheRunHasPublishedAll_ShowsStopped()
+        Dim blob As GsGoBlobService = SignIn("pubauto@example.org")
+        AddProject(blob, "p-8", "ServiceCall", "")
+        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
+        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-8\GeoSearchLayers"
+        Directory.CreateDirectory(layers.Replace("\", "/"))
+        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
+                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+
+        ' As in the program, the worker's end comes back on the window's thread.
+        Dim oldContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+        Try
+            Using f As New frmAutoPublish
+                f.LoadTable()
+                f.Show()
+                Dim node As TreeNode = (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
+                                        Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
+                node.Checked = True
+                ' Start; Stop is pressed once the layer is up, before the window hears the run end.
+                ClickOn(f.butPublish)
+                Dim watch As Stopwatch = Stopwatch.StartNew()
+                Do Until blob.QueryBlobs("p-8").Count > 0 OrElse watch.Elapsed.TotalSeconds > 30
+                    Threading.Thread.Sleep(50)
+                Loop
+                Threading.Thread.Sleep(500)
+                ClickOn(f.butPublish)
+                WaitFor(Function() f.labDateTime.Text <> "...")
+                Assert.Equal("Stopped", f.txtAutoPublish.Text)
+            End Using
+        Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(oldContext)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PublishLayer_ALayerFileWithOneTable_DoesNotStopTheLayersAfterIt()
         Dim blob As GsGoBlobService = SignIn("pub1@example.org")
         AddProject(blob, "p-6", "ServiceCall", "")
