@@ -115,9 +115,9 @@ Partial Public Class frmAutoPublish
                 m_PubWorker.RunWorkerAsync()
                 TreeView1.CheckBoxes = False
             Else
-                ' When nothing is ticked, control passes to butPublish_Click.
+                ' When nothing is ticked, the button is Flat, so this call takes the stop branch.
                 ShowMessageGo(False, "Selected layer list is empty")
-                butPublish_Click(sender, New EventArgs)
+                Button4_Click(sender, New EventArgs)
             End If
         Else
             Button4.FlatStyle = Windows.Forms.FlatStyle.System

@@ -365,6 +365,47 @@ Public Class ReportMonitoringTests
     End Sub
 
     <Fact>
+    Public Sub PublishButton_PressedWithNothingTicked_ThenWithALayerTicked_Publishes()
+        Dim blob As GsGoBlobService = SignIn("pubnone@example.org")
+        AddProject(blob, "p-9", "ServiceCall", "")
+        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
+        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-9\GeoSearchLayers"
+        Directory.CreateDirectory(layers.Replace("\", "/"))
+        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
+                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+        ' The message box shows over the main window.
+        modGeoSyncGo.g_Form2 = New frmDesktop
+        Try
+            Using f As New frmAutoPublish
+                f.LoadTable()
+                f.Show()
+                ' Publish with nothing ticked: "Selected layer list is empty" is closed.
+                Dim tm As New Timer With {.Interval = 50}
+                AddHandler tm.Tick, Sub(s, e)
+                                        Dim m As GPS2GIS.frmMessage = Application.OpenForms.OfType(Of GPS2GIS.frmMessage).FirstOrDefault(Function(x) x.Visible)
+                                        If m Is Nothing Then Exit Sub
+                                        tm.Stop()
+                                        m.Close()
+                                    End Sub
+                tm.Start()
+                ClickOn(f.Button4)
+                tm.Dispose()
+                ' Then a layer ticked and Publish again.
+                Dim node As TreeNode = (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
+                                        Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
+                node.Checked = True
+                ClickOn(f.Button4)
+                Assert.Equal("Running... Publishing", f.txtAutoPublish.Text)
+                WaitFor(Function() f.labDateTime.Text <> "...")
+            End Using
+            Assert.Equal("Calls.gse.xml", blob.QueryBlobs("p-9").Single().Name)
+        Finally
+            modGeoSyncGo.g_Form2.Dispose()
+            modGeoSyncGo.g_Form2 = Nothing
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub StartStop_StoppedWhenTheRunHasPublishedAll_ShowsStopped()
         Dim blob As GsGoBlobService = SignIn("pubauto@example.org")
         AddProject(blob, "p-8", "ServiceCall", "")
