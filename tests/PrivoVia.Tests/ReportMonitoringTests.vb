@@ -125,6 +125,21 @@ Public Class ReportMonitoringTests
         Assert.True(blob.UpdateGoReport(xReport))
     End Sub
 
+    ''' <summary>A project with one service call, and its Calls.gse.xml layer in the project's layer folder.</summary>
+    Private Shared Sub AddCallsLayer(ByVal blob As GsGoBlobService, ByVal argProjectID As String)
+        AddProject(blob, argProjectID, "ServiceCall", "")
+        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
+        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\" & argProjectID & "\GeoSearchLayers"
+        Directory.CreateDirectory(layers.Replace("\", "/"))
+        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
+                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+    End Sub
+
+    Private Shared Function CallsNode(ByVal f As frmAutoPublish) As TreeNode
+        Return (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
+                Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
+    End Function
+
     ''' <summary>Clicks a button as the user does: its tab is brought to the front first.</summary>
     Private Shared Sub ClickOn(ByVal argButton As Button)
         Dim c As Control = argButton
@@ -306,18 +321,12 @@ Public Class ReportMonitoringTests
     <Fact>
     Public Sub PublishLayer_UploadsTheLayer_AndTheCloudListShowsIt()
         Dim blob As GsGoBlobService = SignIn("pub@example.org")
-        AddProject(blob, "p-5", "ServiceCall", "")
-        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
-        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-5\GeoSearchLayers"
-        Directory.CreateDirectory(layers.Replace("\", "/"))
-        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
-                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+        AddCallsLayer(blob, "p-5")
 
         Using f As New frmAutoPublish
             f.LoadTable()
             f.Show()
-            Dim node As TreeNode = (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
-                                    Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
+            Dim node As TreeNode = CallsNode(f)
             f.TreeView1.SelectedNode = node
             ' What the Publish Layer button does for a layer of the first tree, then the cloud
             ' list's Refresh.
@@ -333,12 +342,7 @@ Public Class ReportMonitoringTests
     <Fact>
     Public Sub PublishButton_PressedAgainToStop_StaysStopped_WhenTheRunEnds()
         Dim blob As GsGoBlobService = SignIn("pubstop@example.org")
-        AddProject(blob, "p-7", "ServiceCall", "")
-        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
-        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-7\GeoSearchLayers"
-        Directory.CreateDirectory(layers.Replace("\", "/"))
-        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
-                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+        AddCallsLayer(blob, "p-7")
 
         ' As in the program, the worker's end comes back on the window's thread.
         Dim oldContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
@@ -347,8 +351,7 @@ Public Class ReportMonitoringTests
             Using f As New frmAutoPublish
                 f.LoadTable()
                 f.Show()
-                Dim node As TreeNode = (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
-                                        Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
+                Dim node As TreeNode = CallsNode(f)
                 node.Checked = True
                 Dim shown As New List(Of String)
                 AddHandler f.txtAutoPublish.TextChanged, Sub() shown.Add(f.txtAutoPublish.Text)
@@ -367,12 +370,7 @@ Public Class ReportMonitoringTests
     <Fact>
     Public Sub PublishButton_PressedWithNothingTicked_ThenWithALayerTicked_Publishes()
         Dim blob As GsGoBlobService = SignIn("pubnone@example.org")
-        AddProject(blob, "p-9", "ServiceCall", "")
-        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
-        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-9\GeoSearchLayers"
-        Directory.CreateDirectory(layers.Replace("\", "/"))
-        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
-                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+        AddCallsLayer(blob, "p-9")
         ' The message box shows over the main window.
         modGeoSyncGo.g_Form2 = New frmDesktop
         Try
@@ -391,8 +389,7 @@ Public Class ReportMonitoringTests
                 ClickOn(f.Button4)
                 tm.Dispose()
                 ' Then a layer ticked and Publish again.
-                Dim node As TreeNode = (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
-                                        Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
+                Dim node As TreeNode = CallsNode(f)
                 node.Checked = True
                 ClickOn(f.Button4)
                 Assert.Equal("Running... Publishing", f.txtAutoPublish.Text)
@@ -408,12 +405,7 @@ Public Class ReportMonitoringTests
     <Fact>
     Public Sub StartStop_StoppedWhenTheRunHasPublishedAll_ShowsStopped()
         Dim blob As GsGoBlobService = SignIn("pubauto@example.org")
-        AddProject(blob, "p-8", "ServiceCall", "")
-        Run("INSERT INTO GsCitizenCall (muid_g, xlong, ylat, callresolved) VALUES (?, ?, ?, ?)", "c1", -85.7, 38.2, "No")
-        Dim layers As String = modGeoSyncGo.g_RootData & "\GsGo\" & blob.GoUser.GoUID & "\p-8\GeoSearchLayers"
-        Directory.CreateDirectory(layers.Replace("\", "/"))
-        modGeoSyncGo.WriteODBCtoXML({"callresolved"}, "DSN=GsGoCMCloud;UID=;PWD=;", "GsCitizenCall", 1, "MUID_G", layers & "\Calls.gse.xml",
-                                    {"xlong", "ylat"}, New List(Of String), "", "", "", "", 0)
+        AddCallsLayer(blob, "p-8")
 
         ' As in the program, the worker's end comes back on the window's thread.
         Dim oldContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
@@ -422,8 +414,7 @@ Public Class ReportMonitoringTests
             Using f As New frmAutoPublish
                 f.LoadTable()
                 f.Show()
-                Dim node As TreeNode = (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
-                                        Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
+                Dim node As TreeNode = CallsNode(f)
                 node.Checked = True
                 ' Start; Stop is pressed once the layer is up, before the window hears the run end.
                 ClickOn(f.butPublish)
