@@ -140,6 +140,30 @@ Public Class ReportMonitoringTests
                 Where n.Text.StartsWith("Calls.gse.xml") Select n).Single()
     End Function
 
+    ''' <summary>Runs argAction as in the program, where a worker's end comes back on the window's thread.</summary>
+    Private Shared Sub OnWindowThread(ByVal argAction As Action)
+        Dim oldContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+        Try
+            argAction()
+        Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(oldContext)
+        End Try
+    End Sub
+
+    ''' <summary>Answers the next modal dialog of type T, once, from a timer inside its loop.</summary>
+    Private Shared Sub Answer(Of T As Form)(ByVal argAnswer As Action(Of T))
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e)
+                                Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
+                                If f Is Nothing Then Exit Sub
+                                tm.Stop()
+                                tm.Dispose()
+                                argAnswer(f)
+                            End Sub
+        tm.Start()
+    End Sub
+
     ''' <summary>Clicks a button as the user does: its tab is brought to the front first.</summary>
     Private Shared Sub ClickOn(ByVal argButton As Button)
         Dim c As Control = argButton
@@ -344,27 +368,23 @@ Public Class ReportMonitoringTests
         Dim blob As GsGoBlobService = SignIn("pubstop@example.org")
         AddCallsLayer(blob, "p-7")
 
-        ' As in the program, the worker's end comes back on the window's thread.
-        Dim oldContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
-        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
-        Try
-            Using f As New frmAutoPublish
-                f.LoadTable()
-                f.Show()
-                Dim node As TreeNode = CallsNode(f)
-                node.Checked = True
-                Dim shown As New List(Of String)
-                AddHandler f.txtAutoPublish.TextChanged, Sub() shown.Add(f.txtAutoPublish.Text)
-                ' Publish, then Publish again to stop it before the run has ended.
-                ClickOn(f.Button4)
-                ClickOn(f.Button4)
-                ' The run's end writes its time; no new run was started by it.
-                WaitFor(Function() f.labDateTime.Text <> "...")
-                Assert.Equal({"Running... Publishing", "Stopped"}, shown.ToArray())
-            End Using
-        Finally
-            Threading.SynchronizationContext.SetSynchronizationContext(oldContext)
-        End Try
+        OnWindowThread(
+            Sub()
+                Using f As New frmAutoPublish
+                    f.LoadTable()
+                    f.Show()
+                    Dim node As TreeNode = CallsNode(f)
+                    node.Checked = True
+                    Dim shown As New List(Of String)
+                    AddHandler f.txtAutoPublish.TextChanged, Sub() shown.Add(f.txtAutoPublish.Text)
+                    ' Publish, then Publish again to stop it before the run has ended.
+                    ClickOn(f.Button4)
+                    ClickOn(f.Button4)
+                    ' The run's end writes its time; no new run was started by it.
+                    WaitFor(Function() f.labDateTime.Text <> "...")
+                    Assert.Equal({"Running... Publishing", "Stopped"}, shown.ToArray())
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
@@ -378,16 +398,8 @@ Public Class ReportMonitoringTests
                 f.LoadTable()
                 f.Show()
                 ' Publish with nothing ticked: "Selected layer list is empty" is closed.
-                Dim tm As New Timer With {.Interval = 50}
-                AddHandler tm.Tick, Sub(s, e)
-                                        Dim m As GPS2GIS.frmMessage = Application.OpenForms.OfType(Of GPS2GIS.frmMessage).FirstOrDefault(Function(x) x.Visible)
-                                        If m Is Nothing Then Exit Sub
-                                        tm.Stop()
-                                        m.Close()
-                                    End Sub
-                tm.Start()
+                Answer(Of GPS2GIS.frmMessage)(Sub(m) m.Close())
                 ClickOn(f.Button4)
-                tm.Dispose()
                 ' Then a layer ticked and Publish again.
                 Dim node As TreeNode = CallsNode(f)
                 node.Checked = True
@@ -407,29 +419,25 @@ Public Class ReportMonitoringTests
         Dim blob As GsGoBlobService = SignIn("pubauto@example.org")
         AddCallsLayer(blob, "p-8")
 
-        ' As in the program, the worker's end comes back on the window's thread.
-        Dim oldContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
-        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
-        Try
-            Using f As New frmAutoPublish
-                f.LoadTable()
-                f.Show()
-                Dim node As TreeNode = CallsNode(f)
-                node.Checked = True
-                ' Start; Stop is pressed once the layer is up, before the window hears the run end.
-                ClickOn(f.butPublish)
-                Dim watch As Stopwatch = Stopwatch.StartNew()
-                Do Until blob.QueryBlobs("p-8").Count > 0 OrElse watch.Elapsed.TotalSeconds > 30
-                    Threading.Thread.Sleep(50)
-                Loop
-                Threading.Thread.Sleep(500)
-                ClickOn(f.butPublish)
-                WaitFor(Function() f.labDateTime.Text <> "...")
-                Assert.Equal("Stopped", f.txtAutoPublish.Text)
-            End Using
-        Finally
-            Threading.SynchronizationContext.SetSynchronizationContext(oldContext)
-        End Try
+        OnWindowThread(
+            Sub()
+                Using f As New frmAutoPublish
+                    f.LoadTable()
+                    f.Show()
+                    Dim node As TreeNode = CallsNode(f)
+                    node.Checked = True
+                    ' Start; Stop is pressed once the layer is up, before the window hears the run end.
+                    ClickOn(f.butPublish)
+                    Dim watch As Stopwatch = Stopwatch.StartNew()
+                    Do Until blob.QueryBlobs("p-8").Count > 0 OrElse watch.Elapsed.TotalSeconds > 30
+                        Threading.Thread.Sleep(50)
+                    Loop
+                    Threading.Thread.Sleep(500)
+                    ClickOn(f.butPublish)
+                    WaitFor(Function() f.labDateTime.Text <> "...")
+                    Assert.Equal("Stopped", f.txtAutoPublish.Text)
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
@@ -516,17 +524,11 @@ Public Class ReportMonitoringTests
                 Assert.Equal({"05"}, f.CheckedListBox2.Items.Cast(Of String).ToArray())
                 f.CheckedListBox2.SetItemChecked(0, True)
                 Dim shown As String = ""
-                Dim tm As New Timer With {.Interval = 50}
-                AddHandler tm.Tick, Sub(s, e)
-                                        Dim m As GPS2GIS.frmMessage = Application.OpenForms.OfType(Of GPS2GIS.frmMessage).FirstOrDefault(Function(x) x.Visible)
-                                        If m Is Nothing Then Exit Sub
-                                        tm.Stop()
-                                        shown = m.label1.Text
-                                        m.Close()
-                                    End Sub
-                tm.Start()
+                Answer(Of GPS2GIS.frmMessage)(Sub(m)
+                                                  shown = m.label1.Text
+                                                  m.Close()
+                                              End Sub)
                 ClickOn(f.butProperties2)
-                tm.Dispose()
                 Assert.StartsWith("Count = " & tiles.GetWriteCnt & vbCrLf, shown)
             End Using
         Finally
