@@ -295,14 +295,14 @@ Partial Public Class frmMap
                     End If
                 Else
                     ' A mouse-up after a drag only clears the flag and redraws; it never
-                    ' identifies. Selections are cleared from m_GsOverlay here, not from m_Top.
+                    ' identifies. Selections are cleared from m_Top, as a missed click clears them.
                     m_IsDragging = False
                     If Not m_SelectPoly Is Nothing Then
-                        m_GsOverlay.Polygons.Clear()
+                        m_Top.Polygons.Clear()
                         m_SelectPoly = Nothing
                     End If
                     If Not m_SelectRoute Is Nothing Then
-                        m_GsOverlay.Routes.Clear()
+                        m_Top.Routes.Clear()
                         m_SelectRoute = Nothing
                     End If
 

@@ -130,6 +130,51 @@ Public Class MapTests
         ds.Tables(0).Rows.Add("muid_g", argMUIDG)
         Return ds
     End Function
+
+    ''' <summary>
+    ''' Three pipes in a row as the active layer (a polyline layer as the builders write it), the map
+    ''' on them, the middle one clicked (selected on the top overlay) and then over 100000 features in
+    ''' the layer, which puts the map into large-data mode at its next move.
+    ''' </summary>
+    Private Function OpenLargePipesWithOneSelected() As frmMap
+        Dim ds As DataSet = modGeoSyncGo.BuildGseXMLDataset({"name"})
+        Dim x() As Double = {-85.0, -85.001, -85.002, -85.003}, y() As Double = {37.0, 37.0005, 37.001, 37.0015}
+        For i As Integer = 0 To 2
+            Dim dr As DataRow = ds.Tables("GsLayer").Rows.Add()
+            dr("name") = "P" & i
+            dr("muid_g") = Guid.NewGuid.ToString
+            dr("x1") = x(i) : dr("y1") = y(i) : dr("minx") = x(i + 1) : dr("maxx") = x(i) : dr("miny") = y(i) : dr("maxy") = y(i + 1)
+            dr("geometry") = New clsToByteArray().PointstoXML({New PointF(CSng(x(i)), CSng(y(i))), New PointF(CSng(x(i + 1)), CSng(y(i + 1)))}, "polyline")
+            dr("geometrytype") = "polyline"
+        Next
+        Dim st As DataRow = ds.Tables("Settings").Rows.Add()
+        st("SearchPrompt") = "Search by name" : st("MinimumZoom") = 0 : st("MaximumZoom") = 18 : st("MaxDrawFeatures") = 500 : st("geometrytype") = "polyline"
+        ds.WriteXml(modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Pipes.gse.xml", XmlWriteMode.WriteSchema)
+        Dim map As frmMap = OpenMap()
+        map.MainMap.Zoom = 16
+        map.MainMap.Position = New PointLatLng(37.00075, -85.0015)
+        map.SetActiveGSLayer("Pipes.gse.xml")
+        Dim mid As GPoint = map.MainMap.FromLatLngToLocal(New PointLatLng(37.00075, -85.0015))
+        Mouse("OnMouseDown", MouseButtons.Left, New Point(CInt(mid.X), CInt(mid.Y)))
+        Mouse("OnMouseUp", MouseButtons.Left, New Point(CInt(mid.X), CInt(mid.Y)))
+        Assert.Single(TopOverlay.Routes)
+        For i As Integer = 1 To 100000
+            map.GetActiveDS.Tables("GsLayer").Rows.Add()
+        Next
+        Return map
+    End Function
+
+    ''' <summary>A mouse event raised on the map as the mouse makes it.</summary>
+    Private Sub Mouse(ByVal argName As String, ByVal argButton As MouseButtons, ByVal argAt As Point, Optional ByVal argDelta As Integer = 0)
+        GetType(Control).GetMethod(argName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m_Map.MainMap, {New MouseEventArgs(argButton, 1, argAt.X, argAt.Y, argDelta)})
+    End Sub
+
+    ''' <summary>The map's top overlay, which holds the selection.</summary>
+    Private ReadOnly Property TopOverlay As GMapOverlay
+        Get
+            Return CType(GetType(frmMap).GetField("m_Top", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m_Map), GMapOverlay)
+        End Get
+    End Property
 #End Region
 
     <Fact>
@@ -246,6 +291,18 @@ Public Class MapTests
             Assert.True(map.MainMap.Zoom >= 12, c.Item1 & " zoom " & map.MainMap.Zoom)
             Assert.All(c.Item3, Sub(p) Assert.True(map.MainMap.CurrentViewArea.Contains(p), c.Item1))
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Pan_WithAPipeSelected_DropsTheSelectionAndKeepsThePipes_InLargeDataModeToo()
+        Dim map As frmMap = OpenLargePipesWithOneSelected()
+
+        Mouse("OnMouseDown", MouseButtons.Left, New Point(300, 300))
+        Mouse("OnMouseMove", MouseButtons.Left, New Point(400, 350))
+        Mouse("OnMouseUp", MouseButtons.Left, New Point(400, 350))
+
+        Assert.Empty(TopOverlay.Routes)
+        Assert.Equal(3, map.GsOverlay.Routes.Count)
     End Sub
 
     <Fact>
