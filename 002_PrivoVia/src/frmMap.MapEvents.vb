@@ -331,8 +331,9 @@ Partial Public Class frmMap
 
     ''' <summary>
     ''' Overlays are hidden while the wheel zooms. OnMapZoomChanged makes five of them visible
-    ''' again, and only when large-data mode is off. A wheel turn past MaxZoom or MinZoom changes
-    ''' no zoom, so nothing is hidden then.
+    ''' again; m_GsOverlay comes back with its redraw, there only with large-data mode off (else
+    ''' with Draw Features). A wheel turn past MaxZoom or MinZoom changes no zoom, so nothing is
+    ''' hidden then.
     ''' </summary>
     Private Sub MainMap_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MainMap.MouseWheel
 
@@ -367,13 +368,12 @@ Partial Public Class frmMap
             DrawFeatures(m_RefOverlay, m_RefDS)
             DrawFeatures(m_GsOverlay, m_ActiveDS, True)
 
-            m_Top.IsVisibile = True
-            m_GsExtent.IsVisibile = True
-            m_TopMeasure.IsVisibile = True
-            m_TopFilter.IsVisibile = True
-            m_SelOverlay.IsVisibile = True
-
         End If
+        m_Top.IsVisibile = True
+        m_GsExtent.IsVisibile = True
+        m_TopMeasure.IsVisibile = True
+        m_TopFilter.IsVisibile = True
+        m_SelOverlay.IsVisibile = True
 
         ' The zoom is raised to the trackbar minimum before TrackBar1.Value is set, because a
         ' value below Minimum would throw. Setting MainMap.Zoom here can raise this event again.

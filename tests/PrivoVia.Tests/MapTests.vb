@@ -306,6 +306,18 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub WheelZoom_InLargeDataMode_ShowsTheSelectionExtentAndToolOverlaysAgain()
+        Dim map As frmMap = OpenLargePipesWithOneSelected()
+
+        Mouse("OnMouseWheel", MouseButtons.None, New Point(300, 300), 120)
+
+        Assert.Equal(17, CInt(map.MainMap.Zoom))
+        Assert.True(TopOverlay.IsVisibile)
+        Assert.True(map.GsExtent.IsVisibile)
+        Assert.True(map.m_SelOverlay.IsVisibile)
+    End Sub
+
+    <Fact>
     Public Sub MakeConvexHull_KeepsOnlyTheOuterCorners()
         Dim hull As New clsConvexHull
         Dim pts As New List(Of PointF) From {New PointF(0, 0), New PointF(2, 0), New PointF(1, 0), New PointF(2, 2),
