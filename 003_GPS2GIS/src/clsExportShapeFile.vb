@@ -640,6 +640,9 @@ Public Class clsExportShapeFile
          Dim miny As Double = reader("miny")
          Dim Maxx As Double = reader("maxx")
          Dim Maxy As Double = reader("maxy")
+         ' The record keeps its own box; m_Min and m_Max grow to hold every record for the header.
+         Dim recMin As PNT2D = New PNT2D With {.x = minx, .y = miny}
+         Dim recMax As PNT2D = New PNT2D With {.x = Maxx, .y = Maxy}
          If minx < m_Min.x Then
             m_Min.x = minx
          End If
@@ -712,9 +715,9 @@ Public Class clsExportShapeFile
          m_BytePosition = m_BytePosition + 4
          FilePut(1, m_ShapeType, m_BytePosition)
          m_BytePosition = m_BytePosition + 4
-         FilePut(1, m_Min, m_BytePosition)
+         FilePut(1, recMin, m_BytePosition)
          m_BytePosition = m_BytePosition + 16
-         FilePut(1, m_Max, m_BytePosition)
+         FilePut(1, recMax, m_BytePosition)
          m_BytePosition = m_BytePosition + 16
          FilePut(1, m_NumParts, m_BytePosition)
          m_BytePosition = m_BytePosition + 4

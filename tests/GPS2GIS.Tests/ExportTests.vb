@@ -86,6 +86,26 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub AppendShapeFilePolylinesKeepEachRecordsOwnBox()
+        File.WriteAllText(Path.Combine(m_Folder, "mains.dbf"), "dbf")
+        Dim dt As New DataTable("GsLayer")
+        For Each c As String In {"minx", "miny", "maxx", "maxy"}
+            dt.Columns.Add(c, GetType(Double))
+        Next
+        dt.Columns.Add("geometry", GetType(String))
+        dt.Columns.Add("m_append", GetType(String))
+        dt.Rows.Add(-100.6, 37.8, -100.5, 37.85, "<Polyline><X>-100.6</X><Y>37.8</Y><X>-100.5</X><Y>37.85</Y></Polyline>", "YES")
+        dt.Rows.Add(-100.2, 38.1, -100.1, 38.2, "<Polyline><X>-100.2</X><Y>38.1</Y><X>-100.1</X><Y>38.2</Y></Polyline>", "YES")
+        CloseMessageBox()
+        Call New clsExportShapeFile().AppendShapeFile(dt, m_Folder, "mains", "polyline")
+
+        Dim b() As Byte = File.ReadAllBytes(Path.Combine(m_Folder, "mains.shp"))
+        ' The header box holds both records; the second record (after the first's 88 bytes) keeps its own.
+        Assert.Equal({-100.6, 37.8, -100.1, 38.2}, {36, 44, 52, 60}.Select(Function(at) Math.Round(BitConverter.ToDouble(b, at), 4)).ToArray())
+        Assert.Equal({-100.2, 38.1, -100.1, 38.2}, {200, 208, 216, 224}.Select(Function(at) Math.Round(BitConverter.ToDouble(b, at), 4)).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub GseXmlLayerWithQualifiedColumnNamesLoads()
         ' A layer exported from a joined table: its column "parcels.OWNER" loads as OWNER.
         Dim f As String = Path.Combine(m_Folder, "parcels.gse.xml")
