@@ -399,7 +399,9 @@ Partial Public Class frmAutoPublish
                                 End If
                             Next
 
-                            ' BuildGsGoSearch writes the rebuilt index to m_File, the file uploaded.
+                            ' BuildGsGoSearch reads the layers beside this search file and writes the
+                            ' rebuilt index over it (m_File), the file uploaded.
+                            m_File = xPath & xFile
                             BuildGsGoSearch(strRDS)
                             g_Blob.UploadTo(strContainer, m_File, "")
 
@@ -429,7 +431,7 @@ Partial Public Class frmAutoPublish
 
     ''' <summary>
     ''' Rebuilds the search index held in table 0 of argDS. Table 1 lists one searchable layer per
-    ''' row, and its first column is a file name under GeoSearchLayers. Each feature of each layer
+    ''' row, and its first column is a file name in m_File's folder. Each feature of each layer
     ''' becomes one index row, and the sorted result is written to m_File.
     ''' </summary>
     Private Sub BuildGsGoSearch(ByVal argDS As DataSet)
@@ -505,9 +507,9 @@ Partial Public Class frmAutoPublish
 
                 strType = pDR("type")
                 blnValid = True
-                If File.Exists(g_RootWebIDPath & "\GeoSearchLayers\" & strInput) Then
+                If File.Exists(Path.GetDirectoryName(m_File) & "\" & strInput) Then
                     pFDS_Data = New DataSet
-                    pFDS_Data.ReadXml(g_RootWebIDPath & "\GeoSearchLayers\" & strInput, XmlReadMode.ReadSchema)
+                    pFDS_Data.ReadXml(Path.GetDirectoryName(m_File) & "\" & strInput, XmlReadMode.ReadSchema)
                     ' A layer whose file or search column is missing adds no rows to the index;
                     ' the other layers still do.
                     If DataTableColumnExists(pFDS_Data.Tables(0), strSearchField) = True Then

@@ -441,6 +441,43 @@ Public Class ReportMonitoringTests
     End Sub
 
     <Fact>
+    Public Sub RunOnce_SearchFileOfAnotherProject_IsBuiltFromItsOwnLayers_AndTheOpenProjectsFileIsKept()
+        Dim blob As GsGoBlobService = SignIn("pubsearch@example.org")
+        ' A manager's other project: Calls.gse.xml and a search file that indexes it.
+        AddCallsLayer(blob, "p-12")
+        Dim ds As New DataSet
+        ds.Tables.Add("Search").Columns.AddRange({New DataColumn("SearchValue"), New DataColumn("Description"), New DataColumn("Type"),
+                                                  New DataColumn("Latitude", GetType(Double)), New DataColumn("Longitude", GetType(Double))})
+        ds.Tables.Add("Definition").Columns.AddRange({New DataColumn("Layer"), New DataColumn("SearchField"), New DataColumn("DescField"), New DataColumn("Type")})
+        ds.Tables(1).Rows.Add("Calls.gse.xml", "callresolved", "callresolved||", "Call")
+        ds.WriteXml((modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.search.xml").Replace("\", "/"), XmlWriteMode.WriteSchema)
+        ' The open project has its own search file.
+        AddProject(blob, "p-11", "ServiceCall", "")
+        Dim own As String = (modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.search.xml").Replace("\", "/")
+        Directory.CreateDirectory(Path.GetDirectoryName(own))
+        File.WriteAllText(own, "<own/>")
+
+        OnWindowThread(
+            Sub()
+                Using f As New frmAutoPublish
+                    f.LoadTable()
+                    f.Show()
+                    Dim node As TreeNode = (From root As TreeNode In f.TreeView1.Nodes, pj As TreeNode In root.Nodes, n As TreeNode In pj.Nodes
+                                            Where n.Text = "GeoSyncGO.search.xml" AndAlso CType(pj.Tag, GoProjectEntity).GoProjectID = "p-12" Select n).Single()
+                    node.Checked = True
+                    ClickOn(f.Button4)
+                    WaitFor(Function() f.labDateTime.Text <> "...")
+                End Using
+            End Sub)
+
+        Assert.Equal("<own/>", File.ReadAllText(own))
+        Assert.True(blob.DownloadTo("p-12", "GeoSyncGO.search.xml", Path.Combine(m_Folder, "dl")))
+        Dim got As New DataSet
+        got.ReadXml(Path.Combine(m_Folder, "dl", "GeoSyncGO.search.xml"), XmlReadMode.ReadSchema)
+        Assert.Equal("NO|CALL", String.Join(";", got.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("SearchValue") & "|" & r("Type"))))
+    End Sub
+
+    <Fact>
     Public Sub PublishLayer_ALayerFileWithOneTable_DoesNotStopTheLayersAfterIt()
         Dim blob As GsGoBlobService = SignIn("pub1@example.org")
         AddProject(blob, "p-6", "ServiceCall", "")
