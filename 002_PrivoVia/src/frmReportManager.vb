@@ -246,10 +246,13 @@ Public Class frmReportManager
 
             If Not m_ReportView Is Nothing Then
                 ' The panel is returned before Close so the old view takes it along when disposed.
+                ' Close runs m_ReportView_FormClosing, which disposes the view and clears it.
                 m_ReportView.Panel1.Parent = m_ReportView
                 m_ReportView.Close()
-                m_ReportView.Dispose()
-                m_ReportView = Nothing
+                If Not m_ReportView Is Nothing Then
+                    m_ReportView.Dispose()
+                    m_ReportView = Nothing
+                End If
             End If
             m_ReportView = New frmReport
 
@@ -333,9 +336,11 @@ Public Class frmReportManager
             If Not m_ReportView Is Nothing Then
                 m_ReportView.Panel1.Parent = m_ReportView
                 m_ReportView.Close()
-                m_ReportView.Dispose()
+                If Not m_ReportView Is Nothing Then
+                    m_ReportView.Dispose()
 
-                m_ReportView = Nothing
+                    m_ReportView = Nothing
+                End If
             End If
             m_ReportView = New frmReport
 

@@ -298,6 +298,49 @@ Public Class FormsReportsTests
     End Sub
 
     <Fact>
+    Public Sub ReportManager_OpeningAnotherReportWhileOneIsShown_ShowsTheNewOne()
+        Dim blob As GsGoBlobService = SignInWithProject("ida@example.org")
+        modGeoSyncGo.g_IsManager = True
+        Dim pform As New GoPFormEntity("p-21", "form-77")
+        pform.FormName = "Hydrant"
+        pform.FormDefinition = Definition()
+        Assert.True(blob.AddGoPForm("p-21", "form-77"))
+        Assert.True(blob.UpdateGoPForm(pform))
+        Dim f As New frmReport
+        f.GetForms()
+        f.Show()
+        Assert.True(FillAndSave(f))
+        Dim rm As New frmReportManager
+        rm.Show()
+        rm.butRefreshSummary.PerformClick()
+        rm.TableLayoutPanel1.Controls.OfType(Of Label).First().Controls.OfType(Of Button).Single().PerformClick()
+        Dim grid As DataGridView = rm.TableLayoutPanel1.Controls.OfType(Of DataGridView).Single()
+        grid.CurrentCell = grid.Rows(0).Cells(0)
+        Dim open As Button = rm.TableLayoutPanel1.Controls.OfType(Of Label).First(Function(l) CInt(l.Tag) = 1).Controls.OfType(Of Button).ElementAt(2)
+        ' The open button shows its error in a message box; it is closed so the case goes on.
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e) Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm").ToList.ForEach(Sub(x) x.Close())
+        tm.Start()
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim shown As Func(Of Panel) = Function() rm.SplitContainer2.Panel2.Controls.OfType(Of Panel).SingleOrDefault()
+
+        ' While a report is shown, the row's open button and then a double-click on the row open
+        ' the report again: each time a new view takes the old one's place.
+        open.PerformClick()
+        Dim first As Panel = shown()
+        GetType(Button).GetMethod("OnClick", flags).Invoke(open, {EventArgs.Empty})
+        Dim second As Panel = shown()
+        GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", flags).Invoke(grid, {New DataGridViewCellMouseEventArgs(0, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0))})
+        Dim third As Panel = shown()
+        tm.Dispose()
+        Assert.NotNull(first)
+        Assert.NotNull(second)
+        Assert.NotSame(first, second)
+        Assert.NotNull(third)
+        Assert.NotSame(second, third)
+    End Sub
+
+    <Fact>
     Public Sub ExportReports_WritesTheListedReportsAsCsv()
         ' A section's table as the report manager lists it and hands it to the export.
         Dim dt As New DataTable
