@@ -1716,7 +1716,16 @@ Public Class frmEditFeature
             Dim r As DataRow
             Dim rel As GsRelate
             If m_RelateRow Is Nothing Then
-                r = m_Ds.Tables("gslayer").Rows(m_Row)
+                ' On a filtered layer m_Row is an fid, as in LoadFeatureXML.
+                If g_MapForm.GsLayerisFiltered.Checked Then
+                    For Each r In m_Ds.Tables("gslayer").Rows
+                        If r("fid") = m_Row Then
+                            Exit For
+                        End If
+                    Next
+                Else
+                    r = m_Ds.Tables("gslayer").Rows(m_Row)
+                End If
             Else
                 rel = m_Relate
                 r = m_RelateRow

@@ -244,6 +244,32 @@ Public Class EditingTests
             Assert.Equal("H-102", FieldBox(f, "name").Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub EditFeature_PrintOnAFilteredLayer_WritesTheFeatureOfTheFid()
+        ' As above: a filter keeps H-102 (fid 1) and H-103 (fid 2); the feature of fid 1 is printed.
+        Dim ds As DataSet = HydrantLayer()
+        ds.Tables(0).Columns.Add("FID", GetType(Integer))
+        For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
+            ds.Tables(0).Rows(i)("fid") = i
+        Next
+        Dim filtered As DataSet = ds.Clone
+        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(1))
+        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(2))
+        OpenMap()
+        g_MapForm.GsLayerisFiltered.Checked = True
+
+        Using f As New frmEditFeature
+            f.LoadFeature(filtered, 1, False)
+            f.Show()
+            ' The report list is cancelled; the feature's values are already written for it.
+            Answer(Of frmPickTable)(Sub(d) d.Button1.PerformClick())
+            f.butPrint.PerformClick()
+        End Using
+        Dim printed As New DataSet
+        printed.ReadXml(Path.Combine(m_Folder, "_Temp", "Printing", "PrintFeature.xml"))
+        Assert.Equal("H-102", printed.Tables(0).Select("Field = 'name'").Single()("Value"))
+    End Sub
 #End Region
 
 #Region "frmInspectionUpdate"
