@@ -364,7 +364,8 @@ Partial Module modGeoSyncGo
 
     Friend Function GoSelectedColor() As String
         If Not g_Form Is Nothing Then
-            Return g_Form.cboSymbol.SelectedItem
+            ' Form1 has no color list, so no color is selected there.
+            Return Nothing
         Else
             Return g_Form2.cboColor.SelectedItem
         End If

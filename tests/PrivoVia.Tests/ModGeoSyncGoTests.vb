@@ -254,6 +254,23 @@ Public Class ModGeoSyncGoTests
     End Sub
 #End Region
 
+#Region "Symbol and color of the main window"
+    <Fact>
+    Public Sub GoSelectedColor_WithTheManagerWindowOpen_GivesNoSymbolName()
+        ' Form1 has a symbol list and no color list.
+        Using f As New Form1
+            f.cboSymbol.SelectedIndex = 1
+            modGeoSyncGo.g_Form = f
+            Try
+                Assert.Equal("Circle", modGeoSyncGo.GoSelectedSymbol())
+                Assert.Null(modGeoSyncGo.GoSelectedColor())
+            Finally
+                modGeoSyncGo.g_Form = Nothing
+            End Try
+        End Using
+    End Sub
+#End Region
+
 #Region "PNT2D geometry"
     Private Shared Function P(ByVal x As Double, ByVal y As Double) As modGeoSyncGo.PNT2D
         Dim lP As modGeoSyncGo.PNT2D
