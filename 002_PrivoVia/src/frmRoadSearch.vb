@@ -56,8 +56,11 @@ Public Class frmRoadSearch
         ' Taken before the build, so the closing message covers both the build and the background
         ' pass.
         m_Start = Date.Now.ToString
-        BuildXMLBase2(g_RootWebIDPath & "\GeoSearchLayers\" & ComboBox1.Text)
-        GetLatLng()
+        If BuildXMLBase2(g_RootWebIDPath & "\GeoSearchLayers\" & ComboBox1.Text) Then
+            GetLatLng()
+        Else
+            Button1.Enabled = True
+        End If
     End Sub
     ''' <summary>
     ''' Builds the same three tables and also pre-generates POINTS rows every freq numbers with zero
@@ -411,9 +414,9 @@ Public Class frmRoadSearch
     End Sub
     ''' <summary>
     ''' Rebuilds m_DS as POINTS, FIDS and INTERSECTION, in that order. The constructor and the
-    ''' worker address the tables by index 0, 1 and 2.
+    ''' worker address the tables by index 0, 1 and 2. A build that fails is shown and returns False.
     ''' </summary>
-    Friend Sub BuildXMLBase2(ByVal argFile As String)
+    Friend Function BuildXMLBase2(ByVal argFile As String) As Boolean
         Dim id As Integer
         If Not m_DS Is Nothing Then
             m_DS.Dispose()
@@ -643,8 +646,11 @@ Public Class frmRoadSearch
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
     Private Sub GetLatLng()
         m_Worker.WorkerReportsProgress = True
         m_Worker.WorkerSupportsCancellation = True

@@ -452,6 +452,54 @@ Public Class RoadsNetworkTests
         Assert.False(other.InitializeSearch(gse))
     End Sub
 
+    ''' <summary>
+    ''' Opens the road search builder over a saved search file with one road (MAIN ST) and runs
+    ''' argRun on it until Build is enabled again, answering the message boxes; returns their texts.
+    ''' </summary>
+    Private Function RunRoadSearch(ByVal argRun As Action(Of frmRoadSearch)) As List(Of String)
+        modGeoSyncGo.g_RootWebIDPath = m_Folder
+        Directory.CreateDirectory(Path.Combine(m_Folder, "GeoSearchLayers"))
+        Dim ds As New DataSet
+        For Each sTable As String In {"POINTS", "FIDS", "INTERSECTION"}
+            ds.Tables.Add(sTable).Columns.Add("GsStreet", GetType(String))
+        Next
+        ds.Tables("FIDS").Rows.Add("MAIN ST")
+        ds.WriteXml(Path.Combine(m_Folder, "GeoSearchLayers", "GeoSyncGO.rdsearch.xml"), XmlWriteMode.WriteSchema)
+        modGeoSyncGo.g_Form2 = New frmDesktop
+        Try
+            Using f As New frmRoadSearch
+                f.Show()
+                Return Answering(Sub()
+                                     argRun(f)
+                                     Dim sw As Stopwatch = Stopwatch.StartNew
+                                     While Not f.Button1.Enabled AndAlso sw.ElapsedMilliseconds < 10000
+                                         Application.DoEvents()
+                                     End While
+                                 End Sub)
+            End Using
+        Finally
+            modGeoSyncGo.g_Form2.Dispose()
+            modGeoSyncGo.g_Form2 = Nothing
+        End Try
+    End Function
+
+    ''' <summary>The streets of the road search file's FIDS table.</summary>
+    Private Function SavedRoads() As String()
+        Dim ds As New DataSet
+        ds.ReadXml(Path.Combine(m_Folder, "GeoSearchLayers", "GeoSyncGO.rdsearch.xml"), XmlReadMode.ReadSchema)
+        Return ds.Tables("FIDS").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("GsStreet"))).ToArray
+    End Function
+
+    <Fact>
+    Public Sub RoadSearch_BuildThatFails_IsReported_AndKeepsTheSavedSearchFile()
+        Dim texts As List(Of String) = RunRoadSearch(Sub(f)
+                                                         f.TextBox1.Text = "fifty"
+                                                         f.Button1.PerformClick()
+                                                     End Sub)
+        Assert.Contains(texts, Function(s) s.Contains("fifty"))
+        Assert.Equal({"MAIN ST"}, SavedRoads())
+    End Sub
+
     <Fact>
     Public Sub ToByteArray_PointsRoundTripThroughBytesAndXML()
         Dim tb As New clsToByteArray
