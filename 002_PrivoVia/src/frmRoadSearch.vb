@@ -686,8 +686,8 @@ Public Class frmRoadSearch
                     fid = fid - 9000000
                 End If
                 ' A zero or missing length makes the ratio infinite or NaN. The Integer conversion
-                ' then throws, and the outer Catch ends the whole pass, leaving POINTS with only
-                ' the rows added so far.
+                ' then throws, and the outer Catch ends the whole pass and hands the error on to
+                ' RunWorkerCompleted.
                 Dim len As Double = FIDRow("length")
                 Dim m_GSEStr As String = CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & "AddressGeoSearch.gse"
                 Dim query As String
@@ -807,6 +807,7 @@ Public Class frmRoadSearch
                 GC.Collect()
             Next
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -816,13 +817,17 @@ Public Class frmRoadSearch
     End Sub
 
     ''' <summary>
-    ''' Runs on the UI thread once DoWork returns, including after a swallowed exception. Whatever
-    ''' POINTS holds at that point is saved.
+    ''' Runs on the UI thread once DoWork returns. A pass that failed is shown and saves nothing, so
+    ''' the search file keeps its last good build.
     ''' </summary>
     Private Sub m_Worker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles m_Worker.RunWorkerCompleted
         ' The schema is written with the data so that later ReadXml calls with ReadSchema restore
         ' typed columns. The numeric comparisons in the search depend on those types.
-        m_DS.WriteXml(g_RootWebIDPath & "\GeoSearchLayers\" & ComboBox1.Text, XmlWriteMode.WriteSchema)
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+        Else
+            m_DS.WriteXml(g_RootWebIDPath & "\GeoSearchLayers\" & ComboBox1.Text, XmlWriteMode.WriteSchema)
+        End If
         ' Build stays disabled for the whole run. RunWorkerAsync throws if it is called again
         ' while the worker is busy.
         Button1.Enabled = True

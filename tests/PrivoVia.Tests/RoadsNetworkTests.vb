@@ -501,6 +501,26 @@ Public Class RoadsNetworkTests
     End Sub
 
     <Fact>
+    Public Sub RoadSearch_PointsPassThatFails_IsReported_AndKeepsTheSavedSearchFile()
+        ' The points pass as Build starts it, over a built road whose length is empty.
+        Dim texts As List(Of String) = RunRoadSearch(Sub(f)
+                                                         Dim ds As New DataSet
+                                                         ds.Tables.Add("POINTS")
+                                                         Dim dt As DataTable = ds.Tables.Add("FIDS")
+                                                         dt.Columns.Add("RDFID", GetType(Integer))
+                                                         dt.Columns.Add("GsStreet", GetType(String))
+                                                         dt.Columns.Add("Length", GetType(Double))
+                                                         dt.Rows.Add(1, "ELM ST", DBNull.Value)
+                                                         ds.Tables.Add("INTERSECTION")
+                                                         GetType(frmRoadSearch).GetField("m_DS", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, ds)
+                                                         f.Button1.Enabled = False
+                                                         GetType(frmRoadSearch).GetMethod("GetLatLng", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+                                                     End Sub)
+        Assert.Contains(texts, Function(s) s.Contains("DBNull"))
+        Assert.Equal({"MAIN ST"}, SavedRoads())
+    End Sub
+
+    <Fact>
     Public Sub ToByteArray_PointsRoundTripThroughBytesAndXML()
         Dim tb As New clsToByteArray
         Dim p() As PointF = Pts(-85.5F, 37.25F, -85.25F, 37.5F, 1.0F, -2.0F)
