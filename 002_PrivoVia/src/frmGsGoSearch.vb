@@ -30,122 +30,126 @@ Friend Class frmGsGoSearch
             Dim layerlist As New List(Of String)
 
             For Each lvi As ListViewItem In ListView1.Items
-                Dim strPath As String
+                Try
+                    Dim strPath As String
 
-                Dim ok As Boolean = True
+                    Dim ok As Boolean = True
 
-                layerlist.Add(modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\" & lvi.Text)
-
-
-                strPath = modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\" & lvi.Text
-
-                modGeoSyncGo.GetFileName(strPath, sName, sFolder)
-
-                ' The address search file and search.xml files are not refreshed. Every other
-                ' layer is rewritten from its ODBC source when its settings allow it.
-                If sName.ToLower.EndsWith("addressgeosearch.gse") = False And sName.ToLower.EndsWith("search.xml") = False Then
-
-                    Dim ds As New DataSet
-                    ds.ReadXml(strPath)
-                    If ds.Tables.Count > 0 Then
-                        ' Table 1 holds the layer settings (connection, table, x/y fields, zoom),
-                        ' and table 0 holds the feature rows.
-                        Dim tbl As DataTable = ds.Tables(1)
-                        Dim rng As String = ""
-                        If modGeoSyncGo.DataTableColumnExists(tbl, "connectionstring") = True Then
-                            Dim connODBC As String
-                            Dim tblName As String
-                            Dim filterODBC As String
-                            Dim xfield As String
-                            Dim yfield As String
+                    layerlist.Add(modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\" & lvi.Text)
 
 
-                            If IsDBNull(tbl.Rows(0).Item("connectionstring")) = False Then
-                                connODBC = tbl.Rows(0).Item("connectionstring")
-                                ' A connection string shorter than 3 characters counts as missing,
-                                ' so the layer is skipped. Otherwise it is stored encrypted and
-                                ' decrypted here.
-                                If connODBC.Length < 3 Then
-                                    ok = False
+                    strPath = modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\" & lvi.Text
+
+                    modGeoSyncGo.GetFileName(strPath, sName, sFolder)
+
+                    ' The address search file and search.xml files are not refreshed. Every other
+                    ' layer is rewritten from its ODBC source when its settings allow it.
+                    If sName.ToLower.EndsWith("addressgeosearch.gse") = False And sName.ToLower.EndsWith("search.xml") = False Then
+
+                        Dim ds As New DataSet
+                        ds.ReadXml(strPath)
+                        If ds.Tables.Count > 0 Then
+                            ' Table 1 holds the layer settings (connection, table, x/y fields, zoom),
+                            ' and table 0 holds the feature rows.
+                            Dim tbl As DataTable = ds.Tables(1)
+                            Dim rng As String = ""
+                            If modGeoSyncGo.DataTableColumnExists(tbl, "connectionstring") = True Then
+                                Dim connODBC As String
+                                Dim tblName As String
+                                Dim filterODBC As String
+                                Dim xfield As String
+                                Dim yfield As String
+
+
+                                If IsDBNull(tbl.Rows(0).Item("connectionstring")) = False Then
+                                    connODBC = tbl.Rows(0).Item("connectionstring")
+                                    ' A connection string shorter than 3 characters counts as missing,
+                                    ' so the layer is skipped. Otherwise it is stored encrypted and
+                                    ' decrypted here.
+                                    If connODBC.Length < 3 Then
+                                        ok = False
+                                    Else
+                                        connODBC = modGeoSyncGo.Decrypt(connODBC, modGeoSyncGo.g_EncKey)
+                                    End If
                                 Else
-                                    connODBC = modGeoSyncGo.Decrypt(connODBC, modGeoSyncGo.g_EncKey)
+                                    connODBC = ""
+                                    ok = False
                                 End If
-                            Else
-                                connODBC = ""
-                                ok = False
-                            End If
-                            If IsDBNull(tbl.Rows(0).Item("table")) = False Then
-                                tblName = tbl.Rows(0).Item("table")
-                            Else
-                                tblName = ""
-                                ok = False
-                            End If
-                            If IsDBNull(tbl.Rows(0).Item("xsourcefield")) = False Then
-                                xfield = tbl.Rows(0).Item("xsourcefield")
-                            Else
-                                xfield = ""
-                                ok = False
-                            End If
-                            If IsDBNull(tbl.Rows(0).Item("ysourcefield")) = False Then
-                                yfield = tbl.Rows(0).Item("ysourcefield")
-                            Else
-                                yfield = ""
-                                ok = False
-                            End If
-
-
-                            If ok = True Then
-                                filterODBC = ""
-                                If modGeoSyncGo.DataTableColumnExists(tbl, "filter") = True Then
-                                    If IsDBNull(tbl.Rows(0).Item("filter")) = False Then filterODBC = CStr(tbl.Rows(0).Item("filter"))
+                                If IsDBNull(tbl.Rows(0).Item("table")) = False Then
+                                    tblName = tbl.Rows(0).Item("table")
+                                Else
+                                    tblName = ""
+                                    ok = False
+                                End If
+                                If IsDBNull(tbl.Rows(0).Item("xsourcefield")) = False Then
+                                    xfield = tbl.Rows(0).Item("xsourcefield")
+                                Else
+                                    xfield = ""
+                                    ok = False
+                                End If
+                                If IsDBNull(tbl.Rows(0).Item("ysourcefield")) = False Then
+                                    yfield = tbl.Rows(0).Item("ysourcefield")
+                                Else
+                                    yfield = ""
+                                    ok = False
                                 End If
 
-                                ' This builds "minzoom,maxzoom,maxdrawfeatures,group," with a
-                                ' trailing comma, for example "10,18,500,Utilities,".
-                                rng = rng & tbl.Rows(0).Item("minimumzoom") & ","
-                                rng = rng & tbl.Rows(0).Item("maximumzoom") & ","
-                                rng = rng & tbl.Rows(0).Item("maxdrawfeatures") & ","
-                                rng = rng & tbl.Rows(0).Item("group") & ","
 
-                                Dim relatJ As String = ""
-                                If IsDBNull(tbl.Rows(0).Item("relates")) = False Then relatJ = CStr(tbl.Rows(0).Item("relates"))
+                                If ok = True Then
+                                    filterODBC = ""
+                                    If modGeoSyncGo.DataTableColumnExists(tbl, "filter") = True Then
+                                        If IsDBNull(tbl.Rows(0).Item("filter")) = False Then filterODBC = CStr(tbl.Rows(0).Item("filter"))
+                                    End If
+
+                                    ' This builds "minzoom,maxzoom,maxdrawfeatures,group," with a
+                                    ' trailing comma, for example "10,18,500,Utilities,".
+                                    rng = rng & tbl.Rows(0).Item("minimumzoom") & ","
+                                    rng = rng & tbl.Rows(0).Item("maximumzoom") & ","
+                                    rng = rng & tbl.Rows(0).Item("maxdrawfeatures") & ","
+                                    rng = rng & tbl.Rows(0).Item("group") & ","
+
+                                    Dim relatJ As String = ""
+                                    If IsDBNull(tbl.Rows(0).Item("relates")) = False Then relatJ = CStr(tbl.Rows(0).Item("relates"))
 
 
-                                ' The global edit flags take this layer's values for the write.
-                                ' The values captured before the loop are restored after it.
-                                modGeoSyncGo.g_AllowODBCEdit = False
-                                modGeoSyncGo.g_AllowXMLEdit = False
-                                If IsDBNull(tbl.Rows(0).Item("allowodbcedit")) = False Then modGeoSyncGo.g_AllowODBCEdit = CBool(tbl.Rows(0).Item("allowodbcedit"))
-                                If IsDBNull(tbl.Rows(0).Item("allowxmledit")) = False Then modGeoSyncGo.g_AllowXMLEdit = CBool(tbl.Rows(0).Item("allowxmledit"))
+                                    ' The global edit flags take this layer's values for the write.
+                                    ' The values captured before the loop are restored after it.
+                                    modGeoSyncGo.g_AllowODBCEdit = False
+                                    modGeoSyncGo.g_AllowXMLEdit = False
+                                    If IsDBNull(tbl.Rows(0).Item("allowodbcedit")) = False Then modGeoSyncGo.g_AllowODBCEdit = CBool(tbl.Rows(0).Item("allowodbcedit"))
+                                    If IsDBNull(tbl.Rows(0).Item("allowxmledit")) = False Then modGeoSyncGo.g_AllowXMLEdit = CBool(tbl.Rows(0).Item("allowxmledit"))
 
-                                Select Case 1
-                                    Case 1
-                                        Dim fieldlist As String = ""
-                                        tbl = ds.Tables(0)
-                                        ' Only columns before the first MUID_G column
-                                        ' (case-insensitive) are requested again from the source.
-                                        For Each col As DataColumn In tbl.Columns
-                                            If col.Caption.ToLower <> "muid_g" Then
-                                                fieldlist = fieldlist & col.Caption & ","
-                                            Else
-                                                Exit For
-                                            End If
-                                        Next
-                                        fieldlist = fieldlist.TrimEnd(",")
-                                        Dim flds() As String = fieldlist.Split(",")
-                                        Dim xyFields(1) As String
-                                        xyFields(0) = xfield
-                                        xyFields(1) = yfield
-                                        Dim excludeList As New List(Of String)
-                                        modGeoSyncGo.WriteODBCtoXML(flds, connODBC, tblName, CStr(1), "MUID_G", strPath, xyFields, excludeList, rng, relatJ, filterODBC, "", 0)
-                                End Select
+                                    Select Case 1
+                                        Case 1
+                                            Dim fieldlist As String = ""
+                                            tbl = ds.Tables(0)
+                                            ' Only columns before the first MUID_G column
+                                            ' (case-insensitive) are requested again from the source.
+                                            For Each col As DataColumn In tbl.Columns
+                                                If col.Caption.ToLower <> "muid_g" Then
+                                                    fieldlist = fieldlist & col.Caption & ","
+                                                Else
+                                                    Exit For
+                                                End If
+                                            Next
+                                            fieldlist = fieldlist.TrimEnd(",")
+                                            Dim flds() As String = fieldlist.Split(",")
+                                            Dim xyFields(1) As String
+                                            xyFields(0) = xfield
+                                            xyFields(1) = yfield
+                                            Dim excludeList As New List(Of String)
+                                            modGeoSyncGo.WriteODBCtoXML(flds, connODBC, tblName, CStr(1), "MUID_G", strPath, xyFields, excludeList, rng, relatJ, filterODBC, "", 0)
+                                    End Select
+                                End If
                             End If
                         End If
+                        If IO.File.Exists(modGeoSyncGo.g_RootData & "\common\Renderer\" & lvi.Text & ".ini") = True Then
+                            layerlist.Add(modGeoSyncGo.g_RootData & "\common\Renderer\" & lvi.Text & ".ini")
+                        End If
                     End If
-                    If IO.File.Exists(modGeoSyncGo.g_RootData & "\common\Renderer\" & lvi.Text & ".ini") = True Then
-                        layerlist.Add(modGeoSyncGo.g_RootData & "\common\Renderer\" & lvi.Text & ".ini")
-                    End If
-                End If
+                Catch ex As Exception
+                    modGeoSyncGo.ShowMessageGo(False, "Error " & lvi.Text & ": " & ex.Message)
+                End Try
             Next
 
             modGeoSyncGo.g_AllowODBCEdit = gseODBC

@@ -306,6 +306,67 @@ Public Class MapDialogsTests
     End Sub
 
     <Fact>
+    Public Sub GsGoSearch_ALayerThatFailsToRefresh_IsReported_AndTheLayersAfterItAreRefreshed()
+        ' Two layers read from one ODBC table, whose hydrant H-100 has since become H-300, and
+        ' between them a layer added but never filled in (it has no file).
+        modGeoSyncGo.g_ServerName = ""
+        Dim sCS As String = "DSN=GsGo;Database=" & Path.Combine(m_Folder, "source.db")
+        Using cn As New Odbc.OdbcConnection(sCS)
+            cn.Open()
+            For Each sSQL As String In {"CREATE TABLE hyd (HYD_ID TEXT, x REAL, y REAL)", "INSERT INTO hyd VALUES ('H-300', -85.6, 38.3)"}
+                Using cmd As New Odbc.OdbcCommand(sSQL, cn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim f As New frmGsGoSearch
+        f.Show()
+        For Each sLayer As String In {"Hydrants.gse.xml", "<NewLayer>", "Valves.gse.xml"}
+            f.ListView1.Items.Add(sLayer).SubItems.AddRange({"HYD_ID", "HYD_ID||", sLayer.Split("."c)(0)})
+            If sLayer.StartsWith("<") Then Continue For
+            WriteLayer(sLayer, "HYD_ID", New Object() {"H-100", -85.7, 38.2})
+            Dim ds As New DataSet
+            ds.ReadXml(GseFile(sLayer), XmlReadMode.ReadSchema)
+            Dim st As DataRow = ds.Tables("Settings").Rows(0)
+            st("connectionstring") = modGeoSyncGo.Encrypt(sCS, modGeoSyncGo.g_EncKey)
+            st("table") = "hyd"
+            st("xsourcefield") = "x"
+            st("ysourcefield") = "y"
+            st("allowodbcedit") = 0
+            st("allowxmledit") = 0
+            ds.WriteXml(GseFile(sLayer), XmlWriteMode.WriteSchema)
+        Next
+        Dim kept() As Boolean = {modGeoSyncGo.g_AllowODBCEdit, modGeoSyncGo.g_AllowXMLEdit}
+        modGeoSyncGo.g_AllowODBCEdit = True
+        modGeoSyncGo.g_AllowXMLEdit = True
+
+        ' Build Search File, every message answered.
+        Dim texts As New List(Of String)
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e)
+                                For Each d As GPS2GIS.frmMessage In Application.OpenForms.OfType(Of GPS2GIS.frmMessage).Where(Function(x) x.Visible).ToList
+                                    texts.Add(d.label1.Text)
+                                    d.Close()
+                                Next
+                            End Sub
+        tm.Start()
+        f.Button1.PerformClick()
+        tm.Dispose()
+        Dim flags() As Boolean = {modGeoSyncGo.g_AllowODBCEdit, modGeoSyncGo.g_AllowXMLEdit}
+        modGeoSyncGo.g_AllowODBCEdit = kept(0)
+        modGeoSyncGo.g_AllowXMLEdit = kept(1)
+
+        Assert.Contains(texts, Function(t) t.Contains("<NewLayer>"))
+        ' The edit rights the layers were read with are given back.
+        Assert.Equal({True, True}, flags)
+        f.TabControl1.SelectedIndex = 1
+        f.TextBox1.Text = "h-"
+        f.Button2.PerformClick()
+        Assert.Equal({"H-300; H-300; HYDRANTS [38.3,-85.6]", "H-300; H-300; VALVES [38.3,-85.6]"}, f.ListBox1.Items.Cast(Of String).OrderBy(Function(x) x).ToArray)
+        f.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub AddressSearch_GeocodioAnswer_PairsAddressesWithLocations_AndPickCentresTheMap()
         ' An answer in Geocodio's format (the service itself is not called).
         Dim sAnswer As String = "{""input"":{""formatted_address"":""Vernon Ave, Portland, OR""},""results"":[" &
