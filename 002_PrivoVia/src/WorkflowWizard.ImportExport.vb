@@ -508,6 +508,7 @@ Partial Public Class WorkflowWizard
                             Dim lvi As ListViewItem = lsvForms.Items.Add(goForm.FormName)
                             lvi.ImageKey = "bluearrow"
                             lvi.Tag = goForm
+                            lvi.Name = goForm.FormID
                             lvi.Selected = True
                         Else
                             'failed to save new goform

@@ -320,6 +320,41 @@ Public Class WorkflowsTests
     End Sub
 
     ''' <summary>
+    ''' A form imported from the Forms folder, then copied: the copy is made from it, with no
+    ''' empty form left behind.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportedFormIsCopied()
+        AddWorkflow("Pump")
+        SelectWorkflow("Pump")
+        ShowTab(m_Wizard.TabPage4)
+        ' A form file as Export Forms writes it.
+        Dim ds As New DataSet
+        ds.Tables.Add("formdef").Columns.Add("field", GetType(String))
+        ds.Tables("formdef").Rows.Add("Group1")
+        Dim info As DataTable = ds.Tables.Add("info")
+        For Each c As String In {"id", "name", "description"}
+            info.Columns.Add(c, GetType(String))
+        Next
+        info.Rows.Add(Guid.NewGuid.ToString, "Pump Check", "Monthly")
+        Dim sForms As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "GeoSync Go", "Forms")
+        Directory.CreateDirectory(sForms)
+        Directory.CreateDirectory(Path.Combine(m_Folder, "_Temp"))
+        ds.WriteXml(Path.Combine(sForms, "pump.goform.xml"), XmlWriteMode.WriteSchema)
+        Answer(Of frmPickTable)(Sub(f)
+                                    f.ListBox1.SelectedIndex = 0
+                                    f.Button2.PerformClick()
+                                End Sub)
+        Handle("ImportFormsToolStripMenuItem_Click")
+        Assert.Equal({"Pump Check"}, Texts(m_Wizard.lsvForms))
+
+        m_Wizard.butCopy.PerformClick()
+        Application.DoEvents()
+        Assert.Equal({"Pump Check", " Copy of -Pump Check"}, Texts(m_Wizard.lsvForms))
+        Assert.Equal({" Copy of -Pump Check", "Pump Check"}, g_Blob.QueryGoForms(m_WebID).Select(Function(f) f.FormName).OrderBy(Function(n) n))
+    End Sub
+
+    ''' <summary>
     ''' W3: the map layer's columns, dragged into a new order, are saved in that order by Build
     ''' and Save Layer and come back in it.
     ''' </summary>
