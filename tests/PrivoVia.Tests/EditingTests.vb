@@ -94,6 +94,27 @@ Public Class EditingTests
         Return modGetOdbcDataSet(CS, "select * from " & argTable & " where muid_g = '" & argMUIDG & "'", argTable, "").Tables(0).Rows(0)
     End Function
 
+    ''' <summary>
+    ''' The hydrants' layer as the map holds it filtered: its features numbered by FID, and the
+    ''' filter keeping H-102 (fid 1) and H-103 (fid 2).
+    ''' </summary>
+    Private Shared Function FilteredHydrantLayer() As DataSet
+        Dim ds As DataSet = HydrantLayer()
+        ds.Tables(0).Columns.Add("FID", GetType(Integer))
+        For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
+            ds.Tables(0).Rows(i)("fid") = i
+        Next
+        Dim filtered As DataSet = ds.Clone
+        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(1))
+        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(2))
+        For t As Integer = 1 To ds.Tables.Count - 1
+            For Each r As DataRow In ds.Tables(t).Rows
+                filtered.Tables(t).ImportRow(r)
+            Next
+        Next
+        Return filtered
+    End Function
+
     ''' <summary>The hydrants' layer, written by the program's WriteODBCtoXML, read back as the map holds it.</summary>
     Private Shared Function HydrantLayer() As DataSet
         Dim sLayer As String = g_RootWebIDPath & "\GeoSearchLayers\Hydrants.gse.xml"
@@ -221,20 +242,7 @@ Public Class EditingTests
 
     <Fact>
     Public Sub EditFeature_CachedView_OfAFilteredLayer_ShowsTheFeatureOfTheFid()
-        ' The active layer numbers its features by FID; a filter keeps H-102 (fid 1) and H-103 (fid 2).
-        Dim ds As DataSet = HydrantLayer()
-        ds.Tables(0).Columns.Add("FID", GetType(Integer))
-        For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
-            ds.Tables(0).Rows(i)("fid") = i
-        Next
-        Dim filtered As DataSet = ds.Clone
-        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(1))
-        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(2))
-        For t As Integer = 1 To ds.Tables.Count - 1
-            For Each r As DataRow In ds.Tables(t).Rows
-                filtered.Tables(t).ImportRow(r)
-            Next
-        Next
+        Dim filtered As DataSet = FilteredHydrantLayer()
         OpenMap()
         g_MapForm.GsLayerisFiltered.Checked = True
 
@@ -247,15 +255,8 @@ Public Class EditingTests
 
     <Fact>
     Public Sub EditFeature_PrintOnAFilteredLayer_WritesTheFeatureOfTheFid()
-        ' As above: a filter keeps H-102 (fid 1) and H-103 (fid 2); the feature of fid 1 is printed.
-        Dim ds As DataSet = HydrantLayer()
-        ds.Tables(0).Columns.Add("FID", GetType(Integer))
-        For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
-            ds.Tables(0).Rows(i)("fid") = i
-        Next
-        Dim filtered As DataSet = ds.Clone
-        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(1))
-        filtered.Tables(0).ImportRow(ds.Tables(0).Rows(2))
+        ' The feature of fid 1 is printed.
+        Dim filtered As DataSet = FilteredHydrantLayer()
         OpenMap()
         g_MapForm.GsLayerisFiltered.Checked = True
 

@@ -44,6 +44,26 @@ Public Class FormsReportsTests
     End Sub
 
     ''' <summary>
+    ''' A manager signed in with project p-21 and its form "Hydrant" (form-77), and one report of it
+    ''' filled in and saved through frmReport.
+    ''' </summary>
+    Private Shared Function SaveHydrantReport(ByVal argWebID As String) As GsGoBlobService
+        Dim blob As GsGoBlobService = SignInWithProject(argWebID)
+        modGeoSyncGo.g_IsManager = True
+        Dim pform As New GoPFormEntity("p-21", "form-77")
+        pform.FormName = "Hydrant"
+        pform.FormDefinition = Definition()
+        Assert.True(blob.AddGoPForm("p-21", "form-77"))
+        Assert.True(blob.UpdateGoPForm(pform))
+
+        Dim f As New frmReport
+        f.GetForms()
+        f.Show()
+        Assert.True(FillAndSave(f))
+        Return blob
+    End Function
+
+    ''' <summary>
     ''' An account as the admin tool makes it (frmManageContainers.butAdd_Click), signed in as
     ''' LoginForm1 does; a project "p-21" of it becomes the open project.
     ''' </summary>
@@ -249,18 +269,7 @@ Public Class FormsReportsTests
 
     <Fact>
     Public Sub Report_SavedOnline_IsSentAndListedByTheReportManager()
-        Dim blob As GsGoBlobService = SignInWithProject("rae@example.org")
-        modGeoSyncGo.g_IsManager = True
-        Dim pform As New GoPFormEntity("p-21", "form-77")
-        pform.FormName = "Hydrant"
-        pform.FormDefinition = Definition()
-        Assert.True(blob.AddGoPForm("p-21", "form-77"))
-        Assert.True(blob.UpdateGoPForm(pform))
-
-        Dim f As New frmReport
-        f.GetForms()
-        f.Show()
-        Assert.True(FillAndSave(f))
+        Dim blob As GsGoBlobService = SaveHydrantReport("rae@example.org")
         Assert.Empty(Directory.GetFiles(Path.Combine(m_Folder, "web", "insp")))
         Assert.Single(Directory.GetFiles(Path.Combine(m_Folder, "web", "insp_sent")))
         Assert.Equal("form-77", blob.QueryGoReports("p-21").Single().FormID)
@@ -299,17 +308,7 @@ Public Class FormsReportsTests
 
     <Fact>
     Public Sub ReportManager_OpeningAnotherReportWhileOneIsShown_ShowsTheNewOne()
-        Dim blob As GsGoBlobService = SignInWithProject("ida@example.org")
-        modGeoSyncGo.g_IsManager = True
-        Dim pform As New GoPFormEntity("p-21", "form-77")
-        pform.FormName = "Hydrant"
-        pform.FormDefinition = Definition()
-        Assert.True(blob.AddGoPForm("p-21", "form-77"))
-        Assert.True(blob.UpdateGoPForm(pform))
-        Dim f As New frmReport
-        f.GetForms()
-        f.Show()
-        Assert.True(FillAndSave(f))
+        SaveHydrantReport("ida@example.org")
         Dim rm As New frmReportManager
         rm.Show()
         rm.butRefreshSummary.PerformClick()

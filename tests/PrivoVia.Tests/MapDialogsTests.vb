@@ -73,6 +73,23 @@ Public Class MapDialogsTests
         tm.Start()
     End Sub
 
+    ''' <summary>Three pipes in a row over nodes 1-2-3-4, a polyline layer with the builders' columns.</summary>
+    Friend Shared Sub WritePipesLayer(ByVal argFile As String)
+        Dim ds As DataSet = modGeoSyncGo.BuildGseXMLDataset({"name"})
+        Dim x() As Double = {-85.0, -85.001, -85.002, -85.003}, y() As Double = {37.0, 37.0005, 37.001, 37.0015}
+        For i As Integer = 0 To 2
+            Dim dr As DataRow = ds.Tables("GsLayer").Rows.Add()
+            dr("name") = "P" & i
+            dr("muid_g") = Guid.NewGuid.ToString
+            dr("x1") = x(i) : dr("y1") = y(i) : dr("minx") = x(i + 1) : dr("maxx") = x(i) : dr("miny") = y(i) : dr("maxy") = y(i + 1)
+            dr("geometry") = New clsToByteArray().PointstoXML({New PointF(CSng(x(i)), CSng(y(i))), New PointF(CSng(x(i + 1)), CSng(y(i + 1)))}, "polyline")
+            dr("geometrytype") = "polyline"
+        Next
+        Dim st As DataRow = ds.Tables("Settings").Rows.Add()
+        st("SearchPrompt") = "Search by name" : st("MinimumZoom") = 0 : st("MaximumZoom") = 18 : st("MaxDrawFeatures") = 500 : st("geometrytype") = "polyline"
+        ds.WriteXml(argFile, XmlWriteMode.WriteSchema)
+    End Sub
+
     Private Function GseFile(ByVal argName As String) As String
         Return Path.Combine(m_Project, "GeoSearchLayers", argName)
     End Function
@@ -518,20 +535,7 @@ Public Class MapDialogsTests
 
     <Fact>
     Public Sub TraceNetwork_ListsTheNetworksNodesOnly_TheLastOneToo()
-        ' Three pipes in a row over nodes 1-2-3-4, a polyline layer with the builders' columns.
-        Dim ds As DataSet = modGeoSyncGo.BuildGseXMLDataset({"name"})
-        Dim x() As Double = {-85.0, -85.001, -85.002, -85.003}, y() As Double = {37.0, 37.0005, 37.001, 37.0015}
-        For i As Integer = 0 To 2
-            Dim dr As DataRow = ds.Tables("GsLayer").Rows.Add()
-            dr("name") = "P" & i
-            dr("muid_g") = Guid.NewGuid.ToString
-            dr("x1") = x(i) : dr("y1") = y(i) : dr("minx") = x(i + 1) : dr("maxx") = x(i) : dr("miny") = y(i) : dr("maxy") = y(i + 1)
-            dr("geometry") = New clsToByteArray().PointstoXML({New PointF(CSng(x(i)), CSng(y(i))), New PointF(CSng(x(i + 1)), CSng(y(i + 1)))}, "polyline")
-            dr("geometrytype") = "polyline"
-        Next
-        Dim st As DataRow = ds.Tables("Settings").Rows.Add()
-        st("SearchPrompt") = "Search by name" : st("MinimumZoom") = 0 : st("MaximumZoom") = 18 : st("MaxDrawFeatures") = 500 : st("geometrytype") = "polyline"
-        ds.WriteXml(GseFile("Pipes.gse.xml"), XmlWriteMode.WriteSchema)
+        WritePipesLayer(GseFile("Pipes.gse.xml"))
         m_Map.MainMap.Zoom = 16
         m_Map.MainMap.Position = New PointLatLng(37.00075, -85.0015)
         m_Map.SetActiveGSLayer("Pipes.gse.xml")

@@ -137,19 +137,7 @@ Public Class MapTests
     ''' the layer, which puts the map into large-data mode at its next move.
     ''' </summary>
     Private Function OpenLargePipesWithOneSelected() As frmMap
-        Dim ds As DataSet = modGeoSyncGo.BuildGseXMLDataset({"name"})
-        Dim x() As Double = {-85.0, -85.001, -85.002, -85.003}, y() As Double = {37.0, 37.0005, 37.001, 37.0015}
-        For i As Integer = 0 To 2
-            Dim dr As DataRow = ds.Tables("GsLayer").Rows.Add()
-            dr("name") = "P" & i
-            dr("muid_g") = Guid.NewGuid.ToString
-            dr("x1") = x(i) : dr("y1") = y(i) : dr("minx") = x(i + 1) : dr("maxx") = x(i) : dr("miny") = y(i) : dr("maxy") = y(i + 1)
-            dr("geometry") = New clsToByteArray().PointstoXML({New PointF(CSng(x(i)), CSng(y(i))), New PointF(CSng(x(i + 1)), CSng(y(i + 1)))}, "polyline")
-            dr("geometrytype") = "polyline"
-        Next
-        Dim st As DataRow = ds.Tables("Settings").Rows.Add()
-        st("SearchPrompt") = "Search by name" : st("MinimumZoom") = 0 : st("MaximumZoom") = 18 : st("MaxDrawFeatures") = 500 : st("geometrytype") = "polyline"
-        ds.WriteXml(modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Pipes.gse.xml", XmlWriteMode.WriteSchema)
+        MapDialogsTests.WritePipesLayer(modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Pipes.gse.xml")
         Dim map As frmMap = OpenMap()
         map.MainMap.Zoom = 16
         map.MainMap.Position = New PointLatLng(37.00075, -85.0015)
