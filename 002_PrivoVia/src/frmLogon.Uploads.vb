@@ -452,15 +452,16 @@ Partial Public Class frmLogon
         Dim xUser As String = ""
         If g_IsManager Then
             xUser = g_Blob.GoUser.GoUID.ToLower
-        Else
+        ElseIf g_GoProject IsNot Nothing Then
 
             xUser = g_GoProject.GoUID.ToLower
 
         End If
         ' Each user has a separate server file named "<GoUID>SQLServer.txt". It is rewritten on
-        ' every text change, along with the registry setting.
+        ' every text change, along with the registry setting. A non-manager with no project open
+        ' has no user yet, so only the setting is saved.
         Dim xFilePath As String = CheckforSlash(g_RootData) + "common\Preferences\" + xUser + "SQLServer.txt"
-        File.WriteAllText(xFilePath, cboServerName.Text)
+        If xUser <> "" Then File.WriteAllText(xFilePath, cboServerName.Text)
         SaveSetting("GeoSyncGo", "Preferences", "ServerName", cboServerName.Text)
         g_ServerName = cboServerName.Text
 
@@ -480,7 +481,7 @@ Partial Public Class frmLogon
         Dim xUser As String = ""
         If g_IsManager Then
             xUser = g_Blob.GoUser.GoUID.ToLower
-        Else
+        ElseIf g_GoProject IsNot Nothing Then
 
             xUser = g_GoProject.GoUID.ToLower
 
@@ -523,7 +524,7 @@ Partial Public Class frmLogon
             ' Saved in the same "user;password" form that is parsed above.
             Dim xUserPwd As String = g_CWUser + ";" + g_CWPwd
             xUserPwd = Encrypt(xUserPwd, g_EncKey)
-            File.WriteAllText(xFilePath, xUserPwd)
+            If xUser <> "" Then File.WriteAllText(xFilePath, xUserPwd)
 
         Else
             g_CWUser = xuTemp

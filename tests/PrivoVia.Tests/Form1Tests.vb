@@ -206,6 +206,22 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Logon_PCUserWithNoProjectOpen_TypesAServerName_ItIsTheServerUsed()
+        ' pc mode (no manager), no project opened yet: frmLogon's SQL Server tab is shown.
+        Dim saved As String = GetSetting("GeoSyncGo", "Preferences", "ServerName", "GeoSyncGoLocalDB")
+        Try
+            Using f As New frmLogon
+                ' Its project check (every 5 s) is stopped; it would run on in later tests.
+                CType(GetType(frmLogon).GetProperty("m_PCTimer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), System.Windows.Forms.Timer).Dispose()
+                f.cboServerName.Text = "Office1"
+            End Using
+            Assert.Equal("Office1", modGeoSyncGo.g_ServerName)
+        Finally
+            SaveSetting("GeoSyncGo", "Preferences", "ServerName", saved)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ManageDevices_ListsTheAccountsDevices_AndDeactivatingFreesOne()
         StartManager("dev26@example.org", False)
         ' A tablet activated for a project of the account, stored as LoginForm1's activation does.
