@@ -349,8 +349,7 @@ Public Class frmWorkflows
                 conn.Open()
                 Dim s As String = "ALTER TABLE " & QuoteIdentifier(txtWFTable.Text & "Inspection") & " Add " & QuoteIdentifier(item.Text) & " "
 
-                ' Only these four type names add a type. "integer", as written by the import
-                ' lists, matches none, and the statement then ends without a type.
+                ' Only these type names add a type; "integer" is the name the import lists write.
                 Select Case item.SubItems(1).Text.ToLower
                     Case "string"
                         Dim width As Integer
@@ -362,7 +361,7 @@ Public Class frmWorkflows
                         s = s & "datetime"
                     Case "double"
                         s = s & "float"
-                    Case "int32"
+                    Case "int32", "integer"
                         s = s & "int"
                 End Select
                 Dim cmd As New Odbc.OdbcCommand(s, conn)
