@@ -738,9 +738,9 @@ Public Class frmEditFeature
             End If
             m_Latitude = 0
             m_Longitude = 0
-            ' The location is read from xlong and ylat only when both columns exist.
+            ' The location is read from xlong and ylat only when both columns exist and hold values.
             If DataTableColumnExists(argRow.Table, "XLong") Then
-                If DataTableColumnExists(argRow.Table, "YLat") Then
+                If DataTableColumnExists(argRow.Table, "YLat") AndAlso Not IsDBNull(argRow.Item("ylat")) AndAlso Not IsDBNull(argRow.Item("xlong")) Then
 
                     m_Latitude = CDbl(argRow.Item("ylat"))
                     m_Longitude = CDbl(argRow.Item("xlong"))
@@ -749,7 +749,7 @@ Public Class frmEditFeature
             End If
             LoadRelateODBC(argRel, argRow)
         Catch ex As Exception
-
+            ShowMessageGo(False, "Error: " & ex.Message)
         End Try
         ShowWaitCursor(False)
     End Sub

@@ -271,6 +271,17 @@ Public Class EditingTests
         printed.ReadXml(Path.Combine(m_Folder, "_Temp", "Printing", "PrintFeature.xml"))
         Assert.Equal("H-102", printed.Tables(0).Select("Field = 'name'").Single()("Value"))
     End Sub
+
+    <Fact>
+    Public Sub EditFeature_LoadRelate_ARecordWithNoLocationShowsItsFields()
+        Exec("INSERT INTO hydrants (muid_g, name, condition) VALUES ('h-4','H-104','OK')")
+        Dim rel As New GsRelate With {.CS = CS, .table = "hydrants"}
+        Using f As New frmEditFeature
+            f.LoadRelate(rel, Row("hydrants", "h-4"))
+            f.Show()
+            Assert.Equal("H-104", FieldBox(f, "name")?.Text)
+        End Using
+    End Sub
 #End Region
 
 #Region "frmInspectionUpdate"
