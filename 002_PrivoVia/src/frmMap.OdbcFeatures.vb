@@ -104,7 +104,8 @@ Partial Public Class frmMap
                     End If
                     If modGeoSyncGo.DataTableColumnExists(myEditTable, "webid") = True Then
                         ' Managers use the user's sync type and WebID, everyone else the
-                        ' project's. Only "ma" or "ma2", in any letter case, writes webid.
+                        ' project's, if one is loaded. Only "ma" or "ma2", in any letter case,
+                        ' writes webid.
                         If g_IsManager = True Then
                             If g_Blob.GoUser.IxtaVikType.ToLower = "ma" Then
                                 newEditRow("webid") = g_Blob.GoUser.WebID()
@@ -112,7 +113,7 @@ Partial Public Class frmMap
                             If g_Blob.GoUser.IxtaVikType.ToLower = "ma2" Then
                                 newEditRow("webid") = g_Blob.GoUser.WebID()
                             End If
-                        Else
+                        ElseIf g_GoProject IsNot Nothing Then
                             If g_GoProject.IxtaVikType.ToLower = "ma" Then
                                 newEditRow("webid") = g_GoProject.WebID
                             End If
@@ -127,7 +128,7 @@ Partial Public Class frmMap
                     If modGeoSyncGo.DataTableColumnExists(myEditTable, tolySourceField) = True Then
                         newEditRow(tolySourceField) = lat
                     End If
-                    If g_GoProject.IxtaVikType = "em" Then
+                    If g_GoProject IsNot Nothing AndAlso g_GoProject.IxtaVikType = "em" Then
                     End If
                     If g_EM.Active = True Then
                         tolConnection = m_ActiveDS.Tables(1).Rows(0).Item("connectionstring")
@@ -356,9 +357,10 @@ Partial Public Class frmMap
             End If
 
         Catch ex As Exception
-            ' A failure only goes to the debug output. Rows already saved by an earlier Update
-            ' stay in the database, and the user sees no message.
+            ' A failure goes to the debug output and is shown to the user. Rows already saved by
+            ' an earlier Update stay in the database.
             Debug.WriteLine(ex.Message)
+            MsgBox("Cannot create new record: " & ex.Message, MsgBoxStyle.Critical, "GeoSync Go")
         End Try
 
     End Sub

@@ -411,6 +411,31 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub AddODBCFeature_WithNoProjectLoaded_StillAddsThePoint()
+        Dim map As frmMap = OpenMap()
+        map.SetActiveGSLayer(MakeLayer())
+        Dim pick As GMapMarker = CType(GetType(frmMap).GetField("m_PickPnt", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(map), GMapMarker)
+        pick.Position = New PointLatLng(38.05, -84.5)
+        pick.IsVisible = True
+        modGeoSyncGo.g_GoProject = Nothing
+        ' The new feature's editor (or a message) is closed as the user would.
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e)
+                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso (TypeOf x Is frmEditFeature OrElse x.GetType.Name = "MessageBoxForm"))
+                                If f IsNot Nothing Then f.Close()
+                            End Sub
+        tm.Start()
+        Try
+            map.AddODBCFeature()
+        Finally
+            tm.Dispose()
+        End Try
+
+        Dim ds As DataSet = modGeoSyncGo.modGetOdbcDataSet("DSN=GsGo;", "select * from " & HydTable & " where name IS NULL", HydTable, "")
+        Assert.Equal(1, ds.Tables(0).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub ReportLayers_ShowTheReportsOfTheSavedAndSentFolders()
         ' As frmReport keeps them: unsent reports in insp, sent ones in insp_sent.
         For Each f As String() In {New String() {"insp", "r1"}, New String() {"insp_sent", "r2"}, New String() {"insp_sent", "r3"}}
