@@ -142,13 +142,16 @@ Partial Public Class frmMap
         End Try
     End Sub
     Friend Sub SaveActiveDSLayer()
+        ' The layer the grid shows is kept, and a failed save goes back to it with its FID.
+        Dim dsShown As DataSet = m_ActiveDS
         Try
+            m_ActiveDS = m_ActiveDS.Copy
             Dim intColumn As Integer
             For intColumn = 0 To m_ActiveDS.Tables("gslayer").Columns.Count - 1
                 If m_ActiveDS.Tables("gslayer").Columns(intColumn).Caption.ToLower = "fid" Then
-                    ' The FID column is dropped so it is not written into the saved layer. The
-                    ' loop exits right after Remove because the column collection has just
-                    ' changed.
+                    ' The FID column is dropped from the copy so it is not written into the saved
+                    ' layer. The loop exits right after Remove because the column collection has
+                    ' just changed.
                     m_ActiveDS.Tables("gslayer").Columns.Remove("fid")
                     Exit For
                 End If
@@ -191,6 +194,7 @@ Partial Public Class frmMap
             Next
             DataGridView1.DataSource = m_ActiveDS.Tables(0)
         Catch ex As Exception
+            m_ActiveDS = dsShown
             MessageBox.Show("The layer could not be saved: " & ex.Message, "Save Layer", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try

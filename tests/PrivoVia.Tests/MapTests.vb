@@ -436,6 +436,35 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub SaveActiveDSLayer_WhenTheFileCannotBeWritten_KeepsTheLayerWithItsFid()
+        Dim layer As String = MakeLayer()
+        Dim map As frmMap = OpenMap()
+        map.SetActiveGSLayer(layer)
+        ' The layer's file is replaced by a folder of that name, so it cannot be written.
+        Dim sFile As String = Path.Combine(m_Folder, "gsgo", "uid1", "proj1", "GeoSearchLayers", layer)
+        File.Delete(sFile)
+        Directory.CreateDirectory(sFile)
+        Dim shown As Boolean = False
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e)
+                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm")
+                                If f Is Nothing Then Exit Sub
+                                shown = True
+                                f.Close()
+                            End Sub
+        tm.Start()
+        Try
+            map.SaveActiveDSLayer()
+        Finally
+            tm.Dispose()
+        End Try
+
+        Assert.True(shown)
+        Assert.True(map.GetActiveDS.Tables(0).Columns.Contains("FID"))
+        Assert.Equal(5, map.GetActiveDS.Tables(0).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub ReportLayers_ShowTheReportsOfTheSavedAndSentFolders()
         ' As frmReport keeps them: unsent reports in insp, sent ones in insp_sent.
         For Each f As String() In {New String() {"insp", "r1"}, New String() {"insp_sent", "r2"}, New String() {"insp_sent", "r3"}}
