@@ -61,6 +61,7 @@ Public Class frmPostMessage
         Dim DeviceID As String = ""
         If g_Blob.GoUser Is Nothing Then
         Else
+            m_DList = g_Blob.QueryGoDevices2(g_Blob.GoUser.WebID)
         End If
         ' Load runs when the form is first shown, so this replaces any sender name the setters
         ' placed in TextBox3.

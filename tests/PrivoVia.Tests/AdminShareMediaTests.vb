@@ -253,6 +253,25 @@ Public Class AdminShareMediaTests
     End Sub
 
     <Fact>
+    Public Sub GeoMessage_DevicePicker_ListsTheAccountsDevicesAndKeepsTheSender()
+        Dim blob As GsGoBlobService = SignInWithProject("eve@example.org", "p-5301")
+        Assert.True(blob.AddGoDevice2(blob.GoUser.WebID, "dev-5301"))
+        Dim listed() As String = Nothing
+        Using frm As New frmPostMessage
+            frm.NewPost = New GoPostEntity(modGeoSyncGo.g_GoProject.GoProjectID, Guid.NewGuid.ToString) With {.MsgType = "geo", .SenderID = "dev-5301"}
+            frm.Show()
+            Answer(Of frmPickDevice)(Sub(f)
+                                         listed = f.lsv.CheckedItems.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+                                         f.Button2.PerformClick()
+                                     End Sub)
+            ' The picker's button (Button3) is hidden in the designer; its handler runs as its click would.
+            Raise(frm, "Button3_Click", EventArgs.Empty)
+            Assert.Equal({"dev-5301"}, listed)
+            Assert.Equal("dev-5301", frm.TextBox1.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Posts_OneOfARemovedProject_TheFieldLosesNoPost()
         ' The device is still linked to p-4502, whose project is gone: its post cannot be stored.
         Dim blob As GsGoBlobService = SignInWithProject("cy@example.org", "p-4501")
