@@ -187,7 +187,7 @@ Public Class Form1
 						Case "gsarea", "gslength"
 							' Area and length are listed only when the feature has a value for
 							' them.
-							If row.Item(argCol) <> "" Then
+							If row.Item(argCol).ToString <> "" Then
 								AddtoData(row.Item(0), "text", "", row.Item(argCol))
 							End If
 						Case Else

@@ -66,6 +66,20 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Load_FeatureWithoutAnAreaValue_FillsTheDataTabAndTheReport()
+        ' A feature with no GSArea value has a null cell (no element in the XML).
+        Dim file As String = Path.Combine(m_Folder, "PrintFeature.xml")
+        Dim ds As New DataSet
+        ds.ReadXml(file, XmlReadMode.ReadSchema)
+        ds.Tables(0).Rows(3)("F1") = DBNull.Value
+        ds.WriteXml(file, XmlWriteMode.WriteSchema)
+        Open()
+        Assert.Equal({"MUID_G=M-1", "Name=Oak Street culvert"}, DataRows())
+        Assert.Contains("Oak Street culvert", m_Form.rtfCntrl.Text)
+        Assert.True(m_Form.butNext.Available)
+    End Sub
+
+    <Fact>
     Public Sub Load_WithoutPrintfeatureXml_LeavesTheFormEmpty()
         File.Delete(Path.Combine(m_Folder, "PrintFeature.xml"))
         Open()
