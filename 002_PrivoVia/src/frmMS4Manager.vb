@@ -623,9 +623,9 @@ Public Class frmMS4Manager
                         'load reports for the selected form
                         If id = argFM.FormID.ToLower Then
                             Dim reportDate As Date = gxml.GetXMLValue2(ds.Tables(0), "lastupdated")
-                            ' Both ends of the range are inclusive, and they include the pickers'
-                            ' time of day.
-                            If reportDate >= DT1.Value And reportDate <= DT2.Value Then 'see if date range is set
+                            ' The start includes the picker's time of day; the end takes in the
+                            ' whole of the end day.
+                            If reportDate >= DT1.Value And reportDate < DT2.Value.Date.AddDays(1) Then 'see if date range is set
                                 m_ReportList.Add(gr)
                                 Dim dr As DataRow = dt.Rows.Add
                                 dr(1) = gr.ReportID
@@ -715,8 +715,6 @@ Public Class frmMS4Manager
                     yearnumber = currentyear
                     daysinmonth = Date.DaysInMonth(yearnumber, monthnumber)
                     DT1.Value = New Date(yearnumber, monthnumber, 1)
-                    ' For "this month" the range ends at the start of the last day, so that day's
-                    ' later reports fall outside it.
                     DT2.Value = New Date(currentyear, monthnumber, daysinmonth)
                     DT1.Enabled = False
                     DT2.Enabled = False

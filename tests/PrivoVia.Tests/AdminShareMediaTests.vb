@@ -394,6 +394,30 @@ Public Class AdminShareMediaTests
     End Sub
 
     <Fact>
+    Public Sub MS4Manager_LastMonth_TakesInTheReportsOfItsLastDay()
+        Dim blob As GsGoBlobService = SignInWithProject("fay@example.org", "p-5302")
+        modGeoSyncGo.g_MS4 = New clsMS4 With {.ValidPCPath = True}
+        ' A report sent at 14:00 on the last day of last month.
+        Dim sent As Date = New Date(Date.Today.Year, Date.Today.Month, 1).AddHours(-10)
+        Assert.True(blob.AddGoReport("p-5302", "r-5302"))
+        Dim report As GoReportEntity = blob.QueryGoReport("p-5302", "r-5302")
+        ' One row a field: name, prompt, type, value.
+        report.ReportXML = "<report><field><name>formid</name><prompt>Form</prompt><type>text</type><value>f-5302</value></field>" &
+            "<field><name>lastupdated</name><prompt>Sent</prompt><type>date</type><value>" & sent.ToString & "</value></field></report>"
+        Assert.True(blob.UpdateGoReport(report))
+        Try
+            Using frm As New frmMS4Manager
+                frm.Show()
+                frm.cboReportDates.SelectedItem = "Last month"
+                Dim ds As DataSet = DirectCast(frm.GetType.GetMethod("GetSavedReports", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {New GoPFormEntity("p-5302", "f-5302")}), DataSet)
+                Assert.Equal("r-5302", Assert.Single(ds.Tables(0).Rows.Cast(Of DataRow))("Name"))
+            End Using
+        Finally
+            modGeoSyncGo.g_MS4 = New clsMS4
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ImportFromShare_FillsALocalMediaFolderThatDoesNotExistYet()
         Dim share As String = Path.Combine(m_Folder, "Share")
         Directory.CreateDirectory(Path.Combine(share, "Hydrant[m-25]"))
