@@ -410,12 +410,14 @@ Partial Public Class frmMapSettings
                     .Default2 = cboDefault2.Text
                     .WebID = g_GoProject.WebID
                 End With
-                g_Blob.UpdateGoProjectWeb(aGP, aStr, aStr)
+                bRes = g_Blob.UpdateGoProjectWeb(aGP, aStr, aStr)
                 ' Setting this to the saved name makes the next rename compare against, and look
                 ' up, the name now in storage.
-                m_CurrentWebMap = aStr
+                If bRes Then m_CurrentWebMap = aStr
             End If
+            If Not bRes Then ShowMessageGo(False, "Web map not saved. Try again.")
         Catch ex As Exception
+            ShowMessageGo(False, "Web map not saved. " & ex.Message)
         End Try
         Me.Cursor = Cursors.Default
     End Sub

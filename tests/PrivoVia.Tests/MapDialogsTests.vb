@@ -165,6 +165,29 @@ Public Class MapDialogsTests
     End Sub
 
     <Fact>
+    Public Sub MapSettings_WebMapThatCannotBeSaved_IsReported()
+        ' The project was deleted from the cloud while its map settings were open: OK with a web
+        ' map name cannot store it.
+        modGeoSyncGo.g_Blob.DeleteGoProject("p19")
+        Dim texts As New List(Of String)
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e)
+                                For Each m As GPS2GIS.frmMessage In Application.OpenForms.OfType(Of GPS2GIS.frmMessage).Where(Function(x) x.Visible).ToList
+                                    texts.Add(m.label1.Text)
+                                    m.Close()
+                                Next
+                            End Sub
+        Answer(Of frmMapSettings)(Sub(d)
+                                      d.txtWebName.Text = "water19"
+                                      tm.Start()
+                                      d.Button2.PerformClick()
+                                  End Sub)
+        m_Map.MapSettingsTool()
+        tm.Dispose()
+        Assert.Contains("Web map not saved. Try again.", texts)
+    End Sub
+
+    <Fact>
     Public Sub BaseLayers_AnIniYouMake_IsListedByGroup_AndTicking_ShowsIt()
         Dim sFolder As String = Path.Combine(m_Project, "SQLLayers")
         Directory.CreateDirectory(sFolder)
