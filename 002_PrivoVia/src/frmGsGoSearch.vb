@@ -48,7 +48,7 @@ Friend Class frmGsGoSearch
 
                         Dim ds As New DataSet
                         ds.ReadXml(strPath)
-                        If ds.Tables.Count > 0 Then
+                        If ds.Tables.Count > 1 Then
                             ' Table 1 holds the layer settings (connection, table, x/y fields, zoom),
                             ' and table 0 holds the feature rows.
                             Dim tbl As DataTable = ds.Tables(1)

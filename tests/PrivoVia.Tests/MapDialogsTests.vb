@@ -407,6 +407,38 @@ Public Class MapDialogsTests
     End Sub
 
     <Fact>
+    Public Sub GsGoSearch_ALayerWithNoSettingsTable_IsBuiltWithoutAnError()
+        ' A layer file holding only its feature table.
+        WriteLayer("Hydrants.gse.xml", "HYD_ID", New Object() {"H-100", -85.7, 38.2})
+        Dim ds As New DataSet
+        ds.ReadXml(GseFile("Hydrants.gse.xml"), XmlReadMode.ReadSchema)
+        ds.Tables.Remove("Settings")
+        ds.WriteXml(GseFile("Hydrants.gse.xml"), XmlWriteMode.WriteSchema)
+        Dim f As New frmGsGoSearch
+        f.Show()
+        f.ListView1.Items.Add("Hydrants.gse.xml").SubItems.AddRange({"HYD_ID", "HYD_ID||", "Hydrant"})
+
+        ' Build Search File, every message answered.
+        Dim texts As New List(Of String)
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e)
+                                For Each d As GPS2GIS.frmMessage In Application.OpenForms.OfType(Of GPS2GIS.frmMessage).Where(Function(x) x.Visible).ToList
+                                    texts.Add(d.label1.Text)
+                                    d.Close()
+                                Next
+                            End Sub
+        tm.Start()
+        f.Button1.PerformClick()
+        tm.Dispose()
+        Assert.DoesNotContain(texts, Function(t) t.Contains("Hydrants.gse.xml"))
+        f.TabControl1.SelectedIndex = 1
+        f.TextBox1.Text = "h-1"
+        f.Button2.PerformClick()
+        Assert.Equal({"H-100; H-100; HYDRANT [38.2,-85.7]"}, f.ListBox1.Items.Cast(Of String).ToArray)
+        f.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub AddressSearch_GeocodioAnswer_PairsAddressesWithLocations_AndPickCentresTheMap()
         ' An answer in Geocodio's format (the service itself is not called).
         Dim sAnswer As String = "{""input"":{""formatted_address"":""Vernon Ave, Portland, OR""},""results"":[" &
