@@ -850,10 +850,10 @@ Public Class frmRoadSearch
             Dim number As Integer = CInt(parmValues(0))
             Dim m_sourceDS As New DataSet
             m_sourceDS.ReadXml(g_RootWebIDPath & "\GeoSearchLayers\GeoSyncGO.rdsearch.xml", XmlReadMode.ReadSchema)
-            ' The house number must satisfy low <= number < high. With low 100 and high 200,
-            ' numbers 100 to 199 match, and 200 matches no row.
+            ' The house number must satisfy low <= number <= high. With low 100 and high 200,
+            ' numbers 100 to 200 match.
             Dim m_SelectedFids = From m_FidRows In m_sourceDS.Tables("fids").Rows _
-            Where (m_FidRows("GsStreet").ToString.ToLower.StartsWith(parmValues(1).ToLower) And number >= m_FidRows("low") And number < m_FidRows("high"))
+            Where (m_FidRows("GsStreet").ToString.ToLower.StartsWith(parmValues(1).ToLower) And number >= m_FidRows("low") And number <= m_FidRows("high"))
 
             For Each rfid As DataRow In m_SelectedFids
                 Dim rdfid As String = rfid("rdfid")

@@ -521,6 +521,34 @@ Public Class RoadsNetworkTests
     End Sub
 
     <Fact>
+    Public Sub RoadSearch_TestFindsTheHighestNumberOfARange()
+        ' MAIN ST 100-200 with its points at 100 and 200, as the points pass makes them.
+        Dim found() As String = Nothing
+        RunRoadSearch(Sub(f)
+                          Dim ds As New DataSet
+                          Dim fids As DataTable = ds.Tables.Add("fids")
+                          fids.Columns.Add("rdfid", GetType(String))
+                          fids.Columns.Add("GsStreet", GetType(String))
+                          fids.Columns.Add("low", GetType(Integer))
+                          fids.Columns.Add("high", GetType(Integer))
+                          fids.Rows.Add("1", "MAIN ST", 100, 200)
+                          Dim pts As DataTable = ds.Tables.Add("points")
+                          pts.Columns.Add("rdfid", GetType(String))
+                          pts.Columns.Add("gsstreet", GetType(String))
+                          pts.Columns.Add("gsnum", GetType(Integer))
+                          pts.Columns.Add("xlong", GetType(Double))
+                          pts.Columns.Add("ylat", GetType(Double))
+                          pts.Rows.Add("1", "MAIN ST", 100, -85.7, 38.2)
+                          pts.Rows.Add("1", "MAIN ST", 200, -85.6, 38.3)
+                          ds.WriteXml(Path.Combine(m_Folder, "GeoSearchLayers", "GeoSyncGO.rdsearch.xml"), XmlWriteMode.WriteSchema)
+                          f.TextBox2.Text = "200 main"
+                          Click(f.Button2)
+                          found = f.ListBox1.Items.Cast(Of String).ToArray
+                      End Sub)
+        Assert.Equal({"200 MAIN ST[38.3,-85.6]"}, found)
+    End Sub
+
+    <Fact>
     Public Sub ToByteArray_PointsRoundTripThroughBytesAndXML()
         Dim tb As New clsToByteArray
         Dim p() As PointF = Pts(-85.5F, 37.25F, -85.25F, 37.5F, 1.0F, -2.0F)
