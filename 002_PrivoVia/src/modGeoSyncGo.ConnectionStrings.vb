@@ -72,6 +72,8 @@ Partial Module modGeoSyncGo
                 fldname = "[" & fldname & "]"
 
                 If aCol.DataType Is GetType(System.String) Then
+                    ' No rows, or only empty strings, leave a width of 0, which dBase refuses.
+                    If colLen(i2) = 0 Then colLen(i2) = 1
                     If colLen(i2) < 100 Then
                         byteSize = byteSize + colLen(i2)
                         sqlString = sqlString & fldname & " Char(" & colLen(i2).ToString & "),"
