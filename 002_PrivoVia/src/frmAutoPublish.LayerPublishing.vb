@@ -85,7 +85,7 @@ Partial Public Class frmAutoPublish
                 If strPub.ToLower.EndsWith(".gse") Then
                     If System.IO.File.Exists(strPub) Then
 
-                        g_Blob.UploadTo(strCntr, strPub, "")
+                        If Not g_Blob.UploadTo(strCntr, strPub, "") Then ShowMessageGo(False, "Layers could not be published: " & strPub)
 
                     End If
                 Else
@@ -226,7 +226,7 @@ Partial Public Class frmAutoPublish
 
                                     If System.IO.File.Exists(strRootDirTemp & "\" & strPubFileToBlob) Then
 
-                                        g_Blob.UploadTo(strCntr, strRootDirTemp & "\" & strPubFileToBlob, "")
+                                        If Not g_Blob.UploadTo(strCntr, strRootDirTemp & "\" & strPubFileToBlob, "") Then ShowMessageGo(False, "Layers could not be published: " & strPub)
 
                                     End If
                             End Select
@@ -259,7 +259,7 @@ Partial Public Class frmAutoPublish
 
                 If System.IO.File.Exists(strPub) Then
 
-                    g_Blob.UploadTo(strCntr, strPub, "")
+                    If Not g_Blob.UploadTo(strCntr, strPub, "") Then ShowMessageGo(False, "Layers could not be published: " & strPub)
 
                 End If
 
@@ -268,7 +268,7 @@ Partial Public Class frmAutoPublish
 
 
         Catch ex As Exception
-
+            ShowMessageGo(False, "Layers could not be published: " & ex.Message)
         End Try
 
 

@@ -497,6 +497,36 @@ Public Class ReportMonitoringTests
     End Sub
 
     <Fact>
+    Public Sub PublishLayer_ALayerFileThatIsGone_OrAnUploadThatFails_IsReported()
+        Dim blob As GsGoBlobService = SignIn("pubgone@example.org")
+        AddCallsLayer(blob, "p-13")
+        Dim layer As String = modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Calls.gse.xml"
+        ' The message box shows over the main window.
+        modGeoSyncGo.g_Form2 = New frmDesktop
+        Try
+            Dim shown As String = ""
+            Answer(Of GPS2GIS.frmMessage)(Sub(m)
+                                              shown = m.label1.Text
+                                              m.Close()
+                                          End Sub)
+            frmAutoPublish.PublishLayer(New List(Of String) From {"p-13|" & layer.Replace("Calls", "Gone")}, New List(Of String))
+            Assert.Contains("Gone.gse.xml", shown)
+            ' The layer is there, but the account is out of space (as sign-in marks it), so the upload fails.
+            shown = ""
+            blob.GoUser.IsOutofSpace = True
+            Answer(Of GPS2GIS.frmMessage)(Sub(m)
+                                              shown = m.label1.Text
+                                              m.Close()
+                                          End Sub)
+            frmAutoPublish.PublishLayer(New List(Of String), New List(Of String) From {"p-13|" & layer})
+            Assert.Contains("Calls.gse.xml", shown)
+        Finally
+            modGeoSyncGo.g_Form2.Dispose()
+            modGeoSyncGo.g_Form2 = Nothing
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MapTiles_BuiltPublishedListedAndDeleted()
         Dim blob As GsGoBlobService = SignIn("tile@example.org")
         Dim map As String = "Tst23Map" & Guid.NewGuid.ToString("N").Substring(0, 6)
