@@ -291,12 +291,12 @@ Partial Public Class frmDesktop
                 ' The local copy is deleted first, so no stale file stays behind the freshly
                 ' downloaded one.
                 DeleteFile2(CheckforSlash(g_RootData) & "common\Renderer\" & bname)
-                g_Blob.DownloadTo("gotemplate", bname, CheckforSlash(g_RootData) & "common\Renderer")
+                If Not g_Blob.DownloadTo("gotemplate", bname, CheckforSlash(g_RootData) & "common\Renderer") Then Throw New IOException(bname)
             Next
 
             For Each bname In searchList
                 DeleteFile2(CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers\" & bname)
-                g_Blob.DownloadTo("gotemplate", bname, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers")
+                If Not g_Blob.DownloadTo("gotemplate", bname, CheckforSlash(g_RootWebIDPath) & "GeoSearchLayers") Then Throw New IOException(bname)
             Next
 
         Catch ex As Exception

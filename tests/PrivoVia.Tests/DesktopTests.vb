@@ -209,6 +209,31 @@ Public Class DesktopTests
     End Sub
 
     <Fact>
+    Public Sub GetLayers_ADownloadThatFails_IsReported()
+        AddAccount("getl@example.org")
+        StartDesktop()
+        Assert.False(SignIn("getl@example.org", "CHANGE_ME"))
+        Dim sLayer As String = modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Pipes.gse.xml"
+        MapDialogsTests.WritePipesLayer(sLayer)
+        Assert.True(modGeoSyncGo.g_Blob.UploadTo("gotemplate", sLayer, ""))
+
+        ' Project > Get Layers: the layer ticked, but gone from the cloud before OK is pressed.
+        Answer(Of frmGetLayers)(Sub(d)
+                                    d.LSV.Items(0).Checked = True
+                                    modGeoSyncGo.g_Blob.DeleteBlob("gotemplate", "Pipes.gse.xml")
+                                    d.Button2.PerformClick()
+                                End Sub)
+        Dim shown As String = ""
+        Answer(Of GPS2GIS.frmMessage)(Sub(m)
+                                          shown = m.label1.Text
+                                          m.Close()
+                                      End Sub)
+        m_Desktop.butGetLayers.PerformClick()
+
+        Assert.Contains("Pipes.gse.xml", shown)
+    End Sub
+
+    <Fact>
     Public Sub ManageAccount_PrintForm_WritesTheSummary()
         AddAccount("sum@example.org")
         StartDesktop()
