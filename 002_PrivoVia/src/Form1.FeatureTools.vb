@@ -364,9 +364,8 @@ Partial Public Class Form1
                     End If
 
 
-                    ' If the feature has no media folder, GetFiles throws and the outer Catch ends
-                    ' the report without a message.
-                    Dim strFiles() As String = IO.Directory.GetFiles(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG)
+                    ' A feature without a media folder of its own has no images to copy.
+                    Dim strFiles() As String = If(IO.Directory.Exists(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), IO.Directory.GetFiles(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), New String() {})
                     Dim i As Integer = 0
                     ' PNG and JPG files share one counter, matched case-insensitively, and other
                     ' extensions are skipped. For example, a.png, b.JPG and c.png become
@@ -431,7 +430,7 @@ Partial Public Class Form1
                 End If
             End If
         Catch ex As Exception
-
+            g_Form.ShowMessage2(False, ex.Message)
         End Try
 
     End Sub

@@ -51,9 +51,8 @@ Partial Public Class frmDesktop
                     If File.Exists(rptFolder & "\genericlogo.png") Then File.Copy(rptFolder & "\genericlogo.png", rptTempPath & "\genericlogo.png", True)
 
 
-                    ' If the media folder for this feature does not exist, GetFiles throws and the
-                    ' outer handler ends the print without any message.
-                    Dim imgRows() As String = System.IO.Directory.GetFiles(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG)
+                    ' A feature without a media folder of its own has no images to copy.
+                    Dim imgRows() As String = If(System.IO.Directory.Exists(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), System.IO.Directory.GetFiles(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), New String() {})
                     Dim i As Integer = 0
 
                     ' One counter numbers both image types, so names never collide. For example,
@@ -215,6 +214,7 @@ Partial Public Class frmDesktop
                 End If
             End If
         Catch ex As Exception
+            ShowMessageGo(False, ex.Message)
         End Try
     End Sub
 

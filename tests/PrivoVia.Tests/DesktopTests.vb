@@ -234,6 +234,39 @@ Public Class DesktopTests
     End Sub
 
     <Fact>
+    Public Sub PrintReport_AFeatureWithoutAMediaFolder_OffersTheReports()
+        AddAccount("print@example.org")
+        StartDesktop()
+        Assert.False(SignIn("print@example.org", "CHANGE_ME"))
+        MapDialogsTests.WritePipesLayer(modGeoSyncGo.g_RootWebIDPath & "\GeoSearchLayers\Pipes.gse.xml")
+        modGeoSyncGo.g_MapForm.SetActiveGSLayer("Pipes.gse.xml")
+        ' A pipe identified on the map, whose media folder (made by the identify) is gone.
+        Dim fields As New DataSet
+        fields.Tables.Add("results").Columns.Add("Field", GetType(String))
+        fields.Tables(0).Columns.Add("Value", GetType(String))
+        fields.Tables(0).Rows.Add("name", "P0")
+        fields.Tables(0).Rows.Add("muid_g", "pipe-0")
+        m_Desktop.FillDisplayGrid(fields, "Pipes.gse.xml", "pipe-0")
+        Directory.Delete((modGeoSyncGo.g_RootMediaMapFolder & "\pipe-0").Replace("\", "/"), True)
+
+        ' Print Report: the report list is offered, then cancelled. Under Mono the map picture
+        ' cannot be taken (GetWindowDC), so the map export's error box is closed as well.
+        Dim offered As Boolean = False
+        Answer(Of frmPickTable)(Sub(d)
+                                    offered = True
+                                    d.Button1.PerformClick()
+                                End Sub)
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e) Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm").ToList.ForEach(Sub(x) x.Close())
+        tm.Start()
+        m_Desktop.butPrintReport.PerformClick()
+        tm.Dispose()
+
+        Assert.True(offered)
+        m_Desktop.FillDisplayGrid(Nothing, "", "")
+    End Sub
+
+    <Fact>
     Public Sub ManageAccount_PrintForm_WritesTheSummary()
         AddAccount("sum@example.org")
         StartDesktop()
