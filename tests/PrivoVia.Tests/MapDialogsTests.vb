@@ -380,18 +380,7 @@ Public Class MapDialogsTests
         modGeoSyncGo.g_AllowODBCEdit = True
         modGeoSyncGo.g_AllowXMLEdit = True
 
-        ' Build Search File, every message answered.
-        Dim texts As New List(Of String)
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub(s, e)
-                                For Each d As GPS2GIS.frmMessage In Application.OpenForms.OfType(Of GPS2GIS.frmMessage).Where(Function(x) x.Visible).ToList
-                                    texts.Add(d.label1.Text)
-                                    d.Close()
-                                Next
-                            End Sub
-        tm.Start()
-        f.Button1.PerformClick()
-        tm.Dispose()
+        Dim texts As List(Of String) = BuildSearchFile(f)
         Dim flags() As Boolean = {modGeoSyncGo.g_AllowODBCEdit, modGeoSyncGo.g_AllowXMLEdit}
         modGeoSyncGo.g_AllowODBCEdit = kept(0)
         modGeoSyncGo.g_AllowXMLEdit = kept(1)
@@ -406,6 +395,22 @@ Public Class MapDialogsTests
         f.Dispose()
     End Sub
 
+    ''' <summary>Presses Build Search File with every message answered; gives the messages' texts.</summary>
+    Private Shared Function BuildSearchFile(ByVal f As frmGsGoSearch) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e)
+                                For Each d As GPS2GIS.frmMessage In Application.OpenForms.OfType(Of GPS2GIS.frmMessage).Where(Function(x) x.Visible).ToList
+                                    texts.Add(d.label1.Text)
+                                    d.Close()
+                                Next
+                            End Sub
+        tm.Start()
+        f.Button1.PerformClick()
+        tm.Dispose()
+        Return texts
+    End Function
+
     <Fact>
     Public Sub GsGoSearch_ALayerWithNoSettingsTable_IsBuiltWithoutAnError()
         ' A layer file holding only its feature table.
@@ -418,18 +423,7 @@ Public Class MapDialogsTests
         f.Show()
         f.ListView1.Items.Add("Hydrants.gse.xml").SubItems.AddRange({"HYD_ID", "HYD_ID||", "Hydrant"})
 
-        ' Build Search File, every message answered.
-        Dim texts As New List(Of String)
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub(s, e)
-                                For Each d As GPS2GIS.frmMessage In Application.OpenForms.OfType(Of GPS2GIS.frmMessage).Where(Function(x) x.Visible).ToList
-                                    texts.Add(d.label1.Text)
-                                    d.Close()
-                                Next
-                            End Sub
-        tm.Start()
-        f.Button1.PerformClick()
-        tm.Dispose()
+        Dim texts As List(Of String) = BuildSearchFile(f)
         Assert.DoesNotContain(texts, Function(t) t.Contains("Hydrants.gse.xml"))
         f.TabControl1.SelectedIndex = 1
         f.TextBox1.Text = "h-1"
