@@ -365,7 +365,7 @@ Partial Public Class Form1
 
 
                     ' A feature without a media folder of its own has no images to copy.
-                    Dim strFiles() As String = If(IO.Directory.Exists(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), IO.Directory.GetFiles(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), New String() {})
+                    Dim strFiles() As String = MediaMapFiles(g_LinkObject.MUIDG)
                     Dim i As Integer = 0
                     ' PNG and JPG files share one counter, matched case-insensitively, and other
                     ' extensions are skipped. For example, a.png, b.JPG and c.png become

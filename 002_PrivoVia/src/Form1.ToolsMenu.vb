@@ -309,7 +309,7 @@ Partial Public Class Form1
 
                     'Copy records
 
-                    Dim files() As String = If(System.IO.Directory.Exists(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), System.IO.Directory.GetFiles(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), New String() {})
+                    Dim files() As String = MediaMapFiles(g_LinkObject.MUIDG)
                     Dim i As Integer
                     Dim fromFile As String
 

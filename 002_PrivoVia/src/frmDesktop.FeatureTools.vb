@@ -52,7 +52,7 @@ Partial Public Class frmDesktop
 
 
                     ' A feature without a media folder of its own has no images to copy.
-                    Dim imgRows() As String = If(System.IO.Directory.Exists(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), System.IO.Directory.GetFiles(CheckforSlash(g_RootMediaMapFolder) & g_LinkObject.MUIDG), New String() {})
+                    Dim imgRows() As String = MediaMapFiles(g_LinkObject.MUIDG)
                     Dim i As Integer = 0
 
                     ' One counter numbers both image types, so names never collide. For example,

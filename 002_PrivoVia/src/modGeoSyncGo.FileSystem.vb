@@ -287,6 +287,13 @@ Partial Module modGeoSyncGo
 
     End Function
 
+    ''' <summary>The files of a feature's media folder; none when the feature has no folder.</summary>
+    Friend Function MediaMapFiles(ByVal argMUIDG As String) As String()
+        Dim folder As String = CheckforSlash(g_RootMediaMapFolder) & argMUIDG
+        If Not Directory.Exists(folder) Then Return New String() {}
+        Return Directory.GetFiles(folder)
+    End Function
+
     Friend Function GetPrivateProjectList() As String()
         Try
 
