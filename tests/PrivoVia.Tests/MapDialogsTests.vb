@@ -170,20 +170,11 @@ Public Class MapDialogsTests
         ' map name cannot store it.
         modGeoSyncGo.g_Blob.DeleteGoProject("p19")
         Dim texts As New List(Of String)
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub(s, e)
-                                For Each m As GPS2GIS.frmMessage In Application.OpenForms.OfType(Of GPS2GIS.frmMessage).Where(Function(x) x.Visible).ToList
-                                    texts.Add(m.label1.Text)
-                                    m.Close()
-                                Next
-                            End Sub
         Answer(Of frmMapSettings)(Sub(d)
                                       d.txtWebName.Text = "water19"
-                                      tm.Start()
-                                      d.Button2.PerformClick()
+                                      texts = MessagesWhile(AddressOf d.Button2.PerformClick)
                                   End Sub)
         m_Map.MapSettingsTool()
-        tm.Dispose()
         Assert.Contains("Web map not saved. Try again.", texts)
     End Sub
 
@@ -380,7 +371,7 @@ Public Class MapDialogsTests
         modGeoSyncGo.g_AllowODBCEdit = True
         modGeoSyncGo.g_AllowXMLEdit = True
 
-        Dim texts As List(Of String) = BuildSearchFile(f)
+        Dim texts As List(Of String) = MessagesWhile(AddressOf f.Button1.PerformClick)
         Dim flags() As Boolean = {modGeoSyncGo.g_AllowODBCEdit, modGeoSyncGo.g_AllowXMLEdit}
         modGeoSyncGo.g_AllowODBCEdit = kept(0)
         modGeoSyncGo.g_AllowXMLEdit = kept(1)
@@ -395,8 +386,8 @@ Public Class MapDialogsTests
         f.Dispose()
     End Sub
 
-    ''' <summary>Presses Build Search File with every message answered; gives the messages' texts.</summary>
-    Private Shared Function BuildSearchFile(ByVal f As frmGsGoSearch) As List(Of String)
+    ''' <summary>Runs argAction with every message answered; gives the messages' texts.</summary>
+    Private Shared Function MessagesWhile(ByVal argAction As Action) As List(Of String)
         Dim texts As New List(Of String)
         Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub(s, e)
@@ -406,7 +397,7 @@ Public Class MapDialogsTests
                                 Next
                             End Sub
         tm.Start()
-        f.Button1.PerformClick()
+        argAction()
         tm.Dispose()
         Return texts
     End Function
@@ -423,7 +414,7 @@ Public Class MapDialogsTests
         f.Show()
         f.ListView1.Items.Add("Hydrants.gse.xml").SubItems.AddRange({"HYD_ID", "HYD_ID||", "Hydrant"})
 
-        Dim texts As List(Of String) = BuildSearchFile(f)
+        Dim texts As List(Of String) = MessagesWhile(AddressOf f.Button1.PerformClick)
         Assert.DoesNotContain(texts, Function(t) t.Contains("Hydrants.gse.xml"))
         f.TabControl1.SelectedIndex = 1
         f.TextBox1.Text = "h-1"

@@ -375,6 +375,27 @@ Public Class MapTests
         Assert.Equal(3, relNode.Nodes.Count)
     End Sub
 
+    ''' <summary>
+    ''' Adds a point at the pick marker, placed at 38.05, -84.5; the new feature's editor (or a
+    ''' message) is closed as the user would.
+    ''' </summary>
+    Private Shared Sub AddPoint(ByVal map As frmMap)
+        Dim pick As GMapMarker = CType(GetType(frmMap).GetField("m_PickPnt", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(map), GMapMarker)
+        pick.Position = New PointLatLng(38.05, -84.5)
+        pick.IsVisible = True
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub(s, e)
+                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso (TypeOf x Is frmEditFeature OrElse x.GetType.Name = "MessageBoxForm"))
+                                If f IsNot Nothing Then f.Close()
+                            End Sub
+        tm.Start()
+        Try
+            map.AddODBCFeature()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AddODBCFeature_FillsTheCountryColumnWithTheCountry()
         Exec("CREATE TABLE " & HydTable & " (gsid INTEGER PRIMARY KEY, name TEXT, state TEXT, country TEXT, xlong REAL, ylat REAL, muid_g TEXT)")
@@ -384,24 +405,11 @@ Public Class MapTests
             "0,18,500,", "", "", "", 0)
         Dim map As frmMap = OpenMap()
         map.SetActiveGSLayer("Places.gse.xml")
-        Dim pick As GMapMarker = CType(GetType(frmMap).GetField("m_PickPnt", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(map), GMapMarker)
-        pick.Position = New PointLatLng(38.05, -84.5)
-        pick.IsVisible = True
         modGeoSyncGo.g_LinkObject.State = "Ontario"
         modGeoSyncGo.g_LinkObject.Country = "Canada"
-        ' The new feature opens in the editor; closed as the user would.
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub(s, e)
-                                Dim f As frmEditFeature = Application.OpenForms.OfType(Of frmEditFeature).FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing Then Exit Sub
-                                tm.Stop()
-                                f.Close()
-                            End Sub
-        tm.Start()
         Try
-            map.AddODBCFeature()
+            AddPoint(map)
         Finally
-            tm.Dispose()
             modGeoSyncGo.g_LinkObject.ResetLinkObject()
         End Try
 
@@ -414,22 +422,8 @@ Public Class MapTests
     Public Sub AddODBCFeature_WithNoProjectLoaded_StillAddsThePoint()
         Dim map As frmMap = OpenMap()
         map.SetActiveGSLayer(MakeLayer())
-        Dim pick As GMapMarker = CType(GetType(frmMap).GetField("m_PickPnt", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(map), GMapMarker)
-        pick.Position = New PointLatLng(38.05, -84.5)
-        pick.IsVisible = True
         modGeoSyncGo.g_GoProject = Nothing
-        ' The new feature's editor (or a message) is closed as the user would.
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub(s, e)
-                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso (TypeOf x Is frmEditFeature OrElse x.GetType.Name = "MessageBoxForm"))
-                                If f IsNot Nothing Then f.Close()
-                            End Sub
-        tm.Start()
-        Try
-            map.AddODBCFeature()
-        Finally
-            tm.Dispose()
-        End Try
+        AddPoint(map)
 
         Dim ds As DataSet = modGeoSyncGo.modGetOdbcDataSet("DSN=GsGo;", "select * from " & HydTable & " where name IS NULL", HydTable, "")
         Assert.Equal(1, ds.Tables(0).Rows.Count)
