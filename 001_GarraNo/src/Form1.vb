@@ -276,12 +276,13 @@ Public Class Form1
 		txtTitle.Text = GetSetting("DalneRexGo", "GenericPrint", "Title1", "DalneRex Go Report")
 		txtTitle2.Text = GetSetting("DalneRexGo", "GenericPrint", "Title2", "")
 
-		' When no path was set, the command line is used. With neither, the program ends.
+		' When no path was set, the command line is used, without the quotes that a path with
+		' spaces comes in. With neither, the program ends.
 		If m_ReportPath = "" Then
 			If Command() = "" Then
 				End
 			End If
-			m_ReportPath = Command()
+			m_ReportPath = Command().Trim(""""c)
 		End If
 
 		' Every file path below appends "\" to m_ReportPath, so the trailing backslash is removed

@@ -5,7 +5,7 @@ Imports ValreRenRichTextBoxPrintCntrl.ValreRenRichTextBoxPrintCtrl
 Public Class Form1Tests
     Implements IDisposable
 
-    Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), "garrano-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), "garrano " & Guid.NewGuid().ToString("N"))
     Private ReadOnly m_Form As New GarraNo.Form1
 
     Public Sub New()
@@ -86,6 +86,21 @@ Public Class Form1Tests
         Assert.Empty(DataRows())
         Assert.Equal("", m_Form.rtfCntrl.Text)
         Assert.False(m_Form.butNext.Available)
+    End Sub
+
+    <Fact>
+    Public Sub Start_WithTheFolderQuotedOnTheCommandLine_LoadsTheReport()
+        ' The folder's name holds a space, so the command line gives it in quotes. Loading writes
+        ' the report to tmp.rtf in that folder.
+        Dim exe As String = GetType(GarraNo.Form1).Assembly.Location
+        Using p As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ """ & m_Folder & """") With {.UseShellExecute = False})
+            Dim tries As Integer = 0
+            While Not File.Exists(Path.Combine(m_Folder, "tmp.rtf")) AndAlso tries < 60
+                Threading.Thread.Sleep(500) : tries += 1
+            End While
+            p.Kill()
+        End Using
+        Assert.True(File.Exists(Path.Combine(m_Folder, "tmp.rtf")))
     End Sub
 
     <Fact>
